@@ -172,7 +172,7 @@ Public Class ConsultarVFrecuentes
 
 
     Private Sub Detalle_VFrecuentes_Click(sender As Object, e As EventArgs) Handles Detalle_VFrecuentes.Click
-
+        If Detalle_VFrecuentes.CurrentRow IsNot Nothing Then PbISelVFrecuente = CInt(Detalle_VFrecuentes.Item(0, Detalle_VFrecuentes.CurrentRow.Index).Value)
     End Sub
 
     Private Sub BtnAceptar_Click(sender As Object, e As EventArgs) Handles BtnAceptar.Click

@@ -329,8 +329,8 @@ Partial Public Class FormDestupado
             .Columns.Add("KG", "F. MADURA UTILIZADA (LBS)")
             .Columns.Add("KG", "F. VERDE UTILIZADA (LBS)")
 
-            ' A width of 0 hides the ID column while keeping it readable as column 0.
-            .Columns(0).Width = 00
+            ' Hidden, the ID column stays readable as column 0 (a width of 0 is below MinimumWidth and throws).
+            .Columns(0).Visible = False
             .Columns(1).Width = 95
             .Columns(2).Width = 105
             .Columns(3).Width = 85

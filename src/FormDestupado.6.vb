@@ -2,7 +2,7 @@ Partial Public Class FormDestupado
     Inherits System.Windows.Forms.Form
 
     Private Sub BtnImprimir_Click(sender As Object, e As EventArgs) Handles BtnImprimir.Click
-
+        imprimir_desecho()
     End Sub
 
     Private Sub RadioButtonProduccion_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButtonProduccion.CheckedChanged

@@ -190,7 +190,7 @@ Public Class FrmAlmacenes
         limpiarCajas()
     End Sub
 
-    Private Sub PictureBox2_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox2_Click(sender As Object, e As EventArgs) Handles PictureBox2.Click
 
     End Sub
 

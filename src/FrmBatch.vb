@@ -301,7 +301,7 @@ Public Class FrmBatch
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Buscar = "FORMULA"
-        BusquedaProducto = "FORMULA2"
+        BusquedaProducto = "FORMULABATCH"
         FrmBuscar.Label9.Text = "Codigo Formula"
         FrmBuscar.ShowDialog()
     End Sub
@@ -772,8 +772,8 @@ Public Class FrmBatch
             Dim reader1 As SqlDataReader = cmd1.ExecuteReader
 
             While reader1.Read
-                formulas = reader1(0)
-                PorRel = reader1(2)
+                formulas = reader1(1)
+                PorRel = reader1(3)
                 ' Example: a batch of 600 with an ingredient at 12.5 gives 600 × 0.125 = 75
                 ' pounds.
                 libNec = CantBat * (PorRel / 100)
@@ -864,7 +864,7 @@ Public Class FrmBatch
             cnn2.ConnectionString = conection
             cnn2.Open()
 
-            Dim cmd2 As New SqlClient.SqlCommand("DELETE Reproceso_Batch where Id_BatchReprocesado = @batch and Codigo_Presentacion = @presentacion", cnn2)
+            Dim cmd2 As New SqlClient.SqlCommand("DELETE Reproceso_Batch where Id_BatchReprocesado = @batch and Codigo_PresentacionReprocesado = @presentacion", cnn2)
             cmd2.Parameters.AddWithValue("@batch", If(Batch, ""))
             cmd2.Parameters.AddWithValue("@presentacion", Cod_Presentacion)
 

@@ -40,7 +40,7 @@ Public Class FrmBuscar
                 End While
                 cn.Close()
 
-            ElseIf BusquedaProducto = "CAPTURAENTRADA " Or BusquedaProducto = "COMPRAS" Then
+            ElseIf BusquedaProducto = "CAPTURAENTRADA" Or BusquedaProducto = "COMPRAS" Then
                 Dim codigo As String = ""
                 formato_buscar()
                 Dim cn As New SqlConnection
@@ -106,7 +106,7 @@ Public Class FrmBuscar
                 End While
                 cn.Close()
 
-            ElseIf BusquedaProducto = "REPORTEKARDEX" Or BusquedaProducto = "REPORTEINVENTARIOACTUAL" Then
+            ElseIf BusquedaProducto = "REPORTEKARDEX" Or BusquedaProducto = "REPORTEINVENTARIOACTUAL" Or BusquedaProducto = "REPORTEINVENTARIOGENERAL" Then
                 Dim codigo As String = ""
                 formato_buscar()
                 Dim cn As New SqlConnection
@@ -375,7 +375,7 @@ Public Class FrmBuscar
                 Datos_Busqueda.Rows.Add(dr(9).ToString, dr(1).ToString)
             End While
             cn.Close()
-        ElseIf Buscar = "FORMULA" Then
+        ElseIf Buscar = "FORMULA" Or Buscar = "FORMULASALIDAIMD" Then
             formato_buscar()
             Dim cn As New SqlConnection
             cn.ConnectionString = conection
@@ -968,7 +968,7 @@ Public Class FrmBuscar
             Datos_Busqueda.Columns.Add("ID", "FORMULA")
             Datos_Busqueda.Columns(0).Width = 55
             Datos_Busqueda.Columns(1).Width = 200
-        ElseIf Buscar = "FORMULA" Then
+        ElseIf Buscar = "FORMULA" Or Buscar = "FORMULASALIDAIMD" Then
             Datos_Busqueda.Columns.Clear()
             Datos_Busqueda.RowHeadersVisible = False ' ocultar numeracion de rows
             Datos_Busqueda.RowHeadersVisible = False
@@ -1141,6 +1141,19 @@ Public Class FrmBuscar
             Dim LbsTTLCHM As Decimal = 0
             FrmSalidaPorManifiesto.TxtFormula.Text = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
             Iformula = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
+        ElseIf BusquedaProducto = "FORMULAREQUERIMIENTO" Then
+            ' The id goes first: TxtFormula_TextChanged fills the descriptions by LbIdFormula.
+            FrmRequerimientoDeFruta.LbIdFormula.Text = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
+            FrmRequerimientoDeFruta.TxtFormula.Text = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
+        ElseIf BusquedaProducto = "FORMULABATCH" Then
+            ' The formula id filters the PRESENTACIONESBATCH list by Id_Paquete.
+            FrmBatch.TxtFormula.Text = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
+            referenciaInteger = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
+        ElseIf BusquedaProducto = "BATCH2" Then
+            FrmBatch.TxtCodigo.Text = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
+            FrmBatch.TxtPresentacion.Text = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
+            codigopresentacion = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
+            FrmBatch.consulta_folio()
         ElseIf BusquedaProducto = "FORMULA3" Then
             Dim codigo As Integer = 0
             Dim codigo2 As String = ""
@@ -1238,6 +1251,8 @@ Public Class FrmBuscar
         ElseIf BusquedaProducto = "REPORTEINVENTARIOACTUAL" Then
             FrmInventarioActual.TxtProducto.Text = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
             IProducto = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
+        ElseIf BusquedaProducto = "REPORTEINVENTARIOGENERAL" Then
+            FrmInventarioActualGeneral.TxtProducto.Text = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
 
             'Termina Modulo de Compras
         ElseIf BusquedaProducto = "PRESENTACIONESPRODUCCION" Then
@@ -1725,7 +1740,7 @@ Public Class FrmBuscar
             End While
             cn.Close()
 
-        ElseIf Buscar = "FORMULA" Then
+        ElseIf Buscar = "FORMULA" Or Buscar = "FORMULASALIDAIMD" Then
             formato_buscar()
             Dim cn As New SqlConnection
             cn.ConnectionString = conection
@@ -2055,7 +2070,7 @@ Public Class FrmBuscar
                 End While
                 cn.Close()
 
-            ElseIf Buscar = "FORMULA" Then
+            ElseIf Buscar = "FORMULA" Or Buscar = "FORMULASALIDAIMD" Then
                 formato_buscar()
                 Dim cn As New SqlConnection
                 cn.ConnectionString = conection

@@ -403,7 +403,7 @@ Public Class FrmCapturaSalida
                 commansr.Parameters.AddWithValue("@saco", noSaco)
                 commansr.ExecuteNonQuery()
 
-                commansr = New SqlCommand("DELETE FROM Movimientos_Inventario where Referencia = " + LblFolio.Text + " and Operacion = '" + "SALIDA DIRECTA" + "' and Id_Producto = " + CStr(IProducto) + " and Lote = @lote", comp)
+                commansr = New SqlCommand("DELETE FROM Movimientos_Inventario where Referencia = " + LblFolio.Text + " and Operacion = '" + "SALIDA POR MERMA" + "' and Id_Producto = " + CStr(IProducto) + " and Lote = @lote", comp)
                 commansr.Parameters.AddWithValue("@lote", lote)
                 commansr.ExecuteNonQuery()
 

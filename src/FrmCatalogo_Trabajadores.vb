@@ -17,12 +17,12 @@ Public Class FrmCatalogo_Trabajadores
     ''' SrcImg starts as the default picture, so a worker saved without choosing a photo stores the
     ''' default path, never an empty one.
     ''' </summary>
-    Private SrcImg As String = "\\fileserver.example\Sistemas\Fot_Agrosystem\usuario.png"
+    Private SrcImg As String = My.Settings.FotoTrabajador
     ''' <summary>
     ''' SrcImgFijo is never reassigned. limpiar and the row click fall back to it, and
     ''' Image.FromFile throws if this file cannot be reached.
     ''' </summary>
-    Private SrcImgFijo As String = "\\fileserver.example\Sistemas\Fot_Agrosystem\usuario.png"
+    Private SrcImgFijo As String = My.Settings.FotoTrabajador
 
     ''' <summary>
     ''' The twelve columns built here are filled by position in both loaders and read by index in

@@ -40,6 +40,8 @@ Public Class FrmConsultaBatch
         Dim Productoproducir As Integer = 0
         Dim TxtProductoMezcladora As String = ""
 
+        ' Excel starts only once a lot is picked; otherwise the branch below just warns.
+        If TxtLote.Text <> "" Then
         XlApp = New Microsoft.Office.Interop.Excel.Application
         XlApp.Visible = True
         XlApp.WindowState = XlWindowState.xlMinimized
@@ -54,6 +56,7 @@ Public Class FrmConsultaBatch
         XlBook = XlApp.Workbooks.Add
         ' Both report branches write into this added sheet, not the workbook's default sheet.
         XlSheet = XlBook.Worksheets.Add
+        End If
         If Modulo.Reporte = "PREPARACIONINGREDIENTES" Then
             ' TxtLote is disabled in the designer, so its text is set by code rather than typed.
             If TxtLote.Text <> "" Then

@@ -39,12 +39,12 @@ Partial Public Class FrmDescuentosDestupado
             ' lot's new values. Moving the loop above this block would total the old values.
             .DatosLotes.Item(7, .DatosLotes.CurrentRow.Index).Value = TxtDesecho.Text
             .DatosLotes.Item(8, .DatosLotes.CurrentRow.Index).Value = TxtBasura.Text
-            .DatosLotes.Item(9, .DatosLotes.CurrentRow.Index).Value = TxtVerde.Text
-            .DatosLotes.Item(10, .DatosLotes.CurrentRow.Index).Value = TxtDevFMProduccion.Text
-            .DatosLotes.Item(11, .DatosLotes.CurrentRow.Index).Value = TxtDevFMPlaneacion.Text
-            .DatosLotes.Item(12, .DatosLotes.CurrentRow.Index).Value = TxtMuestra.Text
-            .DatosLotes.Item(13, .DatosLotes.CurrentRow.Index).Value = TxtTotal.Text
-            .DatosLotes.Item(14, .DatosLotes.CurrentRow.Index).Value = TxtTFVerdeU.Text
+            .DatosLotes.Item(10, .DatosLotes.CurrentRow.Index).Value = TxtVerde.Text
+            .DatosLotes.Item(11, .DatosLotes.CurrentRow.Index).Value = TxtDevFMProduccion.Text
+            .DatosLotes.Item(12, .DatosLotes.CurrentRow.Index).Value = TxtDevFMPlaneacion.Text
+            .DatosLotes.Item(13, .DatosLotes.CurrentRow.Index).Value = TxtMuestra.Text
+            .DatosLotes.Item(14, .DatosLotes.CurrentRow.Index).Value = TxtTotal.Text
+            .DatosLotes.Item(15, .DatosLotes.CurrentRow.Index).Value = TxtTFVerdeU.Text
 
             Dim conexion = New SqlConnection
 
@@ -104,12 +104,12 @@ Partial Public Class FrmDescuentosDestupado
                 ' committed.
                 DesechoT = .DatosLotes.Item(7, R.Index).Value + DesechoT
                 BasuraT = .DatosLotes.Item(8, R.Index).Value + BasuraT
-                FverdeDevT = .DatosLotes.Item(9, R.Index).Value + FverdeDevT
-                FMaduraDevT = .DatosLotes.Item(10, R.Index).Value + FMaduraDevT
-                FMaduraDevTPlan = .DatosLotes.Item(11, R.Index).Value + FMaduraDevTPlan
-                muestraT = .DatosLotes.Item(12, R.Index).Value + muestraT
-                TotalAnterior = .DatosLotes.Item(13, R.Index).Value + TotalAnterior
-                Actualfverdeu = .DatosLotes.Item(14, R.Index).Value + Actualfverdeu
+                FverdeDevT = .DatosLotes.Item(10, R.Index).Value + FverdeDevT
+                FMaduraDevT = .DatosLotes.Item(11, R.Index).Value + FMaduraDevT
+                FMaduraDevTPlan = .DatosLotes.Item(12, R.Index).Value + FMaduraDevTPlan
+                muestraT = .DatosLotes.Item(13, R.Index).Value + muestraT
+                TotalAnterior = .DatosLotes.Item(14, R.Index).Value + TotalAnterior
+                Actualfverdeu = .DatosLotes.Item(15, R.Index).Value + Actualfverdeu
             Next
 
             ' "#.00" drops the leading zero, so 0 shows as ".00" and 12.5 as "12.50".
@@ -192,7 +192,7 @@ Partial Public Class FrmDescuentosDestupado
                                                     " where Id_Reciba = @Id_Reciba", conexion5)
                 cmd.Parameters.AddWithValue("@FrutaMaduraKg", TotalAnterior)
                 cmd.Parameters.AddWithValue("@FrutaMaduraLB", Kgs)
-                cmd.Parameters.AddWithValue("@Id_Reciba", FolioCorrida)
+                cmd.Parameters.AddWithValue("@Id_Reciba", Ireciba)
                 cmd.ExecuteNonQuery()
 
                 conexion5.Close()

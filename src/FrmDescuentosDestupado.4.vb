@@ -218,17 +218,17 @@ Partial Public Class FrmDescuentosDestupado
                 ' These totals are written to Corrida_Lote and shown on FormDestupado.
                 Dim totallibrascorrida As Decimal = 0
                 For Each row As DataGridViewRow In .DatosLotes.Rows
-                    totaldesecho += .DatosLotes.Item(7, x).Value
-                    totalbasura += .DatosLotes.Item(8, x).Value
-                    totaldesechotupo += .DatosLotes.Item(9, x).Value
-                    totalfverde += .DatosLotes.Item(10, x).Value
-                    totalfmadura += .DatosLotes.Item(11, x).Value
-                    totalfmaduraplan += .DatosLotes.Item(12, x).Value
-                    totalmuestra += .DatosLotes.Item(13, x).Value
+                    totaldesecho += .DatosLotes.Item(7, row.Index).Value
+                    totalbasura += .DatosLotes.Item(8, row.Index).Value
+                    totaldesechotupo += .DatosLotes.Item(9, row.Index).Value
+                    totalfverde += .DatosLotes.Item(10, row.Index).Value
+                    totalfmadura += .DatosLotes.Item(11, row.Index).Value
+                    totalfmaduraplan += .DatosLotes.Item(12, row.Index).Value
+                    totalmuestra += .DatosLotes.Item(13, row.Index).Value
 
 
-                    totallibrascorrida += .DatosLotes.Item(14, x).Value
-                    totaltfverdeu += .DatosLotes.Item(15, x).Value
+                    totallibrascorrida += .DatosLotes.Item(14, row.Index).Value
+                    totaltfverdeu += .DatosLotes.Item(15, row.Index).Value
 
                 Next
 

@@ -5,6 +5,7 @@ Public Class FrmDetalleCompra
     ''' </summary>
     Public Sub formato_grid()
         Me.Resumen.Columns.Clear()
+        Label6.Text = "0" : Label7.Text = "0" : Label9.Text = "0" : Label11.Text = "0"
         Dim btn_eli As New DataGridViewButtonColumn
         btn_eli.Name = "ELIMINAR"
         btn_eli.HeaderText = "ELIMINAR"

@@ -122,7 +122,7 @@ Public Class FrmExistencias
             While reader.Read()
                 tmpcantidad = reader(0)
                 tmpsaco = reader(1)
-                Datos_Lotes.Rows.Add("", "NA", tmpcantidad, tmpsaco)
+                Datos_Lotes.Rows.Add("", "NA", "NA", tmpcantidad, tmpsaco)
             End While
             Cnconsulta.Close()
         ElseIf BusquedaProducto = "CAPTURASALIDA" Then

@@ -105,6 +105,10 @@ Public Class FrmFormulas
         cn.ConnectionString = conection
         cn.Open()
 
+        ' The folio shown is the highest Id plus one, a formula not yet saved, so Eliminar and
+        ' Excel find nothing until a row is double-clicked.
+        Dim cmdF As New SqlCommand("SELECT ISNULL(MAX(Id_Formula), 0) + 1 FROM Catalogo_Formulas", cn)
+        LblFolio.Text = String.Format("{0:000}", cmdF.ExecuteScalar())
         ' With an empty search box the pattern becomes '%%', so every formula with a non-null code
         ' or name is listed. Released formulas come first, then by code.
         Dim cmd As New SqlCommand("SELECT * FROM Catalogo_Formulas where Codigo_Interno LIKE '%' + @busqueda + '%' or Nombre_Formula LIKE '%' + @busqueda + '%' order by EstatusLiberacion desc, Codigo_Interno asc", cn)
@@ -113,11 +117,6 @@ Public Class FrmFormulas
         rd = cmd.ExecuteReader()
 
         While rd.Read()
-            ' Each row sets LblFolio to its Id plus one, so after the loop the folio is the last
-            ' row read plus one in this ordering, not necessarily the highest Id. Example: last
-            ' row Id 7 shows "008". With no rows the label keeps its earlier text.
-            Dim consecutivo As Integer = rd(0) + 1
-            LblFolio.Text = String.Format("{0:000}", consecutivo)
             IUnidad = rd(2)
             ' Column 8 is EstatusLiberacion, 0 or 1; a 1 paints the row light gray, the colour
             ' next to "LIBERADA" in the legend.

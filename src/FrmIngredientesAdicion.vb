@@ -114,7 +114,7 @@ Public Class FrmIngredientesAdicion
                 conexion.Open()
                 ' A new line starts with nothing in process, so the missing amount equals the
                 ' needed amount.
-                Dim insert As New SqlCommand("INSERT INTO Lotificacion_Productos(Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Id_Presentacion, Producto, Id_Lotificacion, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) " +
+                Dim insert As New SqlCommand("INSERT INTO Lotificacion_Productos(Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Lotificacion, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) " +
                     "VALUES(@Id_Batch, @Id_Producto, @Libras, " + CStr(0) + ", @Libras, 'INGREDIENTE', @Producto, @Id_Lotificacion, @Id_Formula, 'NO', " + CStr(0) + ", @Id_DetallePresentacion)", conexion)
                 insert.Parameters.AddWithValue("@Id_Batch", IdBatchlot)
                 insert.Parameters.AddWithValue("@Id_Producto", IdproductoPP)

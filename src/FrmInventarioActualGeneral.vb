@@ -682,7 +682,11 @@ Public Class FrmInventarioActualGeneral
     End Sub
 
     Private Sub BtnBuscarProducto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBuscarProducto.Click
-
+        Buscar = "PRODUCTO"
+        BusquedaProducto = "REPORTEINVENTARIOGENERAL"
+        FrmBuscar.Width = 500
+        FrmBuscar.Height = 500
+        FrmBuscar.ShowDialog()
     End Sub
 
 End Class

@@ -99,8 +99,8 @@ Public Class FrmListadoBatch
         ' 29 February.
         Lastday = Firstday.AddMonths(1).AddDays(-1)
 
-        MaskFInicio.Text = Format(Firstday, "yyyy/MM/dd")
-        MaskFfin.Text = Format(Lastday, "yyyy/MM/dd")
+        MaskFInicio.Text = Format(Firstday, "dd/MM/yyyy")
+        MaskFfin.Text = Format(Lastday, "dd/MM/yyyy")
         Call consulta_lotes()
 
     End Sub

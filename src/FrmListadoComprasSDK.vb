@@ -103,14 +103,14 @@ Public Class FrmListadoComprasSDK
 
     Private Sub DatosCombo_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DatosCombo.DoubleClick
         If DatosCombo.Rows.Count > 0 Then
-            FrmCompraSDK.formato_grid()
+            FrmDetalleCompra.formato_grid()
             ' The indexes follow the column order set in formato_grid.
             Dim ID As Object = DatosCombo(0, DatosCombo.CurrentRow.Index).Value
-            FrmCompraSDK.CmbConcenpto.Text = DatosCombo(2, DatosCombo.CurrentRow.Index).Value
-            FrmCompraSDK.FechaEntrada.Text = DatosCombo(1, DatosCombo.CurrentRow.Index).Value
-            FrmCompraSDK.LblSerie.Text = DatosCombo(3, DatosCombo.CurrentRow.Index).Value
-            FrmCompraSDK.LblFolio.Text = DatosCombo(4, DatosCombo.CurrentRow.Index).Value
-            FrmCompraSDK.TxtProveedor.Text = DatosCombo(5, DatosCombo.CurrentRow.Index).Value
+            FrmDetalleCompra.TxtConcepto.Text = DatosCombo(2, DatosCombo.CurrentRow.Index).Value
+            FrmDetalleCompra.MaskFInicio.Text = DatosCombo(1, DatosCombo.CurrentRow.Index).Value
+            FrmDetalleCompra.TxtSerie.Text = DatosCombo(3, DatosCombo.CurrentRow.Index).Value
+            FrmDetalleCompra.TxtFolio.Text = DatosCombo(4, DatosCombo.CurrentRow.Index).Value
+            FrmDetalleCompra.TxtProveedor.Text = DatosCombo(5, DatosCombo.CurrentRow.Index).Value
 
             Dim mycon2 As New SqlConnection
             mycon2.ConnectionString = conection
@@ -123,16 +123,38 @@ Public Class FrmListadoComprasSDK
 
                 ' Indexes are positions in dc.* followed by unidad_medida, so adding or reordering
                 ' columns in Detalle_Compra shifts every one of them.
-                FrmCompraSDK.Datos_CapturaEntrada.Rows.Add(myDR10(0), myDR10(2), myDR10(3), myDR10(4), myDR10(13), myDR10(6), myDR10(7), myDR10(8), myDR10(9), myDR10(10), myDR10(11), myDR10(12))
+                FrmDetalleCompra.Resumen.Rows.Add(myDR10(0), myDR10(2), myDR10(3), myDR10(4), myDR10(13), myDR10(6), myDR10(7), myDR10(8), myDR10(9), myDR10(10), myDR10(11), myDR10(12))
                 ' With a numeric field, Object + String adds numerically, so each label keeps a
                 ' running sum over the lines. Its text must hold a number before the first row.
-                FrmCompraSDK.LblTproductos.Text = myDR10(4) + FrmCompraSDK.LblTproductos.Text
-                FrmCompraSDK.Lblsubtotal.Text = myDR10(7) + FrmCompraSDK.Lblsubtotal.Text
-                FrmCompraSDK.Lblimpuestos.Text = myDR10(8) + FrmCompraSDK.Lblimpuestos.Text
-                FrmCompraSDK.Lbltotal.Text = myDR10(9) + FrmCompraSDK.Lbltotal.Text
+                FrmDetalleCompra.Label6.Text = myDR10(4) + FrmDetalleCompra.Label6.Text
+                FrmDetalleCompra.Label7.Text = myDR10(7) + FrmDetalleCompra.Label7.Text
+                FrmDetalleCompra.Label9.Text = myDR10(8) + FrmDetalleCompra.Label9.Text
+                FrmDetalleCompra.Label11.Text = myDR10(9) + FrmDetalleCompra.Label11.Text
             End While
             mycon2.Close()
-            FrmCompraSDK.ShowDialog()
+            FrmDetalleCompra.ShowDialog()
         End If
+    End Sub
+
+    Private Sub BtnEditar_Click(sender As Object, e As EventArgs) Handles BtnEditar.Click
+        DatosCombo_DoubleClick(sender, e)
+    End Sub
+
+    Private Sub BtnExcel_Click(sender As Object, e As EventArgs) Handles BtnExcel.Click
+        Dim ExcelApp As New Microsoft.Office.Interop.Excel.Application
+        Dim libro As Microsoft.Office.Interop.Excel.Workbook = ExcelApp.Workbooks.Add
+        Dim hoja As Microsoft.Office.Interop.Excel.Worksheet = libro.Worksheets.Add
+        Encabezado_SGCI(hoja, "COMPRAS", 2, "LISTADO DE COMPRAS", "-", "-", "-", "Compras", 1, 1, 65, 30)
+        For c As Integer = 0 To DatosCombo.Columns.Count - 1
+            hoja.Cells(9, c + 2) = DatosCombo.Columns(c).HeaderText
+            For r As Integer = 0 To DatosCombo.Rows.Count - 1
+                hoja.Cells(r + 10, c + 2) = DatosCombo(c, r).Value
+            Next
+        Next
+        ExcelApp.Visible = True
+    End Sub
+
+    Private Sub BtnSalir_Click(sender As Object, e As EventArgs) Handles BtnSalir.Click
+        Me.Close()
     End Sub
 End Class

@@ -103,8 +103,8 @@ Public Class FrmListadoEntradasSalidas
 
     End Sub
 
-    Private Sub DatosCombo_DoubleClick(sender As Object, e As System.EventArgs) Handles DatosCombo.DoubleClick
-        If EstaAbierto(FrmCapturaEntrada) = False Then
+    Private Sub DatosCombo_DoubleClick(sender As Object, e As System.EventArgs) Handles DatosCombo.DoubleClick, BtnEditar.Click
+        If EstaAbierto(FrmCompraIngredientes) = False Then
             Seleccion = "EDITAR"
 
             Dim folioent As Integer = 0

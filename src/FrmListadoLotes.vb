@@ -218,7 +218,7 @@ Public Class FrmListadoLotes
                     comm4.Parameters.AddWithValue("@id_producto", codigo_producto)
                     Dim dr4 As SqlDataReader = comm4.ExecuteReader()
                     While dr4.Read
-                        porcentaje_minimo = dr4(2)
+                        porcentaje_minimo = dr4(3)
                     End While
                     conn4.Close()
                     '//Llenar los datos de la tabla maestra

@@ -179,7 +179,7 @@ Public Class FrmListadoMaduracion2
     ''' Header fields are filled only while the detail form's lot grid is empty. The three queries
     ''' below run on every double-click and add rows to its grids.
     ''' </summary>
-    Private Sub DatosRecibaAvo_DoubleClick(sender As Object, e As EventArgs) Handles DatosRecibaAvo.DoubleClick
+    Private Sub DatosRecibaAvo_DoubleClick(sender As Object, e As EventArgs) Handles DatosRecibaAvo.DoubleClick, BtnEditar.Click
 
         Dim ContadorMaduracion As Integer = 0
         Dim FlagNum As String = ""

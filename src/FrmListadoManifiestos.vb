@@ -10,8 +10,11 @@ Public Class FrmListadoManifiestos
     ''' double-click.
     ''' </summary>
     Dim verEmbarques As Boolean = False
+    ' Mono raises CellValueChanged for the rows the code adds too; only a user's change is saved.
+    Dim cargando As Boolean = False
 
     Public Sub consulta_Manifiesto()
+        cargando = True
         ' Both boxes are parsed with the current culture, so the dd/MM/yyyy text written in Load
         ' reads back correctly only under a day-first culture. An incomplete date throws here,
         ' before the grid is cleared.
@@ -106,6 +109,7 @@ Public Class FrmListadoManifiestos
 
         End While
         conn.Close()
+        cargando = False
     End Sub
 
     Private Sub formato_manifiesto()
@@ -181,7 +185,7 @@ Public Class FrmListadoManifiestos
         Me.Close()
     End Sub
 
-    Private Sub Datos_Manifiesto_DoubleClick(sender As Object, e As EventArgs) Handles Datos_Manifiesto.DoubleClick
+    Private Sub Datos_Manifiesto_DoubleClick(sender As Object, e As EventArgs) Handles Datos_Manifiesto.DoubleClick, BtnEditar.Click
 
         ' Editing runs only when FrmManifiestos is closed and the grid shows the manifest layout.
         ' The column indices read below match only that layout.
@@ -486,6 +490,7 @@ Public Class FrmListadoManifiestos
     End Sub
 
     Public Sub consulta_embarques()
+        cargando = True
         formato_embarques()
 
         ' Nothing makes this DateTime.MinValue, so the first row read always starts a header.
@@ -540,6 +545,7 @@ Public Class FrmListadoManifiestos
                 row.DefaultCellStyle.BackColor = Color.FromArgb(255, 208, 207)
             End If
         Next
+        cargando = False
     End Sub
 
     ''' <summary>
@@ -553,6 +559,7 @@ Public Class FrmListadoManifiestos
     End Sub
 
     Private Sub Datos_Manifiesto_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Manifiesto.CellValueChanged
+        If cargando Then Exit Sub
         If (e.ColumnIndex = Datos_Manifiesto.Columns("demora").Index Or e.ColumnIndex = Datos_Manifiesto.Columns("motivo").Index) And e.RowIndex >= 0 Then
             Dim row = Datos_Manifiesto.Rows(e.RowIndex)
             Dim isGroupRow = Convert.ToBoolean(row.Cells("grupo").Value)

@@ -131,10 +131,10 @@ Public Class FrmListadoRecepcion
     End Sub
 
     Private Sub BtnNuevo_Click(sender As Object, e As EventArgs) Handles BtnNuevo.Click
-        FrmReciba2.ShowDialog()
         FrmReciba2.desbloquear_encabezado()
         FrmReciba2.bloquear_cuerpo()
         Seleccion = "NUEVO"
+        FrmReciba2.ShowDialog()
     End Sub
 
     Private Sub FrmListadoRecepcion_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing

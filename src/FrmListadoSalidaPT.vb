@@ -236,8 +236,8 @@ Public Class FrmListadoSalidaPT
                                 lote = dr1(4)
                                 pesada = dr1(5)
                                 diferencia = dr1(6)
-                                .Datos_CapturaSalida.Rows.Add(ID, codigopresentacion, Presentacion, lote, pesada, diferencia)
                                 ID = dr1(7)
+                                .Datos_CapturaSalida.Rows.Add(ID, codigopresentacion, Presentacion, lote, pesada, diferencia)
                             Loop
                             conection.Close()
                         ElseIf Datos_Salidas.Item(3, Datos_Salidas.CurrentRow.Index).Value = "SALIDA DESECHOPT" Then
@@ -257,8 +257,8 @@ Public Class FrmListadoSalidaPT
                                 lote = dr1(4)
                                 pesada = dr1(5)
                                 diferencia = dr1(6)
-                                .Datos_CapturaSalida.Rows.Add(ID, codigopresentacion, Presentacion, lote, pesada, diferencia)
                                 ID = dr1(7)
+                                .Datos_CapturaSalida.Rows.Add(ID, codigopresentacion, Presentacion, lote, pesada, diferencia)
                             Loop
                             conection.Close()
                         ElseIf Datos_Salidas.Item(3, Datos_Salidas.CurrentRow.Index).Value = "SALIDA REPROCESO" Then
@@ -278,8 +278,8 @@ Public Class FrmListadoSalidaPT
                                 lote = dr1(4)
                                 pesada = dr1(5)
                                 diferencia = dr1(6)
-                                .Datos_CapturaSalida.Rows.Add(ID, codigopresentacion, Presentacion, lote, pesada, diferencia)
                                 ID = dr1(7)
+                                .Datos_CapturaSalida.Rows.Add(ID, codigopresentacion, Presentacion, lote, pesada, diferencia)
                             Loop
                             conection.Close()
                         ElseIf Datos_Salidas.Item(3, Datos_Salidas.CurrentRow.Index).Value = "SALIDA PULPA 100%" Then
@@ -299,8 +299,8 @@ Public Class FrmListadoSalidaPT
                                 lote = dr1(4)
                                 pesada = dr1(5)
                                 diferencia = dr1(6)
-                                .Datos_CapturaSalida.Rows.Add(ID, codigopresentacion, Presentacion, lote, pesada, diferencia)
                                 ID = dr1(7)
+                                .Datos_CapturaSalida.Rows.Add(ID, codigopresentacion, Presentacion, lote, pesada, diferencia)
                             Loop
                             conection.Close()
                         End If

@@ -78,7 +78,7 @@ Public Class FrmListadoSalidaPorManifiesto
 
     End Sub
 
-    Private Sub Datos_Manifiesto_DoubleClick(sender As Object, e As EventArgs) Handles Datos_Manifiesto.DoubleClick
+    Private Sub Datos_Manifiesto_DoubleClick(sender As Object, e As EventArgs) Handles Datos_Manifiesto.DoubleClick, BtnEditar.Click
         Seleccion = "EDITAR"
 
         Dim columnanumero As Integer = 0

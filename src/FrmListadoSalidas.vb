@@ -190,6 +190,10 @@ Public Class FrmListadoSalidas
         End If
     End Sub
 
+    ' Editar opens the selected exit, as a double-click on its row does.
+    Private Sub BtnEditar_Click(sender As Object, e As EventArgs) Handles BtnEditar.Click
+        DatosCombo_CellDoubleClick(sender, Nothing)
+    End Sub
     Private Sub BtnSalir_Click(sender As Object, e As EventArgs) Handles BtnSalir.Click
         Me.Close()
     End Sub

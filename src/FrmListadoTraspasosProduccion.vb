@@ -57,7 +57,7 @@ Public Class FrmListadoTraspasosProduccion
 
             ' The double-click handler reads grid column 1 as the date, column 2 as the folio and
             ' column 3 as the observations, so this order must match it.
-            Datos_Traspasos.Rows.Add(lector(1), Format(fecha, "dd/MM/yyyy"), Salidas_anterior, ID, observaciones)
+            Datos_Traspasos.Rows.Add(lector(1), Format(fecha, "dd/MM/yyyy"), Salidas_anterior, observaciones)
 
         Loop
         conexion.Close()

@@ -526,7 +526,7 @@ Public Class FrmLotes
             .Columns(1).Width = 80
             ' Column 2 is kept narrow, but it carries the entry detail id that BtnDistribuir
             ' checks.
-            .Columns(2).Width = 0
+            .Columns(2).Width = 5
             .Columns(3).Width = 100
             .Columns(4).Width = 80
             .Columns(5).Width = 80
@@ -865,7 +865,7 @@ Public Class FrmLotes
                     ElseIf Buscar = "MATERIALES" Then
 
                         ' Materials keep their in-process and needed amounts in Item(5) and
-                        ' Item(6) of Lotificacion_Materiales. The same formula as for ingredients
+                        ' Item(4) of Lotificacion_Materiales. The same formula as for ingredients
                         ' applies.
                         Dim con5 As New SqlClient.SqlConnection
                         Dim cm5 As SqlClient.SqlCommand
@@ -878,7 +878,7 @@ Public Class FrmLotes
 
                         While registro5.Read
                             LbsInventario = CDec(registro5.Item(5) + CDec(TxtCantLibras.Text))
-                            req2 = CDec(registro5.Item(6) - LbsInventario)      '***** Codigo para la requisicion*****
+                            req2 = CDec(registro5.Item(4) - LbsInventario)      '***** Codigo para la requisicion*****
 
                         End While
 

@@ -94,7 +94,7 @@ Public Class FrmLotesReproceso
 
     End Sub
     ''' <summary>
-    ''' Fills the added grid from Reproceso_Agregado for the presentation in LblID. Reader columns
+    ''' Fills the added grid from Reproceso_Batch for the presentation in LblID. Reader columns
     ''' 1, 4, 5, 6 and 8 map in order onto the grid's five columns.
     ''' </summary>
     Public Sub consulta_reprocesoAGREGADO()
@@ -111,7 +111,7 @@ Public Class FrmLotesReproceso
         Dim sql As String
 
         Miconexion.Open()
-        sql = "SELECT * FROM Reproceso_Agregado where Id_PresentacionProduccion = @IdPresentacion"
+        sql = "SELECT * FROM Reproceso_Batch where Id_PresentacionProduccion = @IdPresentacion"
         Dim cmd As New SqlCommand(sql, Miconexion)
         cmd.Parameters.AddWithValue("@IdPresentacion", CInt(LblID.Text))
         Dim dr As SqlDataReader
@@ -439,7 +439,7 @@ Public Class FrmLotesReproceso
                     miconexion.Close()
 
                     ' The total is rebuilt from the reloaded grid rather than added to, so it
-                    ' reflects exactly what Reproceso_Agregado returns for this presentation. An
+                    ' reflects exactly what Reproceso_Batch returns for this presentation. An
                     ' empty grid gives 0.
                     consulta_reprocesoAGREGADO()
                     Dim lblTotallbs As Decimal = 0

@@ -290,10 +290,10 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                 ' rows match, the last one wins. With no match, Presentacion keeps
                                 ' the raw description.
                                 While RD_SELECT.Read
-                                    ' Joins catalog position 5 with the unit description at
-                                    ' position 14. The Envazado_Lotes lookup and the "2 ONZAS"
+                                    ' Joins catalog position 5 with the unit description
+                                    ' (Unidad_Medida). The Envazado_Lotes lookup and the "2 ONZAS"
                                     ' comparisons below expect this combined text.
-                                    Presentacion = RD_SELECT(5) & " " & RD_SELECT(14)
+                                    Presentacion = RD_SELECT(5) & " " & RD_SELECT("Unidad_Medida")
                                 End While
 
                                 ' Cleared for each lot, so a lot without an Envazado_Lotes row
@@ -728,7 +728,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                             RD_PRESENTACIONES = CMD_PRESENTACIONES_REPROCESO.ExecuteReader
                                             While RD_PRESENTACIONES.Read
                                                 Id_Presentacion = RD_PRESENTACIONES(0)
-                                                M_Presentacion = RD_PRESENTACIONES(5) & " " & RD_PRESENTACIONES(14)
+                                                M_Presentacion = RD_PRESENTACIONES(5) & " " & RD_PRESENTACIONES("Unidad_Medida")
 
                                                 CN_DETALLE_PRESENTACIONES = New SqlConnection()
                                                 CN_DETALLE_PRESENTACIONES.ConnectionString = conection
@@ -1555,7 +1555,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                 CMD_SELECT.Parameters.AddWithValue("@Codigo_Presentacion", Id_Presentacion)
                                 RD_SELECT = CMD_SELECT.ExecuteReader
                                 While RD_SELECT.Read
-                                    Presentacion_M = RD_SELECT(5) & " " & RD_SELECT(14)
+                                    Presentacion_M = RD_SELECT(5) & " " & RD_SELECT(15)
                                 End While
 
                                 CN_INGREDIENTES = New SqlConnection()
@@ -1900,7 +1900,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                 CMD_SELECT.Parameters.AddWithValue("@Codigo_Presentacion", Id_Presentacion)
                                 RD_SELECT = CMD_SELECT.ExecuteReader
                                 While RD_SELECT.Read
-                                    Presentacion_M = RD_SELECT(5) & " " & RD_SELECT(14)
+                                    Presentacion_M = RD_SELECT(5) & " " & RD_SELECT(15)
                                 End While
 
                                 CN_INGREDIENTES = New SqlConnection()
@@ -2237,7 +2237,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                 CMD_SELECT.Parameters.AddWithValue("@Codigo_Presentacion", Id_Presentacion)
                                 RD_SELECT = CMD_SELECT.ExecuteReader
                                 While RD_SELECT.Read
-                                    Presentacion_M = RD_SELECT(5) & " " & RD_SELECT(14)
+                                    Presentacion_M = RD_SELECT(5) & " " & RD_SELECT(15)
                                 End While
 
                                 CN_INGREDIENTES = New SqlConnection()
@@ -2575,7 +2575,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                 CMD_SELECT.Parameters.AddWithValue("@Codigo_Presentacion", Id_Presentacion)
                                 RD_SELECT = CMD_SELECT.ExecuteReader
                                 While RD_SELECT.Read
-                                    Presentacion_M = RD_SELECT(5) & " " & RD_SELECT(14)
+                                    Presentacion_M = RD_SELECT(5) & " " & RD_SELECT(15)
                                 End While
 
                                 CN_INGREDIENTES = New SqlConnection()

@@ -44,8 +44,8 @@ Partial Public Class FrmMaterialIngredienteReproceso
     Dim CalcularLibras As Decimal = 0
     Dim Id_detallepresentacionpiezas_M As String = ""
     Dim Id_PresentacionProduccion As String = ""
-    Public conection2022 As String = "Data Source=SERVIDOR.example\SQLEXPRESS;Initial Catalog=BD_GalbeRen22;User Id=sa;Password=<password>;Connect Timeout=120;Max Pool Size=30000"
-    Public conection2021 As String = "Data Source=SERVIDOR.example\SQLEXPRESS;Initial Catalog=BD_GalbeRen;User Id=sa;Password=<password>;Connect Timeout=120;Max Pool Size=30000"
+    Public conection2022 As String = My.Settings.conection2022
+    Public conection2021 As String = My.Settings.conection2021
     Dim Pzas_Envazadas_M As Integer = 0
     Dim Id_Lotificacion As String = ""
     Dim Id_Lote As String = ""

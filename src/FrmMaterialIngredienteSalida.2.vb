@@ -496,7 +496,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                     ' against this joined form. If no active catalog row matches,
                                     ' Presentacion keeps the raw value read from the exit row. If
                                     ' several rows match, the last one read wins.
-                                    Presentacion = ReaderPresentacion(5) & " " & ReaderPresentacion(15)
+                                    Presentacion = ReaderPresentacion(5) & " " & ReaderPresentacion("Unidad_Medida")
                                 End While
                                 connectionPresentacion.Close()
                                 'SE OBTIENE EL ID DETALLE DE PRESENTACION PRODUCCION PARA OBTENER FORMULA DE REPROCESO NA
@@ -991,7 +991,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                                 ' Rebuilt as description, space and unit, so that
                                                 ' the "2 ONZAS" test below compares the same form as
                                                 ' elsewhere.
-                                                Id_Presentaciones = ReaderPresentacion2(5) & " " & ReaderPresentacion2(15)
+                                                Id_Presentaciones = ReaderPresentacion2(5) & " " & ReaderPresentacion2("Unidad_Medida")
 
                                                 '----------ZONA PARA OBTENER LOS MATERIALES-----------
 

@@ -172,7 +172,7 @@ Public Class FrmMateriales
         If (n = 0) Then e.Handled = True
     End Sub
 
-    Private Sub TxtObsevaciones_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtObsevaciones_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtObsevaciones.KeyPress
         If e.KeyChar = Chr(13) Then
             e.Handled = True
             SendKeys.Send("{TAB}")

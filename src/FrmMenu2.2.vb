@@ -154,7 +154,7 @@ Partial Public Class FrmMenu2
 
     End Sub
 
-    Private Sub BtnSalir_Click(sender As Object, e As EventArgs) Handles BtnSalir.Click
+    Private Sub BtnSalir_Click(sender As Object, e As EventArgs) Handles BtnSalir.Click, MnuSalir.Click, MnuApagar.Click
         End
     End Sub
 
@@ -213,7 +213,7 @@ Partial Public Class FrmMenu2
         FrmListadoRecepcion.Show()
     End Sub
 
-    Private Sub SubMnuBatch_Click(sender As Object, e As EventArgs)
+    Private Sub SubMnuBatch_Click(sender As Object, e As EventArgs) Handles SubMnuBatch.Click
         FrmListadoLotes.Show()
     End Sub
 
@@ -265,7 +265,7 @@ Partial Public Class FrmMenu2
 
     End Sub
 
-    Private Sub AguacateToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub AguacateToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AguacateToolStripMenuItem.Click
         Reporte = "GENERAL"
         FrmReportePorFecha.ShowDialog()
     End Sub
@@ -288,7 +288,7 @@ Partial Public Class FrmMenu2
         FrmConsRepRecorridos.Show()
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles PreparacionIngredientesToolStripMenuItem.Click
         FrmListadoPIngredientes.ShowDialog()
     End Sub
 
@@ -350,7 +350,7 @@ Partial Public Class FrmMenu2
         FrmReporteManifiesto.ShowDialog()
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles BtnManifiesto2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles BtnManifiesto2.Click, ManfiestosToolStripMenuItem.Click
         FrmListadoManifiestos.ShowDialog()
     End Sub
 

@@ -7,7 +7,7 @@ Partial Public Class FrmMenu2
 
     End Sub
 
-    Private Sub DesechosToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DesechosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DesechosToolStripMenuItem1.Click
         ' referencia is set before the dialog opens, so the form already holds this entry's value
         ' when it loads. The value stays set after the dialog closes.
         referencia = "DESECHOPRODUCCION"
@@ -18,7 +18,15 @@ Partial Public Class FrmMenu2
 
     End Sub
 
-    Private Sub MermasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub TraspasosAIDToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TraspasosAIDToolStripMenuItem.Click
+        FrmListadoTraspasosProduccion.ShowDialog()
+    End Sub
+
+    Private Sub MnuUsuarios_Click(sender As Object, e As EventArgs) Handles MnuUsuarios.Click
+        FrmCatalogo_Usuarios.ShowDialog()
+    End Sub
+
+    Private Sub MermasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MermasToolStripMenuItem.Click
         ' Reporte is cleared here, so a value left by an earlier report entry does not carry into
         ' this view.
         Reporte = ""
@@ -28,7 +36,7 @@ Partial Public Class FrmMenu2
 
     End Sub
 
-    Private Sub RendimientosToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+    Private Sub RendimientosToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles RendimientosToolStripMenuItem2.Click
         referencia = "TraspasosImD"
         FrmConsultasProduccion.LblTitulo.Text = "RENDIMIENTOS PRODUCCION"
         FrmConsultasProduccion.ShowDialog()
@@ -50,8 +58,9 @@ Partial Public Class FrmMenu2
 
 
         Reporte = "BIT 71"
-        ' The same form is opened modelessly by the per-day entry. If that window is still open,
-        ' ShowDialog here throws InvalidOperationException.
+        ' The same form is opened modelessly by the per-day entry; a window still open is closed
+        ' first, since ShowDialog on a visible form throws.
+        If FrmReporteMaterialesIngredientes.Visible Then FrmReporteMaterialesIngredientes.Close()
         FrmReporteMaterialesIngredientes.ShowDialog()
     End Sub
 
@@ -105,9 +114,9 @@ Partial Public Class FrmMenu2
 
         Reporte = "DEVOLUCIONESALMACEN"
 
-        ' ShowDialog throws InvalidOperationException if this default instance is already visible.
-        ' The four exit-report entries above open the same form modelessly, so it may still be
-        ' open when this entry is chosen.
+        ' The four exit-report entries above open the same form modelessly; a window still open is
+        ' closed first, since ShowDialog on a visible form throws.
+        If FrmReporteSalidaIngredientes.Visible Then FrmReporteSalidaIngredientes.Close()
         FrmReporteSalidaIngredientes.ShowDialog()
 
     End Sub
@@ -379,7 +388,7 @@ Partial Public Class FrmMenu2
         FrmReportePaletizadoEmpaqueSecundario.ShowDialog()
     End Sub
 
-    Private Sub ReporteMuestrasRetenciónToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ReporteMuestrasRetenciónToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReporteMuestrasRetenciónToolStripMenuItem.Click
         FrmReporteMuestrasRetencion.ShowDialog()
     End Sub
 

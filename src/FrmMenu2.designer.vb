@@ -61,6 +61,10 @@ Partial Class FrmMenu2
         Me.MnuMaduracion = New System.Windows.Forms.ToolStripMenuItem()
         Me.PedidosFrutaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuProcesos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SubMnuBatch = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PreparacionIngredientesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MermasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RendimientosToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.TraspasosAIDToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ProductoTerminadoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ArmadoDePalletsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -115,6 +119,7 @@ Partial Class FrmMenu2
         Me.ToolStripSeparator16 = New System.Windows.Forms.ToolStripSeparator()
         Me.ReporteDeCapturaDeInformacionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Almacén2ControladoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AguacateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RequerimientoDeFrutaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InventariosToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InventarioActualPorLotesGeneralToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -156,6 +161,7 @@ Partial Class FrmMenu2
         Me.PorIngredienteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ControlDeCalidadToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DisposiciónDeProductoToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReporteMuestrasRetenciónToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Ayuda = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.ToolStripDropDownButton1 = New System.Windows.Forms.ToolStripDropDownButton()
@@ -425,7 +431,7 @@ Partial Class FrmMenu2
         Me.PedidosFrutaToolStripMenuItem.Size = New System.Drawing.Size(146, 22)
         Me.PedidosFrutaToolStripMenuItem.Text = "Pedidos Fruta"
         'MnuProcesos
-        Me.MnuProcesos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TraspasosAIDToolStripMenuItem})
+        Me.MnuProcesos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TraspasosAIDToolStripMenuItem, Me.SubMnuBatch, Me.PreparacionIngredientesToolStripMenuItem, Me.MermasToolStripMenuItem, Me.RendimientosToolStripMenuItem2})
         Me.MnuProcesos.Name = "MnuProcesos"
         Me.MnuProcesos.Size = New System.Drawing.Size(225, 22)
         Me.MnuProcesos.Text = "Produccion"
@@ -433,6 +439,18 @@ Partial Class FrmMenu2
         Me.TraspasosAIDToolStripMenuItem.Name = "TraspasosAIDToolStripMenuItem"
         Me.TraspasosAIDToolStripMenuItem.Size = New System.Drawing.Size(158, 22)
         Me.TraspasosAIDToolStripMenuItem.Text = "Traspasos a I+D"
+        Me.SubMnuBatch.Name = "SubMnuBatch"
+        Me.SubMnuBatch.Size = New System.Drawing.Size(158, 22)
+        Me.SubMnuBatch.Text = "Batch"
+        Me.PreparacionIngredientesToolStripMenuItem.Name = "PreparacionIngredientesToolStripMenuItem"
+        Me.PreparacionIngredientesToolStripMenuItem.Size = New System.Drawing.Size(158, 22)
+        Me.PreparacionIngredientesToolStripMenuItem.Text = "Preparación de Ingredientes"
+        Me.MermasToolStripMenuItem.Name = "MermasToolStripMenuItem"
+        Me.MermasToolStripMenuItem.Size = New System.Drawing.Size(158, 22)
+        Me.MermasToolStripMenuItem.Text = "Mermas"
+        Me.RendimientosToolStripMenuItem2.Name = "RendimientosToolStripMenuItem2"
+        Me.RendimientosToolStripMenuItem2.Size = New System.Drawing.Size(158, 22)
+        Me.RendimientosToolStripMenuItem2.Text = "Rendimientos"
         'ProductoTerminadoToolStripMenuItem
         Me.ProductoTerminadoToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ArmadoDePalletsToolStripMenuItem, Me.SalidasToolStripMenuItem, Me.TraspasosToolStripMenuItem})
         Me.ProductoTerminadoToolStripMenuItem.Name = "ProductoTerminadoToolStripMenuItem"
@@ -571,7 +589,7 @@ Partial Class FrmMenu2
         Me.ReemimprimirPapeletasDeIdentificaciónToolStripMenuItem.Size = New System.Drawing.Size(351, 22)
         Me.ReemimprimirPapeletasDeIdentificaciónToolStripMenuItem.Text = "Reemimprimir papeletas de Identificación"
         'RendimientosToolStripMenuItem1
-        Me.RendimientosToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ReporteDeIngredientesToolStripMenuItem, Me.RegistroConsumoDeIngredientesToolStripMenuItem, Me.ConsumoInternoDeIngredientesToolStripMenuItem, Me.ToolStripSeparator11, Me.ReporteLlenadoMezcladorasToolStripMenuItem, Me.ReporteProductoEnvasadoToolStripMenuItem, Me.ToolStripSeparator12, Me.ReporteReprocesoAgregadoToolStripMenuItem, Me.ReporteAdicionDeReproceso2ToolStripMenuItem, Me.ReporteDeProductoEnReprocesoToolStripMenuItem, Me.ToolStripSeparator14, Me.ReporteDeIngredientesUtilizadosAUnaFechaToolStripMenuItem, Me.ReporteDeIngredientesYMaterialesPorDiaToolStripMenuItem, Me.ReporteSalidaDeIngredientesYMaterialesToolStripMenuItem, Me.ToolStripSeparator16, Me.ReporteDeCapturaDeInformacionToolStripMenuItem, Me.Almacén2ControladoToolStripMenuItem, Me.RequerimientoDeFrutaToolStripMenuItem})
+        Me.RendimientosToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ReporteDeIngredientesToolStripMenuItem, Me.RegistroConsumoDeIngredientesToolStripMenuItem, Me.ConsumoInternoDeIngredientesToolStripMenuItem, Me.ToolStripSeparator11, Me.ReporteLlenadoMezcladorasToolStripMenuItem, Me.ReporteProductoEnvasadoToolStripMenuItem, Me.ToolStripSeparator12, Me.ReporteReprocesoAgregadoToolStripMenuItem, Me.ReporteAdicionDeReproceso2ToolStripMenuItem, Me.ReporteDeProductoEnReprocesoToolStripMenuItem, Me.ToolStripSeparator14, Me.ReporteDeIngredientesUtilizadosAUnaFechaToolStripMenuItem, Me.ReporteDeIngredientesYMaterialesPorDiaToolStripMenuItem, Me.ReporteSalidaDeIngredientesYMaterialesToolStripMenuItem, Me.ToolStripSeparator16, Me.ReporteDeCapturaDeInformacionToolStripMenuItem, Me.Almacén2ControladoToolStripMenuItem, Me.AguacateToolStripMenuItem, Me.RequerimientoDeFrutaToolStripMenuItem})
         Me.RendimientosToolStripMenuItem1.Name = "RendimientosToolStripMenuItem1"
         Me.RendimientosToolStripMenuItem1.Size = New System.Drawing.Size(209, 22)
         Me.RendimientosToolStripMenuItem1.Text = "Produccion"
@@ -656,6 +674,9 @@ Partial Class FrmMenu2
         Me.Almacén2ControladoToolStripMenuItem.Name = "Almacén2ControladoToolStripMenuItem"
         Me.Almacén2ControladoToolStripMenuItem.Size = New System.Drawing.Size(361, 22)
         Me.Almacén2ControladoToolStripMenuItem.Text = "Almacén 2 Controlado"
+        Me.AguacateToolStripMenuItem.Name = "AguacateToolStripMenuItem"
+        Me.AguacateToolStripMenuItem.Size = New System.Drawing.Size(361, 22)
+        Me.AguacateToolStripMenuItem.Text = "Aguacate"
         'RequerimientoDeFrutaToolStripMenuItem
         Me.RequerimientoDeFrutaToolStripMenuItem.Name = "RequerimientoDeFrutaToolStripMenuItem"
         Me.RequerimientoDeFrutaToolStripMenuItem.Size = New System.Drawing.Size(361, 22)
@@ -814,7 +835,7 @@ Partial Class FrmMenu2
         Me.PorIngredienteToolStripMenuItem.Size = New System.Drawing.Size(156, 22)
         Me.PorIngredienteToolStripMenuItem.Text = "Por Ingrediente"
         'ControlDeCalidadToolStripMenuItem
-        Me.ControlDeCalidadToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DisposiciónDeProductoToolStripMenuItem1})
+        Me.ControlDeCalidadToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DisposiciónDeProductoToolStripMenuItem1, Me.ReporteMuestrasRetenciónToolStripMenuItem})
         Me.ControlDeCalidadToolStripMenuItem.Name = "ControlDeCalidadToolStripMenuItem"
         Me.ControlDeCalidadToolStripMenuItem.Size = New System.Drawing.Size(209, 22)
         Me.ControlDeCalidadToolStripMenuItem.Text = "Control de Calidad"
@@ -822,6 +843,9 @@ Partial Class FrmMenu2
         Me.DisposiciónDeProductoToolStripMenuItem1.Name = "DisposiciónDeProductoToolStripMenuItem1"
         Me.DisposiciónDeProductoToolStripMenuItem1.Size = New System.Drawing.Size(204, 22)
         Me.DisposiciónDeProductoToolStripMenuItem1.Text = "Disposición de Producto"
+        Me.ReporteMuestrasRetenciónToolStripMenuItem.Name = "ReporteMuestrasRetenciónToolStripMenuItem"
+        Me.ReporteMuestrasRetenciónToolStripMenuItem.Size = New System.Drawing.Size(204, 22)
+        Me.ReporteMuestrasRetenciónToolStripMenuItem.Text = "Reporte Muestras Retención"
         'Ayuda
         Me.Ayuda.ForeColor = System.Drawing.Color.White
         Me.Ayuda.Name = "Ayuda"
@@ -999,7 +1023,6 @@ Partial Class FrmMenu2
         'BtnProgramas
         Me.BtnProgramas.BackColor = System.Drawing.Color.Transparent
         Me.BtnProgramas.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.BtnProgramas.Enabled = False
         Me.BtnProgramas.FlatAppearance.BorderSize = 0
         Me.BtnProgramas.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(50, Byte), Integer), CType(CType(163, Byte), Integer), CType(CType(117, Byte), Integer))
         Me.BtnProgramas.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(116, Byte), Integer), CType(CType(149, Byte), Integer), CType(CType(136, Byte), Integer))

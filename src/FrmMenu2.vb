@@ -16,6 +16,12 @@ Partial Public Class FrmMenu2
     Friend WithEvents ReporteEmpaqueSecundarioYPaletizadoToolStripMenuItem As Windows.Forms.ToolStripMenuItem
     Friend WithEvents ControlDeCalidadToolStripMenuItem As Windows.Forms.ToolStripMenuItem
     Friend WithEvents DisposiciónDeProductoToolStripMenuItem1 As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReporteMuestrasRetenciónToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AguacateToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreparacionIngredientesToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SubMnuBatch As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MermasToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RendimientosToolStripMenuItem2 As Windows.Forms.ToolStripMenuItem
     Friend WithEvents CalidadToolStripMenuItem As Windows.Forms.ToolStripMenuItem
     Friend WithEvents FísicoQuímicosToolStripMenuItem As Windows.Forms.ToolStripMenuItem
 

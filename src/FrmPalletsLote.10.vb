@@ -203,7 +203,7 @@ Partial Public Class FrmPalletsLote
             conn2.Open()
             ' EstatusGuardar is set to 1 even when no leftover row was inserted, because the user
             ' declined or Piezas was zero.
-            Dim Comand3 As New SqlClient.SqlCommand("UPDATE Envazado_Lotes SET  EstatusGuardar = " & 1 & "  where Id_PresentacionProduccion = @IdEnvasado", conn2)
+            Dim Comand3 As New SqlClient.SqlCommand("UPDATE Envazado_Lotes SET  EstatusGuardar = " & 1 & "  where Id_Envasado = @IdEnvasado", conn2)
             Comand3.Parameters.AddWithValue("@IdEnvasado", Ienvazado)
             Dim Dt = Comand3.ExecuteNonQuery
             conn2.Close()
@@ -357,7 +357,7 @@ Partial Public Class FrmPalletsLote
     ''' Saves packing start and end times, temperature and expiry date. Nothing happens while the
     ''' temperature box is empty.
     ''' </summary>
-    Private Sub Button5_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles BtnTiemposEmpacado.Click
         If TxtTemperaturaEmpacado.Text <> "" Then
             Dim KG As Decimal = 0
             Dim tiempo As String = ""
@@ -419,7 +419,7 @@ Partial Public Class FrmPalletsLote
     ''' <summary>
     ''' Saves IQF times and temperatures. Nothing happens while TxtTemperaturaAIQF is empty.
     ''' </summary>
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTiemposIQF.Click
         If TxtTemperaturaAIQF.Text <> "" Then
             Dim KG As Decimal = 0
             Dim tiempo As String = ""

@@ -127,8 +127,8 @@ Partial Public Class FrmPalletsLote
             ' The package size is taken from fixed text positions: the last five characters give
             ' the unit and the first two the amount. The amount must fill the first two
             ' characters, as in "12 ONZAS".
-            medidapresentacion = Right(LblPresentacion.Text, 5)
-            Cantidad = Left(LblPresentacion.Text, 2)
+            medidapresentacion = Strings.Right(LblPresentacion.Text, 5)
+            Cantidad = Strings.Left(LblPresentacion.Text, 2)
             ' A pound size ends in "IBRAS" because only the last five letters of "LIBRAS" are
             ' compared. With any other unit, UMedida and the sample pounds are left unchanged.
             If medidapresentacion = "ONZAS" Then

@@ -60,7 +60,7 @@ Partial Public Class FrmPalletsLote
 
         Ipallet = Datos_Pallets.Item(0, Datos_Pallets.CurrentRow.Index).Value
 
-        codigopresentacion = Datos_Cajas.Item(1, Datos_Cajas.CurrentRow.Index).Value
+        codigopresentacion = Datos_Cajas.Item(2, Datos_Cajas.CurrentRow.Index).Value
 
         'DETECTAMOS QUIEN ES EL IDMATERIAL
         'OBTENEMOS LOS DATOS DEL ID DEL MATERIAL EN ESE NUMERO DE PALLET

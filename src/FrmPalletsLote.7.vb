@@ -177,12 +177,12 @@ Partial Public Class FrmPalletsLote
                     Dim Sqlconsulta As New SqlConnection
                     Sqlconsulta.ConnectionString = conection
                     Sqlconsulta.Open()
-                    ' The pallet number is the key for all three deletes, including
-                    ' Id_MaterialPallet. They share one connection and run in this order.
+                    ' The pallet number is the key for all three deletes. They share one
+                    ' connection and run in this order.
                     Dim comando As New SqlCommand("DELETE FROM Pallets_Lote where No_Pallet = @IdPallet", Sqlconsulta)
                     comando.Parameters.AddWithValue("@IdPallet", Ipallet)
                     comando.ExecuteNonQuery()
-                    comando = New SqlCommand("DELETE FROM Detalle_materialpallet where Id_MaterialPallet = @IdPallet", Sqlconsulta)
+                    comando = New SqlCommand("DELETE FROM Detalle_materialpallet where Id_Pallet = @IdPallet", Sqlconsulta)
                     comando.Parameters.AddWithValue("@IdPallet", Ipallet)
                     comando.ExecuteNonQuery()
                     comando = New SqlCommand("DELETE FROM Material_Pallet where Id_Pallet = @IdPallet", Sqlconsulta)

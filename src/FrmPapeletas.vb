@@ -269,6 +269,7 @@ Public Class FrmPapeletas
         ' With the index back at -1, the check in BtnAceptar_Click fails until a bin is chosen
         ' again.
         ComboBox1.SelectedIndex = -1
+        referencia = ""
     End Sub
 
     ''' <summary>

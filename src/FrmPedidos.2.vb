@@ -377,4 +377,45 @@ Partial Public Class FrmPedidos
         txtNumPedido.Enabled = True
     End Sub
 
+    Private Sub FrmPedidos_Load(sender As Object, e As EventArgs) Handles Me.Load
+        consulta_pedidos()
+        Datos_Combo.Columns.Add("LIBRAS", "LIBRAS")
+        Datos_Combo.Columns.Add("CAJAS", "CAJAS")
+        Datos_Combo.Columns.Add("PIEZAS", "PIEZAS")
+        Datos_Combo.Columns.Add("CODIGO", "CODIGO")
+        Datos_Combo.Columns.Add("PRESENTACION", "PRESENTACION")
+        Datos_Combo.Columns(4).Width = 300
+        ComboUnidad.Items.AddRange(New String() {"PIEZAS", "CAJAS", "LIBRAS"})
+        lblLibras.Text = 0
+        lblCajas.Text = 0
+        lblPiezas.Text = 0
+    End Sub
+
+    Private Sub consulta_pedidos()
+        Dim cone As New SqlConnection
+        cone.ConnectionString = conection
+        cone.Open()
+        Dim cmd As New SqlCommand("SELECT Folio_Pedidos FROM Folios", cone)
+        Dim dr As SqlDataReader = cmd.ExecuteReader
+        While dr.Read
+            LblFolio.Text = String.Format("{0:000}", dr(0) + 1)
+        End While
+        cone.Close()
+    End Sub
+
+    Private Sub limpiacajas()
+        TxtCliente.Text = ""
+        TxtRFC.Text = ""
+        TxtProducto.Text = ""
+        TxtCodigo.Text = ""
+        TxtCantidad.Text = ""
+        Datos_Combo.Rows.Clear()
+        RadioButtonProduccion.Checked = False
+        RadioButtonID.Checked = False
+        RadioButtonProduccion.Enabled = True
+        RadioButtonID.Enabled = True
+        radioButtonSeleccionado = Nothing
+        lblEstatus.Text = ""
+    End Sub
+
 End Class

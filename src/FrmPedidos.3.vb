@@ -104,7 +104,7 @@ Partial Public Class FrmPedidos
         hoja.Range(hoja.Cells(Fila + 1, 9), hoja.Cells(Fila + 1, 9)).Cells.NumberFormat = "dd-mmm-yyyy"
         ' The date is written year-first, a form Excel reads as a date, so the dd-mmm-yyyy format
         ' set above applies.
-        hoja.Cells(Fila + 1, 9).Value = Format(FechaEmbarque.Value, "yyyy-MM-dd")
+        hoja.Cells(Fila + 1, 9).Value = Strings.Format(FechaEmbarque.Value, "yyyy-MM-dd")
         hoja.Cells(Fila + 1, 9).HorizontalAlignment = XlHAlign.xlHAlignLeft
         hoja.Range(hoja.Cells(Fila + 1, 9), hoja.Cells(Fila + 1, 10)).Merge()
         hoja.Cells(Fila + 1, 4).Value = txtNumPedido.Text
@@ -444,8 +444,8 @@ Partial Public Class FrmPedidos
             hoja.Cells(Fila, 16).Value = dr_prodd.Item(0)
             ' Format returns text with no leading zero: 0.5 becomes ".50". The formulas below read
             ' column 17 as pounds.
-            hoja.Cells(Fila, 17).Value = Format(dr_prodd.Item(1), "#.00")
-            hoja.Cells(Fila, 18).Value = Format(dr_prodd.Item(2), "#.00")
+            hoja.Cells(Fila, 17).Value = Strings.Format(dr_prodd.Item(1), "#.00")
+            hoja.Cells(Fila, 18).Value = Strings.Format(dr_prodd.Item(2), "#.00")
             hoja.Cells(Fila, 19).Value = dr_prodd.Item(3)
             ' INV LBS is INV KGS in column 21 times 2.2046, so inventory is entered in kilograms.
             hoja.Cells(Fila, 20).FormulaR1C1 = "=RC[1]*2.2046"

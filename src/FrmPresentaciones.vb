@@ -212,7 +212,7 @@ Public Class FrmPresentaciones
         End If
     End Sub
 
-    Private Sub TxtCajasxPallet_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TxtCajasxPallet_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtCajasxPallet.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             e.Handled = True
             SendKeys.Send("{TAB}")
@@ -544,7 +544,7 @@ Public Class FrmPresentaciones
     End Sub
 
 
-    Private Sub TxtCodigo_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TxtCodigo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtCodigo.KeyPress
         If e.KeyChar = ChrW(Keys.Enter) Then
             e.Handled = True
             SendKeys.Send("{TAB}")

@@ -72,4 +72,38 @@ Partial Class FrmProduccionEnvasado
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents btnremovepzas As System.Windows.Forms.Button
     Friend WithEvents Btnaddpiezas As System.Windows.Forms.Button
+    Friend WithEvents BtnAgregarPresentacion As System.Windows.Forms.Button
+    Friend WithEvents BtnBuscarLoteAguacate As System.Windows.Forms.Button
+    Friend WithEvents BtnEditar As System.Windows.Forms.Button
+    Friend WithEvents BtnEliminar As System.Windows.Forms.Button
+    Friend WithEvents BtnPresentacion As System.Windows.Forms.Button
+    Friend WithEvents BtnQuitarFormula As System.Windows.Forms.Button
+    Friend WithEvents BtnSalir As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents TabIngredientes As System.Windows.Forms.TabPage
+    Friend WithEvents TabPresentaciones As System.Windows.Forms.TabPage
+    Friend WithEvents CmbPedido As System.Windows.Forms.ComboBox
 End Class

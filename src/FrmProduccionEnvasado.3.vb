@@ -320,7 +320,7 @@ Partial Public Class FrmProduccionEnvasado
             .Columns.Add("LIBRAS", "H. FIN. ENVASADO")
             .Columns.Add("No_PIEZAS", "TIEMPO ACUM.")
 
-            .Columns(0).Width = 0
+            .Columns(0).Width = 5
 
 
             .Columns(1).Width = 80

@@ -200,7 +200,8 @@ Partial Public Class FrmProduccionEnvasado
 
     End Sub
 
-    Private Sub BtnBuscarLoteAguacate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnBuscarLoteAguacate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBuscarLoteAguacate.Click
+        consulta_Pedidos()
         FrmListadoLotesAguacate.ShowDialog()
     End Sub
 
@@ -235,7 +236,7 @@ Partial Public Class FrmProduccionEnvasado
     ''' Saves one Produccion row, advances the folio, then unlocks the formula and presentation
     ''' steps.
     ''' </summary>
-    Private Sub BtnGuardar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnGuardar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGuardar.Click
 
         ' Only the process-type selection is checked before saving.
         If Not radioButtonSeleccionado Is Nothing Then
@@ -558,7 +559,7 @@ Partial Public Class FrmProduccionEnvasado
     ''' column 6 the lotification id set by consultamateriales. Buscar and BusquedaProducto are set
     ''' before the dialog opens.
     ''' </summary>
-    Private Sub DatosMateriales_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DatosMateriales_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DatosMateriales.CellDoubleClick
 
         BusquedaProducto = "BATCH"
         Buscar = "MATERIALES"
@@ -572,7 +573,7 @@ Partial Public Class FrmProduccionEnvasado
 
     End Sub
 
-    Private Sub BtnSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSalir.Click
         Me.Close()
 
     End Sub
@@ -624,7 +625,7 @@ Partial Public Class FrmProduccionEnvasado
 
     End Sub
 
-    Private Sub BtnFormula_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnFormula_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnFormula.Click
 
         Buscar = "FORMULA"
 
@@ -644,7 +645,7 @@ Partial Public Class FrmProduccionEnvasado
 
     End Sub
 
-    Private Sub BtnPresentacion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnPresentacion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPresentacion.Click
         Buscar = "PRESENTACIONESBATCH"
 
         BusquedaProducto = "BATCH"
@@ -671,11 +672,11 @@ Partial Public Class FrmProduccionEnvasado
 
     End Sub
 
-    Private Sub TxtlibrasBatch_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtlibrasBatch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtlibrasBatch.Click
         sender.SelectAll()
     End Sub
 
-    Private Sub TxtlibrasBatch_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtlibrasBatch_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtlibrasBatch.GotFocus
         sender.SelectAll()
     End Sub
 
@@ -683,7 +684,7 @@ Partial Public Class FrmProduccionEnvasado
     ''' Enter is consumed and turned into Tab to move to the next field. NumerosDecimales returning
     ''' 0 rejects the key.
     ''' </summary>
-    Private Sub TxtlibrasBatch_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtlibrasBatch_KeyPress1(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtlibrasBatch.KeyPress
         If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             SendKeys.Send("{TAB}")

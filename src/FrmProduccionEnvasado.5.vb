@@ -92,7 +92,7 @@ Partial Public Class FrmProduccionEnvasado
 
     End Sub
 
-    Private Sub BtnQuitarFormula_Click_1(sender As Object, e As EventArgs)
+    Private Sub BtnQuitarFormula_Click_1(sender As Object, e As EventArgs) Handles BtnQuitarFormula.Click
 
         Dim PulpaO As Decimal = 0
         Dim PulpaU As Decimal = 0
@@ -139,7 +139,7 @@ Partial Public Class FrmProduccionEnvasado
                 Dim ConPer As New SqlConnection 'CONEXIÓN PARA CONSULTAR SI SE EJECUTO ALGUNA ACCION DE REPROCESO A TRAVES DEL BATCH QUE SE QUIERE REALIZAR
                 ConPer.ConnectionString = conection
                 ConPer.Open()
-                Dim SqlTc As New SqlCommand("SELECT count(*) FROM Detalle_LotificacionProductos where Id_Lotificacion = " & Lotificacion & "", ConPer)
+                Dim SqlTc As New SqlCommand("SELECT count(*) FROM Detalle_LotificacionProductos where Id_LotificacionProducto in (SELECT Id_LotificacionProductos FROM Lotificacion_Productos where Id_DetallePresentacionesProduccion = " & Lotificacion & ")", ConPer)
                 Dim rsTc As Integer
                 rsTc = SqlTc.ExecuteScalar
                 ' Deletion goes ahead only when both counts are zero: traceability here, then
@@ -288,7 +288,7 @@ Partial Public Class FrmProduccionEnvasado
 #Region "VALIDACIONES CAMPOS DE TEXTO MENU INGREDIENTES"
 
 
-    Private Sub LblBatch_KeyPress1(sender As Object, e As KeyPressEventArgs)
+    Private Sub LblBatch_KeyPress1(sender As Object, e As KeyPressEventArgs) Handles LblBatch.KeyPress
         If e.KeyChar = ChrW(13) Then
             e.Handled = True
             Call SendKeys.Send("{TAB}")
@@ -302,7 +302,7 @@ Partial Public Class FrmProduccionEnvasado
     
 #End Region
 
-    Private Sub DatosMateriales_CellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DatosMateriales_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DatosMateriales.CellClick
 
         If DatosMateriales.Columns(e.ColumnIndex).Name = "CHANGE MATERIAL" Then
             ' A value in cell 2 means lots are already assigned, and the material change is then
@@ -330,7 +330,7 @@ Partial Public Class FrmProduccionEnvasado
     End Sub
 
 
-    Private Sub DatosPresentaciones_CellClick1(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DatosPresentaciones_CellClick1(sender As Object, e As DataGridViewCellEventArgs) Handles DatosPresentaciones.CellClick
 
         If DatosPresentaciones.Columns(e.ColumnIndex).Name = "ADDREPROCESO" Then
             Dim respuesta As MsgBoxResult = MsgBox("¿Deseas agregar Reproceso?", MsgBoxStyle.YesNo)
@@ -360,7 +360,7 @@ Partial Public Class FrmProduccionEnvasado
         End If
     End Sub
 
-    Private Sub DatosPresentaciones_Click1(sender As Object, e As EventArgs)
+    Private Sub DatosPresentaciones_Click1(sender As Object, e As EventArgs) Handles DatosPresentaciones.Click
         actualiza_Presentaciones()
     End Sub
 

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Partial Public Class FrmProduccionEnvasado
     Inherits System.Windows.Forms.Form
 
-    Private Sub BtnAgregarPresentacion_Click(sender As Object, e As EventArgs)
+    Private Sub BtnAgregarPresentacion_Click(sender As Object, e As EventArgs) Handles BtnAgregarPresentacion.Click
         Dim LibNec, LibProc, LibFalt, Prestemp As Decimal
         LibNec = 0
         LibProc = 0
@@ -246,7 +246,7 @@ Partial Public Class FrmProduccionEnvasado
         End If
     End Sub
     'sale de este formete para editar los materiales
-    Private Sub DatosPresentaciones_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub DatosPresentaciones_DoubleClick(sender As Object, e As EventArgs) Handles DatosPresentaciones.DoubleClick
         Lblpiezasmateriales.Text = ""
         Lblpresentacionmateriales.Text = ""
         ' referenciaInteger is the formula id used by the duplicate check and the inserts. It is
@@ -256,7 +256,7 @@ Partial Public Class FrmProduccionEnvasado
         TabControl1.SelectedIndex = 1
     End Sub
 
-    Private Sub DatosIngredientes_SelectionChanged(sender As Object, e As EventArgs)
+    Private Sub DatosIngredientes_SelectionChanged(sender As Object, e As EventArgs) Handles DatosIngredientes.SelectionChanged
         ' The delete button is shown only for rows painted red. An empty grid hides it before
         ' CurrentCell is read.
         If DatosIngredientes.RowCount > 0 Then
@@ -272,7 +272,7 @@ Partial Public Class FrmProduccionEnvasado
             BtnEliminarIngrediente.Enabled = False
         End If
     End Sub
-    Private Sub DatosIngredientes_CellDoubleClick1(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DatosIngredientes_CellDoubleClick1(sender As Object, e As DataGridViewCellEventArgs) Handles DatosIngredientes.CellDoubleClick
         BusquedaProducto = "BATCH"
         Buscar = "INGREDIENTES"
         ' Column 0 is the ingredient name, column 2 its pounds and column 12 its lot id. Column 12
@@ -284,16 +284,16 @@ Partial Public Class FrmProduccionEnvasado
         FrmLotes.ShowDialog()
     End Sub
 
-    Private Sub TxtAjusteAguacate_Click(sender As Object, e As EventArgs)
+    Private Sub TxtAjusteAguacate_Click(sender As Object, e As EventArgs) Handles TxtAjusteAguacate.Click
         ' Selecting all the text on click or focus lets a typed value replace the old one.
         sender.SelectAll()
     End Sub
 
-    Private Sub TxtAjusteAguacate_GotFocus(sender As Object, e As EventArgs)
+    Private Sub TxtAjusteAguacate_GotFocus(sender As Object, e As EventArgs) Handles TxtAjusteAguacate.GotFocus
         sender.SelectAll()
     End Sub
 
-    Private Sub TxtAjusteAguacate_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TxtAjusteAguacate_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtAjusteAguacate.KeyPress
         ' Enter moves focus to the next control instead of being typed.
         If e.KeyChar = Chr(13) Then
             e.Handled = True

@@ -193,6 +193,112 @@ Partial Public Class FrmProduccionEnvasado
         End If
     End Sub
 
+    ''' <summary>
+    ''' Adds a packed entry (a basket) of the selected presentation to the mixer batch, with its
+    ''' packing materials, then recalculates pieces, pounds used and waste as btnremovepzas does.
+    ''' </summary>
+    Private Sub Btnaddpiezas_Click(sender As Object, e As EventArgs) Handles Btnaddpiezas.Click
+        If LblIDMezcladora.Text = "" Or CmbPresentacionPzas.Text = "" Or Val(TxtNPiezasenvasado.Text) <= 0 Then
+            MsgBox("Informacion incompleta, favor de verificar", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+        Dim IdMezcla As Integer = CInt(LblIDMezcladora.Text)
+        Dim Pzas As Integer = CInt(TxtNPiezasenvasado.Text)
+        Dim SPresentacion As String = CmbPresentacionPzas.Text
+        Dim LibrasT As Decimal = 0
+        PublicLibras = CType(Strings.Left(SPresentacion, 2), Decimal)
+        If Strings.Right(SPresentacion, 5) = "IBRAS" Then
+            LibrasT = PublicLibras * Pzas
+        Else
+            LibrasT = (PublicLibras / 16) * Pzas
+        End If
+        Dim dTHIniciohora As DateTime = CDate(DTHInicio.Value.ToLongTimeString)
+        Dim dTHFinhora As DateTime = CDate(DTHFin.Value.ToLongTimeString)
+        Dim sDifSec As Integer = DateDiff(DateInterval.Second, dTHIniciohora, dTHFinhora)
+        Dim sTotalMin As Decimal = Val(DateDiff(DateInterval.Minute, dTHIniciohora, dTHFinhora) & "." & (sDifSec Mod 60))
+        Try
+            Dim cn As New SqlConnection
+            cn.ConnectionString = conection
+            cn.Open()
+            Dim cm As New SqlCommand("SELECT isnull(max(No_Canasto),0) + 1 FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = @Id", cn)
+            cm.Parameters.AddWithValue("@Id", IdMezcla)
+            Dim Canasto As Integer = cm.ExecuteScalar()
+            cm = New SqlCommand("INSERT INTO Detalle_PresentacionesPiezas (Id_PresentacionProduccion, PiezasEnviadas, No_Canasto, Presentacion, Fecha, LibrasEnviadas, HoraIniEnvasado, HoraFinEnvasado, TiempoEnvasado) VALUES (@Id, @Pzas, @Canasto, @Presentacion, @Fecha, @Libras, @HoraIni, @HoraFin, @Tiempo) SELECT SCOPE_IDENTITY()", cn)
+            cm.Parameters.AddWithValue("@Id", IdMezcla)
+            cm.Parameters.AddWithValue("@Pzas", Pzas)
+            cm.Parameters.AddWithValue("@Canasto", Canasto)
+            cm.Parameters.AddWithValue("@Presentacion", SPresentacion)
+            cm.Parameters.AddWithValue("@Fecha", DTFechaEnvazado.Value.Date)
+            cm.Parameters.AddWithValue("@Libras", LibrasT)
+            cm.Parameters.AddWithValue("@HoraIni", CStr(dTHIniciohora))
+            cm.Parameters.AddWithValue("@HoraFin", CStr(dTHFinhora))
+            cm.Parameters.AddWithValue("@Tiempo", sTotalMin)
+            Dim IdPiezas As Integer = CInt(cm.ExecuteScalar())
+            ' Envazado_lotes keeps one row per mixer and presentation, keyed by its first entry.
+            cm = New SqlCommand("SELECT isnull(max(id_DetallePresentacionPiezas),0) FROM Envazado_lotes where Id_PresentacionProduccion = @Id and Presentacion = @Presentacion", cn)
+            cm.Parameters.AddWithValue("@Id", IdMezcla)
+            cm.Parameters.AddWithValue("@Presentacion", SPresentacion)
+            Dim IdEnvasado As Integer = cm.ExecuteScalar()
+            If IdEnvasado = 0 Then
+                IdEnvasado = IdPiezas
+                cm = New SqlCommand("INSERT INTO Envazado_lotes (Id_PresentacionProduccion, Presentacion, Pzas_Envazadas, HoraIniEnvasado, HoraFinEnvasado, TiempoEnvasado, id_DetallePresentacionPiezas) VALUES (@Id, @Presentacion, @Pzas, @HoraIni, @HoraFin, @Tiempo, @IdPiezas)", cn)
+            Else
+                cm = New SqlCommand("UPDATE Envazado_lotes SET Pzas_Envazadas = (SELECT sum(PiezasEnviadas) FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = @Id and Presentacion = @Presentacion) where Id_PresentacionProduccion = @Id and Presentacion = @Presentacion", cn)
+            End If
+            cm.Parameters.AddWithValue("@Id", IdMezcla)
+            cm.Parameters.AddWithValue("@Presentacion", SPresentacion)
+            cm.Parameters.AddWithValue("@Pzas", Pzas)
+            cm.Parameters.AddWithValue("@HoraIni", CStr(dTHIniciohora))
+            cm.Parameters.AddWithValue("@HoraFin", CStr(dTHFinhora))
+            cm.Parameters.AddWithValue("@Tiempo", sTotalMin)
+            cm.Parameters.AddWithValue("@IdPiezas", IdPiezas)
+            cm.ExecuteNonQuery()
+            ' Packing materials of the presentation for its pieces so far, from distribucionmaterial,
+            ' which reads the presentation code from LblIdFormula and the pieces from LblPzastotales.
+            cm = New SqlCommand("SELECT CP.Codigo_Presentacion FROM Catalogo_Presentaciones CP inner join Catalogo_UnidadMedida CU on CP.Id_UnidadMedida = CU.Id_UnidadMedida where CP.Id_Paquete = @Formula and CP.Cantidad = @Cantidad and CU.Unidad_Medida = @Unidad", cn)
+            cm.Parameters.AddWithValue("@Formula", CInt(LblIdFormula.Text))
+            cm.Parameters.AddWithValue("@Cantidad", Val(SPresentacion))
+            cm.Parameters.AddWithValue("@Unidad", Mid(SPresentacion, InStr(SPresentacion, " ") + 1))
+            Dim IdFormula As String = LblIdFormula.Text
+            LblIdFormula.Text = If(cm.ExecuteScalar(), "").ToString
+            cm = New SqlCommand("SELECT sum(PiezasEnviadas) FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = @Id and Presentacion = @Presentacion", cn)
+            cm.Parameters.AddWithValue("@Id", IdMezcla)
+            cm.Parameters.AddWithValue("@Presentacion", SPresentacion)
+            LblPzastotales.Text = cm.ExecuteScalar()
+            distribucionmaterial()
+            LblIdFormula.Text = IdFormula
+            For Each item As DataGridViewRow In DatosMateriales.Rows
+                cm = New SqlCommand("UPDATE Lotificacion_Materiales SET Cantidad_Necesaria = @Cantidad, Cantidad_Faltante = @Cantidad - Cantidad_Proceso where Id_PresentacionPiezas = @IdPiezas and Producto = @Producto", cn)
+                cm.Parameters.AddWithValue("@Cantidad", CDec(item.Cells(1).Value))
+                cm.Parameters.AddWithValue("@IdPiezas", IdEnvasado)
+                cm.Parameters.AddWithValue("@Producto", item.Cells(0).Value)
+                If cm.ExecuteNonQuery() = 0 Then
+                    cm.CommandText = "INSERT INTO Lotificacion_Materiales (Lote, Id_Producto, Producto, Cantidad_Necesaria, Cantidad_Proceso, Cantidad_Faltante, Id_PresentacionPiezas) SELECT @Lote, Id_Producto, Nombre_Producto, @Cantidad, 0, @Cantidad, @IdPiezas FROM Catalogo_Productos where Nombre_Producto = @Producto"
+                    cm.Parameters.AddWithValue("@Lote", LblLoteEnvasado.Text)
+                    cm.ExecuteNonQuery()
+                End If
+            Next
+            ' Totals of the whole mixer, worked out as btnremovepzas does.
+            cm = New SqlCommand("SELECT isnull(sum(PiezasEnviadas),0), isnull(sum(LibrasEnviadas),0) FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = @Id", cn)
+            cm.Parameters.AddWithValue("@Id", IdMezcla)
+            Dim dr As SqlDataReader = cm.ExecuteReader
+            dr.Read()
+            LblPzastotales.Text = dr(0)
+            TxtLibrasPiezas.Text = Format(dr(1), "#.00")
+            dr.Close()
+            TxtLibrasUtilizadas.Text = Format(CDec(TxtLibrasPiezas.Text) + CDec(TxtReprocesoRemove.Text), "#.00")
+            LblMerma.Text = Format(CDec(LblLibrasBatchEnvasado.Text) - CDec(TxtLibrasUtilizadas.Text), "#.00")
+            cm = New SqlCommand("UPDATE Detalle_PresentacionesProduccion SET Unidades_Producidas = " & CInt(LblPzastotales.Text) & ", PulpaObtenidaLB = " & CDec(TxtLibrasPiezas.Text) & ", ProductoTotalLb = " & CDec(TxtLibrasUtilizadas.Text) & ", ProductoTerminadoLb = " & CDec(TxtLibrasUtilizadas.Text) & ", Merma = " & CDec(LblMerma.Text) & " where Id_DetallePresentacionProduccion = " & IdMezcla & "", cn)
+            cm.ExecuteNonQuery()
+            cn.Close()
+            actualiza_Presentaciones()
+            MsgBox("Informacion guardada correctamente")
+            TxtNPiezasenvasado.Text = "0"
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
     Private Sub Button1_Click_2(sender As Object, e As EventArgs) Handles Button1.Click
         consulta_presentaciones()
         TabControl1.SelectedIndex = 0
@@ -204,7 +310,7 @@ Partial Public Class FrmProduccionEnvasado
         TabControl1.SelectedIndex = 1
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Dim salcanastos As MsgBoxResult
         salcanastos = MsgBox("¿Deseas enviar pulpa a conservacion?", MsgBoxStyle.YesNo)
         If salcanastos = MsgBoxResult.Yes Then
@@ -230,7 +336,7 @@ Partial Public Class FrmProduccionEnvasado
         End If
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         ' Both the presentation and the batch must be filled before the dialog opens. The shared
         ' folio comes from LblFolio, and CInt throws if that label is not numeric.
         If LblPresentacion.Text <> "" And LblBatch.Text <> "" Then
@@ -243,7 +349,7 @@ Partial Public Class FrmProduccionEnvasado
         End If
     End Sub
 
-    Private Sub Button2_Click_2(sender As Object, e As EventArgs)
+    Private Sub Button2_Click_2(sender As Object, e As EventArgs) Handles Button2.Click
         If LblIDMezcladora.Text <> "" Then
             Dim sLosmxmas As Decimal = 0
             Dim sTotalMin As String = ""
@@ -322,7 +428,7 @@ Partial Public Class FrmProduccionEnvasado
 
     End Sub
 
-    Private Sub Button6_Click(sender As Object, e As EventArgs)
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
 
         FrmTiempoEnvasado.ShowDialog()
 
@@ -422,7 +528,7 @@ Partial Public Class FrmProduccionEnvasado
         End If
     End Sub
 
-    Private Sub CmbPedido_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub CmbPedido_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbPedido.SelectedIndexChanged
         If CmbPedido().Text <> "" And CmbPedido.Text <> "NA" Then
             ' The combo text is read by position. Characters 1 to 5 must form an integer or the
             ' assignment throws, and characters 9 to 21 are the order number. Text of 8 characters

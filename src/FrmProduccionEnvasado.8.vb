@@ -25,11 +25,11 @@ Partial Public Class FrmProduccionEnvasado
     End Sub
 
 
-    Private Sub TxtTMezclado_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub TxtTMezclado_Click(sender As System.Object, e As System.EventArgs) Handles TxtTMezclado.Click
         sender.SelectAll()
     End Sub
 
-    Private Sub TxtTMezclado_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub TxtTMezclado_GotFocus(sender As System.Object, e As System.EventArgs) Handles TxtTMezclado.GotFocus
         sender.SelectAll()
     End Sub
 
@@ -37,13 +37,13 @@ Partial Public Class FrmProduccionEnvasado
     ''' Setting Text here raises TextChanged again, but the text is then "0", so it stops after one
     ''' pass.
     ''' </summary>
-    Private Sub TxtAjusteAguacate_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub TxtAjusteAguacate_TextChanged(sender As Object, e As System.EventArgs) Handles TxtAjusteAguacate.TextChanged
         If TxtAjusteAguacate.Text = "" Then
             TxtAjusteAguacate.Text = 0
         End If
     End Sub
 
-    Private Sub TxtTMezclado_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub TxtTMezclado_LostFocus(sender As Object, e As System.EventArgs) Handles TxtTMezclado.LostFocus
         If TxtTMezclado.Text = "" Then
             TxtTMezclado.Text = 0
         End If
@@ -94,11 +94,11 @@ Partial Public Class FrmProduccionEnvasado
 
     End Sub
 
-    Private Sub TxtNPiezasenvasado_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub TxtNPiezasenvasado_Click(sender As System.Object, e As System.EventArgs) Handles TxtNPiezasenvasado.Click
         sender.SelectAll()
     End Sub
 
-    Private Sub TxtNPiezasenvasado_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub TxtNPiezasenvasado_GotFocus(sender As System.Object, e As System.EventArgs) Handles TxtNPiezasenvasado.GotFocus
         sender.SelectAll()
     End Sub
 
@@ -106,7 +106,7 @@ Partial Public Class FrmProduccionEnvasado
     ''' This works like the avocado box, and SelectAll makes the next keystroke replace the "0"
     ''' instead of appending to it.
     ''' </summary>
-    Private Sub TxtNPiezasenvasado_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub TxtNPiezasenvasado_TextChanged(sender As Object, e As System.EventArgs) Handles TxtNPiezasenvasado.TextChanged
         If TxtNPiezasenvasado.Text = "" Then
             TxtNPiezasenvasado.Text = 0
             TxtNPiezasenvasado.SelectAll()
@@ -252,7 +252,7 @@ Partial Public Class FrmProduccionEnvasado
 
     End Sub
 
-    Private Sub DatosPresentaciones_CellEndEdit(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DatosPresentaciones_CellEndEdit(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DatosPresentaciones.CellEndEdit
         Dim inicio As Integer = 0
         Dim Pcantidad As Integer = 0
         Dim IDdetallePresentaciones As Integer = 0

@@ -53,6 +53,7 @@ Partial Class FrmProduccionEnvasado
         Me.BtnFormula = New System.Windows.Forms.Button()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.GroupEncabezado = New System.Windows.Forms.GroupBox()
+        Me.CmbPedido = New System.Windows.Forms.ComboBox()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.RadioButtonID = New System.Windows.Forms.RadioButton()
         Me.RadioButtonProduccion = New System.Windows.Forms.RadioButton()
@@ -756,6 +757,7 @@ Partial Class FrmProduccionEnvasado
         'GroupEncabezado
         '
         Me.GroupEncabezado.BackColor = System.Drawing.SystemColors.Control
+        Me.GroupEncabezado.Controls.Add(Me.CmbPedido)
         Me.GroupEncabezado.Controls.Add(Me.Button1)
         Me.GroupEncabezado.Controls.Add(Me.RadioButtonID)
         Me.GroupEncabezado.Controls.Add(Me.RadioButtonProduccion)
@@ -780,6 +782,14 @@ Partial Class FrmProduccionEnvasado
         Me.GroupEncabezado.TabIndex = 1325
         Me.GroupEncabezado.TabStop = False
         Me.GroupEncabezado.Text = "DATOS LOTE AGUACATE"
+        '
+        'CmbPedido
+        '
+        Me.CmbPedido.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CmbPedido.Location = New System.Drawing.Point(610, 17)
+        Me.CmbPedido.Name = "CmbPedido"
+        Me.CmbPedido.Size = New System.Drawing.Size(180, 21)
+        Me.CmbPedido.TabIndex = 1326
         '
         'Button1
         '

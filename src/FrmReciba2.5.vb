@@ -54,6 +54,8 @@ Partial Public Class FrmReciba2
         cantidad_Cajas = 0
         Kgs_dif = 0
         SumRegistro = 0
+        ' Mono raises this event for Rows.Add as well; only a user's edit recomputes the total.
+        If Not DatosBinsProceso.IsCurrentCellInEditMode Then Exit Sub
 
         ' Under NUEVO the cell value is compared directly, and under EDITAR it goes through
         ' ToString first. Any other Seleccion value skips the blank check and sums the cells as
@@ -295,7 +297,7 @@ Partial Public Class FrmReciba2
         End If
     End Sub
 
-    Private Sub TxtNoHuerto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtNoHuerto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtNoHuerto.KeyPress
         If e.KeyChar = Chr(13) Then
             e.Handled = True
             SendKeys.Send("{TAB}")

@@ -71,4 +71,10 @@ Partial Public Class FrmReporteManifiesto
     Private Sub BtnCancelar_Click(sender As System.Object, e As System.EventArgs) Handles BtnCancelar.Click
         Me.Close()
     End Sub
+
+    Private Sub FrmReporteManifiesto_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then
+            Me.Close()
+        End If
+    End Sub
 End Class

@@ -226,7 +226,7 @@ Public Class FrmReporteMuestrasRetencion
     Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
         Me.Close()
     End Sub
-    Private Sub limpiar()
+    Private Sub limpiar() Handles BtnLimpiar.Click
         Me.DTPFechaInicial.Value = Today
         Me.DTPFechaFinal.Value = Today
     End Sub

@@ -255,6 +255,8 @@ Public Class FrmReportePorFecha
 
 
     Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
+        Me.Close()
+        Exit Sub
         Dim workSheetobject As Excel.Worksheet
         workSheetobject.Cells(2, 2).font.bold = True
         'place time data: 

@@ -256,7 +256,7 @@ Public Class FrmReportePresentaciones
             ' header.
             MsgBox("Reporte generado exitosamente")
 
-        ElseIf RadioButton1.Checked = True Then
+        ElseIf RadioButton1.Checked = True Or Opcion2.Checked = True Then
             ' The code comes from the combo text, which holds the column 9 values loaded at
             ' startup. It is passed to the query as a parameter.
             codigopresentacion = CmbPresentacion.Text
@@ -265,6 +265,11 @@ Public Class FrmReportePresentaciones
             Conexion.Open()
             Dim Comando As New SqlClient.SqlCommand("SELECT * FROM Catalogo_Presentaciones where codigo_Presentacion = @codigo", Conexion)
             Comando.Parameters.AddWithValue("@codigo", codigopresentacion)
+            ' Por Formula: the presentations whose formula (Id_Paquete) is the one chosen in CmbFormula.
+            If Opcion2.Checked = True Then
+                Comando = New SqlClient.SqlCommand("SELECT * FROM Catalogo_Presentaciones where Id_Paquete IN (SELECT Id_Formula FROM Catalogo_Formulas where Nombre_Formula = @formula)", Conexion)
+                Comando.Parameters.AddWithValue("@formula", CmbFormula.Text)
+            End If
             Dim lector As SqlClient.SqlDataReader
             lector = Comando.ExecuteReader
             ' One block is written per matching row, so a code shared by several catalog rows
@@ -364,6 +369,13 @@ Public Class FrmReportePresentaciones
     ''' </summary>
     Private Sub FrmReportePresentaciones_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         consulta_presentaciones()
+        Dim Conexion As New SqlClient.SqlConnection(conection)
+        Conexion.Open()
+        Dim lector As SqlClient.SqlDataReader = New SqlClient.SqlCommand("SELECT Nombre_Formula FROM Catalogo_Formulas order by Nombre_Formula", Conexion).ExecuteReader
+        Do While lector.Read()
+            CmbFormula.Items.Add(lector(0))
+        Loop
+        Conexion.Close()
     End Sub
 
     ''' <summary>

@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports Excel = Microsoft.Office.Interop.Excel
 
 
 Partial Public Class FrmReporteProductoTerminado
@@ -148,5 +149,92 @@ Partial Public Class FrmReporteProductoTerminado
 
     Private Sub Panel2_Paint(sender As Object, e As PaintEventArgs) Handles Panel2.Paint
 
+    End Sub
+    ''' <summary>
+    ''' Fills ComboBox1 with each presentation code of the day picked in FrmListadoProductoTerminado.
+    ''' </summary>
+    Public Sub consulta_batch()
+        ComboBox1.Items.Clear()
+        Dim conect As New SqlConnection
+        conect.ConnectionString = conection
+        conect.Open()
+        Dim sql As String = "SELECT distinct(Codigo_Presentacion) FROM Cajas_Pallet where fecha = @fecha"
+        If Reporte = "SECUNDARIO" Then
+            sql = "SELECT distinct(Codigo_Presentacion) FROM Piezas_EmpSecundario where Fecha = @fecha"
+        ElseIf Reporte = "PRODUCTOIQF" Then
+            sql = "SELECT distinct(DE.Codigo_Presentacion) FROM Piezas_IQF PI inner join Detalle_Envasado DE on DE.Id_Envasado = PI.Id_Envasado where PI.Fecha = @fecha"
+        End If
+        Dim tabla As New SqlCommand(sql, conect)
+        tabla.Parameters.AddWithValue("@fecha", Format(Fecha, "yyyy/MM/dd"))
+        Dim reader As SqlDataReader = tabla.ExecuteReader
+        Do While reader.Read
+            ComboBox1.Items.Add(reader(0))
+        Loop
+        conect.Close()
+    End Sub
+
+    Private Sub BtnConsMaterial_Click(sender As Object, e As EventArgs) Handles BtnConsMaterial.Click
+        FrmListadoProductoTerminado.ShowDialog()
+    End Sub
+
+    Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the register of the mode (empacado, IQF or empaque secundario) for the chosen day, or
+    ''' for the date range in SECUNDARIO, and for the chosen code if any, then opens the print dialog.
+    ''' </summary>
+    Private Sub BtnAceptar_Click(sender As Object, e As EventArgs) Handles BtnAceptar.Click
+        If TxtLote.Text = "" And ChkHabilitar.Checked = False Then
+            MessageBox.Show("Selecciona primero una fecha de producción", "Falta información", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        Dim titulo As String = "Registro de Empacado", codigoReg As String = "VFF-PRT-REG-005"
+        Dim sql As String = "SELECT Fecha, No_Caja, Lote, Codigo_Presentacion, HoraIniEmpacado, HoraFinEmpacado, TiempoEmpacado, Temperatura, Fecha_Caducidad, No_Piezas, Libras FROM Cajas_Pallet"
+        If Reporte = "PRODUCTOIQF" Then
+            titulo = "Registro de Producto Ingresado a IQF" : codigoReg = "401"
+            sql = "SELECT PI.Fecha, PI.Formula, PI.Lote, DE.Codigo_Presentacion, PI.Piezas, PI.Libras, PI.TempAlIngresar, PI.Temp, PI.TempAlSalir, PI.HoraInicio, PI.HoraTermino, PI.HoraSalida, PI.TiempoAcum FROM Piezas_IQF PI inner join Detalle_Envasado DE on DE.Id_Envasado = PI.Id_Envasado"
+        ElseIf Reporte = "SECUNDARIO" Then
+            titulo = "Registro de Empaque Secundario" : codigoReg = "VFF-PRT-REG-008"
+            sql = "SELECT Fecha, Codigo_Presentacion, Lote, PzasEtiquetadas, Pzastapadas, PzasEnfajilladas, HoraInicio, HoraFin, TiempoAcum, Temperatura, Libras FROM Piezas_EmpSecundario"
+        End If
+        sql = sql & " where " & If(Reporte = "PRODUCTOIQF", "PI.", "") & "Fecha between @FechaInicio and @FechaFin"
+        If ComboBox1.Text <> "" Then sql = sql & " and " & If(Reporte = "PRODUCTOIQF", "DE.", "") & "Codigo_Presentacion = @codigo"
+
+        Dim objetoExcel As New Excel.Application
+        objetoExcel.Visible = True
+        objetoExcel.Interactive = False
+        Dim libro As Excel.Workbook = objetoExcel.Workbooks.Add
+        Dim hoja As Excel.Worksheet = libro.Worksheets.Add
+        Encabezado_SGCI_V2(hoja, "PRODUCTO TERMINADO", 1, titulo, codigoReg, "19/11/2019", "29/12/2025", "01", 1, 1, 65, 30)
+
+        Dim cn As New SqlConnection
+        cn.ConnectionString = conection
+        cn.Open()
+        Dim cmd As New SqlCommand(sql, cn)
+        cmd.Parameters.AddWithValue("@FechaInicio", Format(If(ChkHabilitar.Checked, DTPFechaInicio.Value, Fecha), "yyyy/MM/dd"))
+        cmd.Parameters.AddWithValue("@FechaFin", Format(If(ChkHabilitar.Checked, DTPFechaFin.Value, Fecha), "yyyy/MM/dd"))
+        cmd.Parameters.AddWithValue("@codigo", ComboBox1.Text)
+        Dim dr As SqlDataReader = cmd.ExecuteReader
+        Dim fila As Integer = 9, columnas As Integer = dr.FieldCount
+        For i As Integer = 0 To columnas - 1
+            hoja.Cells(fila, i + 1) = dr.GetName(i).ToUpper
+        Next
+        hoja.Range(hoja.Cells(fila, 1), hoja.Cells(fila, columnas)).Font.Bold = True
+        While dr.Read
+            fila += 1
+            hoja.Cells(fila, 1) = Format(dr.Item(0), "dd/MM/yyyy")
+            For i As Integer = 1 To columnas - 1
+                hoja.Cells(fila, i + 1) = dr.Item(i).ToString
+            Next
+        End While
+        cn.Close()
+        hoja.Range(hoja.Cells(9, 1), hoja.Cells(fila, columnas)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
+        hoja.Cells(fila + 4, 2) = "Realizó: _____________________________"
+        hoja.Cells(fila + 4, 7) = "Revisó: _____________________________"
+        hoja.PageSetup.Orientation = Excel.XlPageOrientation.xlLandscape
+        objetoExcel.Interactive = True
+        objetoExcel.SendKeys("^p")
     End Sub
 End Class

@@ -230,4 +230,26 @@ Partial Public Class FrmReporteReproceso
         LblNombre.Location = New Point(CInt((Me.Panel2.Size.Width / 2) - (LblNombre.Size.Width / 2)), 9)
     End Sub
 
+    Private Sub radioBtnProduccion_CheckedChanged(sender As Object, e As EventArgs) Handles radioBtnProduccion.CheckedChanged
+        If sender.Checked = True Then
+            radioButtonSeleccionado = sender
+        End If
+    End Sub
+    Private Sub radioBtnImd_CheckedChanged(sender As Object, e As EventArgs) Handles radioBtnImd.CheckedChanged
+        If sender.Checked = True Then
+            radioButtonSeleccionado = sender
+        End If
+    End Sub
+    Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
+        Me.Close()
+    End Sub
+    Private Sub FrmReporteReproceso_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then
+            Me.Close()
+        End If
+    End Sub
+    Private Sub DTHFin_ValueChanged(sender As Object, e As EventArgs) Handles DTHFin.ValueChanged
+
+    End Sub
+
 End Class

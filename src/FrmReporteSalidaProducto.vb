@@ -68,7 +68,7 @@ Public Class FrmReporteSalidaProducto
                                                 " left join LotesAguacateMezcladora LA on La.id_DetallePresentacionProduccion = DPP2.Id_DetallePresentacionProduccion" &
                                                 " left join Reciba R on r.Lote_REC = la.LoteUsado" &
                                                 " where  S.Fecha=@Fecha", conexionSQL)
-            comando.Parameters.AddWithValue("@Fecha", Format(Fecha, "yyyy-MM-dd"))
+            comando.Parameters.AddWithValue("@Fecha", Format(DTHInicio.Value, "yyyy-MM-dd"))
             Dim consulta As SqlDataReader = comando.ExecuteReader
             While consulta.Read
                 organico = consulta.Item("Organico")

@@ -99,7 +99,7 @@ Partial Class FrmReprocesoPT
         '
         Me.CmbTipo.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.CmbTipo.FormattingEnabled = True
-        Me.CmbTipo.Items.AddRange(New Object() {"REPROCESO 1 Y PULPA", "REPROCESO 2"})
+        Me.CmbTipo.Items.AddRange(New Object() {"REPROCESO 1 Y PULPA", "REPROCESO 2", "PIEZAS SOBRANTES"})
         Me.CmbTipo.Location = New System.Drawing.Point(132, 80)
         Me.CmbTipo.Name = "CmbTipo"
         Me.CmbTipo.Size = New System.Drawing.Size(279, 24)

@@ -852,7 +852,22 @@ Public Class FrmRequerimientoDeFruta
 
     'EXPORTAR
     Private Sub BtnExportar_Click(sender As Object, e As EventArgs) Handles BtnExportar.Click
-
+        Dim App_Excel As New Excel.Application
+        Dim libro As Excel.Workbook = App_Excel.Workbooks.Add
+        Dim hoja As Excel.Worksheet = libro.Worksheets.Add
+        Call Encabezado_SGCI_V2(hoja, "-", 2, "REQUERIMIENTO DE FRUTA", "-", "-", "-", "-", 1, 1, 64, 29)
+        hoja.Cells(8, 2) = "FOLIO: " & TxtFolioRequerimiento.Text
+        Dim Col As Integer = 2
+        For Each c As DataGridViewColumn In DGVRequerimientoDeFruta.Columns
+            If c.Visible Then
+                hoja.Cells(9, Col) = c.HeaderText
+                For Each r As DataGridViewRow In DGVRequerimientoDeFruta.Rows
+                    hoja.Cells(r.Index + 10, Col) = r.Cells(c.Index).Value
+                Next
+                Col += 1
+            End If
+        Next
+        App_Excel.Visible = True
     End Sub
 
     'CERRAR FORMULARIO

@@ -1025,7 +1025,7 @@ Public Class FrmSalidaPorDesecho
                 cmd5.Parameters.AddWithValue("@Folio", TxtFolio.Text)
                 cmd5.ExecuteNonQuery()
 
-                cmd5 = New SqlClient.SqlCommand("DELETE FROM Movimientos_Inventario where Referencia = @Folio", cn5)
+                cmd5 = New SqlClient.SqlCommand("DELETE FROM Movimientos_Inventario where Referencia = @Folio and Tipo_operacion = 'DESECHO'", cn5)
                 cmd5.Parameters.AddWithValue("@Folio", TxtFolio.Text)
                 cmd5.ExecuteNonQuery()
 
@@ -1039,7 +1039,7 @@ Public Class FrmSalidaPorDesecho
 
                 BtnGuardar.Enabled = True
 
-                FrmListadoSalidaPorManifiesto.consulta_Manifiesto()
+                FrmListadoSalidaPorDesecho.consulta_Manifiesto()
             End If
         End If
     End Sub

@@ -375,13 +375,14 @@ Public Class FrmSalidaPorManifiesto
                         ' Packaging movements carry units only, so the pound columns are written
                         ' as 0. Referencia takes the invoice as an integer, so the invoice text
                         ' must parse as one.
-                        Dim comando7 As New SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen) VALUES (@fecha,'SALIDAMANIFIESTO', @referencia, @idproducto, @producto, @cantidad, @existencia, 0, 0, 'SALIDAXMANIFIESTO','NA','ACTIVO','PT')", cn7)
+                        Dim comando7 As New SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen, Codigo_Presentacion) VALUES (@fecha,'SALIDAMANIFIESTO', @referencia, @idproducto, @producto, @cantidad, @existencia, 0, 0, 'SALIDAXMANIFIESTO','NA','ACTIVO','PT', @codigo)", cn7)
                         comando7.Parameters.AddWithValue("@fecha", Format(CDate(Dfecha), "yyyy/MM/dd"))
                         comando7.Parameters.AddWithValue("@referencia", CInt(TxtFolio.Text))
                         comando7.Parameters.AddWithValue("@idproducto", IProducto)
                         comando7.Parameters.AddWithValue("@producto", If(Producto, ""))
                         comando7.Parameters.AddWithValue("@cantidad", dcantidadxpiezas)
                         comando7.Parameters.AddWithValue("@existencia", Dstockproducto)
+                        comando7.Parameters.AddWithValue("@codigo", TxtCodigo.Text)
                         comando7.ExecuteNonQuery()
                         cn7.Close()
                     End While
@@ -436,7 +437,7 @@ Public Class FrmSalidaPorManifiesto
                     cm9.Parameters.AddWithValue("@idproducto", IProducto)
                     cm9.Parameters.AddWithValue("@producto", If(Producto, ""))
                     cm9.Parameters.AddWithValue("@cantidad", Pxproducto)
-                    cm9.Parameters.AddWithValue("@porcentaje", Pxproducto)
+                    cm9.Parameters.AddWithValue("@porcentaje", Porcentaje)
                     cm9.Parameters.AddWithValue("@cantidadkg", Dpxproducto)
                     cm9.Parameters.AddWithValue("@lote", If(lote, ""))
                     cm9.ExecuteNonQuery()
@@ -471,7 +472,7 @@ Public Class FrmSalidaPorManifiesto
                     cnS2.Open()
                     ' Here Cantidad and Existencia hold kilos, while CantidadLBS and ExistenciaLBS
                     ' hold pounds.
-                    Dim cmdS2 As New SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen) VALUES (@fecha,'SALIDAMANIFIESTO', @referencia, @idproducto, @producto, @cantidad, @existencia, @cantidadlbs, @existencialbs, 'SALIDAXMANIFIESTO', 'NA','ACTIVO','PT')", cnS2)
+                    Dim cmdS2 As New SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen, Codigo_Presentacion) VALUES (@fecha,'SALIDAMANIFIESTO', @referencia, @idproducto, @producto, @cantidad, @existencia, @cantidadlbs, @existencialbs, 'SALIDAXMANIFIESTO', 'NA','ACTIVO','PT', @codigo)", cnS2)
                     cmdS2.Parameters.AddWithValue("@fecha", Format(CDate(Dfecha), "yyyy/MM/dd"))
                     cmdS2.Parameters.AddWithValue("@referencia", CInt(TxtFolio.Text))
                     cmdS2.Parameters.AddWithValue("@idproducto", IProducto)
@@ -480,6 +481,7 @@ Public Class FrmSalidaPorManifiesto
                     cmdS2.Parameters.AddWithValue("@existencia", Dstockproducto)
                     cmdS2.Parameters.AddWithValue("@cantidadlbs", Pxproducto)
                     cmdS2.Parameters.AddWithValue("@existencialbs", Dstockproductolbs)
+                    cmdS2.Parameters.AddWithValue("@codigo", TxtCodigo.Text)
                     cmdS2.ExecuteNonQuery()
                     cnS2.Close()
                 End While

@@ -44,6 +44,9 @@ Public Class FrmSeleccionarSemana
         Me.Close()
 
     End Sub
+    Private Sub BntCerrar_Click(sender As System.Object, e As System.EventArgs) Handles BntCerrar.Click
+        Me.Close()
+    End Sub
     Private Sub FrmSeleccionarSemana_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Consultarsemanas()
         ' Stays False if the form is closed without clicking a row.

@@ -794,7 +794,7 @@ Public Class FrmSolicitudFruta
     Sub ENVIAR()
 
         Dim correo As New MailMessage("maduracion@empresa.example", "sistemas1@empresa.example") 'quien manda y quien recibe
-        Dim smtp As New SmtpClient("mail.empresa.example")  'servidor de correo
+        Dim smtp As New SmtpClient(My.Settings.ServidorCorreo, My.Settings.PuertoCorreo)  'servidor de correo
         correo.IsBodyHtml = True
         correo.Subject = "ASUNTO: Se han realizado cambios" 'titulo del correo
         correo.Body = "MENSAJE: Analizar modificaciones y evaluar" ' mensaje del correo
@@ -837,7 +837,7 @@ Public Class FrmSolicitudFruta
         '''''''''''''ENVIAR CORREO
         '''''''''''''''' 1.-----------------------------------------------------------------------------------
         Dim correo As New MailMessage("maduracion@empresa.example", " sistemas1@empresa.example,sistemas@empresa.example, maduracion@socio.example") 'quien manda y quien recibe
-        Dim smtp As New SmtpClient("mail.empresa.example")  'servidor de correo
+        Dim smtp As New SmtpClient(My.Settings.ServidorCorreo, My.Settings.PuertoCorreo)  'servidor de correo
         correo.IsBodyHtml = True
         correo.Subject = "PROGRAMA PEDIDOS SEMANA: " & PBISemana & " " 'titulo del correo
         correo.Body = "Se le notifica por este medio que se han realizado cambios al cumplimiento semanal de pedidos semana: " & PBISemana ' mensaje del correo
@@ -854,7 +854,7 @@ Public Class FrmSolicitudFruta
 
         ' 2.-----------------------------------------------------------------------------------
         correo = New MailMessage("maduracion@empresa.example", "sistemas@socio.example") 'quien manda y quien recibe
-        smtp = New SmtpClient("mail.empresa.example")  'servidor de correo
+        smtp = New SmtpClient(My.Settings.ServidorCorreo, My.Settings.PuertoCorreo)  'servidor de correo
         correo.IsBodyHtml = True
         correo.Subject = " CUMPLIMIENTO PEDIDOS SEMANA: " & PBISemana & "" 'titulo del correo
         correo.Body = "Se le notifica por este medio que se han realizado cambios al cumplimiento semanal de pedidos semana: " & PBISemana ' mensaje del correo

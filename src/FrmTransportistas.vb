@@ -665,4 +665,23 @@ Public Class FrmTransportistas
     End Sub
 
 
+    ''' <summary>
+    ''' Deletes the selected truck, as Button2 deletes the selected driver.
+    ''' </summary>
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If Datos_Transportes.CurrentRow Is Nothing Then
+            MsgBox("No se ha seleccionado registro para eliminar", MsgBoxStyle.OkCancel)
+        ElseIf MsgBox("¿Deseas eliminar el registro?", MsgBoxStyle.OkCancel) = DialogResult.OK Then
+            Dim conec1 As New SqlConnection
+            conec1.ConnectionString = conection
+            conec1.Open()
+            Dim cmd1 As New SqlCommand("DELETE FROM Catalogo_Transporte where Id_Transporte = @Id", conec1)
+            cmd1.Parameters.AddWithValue("@Id", Datos_Transportes.Item(0, Datos_Transportes.CurrentRow.Index).Value)
+            cmd1.ExecuteNonQuery()
+            conec1.Close()
+            MsgBox("Registro Eliminado")
+            Datos_Transportes.Rows.Remove(Datos_Transportes.CurrentRow)
+        End If
+    End Sub
+
 End Class

@@ -427,8 +427,7 @@ Partial Public Class FrmTraspasosPT
             cone.ConnectionString = conection
             cone.Open()
 
-            ' Reads Detalle_TraspasosPTPulpa, the same table as the PULPA branch.
-            Dim cmd6 As New SqlClient.SqlCommand("SELECT * FROM Detalle_TraspasosPTPulpa where Id_Traspaso = @Id_Traspaso", cone)
+            Dim cmd6 As New SqlClient.SqlCommand("SELECT * FROM Detalle_TraspasosSobrantesPT where Id_Traspaso = @Id_Traspaso", cone)
             cmd6.Parameters.AddWithValue("@Id_Traspaso", Folio)
             Dim dr6 As SqlClient.SqlDataReader
             dr6 = cmd6.ExecuteReader

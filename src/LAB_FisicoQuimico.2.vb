@@ -4,7 +4,7 @@ Imports System.Runtime.InteropServices
 Partial Public Class LAB_FisicoQuimico
     Inherits System.Windows.Forms.Form
 
-    Private Sub LAB_FisicoQuimico_Load(sender As Object, e As EventArgs)
+    Private Sub LAB_FisicoQuimico_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         llenarMateriaSeca()
         llenarPresentaciones()

@@ -227,7 +227,7 @@ Partial Public Class LAB_FisicoQuimico
         conn.Open()
 
         ' The row is not deleted. Only its IsDisabled flag is written.
-        Dim cmd As New SqlClient.SqlCommand("UPDATE LAB_DetalleProduccion SET IsDisabled = 0 WHERE IdDetalleProduccion = @idDetalleProduccion", conn)
+        Dim cmd As New SqlClient.SqlCommand("UPDATE LAB_DetalleProduccion SET IsDisabled = 1 WHERE IdDetalleProduccion = @idDetalleProduccion", conn)
 
         cmd.CommandType = CommandType.Text
         ' Needs a selected row. SelectedRows(0) throws when nothing is selected.

@@ -681,15 +681,15 @@ Partial Public Class MnuPrincipal
 
         ' A Form can be added to another control's Controls only while TopLevel is False. Adding a
         ' top-level form throws ArgumentException, so this must come before Controls.Add.
-        FrmUsuarios.TopLevel = False
+        FrmCatalogo_Usuarios.TopLevel = False
         ' With no border or title bar, the embedded screen cannot be moved or resized on its own
         ' inside the panel.
-        FrmUsuarios.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        FrmCatalogo_Usuarios.FormBorderStyle = Windows.Forms.FormBorderStyle.None
         ' Dock Fill sizes the form to PanelContenedor and keeps it matched when the panel resizes.
-        FrmUsuarios.Dock = DockStyle.Fill
-        PanelContenedor.Controls.Add(FrmUsuarios)
+        FrmCatalogo_Usuarios.Dock = DockStyle.Fill
+        PanelContenedor.Controls.Add(FrmCatalogo_Usuarios)
         ' A form added as a child control stays hidden until Show is called.
-        FrmUsuarios.Show()
+        FrmCatalogo_Usuarios.Show()
 
 
     End Sub
@@ -712,11 +712,11 @@ Partial Public Class MnuPrincipal
             PanelContenedor.Controls.Clear()
         End If
 
-        FrmUsuarios.TopLevel = False
-        FrmUsuarios.FormBorderStyle = Windows.Forms.FormBorderStyle.None
-        FrmUsuarios.Dock = DockStyle.Fill
-        PanelContenedor.Controls.Add(FrmUsuarios)
-        FrmUsuarios.Show()
+        FrmCatalogo_Usuarios.TopLevel = False
+        FrmCatalogo_Usuarios.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        FrmCatalogo_Usuarios.Dock = DockStyle.Fill
+        PanelContenedor.Controls.Add(FrmCatalogo_Usuarios)
+        FrmCatalogo_Usuarios.Show()
     End Sub
 
     Private Sub SubMnuUsuaPCFG_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles SubMnuUsuaPCFG.MouseLeave

@@ -11,14 +11,14 @@ Module Modulo
     Public SeleccionSemana As Boolean
 
     '///Variable de coneccion a bd////////////////////////////////'
-    Public conection As String = "Data Source=dbsrv.example\SQLEXPRESS;Initial Catalog=BD_GalbeRen23;User Id=sa;Password=<db-password>;Connect Timeout=120;Max Pool Size=30000"
+    Public conection As String = My.Settings.conection
 
     ''' <summary>
     ''' Max Pool Size is set only on conection; this string and conectionAGROBI use the SqlClient
     ''' default. Connect Timeout is in seconds.
     ''' </summary>
-    Public conectionCOMERCIAL As String = "Data Source=dbsrv.example\SQLEXPRESS;Initial Catalog=adBrarotraFresh2022;User Id=sa;Password=<db-password>;Connect Timeout=120"
-    Public conectionAGROBI As String = "Data Source=bisrv.example\SQLEXPRESS;Initial Catalog=BD_BIODataWareHouseBraroTra;User Id=sa;Password=<bi-password>;Connect Timeout=120"
+    Public conectionCOMERCIAL As String = My.Settings.conectionCOMERCIAL
+    Public conectionAGROBI As String = My.Settings.conectionAGROBI
 
     Public bddPruebas As Boolean = False
 
@@ -614,6 +614,60 @@ Module Modulo
 
         Hoja.Shapes.AddPicture("C:\WallsBrarotra\GalbeRen-logo.png", Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoCTrue, Left, Top, 112, 73.08)
 
+    End Sub
+
+    '///Mover y redimensionar la ventana sin bordes con el mouse (FrmMenu2)////////////////'
+    Public Function resizeDir(ByVal frm As Form) As Cursor
+        Return frm.Cursor
+    End Function
+
+    Public Sub SetDirection(ByVal frm As Form)
+        Dim p As Point = frm.PointToClient(Control.MousePosition), b As Integer = 6
+        Dim izq As Boolean = p.X <= b, der As Boolean = p.X >= frm.ClientSize.Width - b
+        Dim arr As Boolean = p.Y <= b, abj As Boolean = p.Y >= frm.ClientSize.Height - b
+        If frm.WindowState = FormWindowState.Maximized Then
+            frm.Cursor = Cursors.Default
+        ElseIf (izq And arr) Or (der And abj) Then
+            frm.Cursor = Cursors.SizeNWSE
+        ElseIf (der And arr) Or (izq And abj) Then
+            frm.Cursor = Cursors.SizeNESW
+        ElseIf izq Or der Then
+            frm.Cursor = Cursors.SizeWE
+        ElseIf arr Or abj Then
+            frm.Cursor = Cursors.SizeNS
+        Else
+            frm.Cursor = Cursors.Default
+        End If
+        Cursor.Current = frm.Cursor
+    End Sub
+
+    Public Sub ResizeForm(ByVal frm As Form, ByVal dir As Cursor)
+        If dir Is Cursors.Default Then Exit Sub
+        Dim p0 As Point = Control.MousePosition, r0 As Rectangle = frm.Bounds
+        Dim rel As Point = frm.PointToClient(p0)
+        Dim izq As Boolean = rel.X < frm.ClientSize.Width \ 2, arr As Boolean = rel.Y < frm.ClientSize.Height \ 2
+        Dim horiz As Boolean = dir IsNot Cursors.SizeNS, vert As Boolean = dir IsNot Cursors.SizeWE
+        Do While Control.MouseButtons = MouseButtons.Left
+            Dim dx As Integer = Control.MousePosition.X - p0.X, dy As Integer = Control.MousePosition.Y - p0.Y
+            Dim r As Rectangle = r0
+            If horiz Then
+                If izq Then r.X += dx : r.Width -= dx Else r.Width += dx
+            End If
+            If vert Then
+                If arr Then r.Y += dy : r.Height -= dy Else r.Height += dy
+            End If
+            If r.Width >= frm.MinimumSize.Width And r.Height >= frm.MinimumSize.Height Then frm.Bounds = r
+            Application.DoEvents()
+        Loop
+    End Sub
+
+    Public Sub MoveForm(ByVal frm As Form)
+        Dim p0 As Point = Control.MousePosition, l0 As Point = frm.Location
+        If frm.WindowState = FormWindowState.Maximized Then Exit Sub
+        Do While Control.MouseButtons = MouseButtons.Left
+            frm.Location = New Point(l0.X + Control.MousePosition.X - p0.X, l0.Y + Control.MousePosition.Y - p0.Y)
+            Application.DoEvents()
+        Loop
     End Sub
 
 End Module

@@ -431,10 +431,10 @@ Partial Public Class SalidasPT
                 ' skipped it.
                 limpiacajas()
             Else
-                MsgBox("el codigo ya esta en la lista", MsgBoxStyle.Critical)
+                MsgBox("La cantidad que intentas eliminar es mayor a la existencia, favor de verificar", MsgBoxStyle.Critical)
             End If
         Else
-            MsgBox("La cantidad que intentas eliminar es mayor a la existencia, favor de verificar", MsgBoxStyle.Critical)
+            MsgBox("el codigo ya esta en la lista", MsgBoxStyle.Critical)
 
         End If
         ' Calls the search window's text-changed handler directly after every attempt, passing

@@ -45,6 +45,8 @@ Partial Public Class SalidasPT
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents TxtFolio As System.Windows.Forms.TextBox
     Friend WithEvents CmbDestino As System.Windows.Forms.ComboBox
+    Dim IUnidadMedida As Integer = 0
+    Dim SUnidadMedida As String = ""
 
     Private Sub consulta_presentacion()
         ' Haciendo una conexión a nuestra BD ''''''''''''''''''''''

@@ -253,7 +253,8 @@ Partial Public Class Visitas_Actuales
 
 
             Dim WStatus As Integer
-            Dim Wdias, Whoras As Integer
+            ' Wdias starts at 1 so that a worker with no Checadas row yet (a first check-in) is accepted.
+            Dim Wdias As Integer = 1, Whoras As Integer
 
             While reader2.Read
 

@@ -86,10 +86,9 @@ Partial Public Class Visitas_Actuales
         Dim NoC As Integer = Acceso_Trabajadores.ColumnCount
         Dim nof As Integer = Acceso_Trabajadores.RowCount
 
-        ' Excel cells are 1-based, so grid column i - 1 goes to sheet column i in row 1. With NoC
-        ' = 3, grid columns 0 to 2 become A1 to C1.
-        For i As Integer = 1 To NoC
-            Hoja_trabajo.Cells.Item(1, i) = Acceso_Trabajadores.Columns(i - 1).Name.ToString
+        ' Grid columns 1 to 6 (the ones the rows below copy) name sheet columns 1 to 6 in row 1.
+        For i As Integer = 1 To 6
+            Hoja_trabajo.Cells.Item(1, i) = Acceso_Trabajadores.Columns(i).Name.ToString
         Next
         ' Grid row r - 1 goes to sheet row r + 1, below the header; the first grid row lands on
         ' row 2. Each row copies grid cells 1 to 6 into sheet columns 1 to 6, so the grid needs at

@@ -59,7 +59,7 @@ Public Class frmListadoEntradas
     Private Sub frmListadoEntradas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim mesAnterior As Date = DateTime.Now.AddMonths(-1)
         Dim inicio As New Date(Year(mesAnterior), Month(mesAnterior), 1)
-        Dim Fin As Date = New Date(Year(DateTime.Now), Month(DateTime.Now), Day(DateTime.Now))
+        Dim Fin As Date = New Date(Year(DateTime.Now), Month(DateTime.Now), DateAndTime.Day(DateTime.Now))
         Dim Hoy As String
         Hoy = Date.Now.ToLongDateString
         MaskFInicio.Text = Format(inicio, "dd/MM/yyyy")
@@ -75,7 +75,7 @@ Public Class frmListadoEntradas
     ''' Opens the selected receipt for editing only when the capture form is not already open. It
     ''' needs a current row.
     ''' </summary>
-    Private Sub DatosCombo_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DatosCombo.DoubleClick
+    Private Sub DatosCombo_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DatosCombo.DoubleClick, BtnEditar.Click
 
         If EstaAbierto(FrmCapturaEntrada) = False Then
             Seleccion = "EDITAR"
@@ -89,7 +89,7 @@ Public Class frmListadoEntradas
                 Dim conectar As New SqlClient.SqlConnection
                 conectar.ConnectionString = conection
                 conectar.Open()
-                Dim cmd As New SqlCommand("SELECT * FROM Detalle_EntradasDOS where Folio_Entrada = @folio", conectar)
+                Dim cmd As New SqlCommand("SELECT * FROM Detalle_Entradas where Folio_Entrada = @folio", conectar)
                 cmd.Parameters.AddWithValue("@folio", .LblFolio.Text)
                 Dim dr As SqlDataReader
                 dr = cmd.ExecuteReader

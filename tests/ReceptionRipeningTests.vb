@@ -1,0 +1,378 @@
+' Fruit reception and ripening runs (part g2): a reception header, its tickets, bins and trips
+' in FrmReciba2, its listing, a ripening run in FormDestupado, and the reports built on them,
+' driven through the real forms.
+Imports System.Reflection
+
+Public Class ReceptionRipeningTests
+    Implements IDisposable
+
+    Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms
+    Private ReadOnly U As String = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+
+    Public Sub New()
+        Ui.Watch()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+        F.FrmReciba2 = Nothing
+        F.FrmListadoRecepcion = Nothing
+        F.FormDestupado = Nothing
+        F.FrmListadoMaduracion2 = Nothing
+        F.FrmBuscar = Nothing
+    End Sub
+
+    Private Shared Sub Run(target As Object, handler As String, ParamArray args() As Object)
+        Dim m = target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        m.Invoke(target, If(m.GetParameters().Length = 0, Nothing, If(args.Length > 0, args, New Object() {Nothing, EventArgs.Empty})))
+    End Sub
+
+    ''' <summary>Takes the row of FrmBuscar's list whose column 1 reads text, as a double-click does.</summary>
+    Private Sub Pick(text As String)
+        Dim g = F.FrmBuscar.Datos_Busqueda
+        g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = text).Cells(1)
+        Run(F.FrmBuscar, "Aceptar")
+    End Sub
+
+    ''' <summary>A reception opened as FrmListadoRecepcion opens one, its supplier picked through
+    ''' FrmBuscar, saved with Guardar, with one 100 kg ticket.</summary>
+    Private Function NewReception(Optional ticket As Boolean = True) As GalbeRen.FrmReciba2
+        Ui.Exec("INSERT INTO Catalogo_Proveedores (Nombre_Proveedor) VALUES (@p0)", "PROV " & U)
+        F.FrmListadoRecepcion.Show()
+        Dim r = F.FrmReciba2
+        r.Show()
+        r.BtnBuscaProveedor.PerformClick()
+        Pick("PROV " & U)
+        r.TxtBICO.Text = "B" & U
+        r.TxtNoFactura.Text = "F" & U
+        r.BtnGuardar.PerformClick()
+        If ticket Then AddTicket(r, "7" & CInt(Rnd() * 99999), "100")
+        Return r
+    End Function
+
+    Private Shared Sub AddTicket(r As GalbeRen.FrmReciba2, number As String, kg As String)
+        r.TxtReferencia.Text = number
+        r.TxtKgs.Text = kg
+        r.CmbResponable.SelectedIndex = 1
+        r.TxtEconomico.Text = "NA6995C"
+        r.BtnAregarTicket.PerformClick()
+    End Sub
+
+    Private Shared Sub AddBin(r As GalbeRen.FrmReciba2, kg As String)
+        r.TxtKgsR.Text = kg
+        r.CmbCamara.SelectedIndex = 0
+        r.CmbTFruta.SelectedIndex = 0
+        r.DTHInicio.Value = Date.Today.AddHours(8)
+        r.DTHFin.Value = Date.Today.AddHours(8).AddMinutes(12).AddSeconds(45)
+        r.BtnAgregar.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub GuardarSavesTheReceptionHeaderWithANewLotAndOpensTheBody()
+        Dim r = NewReception(False)
+        Assert.Equal("PROV " & U, r.TxtProveedor.Text)
+        Dim id = CInt(r.LblFolio.Text)
+        Assert.Equal(r.LblLote.Text, CStr(Ui.Scalar("SELECT Lote_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
+        Assert.Equal(Format(Date.Today, "yyMMdd"), r.LblLote.Text.Substring(0, 6))
+        Assert.Equal("F" & U, CStr(Ui.Scalar("SELECT Nofactura FROM Reciba R JOIN Catalogo_Proveedores P ON P.Id_Proveedor = R.Id_Proveedor_REC WHERE Id_Reciba = @p0 AND Nombre_Proveedor = @p1", id, "PROV " & U)))
+        Assert.Contains("Informacion Guardada", Ui.Messages)
+        Assert.False(r.BtnGuardar.Enabled)
+        Assert.True(r.GroupBox3.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub GuardarWithoutSupplierIsRefused()
+        F.FrmListadoRecepcion.Show()
+        Dim before = CInt(Ui.Scalar("SELECT count(*) FROM Reciba"))
+        F.FrmReciba2.Show()
+        F.FrmReciba2.BtnGuardar.PerformClick()
+        Assert.Contains("informacion incompleta, favor de verificar", Ui.Messages)
+        Assert.Equal(before, CInt(Ui.Scalar("SELECT count(*) FROM Reciba")))
+    End Sub
+
+    <Fact>
+    Public Sub TicketAddsPoundsToTheLotAndARepeatedTicketIsRefused()
+        Dim r = NewReception(False)
+        AddTicket(r, "4242", "100")
+        Assert.Equal(220.46D, CDec(Ui.Scalar("SELECT Kgs_Recibidos_REC FROM Reciba WHERE Id_Reciba = @p0", CInt(r.LblFolio.Text))))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaTicket WHERE Id_Reciba = @p0 AND No_Ticket = 4242", CInt(r.LblFolio.Text))))
+        AddTicket(r, "4242", "100")
+        Assert.Contains("El No_ticket ya se encuentra en la lista", Ui.Messages)
+        Assert.Equal(1, r.DatosReciba.RowCount)
+    End Sub
+
+    <Fact>
+    Public Sub BinsAreNumberedAfterTheLotAndUpdateTheProcessTotal()
+        Dim r = NewReception()
+        AddBin(r, "50")
+        AddBin(r, "20")
+        Dim id = CInt(r.LblFolio.Text)
+        Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0 AND Id_BinProceso IN (@p1, @p2)", id, r.LblLote.Text & "-1", r.LblLote.Text & "-2")))
+        Assert.Equal(154.322D, CDec(Ui.Scalar("SELECT Kgs_Verdes_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
+        Assert.Equal("12.45", CStr(Ui.Scalar("SELECT Tiempo_acumulado FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso = @p0", r.LblLote.Text & "-1")))
+        Assert.Equal("IMPRIMIR", r.DatosBinsProceso.Columns(10).Name)
+    End Sub
+
+    <Fact>
+    Public Sub BinWithoutChamberIsRefused()
+        Dim r = NewReception()
+        r.TxtKgsR.Text = "50"
+        r.CmbTFruta.SelectedIndex = 0
+        r.BtnAgregar.PerformClick()
+        Assert.Contains("informacion incompleta, favor de verificar", Ui.Messages)
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0", CInt(r.LblFolio.Text))))
+    End Sub
+
+    <Fact>
+    Public Sub TripsAreNumberedAndRemovedLastFirst()
+        Dim r = NewReception()
+        r.BtnAregarViaje.PerformClick()
+        r.BtnAregarViaje.PerformClick()
+        Assert.Equal("2", r.lblViajesTotales.Text)
+        r.BtnEliminarViaje.PerformClick()
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Reciba_Viajes WHERE Id_Reciba = @p0 AND NoViaje = 2 AND IsDisabled = 1", CInt(r.LblFolio.Text))))
+        Assert.Equal("2", r.TxtNoViaje.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ListingOpensAReceptionForEditingAndEditarUpdatesItsHeader()
+        Dim r = NewReception()
+        AddBin(r, "50")
+        Dim id = CInt(r.LblFolio.Text)
+        r.Close()
+        F.FrmReciba2 = Nothing
+        Dim l = F.FrmListadoRecepcion
+        l.consulta_RecibaAvo()
+        l.DatosRecibaAvo.CurrentCell = l.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = id).Cells(1)
+        l.BtnEditar.PerformClick()
+        Dim e = F.FrmReciba2
+        Assert.Equal(id, CInt(e.LblFolio.Text))
+        Assert.Equal(1, e.DatosBinsProceso.RowCount)
+        Assert.Equal(1, e.DatosReciba.RowCount)
+        Assert.Equal("PROV " & U, e.TxtProveedor.Text)
+        Assert.False(e.BtnGuardar.Enabled)
+        e.TxtObservaciones.Text = "OBS " & U
+        e.BtnEditar.PerformClick()
+        Assert.Contains("Informacion Actualizada", Ui.Messages)
+        Assert.Equal("OBS " & U, CStr(Ui.Scalar("SELECT Observaciones FROM Reciba WHERE Id_Reciba = @p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub NuevoFromTheListingOpensAnUnsavedReceptionWithItsBodyLocked()
+        F.FrmListadoRecepcion.Show()
+        Dim locked As Boolean? = Nothing
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d Is GalbeRen.FrmReciba2 AndAlso locked Is Nothing Then
+                              Dim r = DirectCast(d, GalbeRen.FrmReciba2)
+                              locked = Not r.GroupBox3.Enabled AndAlso r.BtnGuardar.Enabled AndAlso r.LblLote.Text.Length = 8
+                              r.Close()
+                          End If
+                      End Sub
+        F.FrmListadoRecepcion.BtnNuevo.PerformClick()
+        Assert.True(locked)
+        Assert.Equal("NUEVO", GalbeRen.Modulo.Seleccion)
+    End Sub
+
+    <Fact>
+    Public Sub EliminarDeletesOnlyAReceptionWithoutTickets()
+        Dim r = NewReception()
+        Dim id = CInt(r.LblFolio.Text)
+        r.BtnEliminar.PerformClick()
+        Assert.Contains("No es posible eliminar un Lote si este contiene uno o mas Bins relacionados", Ui.Messages)
+        r.Close()
+        F.FrmReciba2 = Nothing
+        Dim empty = NewReception(False)
+        Dim id2 = CInt(empty.LblFolio.Text)
+        empty.BtnEliminar.PerformClick()
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Reciba WHERE Id_Reciba = @p0", id)))
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Reciba WHERE Id_Reciba = @p0", id2)))
+    End Sub
+
+    <Fact>
+    Public Sub PapeletasPrintsOneLabelPerBin()
+        Dim r = NewReception()
+        AddBin(r, "50")
+        r.BtnImprimirPapeletas.PerformClick()
+        Dim sheet = Ui.ExcelSheet("IDENTIFICACI")
+        Assert.Contains(r.LblLote.Text & "-1", sheet)
+        Assert.Contains("PROV " & U, sheet)
+    End Sub
+
+    ''' <summary>A run created with Guardar in FormDestupado, with the reception's lot added.</summary>
+    Private Function NewRun(r As GalbeRen.FrmReciba2) As GalbeRen.FormDestupado
+        F.FrmListadoMaduracion2.Show()
+        Dim d = F.FormDestupado
+        d.Show()
+        d.RadioButtonProduccion.Checked = True
+        d.BtnGuardar.PerformClick()
+        d.BtnBuscarLote.PerformClick()
+        Pick(r.LblLote.Text)
+        d.BtmAgregarLote.PerformClick()
+        Return d
+    End Function
+
+    <Fact>
+    Public Sub RunIsCreatedWithTheNextFolioAndTakesALotWithItsPendingBins()
+        Dim r = NewReception()
+        AddBin(r, "50")
+        Dim folio = CInt(Ui.Scalar("SELECT Folio_Corrida FROM Folios")) + 1
+        Dim d = NewRun(r)
+        Assert.Equal(folio, CInt(d.LblFolio.Text))
+        Assert.Equal("PRODUCCION", CStr(Ui.Scalar("SELECT Tipo_Proceso FROM Corrida_Lote WHERE Folio_Corrida = @p0", folio)))
+        Assert.Equal(folio, CInt(Ui.Scalar("SELECT Folio_Corrida FROM Folios")))
+        Assert.Equal(r.LblLote.Text, CStr(Ui.Scalar("SELECT Lote FROM Detalle_CorridaLote WHERE Folio_Corrida = @p0", folio)))
+        Assert.Equal(1, d.DatosLotes.RowCount)
+        Assert.Equal(r.LblLote.Text & "-1", d.DatosBinsProceso.Item(0, 0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub RipeningABinRecordsItsLossAndClosesTheReceptionThenRegresarUndoesIt()
+        Dim r = NewReception()
+        AddBin(r, "50")
+        Dim id = CInt(r.LblFolio.Text)
+        Dim d = NewRun(r)
+        d.DatosBinsProceso.CurrentCell = d.DatosBinsProceso.Item(0, 0)
+        Run(d, "DatosBinsProceso_CellClick", Nothing, New DataGridViewCellEventArgs(0, 0))
+        d.txtMadurosKG.Text = "45"
+        Assert.Equal("99.207", d.txtMaduros.Text)
+        Assert.Equal("11.023", d.TxtDif.Text)
+        Assert.Equal("10.00", d.TxtProcentajeDesh.Text)
+        d.BtnAgregarMaduro.PerformClick()
+        Assert.Equal(99.207D, CDec(Ui.Scalar("SELECT LbsMaduros FROM Detalle_BinCorrida WHERE Bin = @p0", r.LblLote.Text & "-1")))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso = @p0", r.LblLote.Text & "-1")))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Reciba WHERE Id_Reciba = @p0", id)))
+        Assert.Equal(99.207D, CDec(Ui.Scalar("SELECT LbsMaduros FROM Detalle_CorridaLote WHERE Id_Lote = @p0", id)))
+        Assert.Equal(0, d.DatosBinsProceso.RowCount)
+        d.Datos_Maduracion.CurrentCell = d.Datos_Maduracion.Item(0, 0)
+        d.DatosLotes.Rows(0).Selected = True
+        d.BtnRegresarBin.PerformClick()
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_BinCorrida WHERE Bin = @p0", r.LblLote.Text & "-1")))
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT Estatus FROM Reciba WHERE Id_Reciba = @p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub RipeningWithoutABinIsRefused()
+        F.FrmListadoMaduracion2.Show()
+        F.FormDestupado.Show()
+        F.FormDestupado.BtnAgregarMaduro.PerformClick()
+        Assert.Contains("No es posible, favor de verificar", Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub ReceptionReportLotPickerGoesBackToTheReportAfterPapeletasCloses()
+        GalbeRen.Modulo.referencia = "PAPELETAS"
+        F.FrmPapeletas.Show()
+        F.FrmPapeletas.Close()
+        Assert.Equal("", GalbeRen.Modulo.referencia)
+    End Sub
+
+    <Fact>
+    Public Sub InventoryReportListsTheReception()
+        Dim r = NewReception()
+        AddBin(r, "50")
+        Dim rep = F.FrmReporteInventarioMaduracion
+        rep.Show()
+        rep.BtnAceptar.PerformClick()
+        Assert.Contains("B" & U, Ui.ExcelSheet("INVENTARIO"))
+    End Sub
+    ''' <summary>A reception with one 50 kg bin ripened to 45 kg in a new run.</summary>
+    Private Function RipenedRun(r As GalbeRen.FrmReciba2) As GalbeRen.FormDestupado
+        AddBin(r, "50")
+        Dim d = NewRun(r)
+        Run(d, "DatosBinsProceso_CellClick", Nothing, New DataGridViewCellEventArgs(0, 0))
+        d.txtMadurosKG.Text = "45"
+        d.BtnAgregarMaduro.PerformClick()
+        Return d
+    End Function
+
+    <Fact>
+    Public Sub WasteOfALotIsBookedInFrmDescuentosDestupado()
+        Dim r = NewReception()
+        Dim d = RipenedRun(r)
+        Dim busy = False
+        Ui.OnDialog = Sub(f)
+                          If busy OrElse Not TypeOf f Is GalbeRen.FrmDescuentosDestupado Then Return
+                          busy = True
+                          Dim x = DirectCast(f, GalbeRen.FrmDescuentosDestupado)
+                          x.CmbTDesecho.SelectedIndex = 0
+                          x.TxtCantDesecho.Text = "2"
+                          x.BtmAgregarLote.PerformClick()
+                          x.BtnAceptar.PerformClick()
+                      End Sub
+        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
+        Run(d, "DatosLotes_DoubleClick")
+        Dim idDetalle = CInt(Ui.Scalar("SELECT Id_DetalleCorridaLote FROM Detalle_CorridaLote WHERE Folio_Corrida = @p0", CInt(d.LblFolio.Text)))
+        Assert.Equal(2D, CDec(Ui.Scalar("SELECT Cantidad FROM DesechoDestupado WHERE Id_DetalleCorridaLote = @p0", idDetalle)))
+        Assert.True(CDec(Ui.Scalar("SELECT LbsDesecho + LbsBasura + LbsMuestra + LbsDesechoTupo FROM Detalle_CorridaLote WHERE Id_DetalleCorridaLote = @p0", idDetalle)) > 0)
+    End Sub
+
+    <Fact>
+    Public Sub EditarOfTheRunListingOpensTheRun()
+        Dim r = NewReception()
+        Dim folio = CInt(RipenedRun(r).LblFolio.Text)
+        F.FormDestupado.Close()
+        F.FormDestupado = Nothing
+        Dim l = F.FrmListadoMaduracion2
+        l.consulta_Corridas()
+        l.DatosRecibaAvo.CurrentCell = l.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = folio).Cells(1)
+        l.BtnEditar.PerformClick()
+        Assert.Equal(folio, CInt(F.FormDestupado.LblFolio.Text))
+        Assert.Equal(1, F.FormDestupado.DatosLotes.RowCount)
+        Assert.Equal(1, F.FormDestupado.Datos_Maduracion.RowCount)
+        Assert.False(F.FormDestupado.BtnGuardar.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub RipeUsedReportAndBinsExitOrderListTheRunsBins()
+        Dim r = NewReception()
+        Dim folio = CInt(RipenedRun(r).LblFolio.Text)
+        Dim bins As New GalbeRen.FrmBinsProcesados(folio)
+        bins.Show()
+        bins.Button1.PerformClick()
+        Assert.Contains(r.LblLote.Text & "-1", Ui.ExcelSheet())
+        GalbeRen.Modulo.Reporte = "FRUTAMADURAUTILIZADA"
+        Ui.OnDialog = Sub(f)
+                          Dim c = TryCast(f, GalbeRen.FrmConsultaCorridasLote)
+                          If c Is Nothing Then Return
+                          c.DatosRecibaAvo.CurrentCell = c.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = folio).Cells(1)
+                          c.BtnAceptar.PerformClick()
+                      End Sub
+        Dim rep = F.FrmReporteDestupado
+        rep.Show()
+        rep.BtnConsMaterial.PerformClick()
+        rep.BtnAceptar.PerformClick()
+        Assert.Contains(r.LblLote.Text & "-1", Ui.ExcelSheet())
+    End Sub
+
+    <Theory>
+    <InlineData("RECEPCIONYLAVADOFRUTA")>
+    <InlineData("TICKETPESADA")>
+    Public Sub ReceptionReportsAreBuiltForTheLotPickedFromTheList(reporte As String)
+        Dim r = NewReception()
+        AddBin(r, "50")
+        Dim id = CInt(r.LblFolio.Text)
+        GalbeRen.Modulo.Reporte = reporte
+        Ui.OnDialog = Sub(f)
+                          Dim c = TryCast(f, GalbeRen.FrmConsultaLotesRecibidos)
+                          If c Is Nothing Then Return
+                          c.DatosRecibaAvo.CurrentCell = c.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = id).Cells(1)
+                          c.BtnAceptar.PerformClick()
+                      End Sub
+        Dim rep = F.FrmReporteRecepcionYlavadoFruta
+        rep.Show()
+        rep.BtnConsMaterial.PerformClick()
+        Assert.StartsWith(r.LblLote.Text, rep.TxtLote.Text)
+        rep.BtnAceptar.PerformClick()
+        Assert.Contains("PROV " & U, Ui.ExcelSheet())
+    End Sub
+
+    <Fact>
+    Public Sub ReceptionReportWithoutALotAsksForOne()
+        GalbeRen.Modulo.Reporte = "RECEPCIONYLAVADOFRUTA"
+        F.FrmReporteRecepcionYlavadoFruta.Show()
+        F.FrmReporteRecepcionYlavadoFruta.BtnAceptar.PerformClick()
+        Assert.Contains("Selecciona primero un lote.", Ui.Messages)
+    End Sub
+End Class

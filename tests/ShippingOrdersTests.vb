@@ -1,0 +1,464 @@
+' Part g6: orders, manifests, finished-goods exits, carriers and the shipping reports, driven
+' through the real forms against the SQL Server stand-in.
+Imports System.Reflection
+
+Public Class ShippingOrdersTests
+
+    ''' <summary>The program's default form instances (My.Forms).</summary>
+    Private Shared Function F() As GalbeRen.My.MyProject.MyForms
+        Return GalbeRen.My.MyProject.Forms
+    End Function
+
+    Private Shared Function Unico() As Integer
+        Return CInt(Date.Now.Ticks \ 10000 Mod 90000000) + 1000000
+    End Function
+
+    ''' <summary>Calls a form's private event handler, the way its control would.</summary>
+    Private Shared Sub Raise(f As Object, handler As String, Optional args As EventArgs = Nothing)
+        f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).Invoke(f, {f, If(args, EventArgs.Empty)})
+    End Sub
+
+    ''' <summary>A stock record of waste PT, as packing leaves it ('10 LIBRAS' pieces).</summary>
+    Private Shared Function StockDesecho(lote As String, piezas As Integer) As Integer
+        Ui.Exec("INSERT INTO Piezas_Desecho(Lote, Presentacion, Piezas, Libras, LibrasRestantes, Fecha, Piezas_Restantes, Producto) VALUES (@p0, '10 LIBRAS', @p1, @p2, @p2, '2026-01-01', @p1, 'F-PRUEBA')", lote, piezas, piezas * 10)
+        Return CInt(Ui.Scalar("SELECT MAX(Id_Desecho) FROM Piezas_Desecho where Lote = @p0", lote))
+    End Function
+
+    ''' <summary>Fills SalidasPT's line as FrmBuscar does after picking a stock record.</summary>
+    Private Shared Sub EligeStock(s As GalbeRen.SalidasPT, id As Integer, lote As String, piezas As Integer, sacar As Integer)
+        GalbeRen.Modulo.folio = id
+        GalbeRen.Modulo.codigopresentacion = "F-PRUEBA"
+        s.TxtProducto.Text = "F-PRUEBA"
+        s.LblPresentacion.Text = "10 LIBRAS"
+        s.txtlote.Text = lote
+        s.TxtPzasExistencia.Text = piezas
+        s.TxtLbsExistencia.Text = piezas * 10
+        s.TxtPzasDes.Text = sacar
+    End Sub
+
+    Private Shared Function NuevaSalidaDesecho() As GalbeRen.SalidasPT
+        GalbeRen.Modulo.BusquedaProducto = "SALIDA DESECHOPT"
+        F.FrmListadoSalidaPT.Show()
+        Dim s = F.SalidasPT
+        s.TxtConcepto.Text = "SALIDA DESECHOPT"
+        s.Show()
+        s.TxtFolio.Text = Unico()
+        s.CmbDestino.Text = "LABORATORIO"
+        Return s
+    End Function
+
+    <Fact>
+    Public Sub SalidaPT_GuardaAgregaYEliminaDevolviendoExistencia()
+        Ui.Watch(DialogResult.OK)
+        Dim lote = "LD" & Unico()
+        Dim id = StockDesecho(lote, 20)
+        Dim s = NuevaSalidaDesecho()
+        Try
+            Dim folio = CInt(s.TxtFolio.Text)
+            s.BtnGuardar.PerformClick()
+            Dim salida = CInt(Ui.Scalar("SELECT Id_SalidaPTDesecho FROM SalidaPTDesecho where Folio = @p0", folio))
+            Assert.Equal(salida, GalbeRen.Modulo.referenciaInteger)
+
+            EligeStock(s, id, lote, 20, 5)
+            s.BtnAgregar.PerformClick()
+            Assert.Equal(50D, CDec(Ui.Scalar("SELECT Libras FROM Detalle_SalidaPTDesecho where Id_SalidaPTDesecho = @p0", salida)))
+            Assert.Equal(15, CInt(Ui.Scalar("SELECT Piezas_Restantes FROM Piezas_Desecho where Id_Desecho = @p0", id)))
+
+            s.BtnEliminar.PerformClick()
+            Assert.Contains("Registro Eliminado", Ui.Messages)
+            Assert.Equal(20, CInt(Ui.Scalar("SELECT Piezas_Restantes FROM Piezas_Desecho where Id_Desecho = @p0", id)))
+            Assert.Equal(200D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Piezas_Desecho where Id_Desecho = @p0", id)))
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPTDesecho where Folio = @p0", folio)))
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_SalidaPTDesecho where Id_SalidaPTDesecho = @p0", salida)))
+        Finally
+            s.Close()
+            F.FrmListadoSalidaPT.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SalidaPT_MensajesDeEncabezadoVacioYCantidadMayor()
+        Ui.Watch()
+        Dim lote = "LM" & Unico()
+        Dim id = StockDesecho(lote, 3)
+        Dim s = NuevaSalidaDesecho()
+        Try
+            s.CmbDestino.Text = ""
+            s.BtnGuardar.PerformClick()
+            Assert.Equal(" Falta Informacion, favor de verificar", Ui.Messages.Last())
+
+            s.CmbDestino.Text = "OTROS"
+            s.BtnGuardar.PerformClick()
+            EligeStock(s, id, lote, 3, 5)
+            s.BtnAgregar.PerformClick()
+            Assert.Equal("La cantidad que intentas eliminar es mayor a la existencia, favor de verificar", Ui.Messages.Last())
+            Assert.Equal(3, CInt(Ui.Scalar("SELECT Piezas_Restantes FROM Piezas_Desecho where Id_Desecho = @p0", id)))
+        Finally
+            s.Close()
+            F.FrmListadoSalidaPT.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ListadoSalidaPT_ReabreCadaLineaConSuExistencia()
+        Ui.Watch()
+        Dim lote = "LR" & Unico()
+        Dim id1 = StockDesecho(lote, 10)
+        Dim id2 = StockDesecho(lote, 10)
+        Dim s = NuevaSalidaDesecho()
+        Dim folio = CInt(s.TxtFolio.Text)
+        s.BtnGuardar.PerformClick()
+        EligeStock(s, id1, lote, 10, 1) : s.BtnAgregar.PerformClick()
+        EligeStock(s, id2, lote, 10, 2) : s.BtnAgregar.PerformClick()
+        s.Close()
+
+        Dim lista = F.FrmListadoSalidaPT
+        lista.consulta_Salidas()
+        Try
+            Dim fila = lista.Datos_Salidas.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(2).Value) = folio)
+            lista.Datos_Salidas.CurrentCell = fila.Cells(2)
+            Raise(lista, "Datos_Salidas_CellDoubleClick", New DataGridViewCellEventArgs(2, fila.Index))
+            Dim grid = F.SalidasPT.Datos_CapturaSalida
+            Assert.Equal(2, grid.RowCount)
+            Assert.Equal({id1, id2}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToArray())
+        Finally
+            F.SalidasPT.Close()
+            lista.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Pedidos_GuardaEncabezadoYRechazaVacioYDuplicado()
+        Ui.Watch()
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Catalogo_Clientes(Nombre_Cliente, RFC) VALUES (@p0, 'XAXX010101000')", "CLIENTE " & u)
+        Dim lista = F.FrmListadoPedidos
+        lista.Show()
+        lista.BtnNuevo.PerformClick()
+        Dim p = F.FrmPedidos
+        Try
+            Dim folio = CInt(p.LblFolio.Text)
+            Assert.Equal(CInt(Ui.Scalar("SELECT Folio_Pedidos FROM Folios")) + 1, folio)
+            Assert.Equal({"PIEZAS", "CAJAS", "LIBRAS"}, p.ComboUnidad.Items.Cast(Of String).ToArray())
+
+            p.BtnGuardar.PerformClick()
+            Assert.Equal(" Falta Informacion, favor de verificar.", Ui.Messages.Last())
+
+            p.TxtCliente.Text = "CLIENTE " & u
+            p.RadioButtonProduccion.Checked = True
+            p.txtNumPedido.Text = "PED-" & u
+            p.BtnGuardar.PerformClick()
+            Assert.Equal("PRODUCCION", Ui.Scalar("SELECT Tipo_Proceso FROM Pedidos where Id_Pedido = @p0 and Num_Pedido = @p1", folio, "PED-" & u))
+            Assert.Equal(folio, CInt(Ui.Scalar("SELECT Folio_Pedidos FROM Folios")))
+            Assert.Equal("INCOMPLETO", p.lblEstatus.Text)
+
+            p.BtnNuevo.PerformClick()
+            Assert.Equal(folio + 1, CInt(p.LblFolio.Text))
+            p.TxtCliente.Text = "CLIENTE " & u
+            p.RadioButtonID.Checked = True
+            p.txtNumPedido.Text = "PED-" & u
+            p.BtnGuardar.PerformClick()
+            Assert.StartsWith("El No. de Pedido ya se capturó", Ui.Messages.Last())
+        Finally
+            p.Close()
+            lista.Close()
+        End Try
+    End Sub
+
+    Private Shared Function Transportista(u As Integer) As String
+        Dim empresa = "TRANSPORTES " & u
+        Ui.Exec("INSERT INTO Catalogo_Transportistas(Empresa, Nombre, Ciudad, Estado) VALUES (@p0, 'CONTACTO', 'URUAPAN', 'MICHOACAN')", empresa)
+        Dim idt = Ui.Scalar("SELECT MAX(Id_Transportista) FROM Catalogo_Transportistas where Empresa = @p0", empresa)
+        Ui.Exec("INSERT INTO Catalogo_Choferes(Nombre_Chofer, Telefono, Empresa_Chofer, Id_Transportista) VALUES (@p0, '', @p1, @p2)", "CHOFER " & u, empresa, idt)
+        Ui.Exec("INSERT INTO Catalogo_Transporte(No_Tractor, Tipo_Camion, Placas_Tractor, Id_Transportista) VALUES (@p0, 'TORTON', 'ABC', @p1)", "T" & u, idt)
+        Return empresa
+    End Function
+
+    <Fact>
+    Public Sub Manifiestos_GuardaEditaLlegadaYElimina()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Dim empresa = Transportista(u)
+        Ui.Exec("INSERT INTO Catalogo_Clientes(Nombre_Cliente, RFC) VALUES (@p0, '')", "CLIENTE " & u)
+        Dim lista = F.FrmListadoManifiestos
+        lista.Show()
+        lista.BtnNuevo.PerformClick()
+        Dim m = F.FrmManifiestos
+        Try
+            m.BtnGuardar.PerformClick()
+            Assert.Equal("Hacen falta datos obligatorios. Favor de verificar.", Ui.Messages.Last())
+
+            Dim folio = m.LblFolio.Text
+            m.TxtCliente.Text = "CLIENTE " & u
+            m.TxtTransportista.Text = empresa
+            m.CmbChofer.Text = "CHOFER " & u
+            m.CmbNoEconomico.Text = "T" & u
+            m.TxtFactura.Text = "FAC" & u
+            For Each t In {m.TxtTemperaturaCProgramada, m.TxtCargaAlcanzada, m.TxtTempInical, m.TxtTempMedia, m.TxtTempFinal}
+                t.Text = "3.5"
+            Next
+            m.CmbPais.Text = "USA"
+            m.BtnGuardar.PerformClick()
+            Assert.Contains("Registros Satisfactorio", Ui.Messages)
+            Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Manifiestos where Id_Manifiesto = @p0 and Factura = @p1", folio, "FAC" & u)))
+
+            m.BtnGuardar.Enabled = True
+            m.BtnGuardar.PerformClick()
+            Assert.Equal("No es posible duplicar Registro", Ui.Messages.Last())
+
+            m.DTFechaLlegada.Value = New Date(2026, 3, 4)
+            m.TxtObservaciones.Text = "EDITADO"
+            m.BtnEditar.PerformClick()
+            Assert.Equal("Informacion Actualizada", Ui.Messages.Last())
+            Assert.Equal(New Date(2026, 3, 4), CDate(Ui.Scalar("SELECT Fecha_Llegada FROM Manifiestos where Id_Manifiesto = @p0", folio)))
+            Assert.Equal("EDITADO", Ui.Scalar("SELECT Observaciones FROM Manifiestos where Id_Manifiesto = @p0", folio))
+            Assert.Equal(CInt(Ui.Scalar("SELECT Id_Cliente FROM Catalogo_Clientes where Nombre_Cliente = @p0", "CLIENTE " & u)), CInt(Ui.Scalar("SELECT Id_Cliente FROM Manifiestos where Id_Manifiesto = @p0", folio)))
+
+            m.BtnEliminar.PerformClick()
+            Assert.Equal("Registro Eliminado", Ui.Messages.Last())
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Manifiestos where Id_Manifiesto = @p0", folio)))
+            m.BtnEliminar.PerformClick()
+            Assert.Equal("No se ha seleccionado registro para eliminar", Ui.Messages.Last())
+        Finally
+            m.Close()
+            lista.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SalidaPorDesecho_SeAbreDesdeSuListadoGuardaYSeReabre()
+        Ui.Watch()
+        Dim folio = Unico()
+        Dim lista = F.FrmListadoSalidaPorDesecho
+        lista.Show()
+        lista.BtnNuevo.PerformClick()
+        Dim d = F.FrmSalidaPorDesecho
+        d.TxtFolio.Text = folio
+        d.CmbTSalida.Text = "MUESTRAS I+D"
+        d.TxtObservaciones.Text = "PRUEBA"
+        d.BtnGuardar.PerformClick()
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPorDesecho where Folio = @p0 and Concepto_Salida = 'MUESTRAS I+D'", folio)))
+        d.BtnGuardar.Enabled = True
+        d.BtnGuardar.PerformClick()
+        Assert.Equal("No Folio ya existe, favor de verificar", Ui.Messages.Last())
+        d.Close()
+        Try
+            Dim fila = lista.Datos_Manifiesto.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = folio)
+            Assert.Equal("MUESTRAS I+D", fila.Cells(2).Value)
+            lista.Datos_Manifiesto.CurrentCell = fila.Cells(0)
+            Raise(lista, "Datos_Manifiesto_DoubleClick")
+            Assert.Equal(CStr(folio), F.FrmSalidaPorDesecho.TxtFolio.Text)
+            Assert.Equal("PRUEBA", F.FrmSalidaPorDesecho.TxtObservaciones.Text)
+            Assert.False(F.FrmSalidaPorDesecho.BtnGuardar.Enabled)
+        Finally
+            F.FrmSalidaPorDesecho.Close()
+            lista.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SalidaPorDesecho_EliminarNoBorraMovimientosDeOtrosModulos()
+        Ui.Watch(DialogResult.OK)
+        Dim folio = Unico()
+        Ui.Exec("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, Tipo_operacion, Estatus, Almacen) VALUES ('2026-01-01', 'SALIDAMANIFIESTO', @p0, 1, 'OTRO', -1, 0, 'SALIDAXMANIFIESTO', 'ACTIVO', 'PT')", folio)
+        Dim lista = F.FrmListadoSalidaPorDesecho
+        lista.Show()
+        lista.BtnNuevo.PerformClick()
+        Dim d = F.FrmSalidaPorDesecho
+        Try
+            d.TxtFolio.Text = folio
+            d.CmbTSalida.Text = "SALIDAS POR MERMA"
+            d.BtnGuardar.PerformClick()
+            d.BtnEliminar.PerformClick()
+            Assert.Equal("Registro Eliminado", Ui.Messages.Last())
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPorDesecho where Folio = @p0", folio)))
+            Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario where Referencia = @p0", folio)))
+        Finally
+            d.Close()
+            lista.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Transportistas_AltaDeEmpresaYBajaDeCamion()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Dim t = F.FrmTransportistas
+        t.Show()
+        Try
+            t.BtnGuardar.PerformClick()
+            Assert.Equal("Esta intentado duplicar un registro", Ui.Messages.Last())
+
+            t.TxtEmpresa.Text = "FLETES " & u
+            t.TxtContacto.Text = "JUAN"
+            t.TxtDomicilio.Text = "CONOCIDO"
+            t.TxtCiudad.Text = "URUAPAN"
+            t.CmbEstado.SelectedIndex = 15
+            t.BtnGuardar.PerformClick()
+            Dim id = CInt(Ui.Scalar("SELECT Id_Transportista FROM Catalogo_Transportistas where Empresa = @p0", "FLETES " & u))
+            Dim fila = t.Datos_Transportistas.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = id)
+            t.Datos_Transportistas.CurrentCell = fila.Cells(1)
+            Raise(t, "Datos_Transportistas_CellClick", New DataGridViewCellEventArgs(1, fila.Index))
+
+            t.TxtTractor.Text = "TR" & u
+            t.AgregarTransporte.PerformClick()
+            Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Transporte where Id_Transportista = @p0", id)))
+            t.Datos_Transportistas.CurrentCell = fila.Cells(1)
+            Raise(t, "Datos_Transportistas_CellClick", New DataGridViewCellEventArgs(1, fila.Index))
+            t.Datos_Transportes.CurrentCell = t.Datos_Transportes.Rows(0).Cells(1)
+            t.Button1.PerformClick()
+            Assert.Equal("Registro Eliminado", Ui.Messages.Last())
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Transporte where Id_Transportista = @p0", id)))
+            Assert.Equal(0, t.Datos_Transportes.RowCount)
+        Finally
+            t.Close()
+        End Try
+    End Sub
+    ''' <summary>Opens FrmManifiestos from its list and saves a header for a new client and carrier.</summary>
+    Private Shared Function NuevoManifiesto(u As Integer) As GalbeRen.FrmManifiestos
+        Dim empresa = Transportista(u)
+        Ui.Exec("INSERT INTO Catalogo_Clientes(Nombre_Cliente, RFC) VALUES (@p0, '')", "CLIENTE " & u)
+        F.FrmListadoManifiestos.Show()
+        F.FrmListadoManifiestos.BtnNuevo.PerformClick()
+        Dim m = F.FrmManifiestos
+        m.TxtCliente.Text = "CLIENTE " & u
+        m.TxtTransportista.Text = empresa
+        m.CmbChofer.Text = "CHOFER " & u
+        m.CmbNoEconomico.Text = "T" & u
+        m.TxtFactura.Text = "FAC" & u
+        For Each t In {m.TxtTemperaturaCProgramada, m.TxtCargaAlcanzada, m.TxtTempInical, m.TxtTempMedia, m.TxtTempFinal}
+            t.Text = "3.5"
+        Next
+        m.CmbPais.Text = "USA"
+        m.BtnGuardar.PerformClick()
+        Return m
+    End Function
+
+    <Fact>
+    Public Sub Manifiestos_AgregaPalletImprimeListaDeEmpaqueYQuitaPallet()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Dim pallet = 90000 + u Mod 9999
+        Ui.Exec("INSERT INTO Pedidos(Id_Pedido, Id_Cliente, Fecha_Pedido, Num_Pedido, Estatus) VALUES (@p0, 0, '2026-01-01', @p1, 'COMPLETO')", u, "P" & u)
+        Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Id_Pedido, NoPalletInterno) VALUES (@p0, '2026-01-01', 'COMPLETO', 'SIN ENVIAR', @p1, 'INT1')", pallet, u)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion) VALUES (@p0, 12, 50, 10, 1002, @p1)", "GUACAMOLE " & u, "C" & u)
+        Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada) VALUES (3, @p0, @p1, @p2, 12, 36, 'NO')", pallet, "L" & u, "C" & u)
+        Dim m = NuevoManifiesto(u)
+        Dim folio = CInt(m.LblFolio.Text)
+        Dim r = F.FrmReporteManifiesto
+        Try
+            m.CmbTAG.SelectedItem = m.CmbTAG.Items.Cast(Of String).Single(Function(t) t.StartsWith(CStr(pallet)))
+            m.Agregar_Pallet.PerformClick()
+            Assert.Equal("ENVIADO", Ui.Scalar("SELECT Estado_Envio FROM Pallets_Lote where No_Pallet = @p0", pallet))
+            Assert.Equal(u, CInt(Ui.Scalar("SELECT Id_Pedido FROM Detalle_Manifiesto where Id_Manifiesto = @p0 and Id_Pallet = @p1", folio, pallet)))
+            Assert.Equal("1", m.LblNumPallets.Text)
+
+            GalbeRen.Modulo.Reporte = "LISTA DE EMPAQUE"
+            GalbeRen.Modulo.folio = folio
+            r.Show()
+            r.TxtLote.Text = folio
+            r.BtnAceptar.PerformClick()
+            Dim hoja = Ui.ExcelSheet("LISTA DE EMPAQUE")
+            Assert.Contains("GUACAMOLE " & u, hoja)
+            Assert.Matches("L" & u & "\t+36\t+3\b", hoja)
+
+            m.Detalle_Manifiesto.CurrentCell = m.Detalle_Manifiesto.Rows(0).Cells(1)
+            m.Eliminar_Pallet.PerformClick()
+            Assert.Equal("SIN ENVIAR", Ui.Scalar("SELECT Estado_Envio FROM Pallets_Lote where No_Pallet = @p0", pallet))
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_Manifiesto where Id_Manifiesto = @p0", folio)))
+        Finally
+            r.Close()
+            m.Close()
+            F.FrmListadoManifiestos.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DisposicionProductoCalidad_ExportaLasSalidasDeDesechoDelPeriodo()
+        Ui.Watch()
+        Dim lote = "LQ" & Unico()
+        Dim id = StockDesecho(lote, 8)
+        Dim s = NuevaSalidaDesecho()
+        s.BtnGuardar.PerformClick()
+        EligeStock(s, id, lote, 8, 4)
+        s.BtnAgregar.PerformClick()
+        s.Close()
+        F.FrmListadoSalidaPT.Close()
+        Dim d = F.FrmDisposicionProductoCalidad
+        d.Show()
+        Try
+            d.DTPFechaInicial.Value = Today
+            d.DTPFechaFinal.Value = Today
+            d.TxtDescripcion.Text = "PRODUCTO CADUCADO"
+            d.BtnAceptar.PerformClick()
+            Dim hoja = Ui.ExcelSheet("DISPOSICI")
+            Assert.Contains(lote, hoja)
+            Assert.Contains("PRODUCTO CADUCADO", hoja)
+        Finally
+            d.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MuestrasRetencion_ExportaLasMuestrasYLimpiarRegresaAHoy()
+        Ui.Watch()
+        Dim lote = "MR" & Unico()
+        Ui.Exec("INSERT INTO Piezas_Muestra(Id_Envasado, Presentacion, Lote, Fecha, Piezas, Libras, Para) VALUES (0, '10 LIBRAS', @p0, @p1, 2, 20, 'LABORATORIO')", lote, Today)
+        Dim r = F.FrmReporteMuestrasRetencion
+        r.Show()
+        Try
+            r.DTPFechaInicial.Value = Today.AddDays(-3)
+            r.DTPFechaFinal.Value = Today
+            r.BtnAceptar.PerformClick()
+            Assert.Contains(lote, Ui.ExcelSheet("MUESTRAS"))
+            r.BtnLimpiar.PerformClick()
+            Assert.Equal(Today, r.DTPFechaInicial.Value.Date)
+        Finally
+            r.Close()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub SalidaPorManifiesto_AgregaConPorcentajeYQuitarRevierteMovimientos()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto, Estatus_Producto, CodigoInterno) VALUES (@p0, 'ACTIVO', @p1)", "AGUACATE " & u, "AG" & u)
+        Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto, Estatus_Producto, CodigoInterno) VALUES (@p0, 'ACTIVO', @p1)", "CHAROLA " & u, "CH" & u)
+        Dim ing = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos where Nombre_Producto = @p0", "AGUACATE " & u))
+        Dim mat = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos where Nombre_Producto = @p0", "CHAROLA " & u))
+        Ui.Exec("INSERT INTO Detalle_Formulas(Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 60)", ing, u)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, 1002, @p1, @p2)", "PULPA " & u, u, "S" & u)
+        Dim pres = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones where Codigo_Presentacion = @p0", "S" & u))
+        Ui.Exec("INSERT INTO Detalle_Presentaciones(Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor) VALUES (@p0, @p1, 'CHAROLA', 1, 'CAJA')", pres, mat)
+        Dim lista = F.FrmListadoSalidaPorManifiesto
+        lista.Show()
+        lista.BtnNuevo.PerformClick()
+        Dim sm = F.FrmSalidaPorManifiesto
+        Try
+            sm.TxtFolio.Text = u
+            sm.TxtNPedido.Text = "1"
+            sm.TxtNPallets.Text = "1"
+            sm.TxtCliente.Text = "CLIENTE " & u
+            sm.BtnGuardar.PerformClick()
+            Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPorManifiesto where No_Factura = @p0", u)))
+
+            sm.TxtFormula.Text = "F" & u
+            sm.TxtCodigo.Text = "S" & u
+            sm.LblPresentacion.Text = "PULPA " & u
+            sm.TxtCajas.Text = "2"
+            sm.BtnAgregarPresentacion.PerformClick()
+            ' 2 boxes of 12 one-pound pieces; the ingredient is 60 % of the 24 lb.
+            Assert.Equal(24D, CDec(Ui.Scalar("SELECT PesoNetoLB FROM Detalle_SalidaPorManifiesto where No_Factura = @p0", u)))
+            Assert.Equal(60D, CDec(Ui.Scalar("SELECT Porcentaje FROM Detalle_ProductosManifiesto where No_Factura = @p0 and Id_Producto = @p1", u, ing)))
+            Assert.Equal(14.4D, CDec(Ui.Scalar("SELECT Cantidad FROM Detalle_ProductosManifiesto where No_Factura = @p0 and Id_Producto = @p1", u, ing)))
+            Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario where Referencia = @p0 and Operacion = 'SALIDAMANIFIESTO'", CStr(u))))
+
+            sm.DatosPresentaciones.CurrentCell = sm.DatosPresentaciones.Rows(0).Cells(0)
+            sm.BtnQuitarPresentacion.PerformClick()
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario where Referencia = @p0 and Operacion = 'SALIDAMANIFIESTO'", CStr(u))))
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_SalidaPorManifiesto where No_Factura = @p0", u)))
+        Finally
+            sm.Close()
+            lista.Close()
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,92 @@
+' Helpers of GalbeRen's tests: they answer the message boxes and dialogs that the forms open
+' (recording each message), and read or write the database through Modulo.conection.
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module Ui
+    ''' <summary>The texts of the message boxes shown since the last Watch.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>How the next message boxes are answered (Yes/OK by default).</summary>
+    Public Answer As DialogResult = DialogResult.Yes
+    ''' <summary>Called with each other modal form that opens (a pick-list, say); it must close it.</summary>
+    Public OnDialog As Action(Of Form)
+    Private WithEvents Watcher As Timer
+    ''' <summary>Mono's settings provider reads the entry program's config, which the test host lacks: the program's
+    ''' settings (and Modulo's connections) are taken from this assembly's config before the first test uses them.</summary>
+    Private ReadOnly Ajustes As Boolean = CargaAjustes()
+
+    Private Function CargaAjustes() As Boolean
+        Dim s = TryCast(Configuration.ConfigurationManager.GetSection("applicationSettings/GalbeRen.My.MySettings"), Configuration.ClientSettingsSection)
+        For Each a As Configuration.SettingElement In If(s?.Settings, New Configuration.SettingElementCollection())
+            GalbeRen.My.Settings(a.Name) = Convert.ChangeType(a.Value.ValueXml.InnerText, GalbeRen.My.Settings.Properties(a.Name).PropertyType)
+        Next
+        GalbeRen.Modulo.conection = GalbeRen.My.Settings.conection
+        GalbeRen.Modulo.conectionCOMERCIAL = GalbeRen.My.Settings.conectionCOMERCIAL
+        GalbeRen.Modulo.conectionAGROBI = GalbeRen.My.Settings.conectionAGROBI
+        Return True
+    End Function
+
+    ''' <summary>Starts answering dialogs on this thread and clears what was recorded.</summary>
+    Public Sub Watch(Optional reply As DialogResult = DialogResult.Yes)
+        Messages.Clear()
+        Answer = reply
+        OnDialog = Nothing
+        If Watcher Is Nothing Then Watcher = New Timer With {.Interval = 50}
+        Watcher.Start()
+    End Sub
+
+    Private Sub Watcher_Tick(sender As Object, e As EventArgs) Handles Watcher.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Modal OrElse Not f.Visible Then Continue For
+            Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            If text IsNot Nothing Then
+                Messages.Add(CStr(text.GetValue(f)))
+                f.DialogResult = Answer
+            ElseIf OnDialog IsNot Nothing Then
+                OnDialog(f)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Lets the forms' timers and painting run for a while.</summary>
+    Public Sub Pump(Optional milliseconds As Integer = 200)
+        Dim until = Date.Now.AddMilliseconds(milliseconds)
+        Do While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        ' A running message loop raises Idle when it has nothing to do (the Excel stand-in writes
+        ' its sheets then); Mono's DoEvents does not, so it is raised once here.
+        GetType(Application).GetMethod("RaiseIdle", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static)?.Invoke(Nothing, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The first column of the first row of a query on the program's database.</summary>
+    Public Function Scalar(sql As String, ParamArray values() As Object) As Object
+        Using cn As New SqlConnection(GalbeRen.Modulo.conection), cmd As New SqlCommand(sql, cn)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            cn.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>Runs a statement on the program's database (rows a test needs and no screen writes).</summary>
+    Public Sub Exec(sql As String, ParamArray values() As Object)
+        Using cn As New SqlConnection(GalbeRen.Modulo.conection), cmd As New SqlCommand(sql, cn)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>The text of the newest sheet the Excel stand-in wrote whose file name contains part.</summary>
+    Public Function ExcelSheet(Optional part As String = "") As String
+        Dim dir = If(Environment.GetEnvironmentVariable("GALBEREN_EXCEL_OUT"), IO.Path.GetTempPath())
+        Dim newest = New IO.DirectoryInfo(dir).GetFiles("*" & part & "*.tsv").OrderByDescending(Function(f) f.LastWriteTimeUtc).FirstOrDefault()
+        Return If(newest Is Nothing, "", IO.File.ReadAllText(newest.FullName))
+    End Function
+End Module
