@@ -850,7 +850,8 @@ Public Class FrmBuscar
             Datos_Busqueda.Columns.Add("PRODUCTO", "PRODUCTO")
             Datos_Busqueda.Columns.Add("FAMILA", "FAMILIA PRODUCTO")
             Datos_Busqueda.Columns.Add("CÓDIGO INTERNO", "CÓDIGO INTERNO")
-            Datos_Busqueda.Columns(0).Width = 0
+            ' The narrowest a column may be (its MinimumWidth, 5): .NET raises a 0 to it, Mono throws.
+            Datos_Busqueda.Columns(0).Width = 5
             Datos_Busqueda.Columns(1).Width = 240
             Datos_Busqueda.Columns(2).Width = 140
             Datos_Busqueda.Columns(3).Width = 100
@@ -863,7 +864,7 @@ Public Class FrmBuscar
             Datos_Busqueda.Columns.Add("PRODUCTO", "PRODUCTO")
             Datos_Busqueda.Columns.Add("FAMILA", "LOTE")
             Datos_Busqueda.Columns.Add("CÓDIGO INTERNO", "EXISTENCIA")
-            Datos_Busqueda.Columns(0).Width = 0
+            Datos_Busqueda.Columns(0).Width = 5
             Datos_Busqueda.Columns(1).Width = 240
             Datos_Busqueda.Columns(2).Width = 140
             Datos_Busqueda.Columns(3).Width = 100

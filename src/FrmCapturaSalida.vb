@@ -184,7 +184,7 @@ Public Class FrmCapturaSalida
                     commandp.Parameters.AddWithValue("@lote", TxtLote.Text)
                     commandp.Parameters.AddWithValue("@saco", TxtSaco.Text)
                     commandp.ExecuteNonQuery()
-                    Datos_CapturaSalida.Rows.Add(TxtProducto.Text, TxtLote.Text, TxtSaco.Text, Format(TxtCantidad.Text, "#0.###"), Format(TxtCantidadkg.Text, "#0.###"), Modulo.folio)
+                    Datos_CapturaSalida.Rows.Add(TxtProducto.Text, TxtLote.Text, TxtSaco.Text, Format(CDec(TxtCantidad.Text), "#0.###"), Format(CDec(TxtCantidadkg.Text), "#0.###"), Modulo.folio)
 
                     ' Lot stock is the on-screen figure minus the amount, not a fresh read, so
                     ' 12.5 minus 2.25 gives 10.250. The #.000 text is converted back to Decimal.
@@ -210,17 +210,16 @@ Public Class FrmCapturaSalida
                     While dre.Read
                         Existencia = dre(0)
                         Existencialbs = dre(1)
-                        cantidad = CDec(TxtCantidadkg.Text) * -1
-                        cantidadlbs = CDec(TxtCantidad.Text) * -1
                     End While
+                    cantidad = CDec(TxtCantidadkg.Text) * -1
+                    cantidadlbs = CDec(TxtCantidad.Text) * -1
                     fechae = FechaSalida.Text
                     conx.Close()
 
                     ' Running totals come from the latest movement for this product and warehouse
                     ' plus the negated amounts. For example, a last ExistenciaLBS of 500 with 20
-                    ' lb taken out gives 480. When no earlier movement exists the loop above never
-                    ' runs, so cantidad and cantidadlbs keep their earlier values and Existencia
-                    ' keeps the lot figure computed above.
+                    ' lb taken out gives 480. When no earlier movement exists Existencia keeps the
+                    ' lot figure computed above.
                     Existencia = CDec(Existencia + cantidad)
 
                     Existencialbs = CDec(Existencialbs + cantidadlbs)

@@ -50,7 +50,7 @@ Public Class FrmDistribuirLotes
         Dim uni As Decimal
         uni = 0
         Dim idinsumo As Integer = 0
-        Dim itemproducto As Integer = 0
+        Dim itemproducto As String = ""
         Dim idmarca As Integer = 0
         Dim nombremarca, unidadmedida As String
         Dim fechacad, fechaentrenda As Date

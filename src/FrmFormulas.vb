@@ -473,9 +473,10 @@ Public Class FrmFormulas
         TxtCodigo.Text = Datos_Paquetes.Item(1, Datos_Paquetes.CurrentRow.Index).Value
         TxtDescripcion.Text = Datos_Paquetes.Item(2, Datos_Paquetes.CurrentRow.Index).Value
         CmbUnidadMedida.Text = Datos_Paquetes.Item(3, Datos_Paquetes.CurrentRow.Index).Value
-        ' The picker parses the dd-MM-yyyy text written by consulta_Paquetes.
-        FechaEmision.Text = Datos_Paquetes.Item(4, Datos_Paquetes.CurrentRow.Index).Value
-        FechaActualizacion.Text = Datos_Paquetes.Item(5, Datos_Paquetes.CurrentRow.Index).Value
+        ' The dd-MM-yyyy text written by consulta_Paquetes is read as a date (Mono's picker Text
+        ' takes only its own dd/MM/yyyy pattern).
+        FechaEmision.Value = CDate(Datos_Paquetes.Item(4, Datos_Paquetes.CurrentRow.Index).Value)
+        FechaActualizacion.Value = CDate(Datos_Paquetes.Item(5, Datos_Paquetes.CurrentRow.Index).Value)
         TxtLbsMezcladora.Text = Datos_Paquetes.Item(6, Datos_Paquetes.CurrentRow.Index).Value
         TxtObservaciones.Text = Datos_Paquetes.Item(7, Datos_Paquetes.CurrentRow.Index).Value
         secuencia = Datos_Paquetes.Item(8, Datos_Paquetes.CurrentRow.Index).Value

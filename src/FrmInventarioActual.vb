@@ -249,10 +249,8 @@ Public Class FrmInventarioActual
                     conexionIL.ConnectionString = conection
                     conexionIL.Open()
 
-                    ' Only rows with existencia > 0 are read. Because Existencia is also in the
-                    ' GROUP BY, a lot with differing Existencia values yields one row per value,
-                    ' not one total.
-                    ComandoIL = New SqlCommand("SELECT distinct(Lote), sum(Existencia), sum(ExistenciaKGS), almacen FROM Existencias where Id_Producto  =  @IdProducto and existencia > 0 group by Lote, Existencia, almacen", conexionIL)
+                    ' Only rows with existencia > 0 are read, one total per lot and almacen.
+                    ComandoIL = New SqlCommand("SELECT distinct(Lote), sum(Existencia), sum(ExistenciaKGS), almacen FROM Existencias where Id_Producto  =  @IdProducto and existencia > 0 group by Lote, almacen", conexionIL)
                     ComandoIL.Parameters.AddWithValue("@IdProducto", IProducto)
 
                     Dim exIProductoLote As SqlDataReader

@@ -161,9 +161,9 @@ Public Class FrmListadoBatchxDIa
             If .DatosPresentaciones.RowCount < 1 AndAlso Datos_Lotes.CurrentRow IsNot Nothing Then
                 .Show()
 
-                .FechaLotificacion.Text = Datos_Lotes.Item(0, Datos_Lotes.CurrentRow.Index).Value
+                .FechaLotificacion.Value = CDate(Datos_Lotes.Item(0, Datos_Lotes.CurrentRow.Index).Value)
                 .FechaLotificacion.Enabled = False
-                .FechaProceso.Text = Datos_Lotes.Item(0, Datos_Lotes.CurrentRow.Index).Value
+                .FechaProceso.Value = CDate(Datos_Lotes.Item(0, Datos_Lotes.CurrentRow.Index).Value)
                 .FechaProceso.Enabled = False
                 ' For a numeric value, {0:000} pads the folio, so 7 is shown as "007".
                 .LblFolio.Text = String.Format("{0:000}", (Datos_Lotes.Item(2, Datos_Lotes.CurrentRow.Index).Value))

@@ -193,7 +193,7 @@ Public Class FrmListadoLotesAguacate
 
   End Sub
 
-  Private Sub BtnAceptar_Click(sender As System.Object, e As System.EventArgs) Handles BtnAceptar.Click
+  Private Sub BtnAceptar_Click(sender As System.Object, e As System.EventArgs) Handles BtnAceptar.Click, BtnEditar.Click
     Seleccionado_Folio()
 
   End Sub
@@ -203,7 +203,7 @@ Public Class FrmListadoLotesAguacate
 
   End Sub
 
-  Private Sub BtnCancelar_Click(sender As System.Object, e As System.EventArgs) Handles BtnCancelar.Click
+  Private Sub BtnCancelar_Click(sender As System.Object, e As System.EventArgs) Handles BtnCancelar.Click, BtnSalir.Click
     Me.Close()
   End Sub
 End Class

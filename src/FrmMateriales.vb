@@ -115,7 +115,9 @@ Public Class FrmMateriales
         Datos_Productos.Columns.Add("CALIDAD", "CALIDAD")
         Datos_Productos.Columns.Add("UM", "UNIDAD MEDIDA")
         Datos_Productos.Columns.Add("ESTATUS", "ESTATUS PRODUCTO")
+        Datos_Productos.Columns.Add("DESCRIPCION", "DESCRIPCION")
         Datos_Productos.Columns(0).Visible = False
+        Datos_Productos.Columns(7).Visible = False
         Datos_Productos.Columns(1).Width = 100
         Datos_Productos.Columns(2).Width = 320
         Datos_Productos.Columns(3).Width = 120

@@ -397,7 +397,7 @@ Partial Public Class FrmPalletsLote
                 Dim conn25 As New SqlClient.SqlConnection
                 conn25.ConnectionString = conection
                 conn25.Open()
-                Dim comand25 As New SqlClient.SqlCommand("UPDATE Envazado_Lotes SET HoraIniEmpacado = @HoraIni, HoraFinEmpacado = @HoraFin,  TiempoEmpacado = @Tiempo, TemperaturaProducto = @Temperatura, FCaducidad = @FCaducidad where Id_PresentacionProduccion =@IdEnvasado", conn25)
+                Dim comand25 As New SqlClient.SqlCommand("UPDATE Envazado_Lotes SET HoraIniEmpacado = @HoraIni, HoraFinEmpacado = @HoraFin,  TiempoEmpacado = @Tiempo, TemperaturaProducto = @Temperatura, FCaducidad = @FCaducidad where Id_Envasado =@IdEnvasado", conn25)
                 ' The times are sent as CStr strings, so their format follows the current culture.
                 comand25.Parameters.AddWithValue("@HoraIni", CStr(tHIniEmpacado))
                 comand25.Parameters.AddWithValue("@HoraFin", CStr(tHFinEmpacado))
@@ -456,7 +456,7 @@ Partial Public Class FrmPalletsLote
                 Dim conn25 As New SqlClient.SqlConnection
                 conn25.ConnectionString = conection
                 conn25.Open()
-                Dim comand25 As New SqlClient.SqlCommand("UPDATE Envazado_Lotes SET HoraIniIQF = @HoraIni, HoraFinIQF = @HoraFin, HoraSalIQF = @HoraSal,  TiempoIQF = @Tiempo, TemperaturaIQF = @TemperaturaA, TemperaturaActIQF = @TemperaturaT, TemperaturaSalidaIQF = @TemperaturaS where Id_PresentacionProduccion =@IdEnvasado", conn25)
+                Dim comand25 As New SqlClient.SqlCommand("UPDATE Envazado_Lotes SET HoraIniIQF = @HoraIni, HoraFinIQF = @HoraFin, HoraSalIQF = @HoraSal,  TiempoIQF = @Tiempo, TemperaturaIQF = @TemperaturaA, TemperaturaActIQF = @TemperaturaT, TemperaturaSalidaIQF = @TemperaturaS where Id_Envasado =@IdEnvasado", conn25)
                 comand25.Parameters.AddWithValue("@HoraIni", CStr(tHIniIQF))
                 comand25.Parameters.AddWithValue("@HoraFin", CStr(tHFinIQF))
                 comand25.Parameters.AddWithValue("@HoraSal", CStr(tHSalIQF))

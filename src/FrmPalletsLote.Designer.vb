@@ -2605,6 +2605,7 @@ Partial Class FrmPalletsLote
         Me.TxtCajasDescargar.Name = "TxtCajasDescargar"
         Me.TxtCajasDescargar.Size = New System.Drawing.Size(70, 20)
         Me.TxtCajasDescargar.TabIndex = 3
+        Me.TxtCajasDescargar.Text = "0"
         '
         'CheckCaja
         '
@@ -2697,6 +2698,7 @@ Partial Class FrmPalletsLote
         Me.TxtPiezasDescargar.Name = "TxtPiezasDescargar"
         Me.TxtPiezasDescargar.Size = New System.Drawing.Size(70, 20)
         Me.TxtPiezasDescargar.TabIndex = 1
+        Me.TxtPiezasDescargar.Text = "0"
         '
         'Button3
         '

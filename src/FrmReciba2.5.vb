@@ -476,6 +476,7 @@ Partial Public Class FrmReciba2
                         Next
 
                         LblTotalLote.Text = Format(Kgs_RecibaAcum, "#.0000")
+                        LblAprovechados.Text = Format(CDec(LblAprovechados.Text) - KgsTicket, "#.0000")
 
                         LblKgsDif.Text = Format(CDbl(LblAprovechados.Text) - CInt(LblTotalProceso.Text), "#.00")
                     Else

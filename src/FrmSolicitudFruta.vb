@@ -33,6 +33,8 @@ Public Class FrmSolicitudFruta
         Dim ConCContratos As Integer = CContratos.ExecuteScalar().ToString
 
         If Not ConCContratos = 0 Then
+            ' Mono raises CellValueChanged for every cell that Rows.Add fills: the fill runs unjoined.
+            RemoveHandler DatosPedidos.CellValueChanged, AddressOf DatosPedidos_CellValueChanged
             formato_distribucion()
             formato_total()
 
@@ -127,6 +129,7 @@ Public Class FrmSolicitudFruta
                 x += 1
             Loop
             ConRD0.Close()
+            AddHandler DatosPedidos.CellValueChanged, AddressOf DatosPedidos_CellValueChanged
 
 
             Dim Fruta, Comprada, PorcCump, PorcCump1, PorcCump2, TFruta, TComprada As Decimal
@@ -757,7 +760,10 @@ Public Class FrmSolicitudFruta
             CConsulta4 = New SqlClient.SqlCommand("UPDATE Fact_proyeccionfruta SET Cumplimiento = " & PorcCump & " WHERE Id_FactProyeccionFruta = " & idvalor & "", Conexion3)
             CConsulta4.ExecuteNonQuery()
 
+            ' Unjoined while set: Mono raises CellValueChanged even for an unchanged value.
+            RemoveHandler DatosPedidos.CellValueChanged, AddressOf DatosPedidos_CellValueChanged
             DatosPedidos.Rows(DatosPedidos.CurrentRow.Index).Cells(6).Value = Format(PorcCump, "##0.00")
+            AddHandler DatosPedidos.CellValueChanged, AddressOf DatosPedidos_CellValueChanged
 
             ' restaurar fila
             If columna = 2 Then

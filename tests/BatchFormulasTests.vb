@@ -27,16 +27,29 @@ Public Class BatchFormulasTests
         Return CInt(Ui.Scalar("SELECT MAX(Id_Producto) FROM Catalogo_Productos WHERE Nombre_Producto = @p0", nombre))
     End Function
 
-    ''' <summary>Answers the next FrmBuscar by accepting the row whose column 1 reads texto.</summary>
-    Private Sub PickInBuscar(texto As String)
-        Ui.OnDialog = Sub(d)
-                          Dim b = TryCast(d, GalbeRen.FrmBuscar)
-                          If b Is Nothing Then Return
-                          Dim fila = b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = texto)
-                          b.Datos_Busqueda.CurrentCell = fila.Cells(1)
-                          Run(b, "Datos_Busqueda_DoubleClick")
-                          If b.Visible Then b.Close()
-                      End Sub
+    ''' <summary>The formula catalog and its report read every formula's unit, dates and release flag, which
+    ''' FrmFormulas always writes; rows other tests insert without them are completed first.</summary>
+    Private Shared Sub FormulasCompletas()
+        Ui.Exec("UPDATE Catalogo_Formulas SET Id_UnidadMedida = ISNULL(Id_UnidadMedida, 1002), Codigo_Interno = ISNULL(Codigo_Interno, ''), FechaEmision = ISNULL(FechaEmision, @p0), FechaActualizacion = ISNULL(FechaActualizacion, @p0), EstatusLiberacion = ISNULL(EstatusLiberacion, 0) WHERE Id_UnidadMedida IS NULL OR Codigo_Interno IS NULL OR FechaEmision IS NULL OR FechaActualizacion IS NULL OR EstatusLiberacion IS NULL", Today)
+    End Sub
+
+    ''' <summary>Clicks boton and accepts, in the FrmBuscar it opens (modal or not), the row whose column 1 reads
+    ''' texto. The window activations of forms and message boxes shown just before are let through first (a
+    ''' late one deactivates FrmBuscar, which then closes itself).</summary>
+    Private Sub PickInBuscar(texto As String, boton As Button)
+        Dim elige = Sub(d As Form)
+                        Dim b = TryCast(d, GalbeRen.FrmBuscar)
+                        If b Is Nothing Then Return
+                        Dim fila = b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = texto)
+                        b.Datos_Busqueda.CurrentCell = fila.Cells(1)
+                        Run(b, "Datos_Busqueda_DoubleClick")
+                        If b.Visible Then b.Close()
+                    End Sub
+        Ui.OnDialog = elige
+        Ui.Pump()
+        boton.PerformClick()
+        Dim abierto = Application.OpenForms.OfType(Of GalbeRen.FrmBuscar).FirstOrDefault(Function(x) x.Visible)
+        If abierto IsNot Nothing Then elige(abierto)
     End Sub
 
     <Fact>
@@ -45,14 +58,15 @@ Public Class BatchFormulasTests
         Dim id = Producto(prod)
         Dim ce = F.FrmCapturaEntrada
         ce.Show()
+        Ui.Pump()
+        ce.TxtConcepto.Text = "COMPRA " & U
         ce.cmbalmacen.Text = "INGREDIENTES"
         Run(ce, "BtnGuardar_Click")
         Dim folio = CInt(ce.LblFolio.Text)
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Entradas WHERE Folio_Entrada = @p0 AND Almacen = 'INGREDIENTES'", folio)))
         Assert.True(ce.BtnAgregar.Enabled)
 
-        PickInBuscar(prod)
-        ce.BtnBuscarProducto.PerformClick()
+        PickInBuscar(prod, ce.BtnBuscarProducto)
         Assert.Equal(prod, ce.TxtProducto.Text)
         ce.TxtLote.Text = "L" & U
         ce.TxtSaco.Text = "3"
@@ -81,6 +95,7 @@ Public Class BatchFormulasTests
     Public Sub EntradaDeAlmacen_RechazaEncabezadoOLineaIncompletos()
         Dim ce = F.FrmCapturaEntrada
         ce.Show()
+        Ui.Pump()
         Run(ce, "BtnGuardar_Click")
         Assert.Contains("informacion incompleta, verifica todos los campos", Ui.Messages)
         Assert.False(ce.BtnAgregar.Enabled)
@@ -92,8 +107,10 @@ Public Class BatchFormulasTests
     Public Sub Formulas_GuardaAgregaComponenteYEliminaLaFormula()
         Dim prod = "CILANTRO " & U
         Producto(prod)
+        FormulasCompletas()
         Dim fm = F.FrmFormulas
         fm.Show()
+        Ui.Pump()
         fm.TxtDescripcion.Text = "GUACAMOLE " & U
         fm.TxtCodigo.Text = "F" & U
         fm.CmbUnidadMedida.Text = CStr(Ui.Scalar("SELECT Unidad_Medida FROM Catalogo_UnidadMedida WHERE Id_UnidadMedida = 1002"))
@@ -111,11 +128,17 @@ Public Class BatchFormulasTests
         Dim fila = fm.Datos_Paquetes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = idf)
         fm.Datos_Paquetes.CurrentCell = fila.Cells(1)
         Run(fm, "Datos_Paquetes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila.Index))
-        PickInBuscar(prod)
-        fm.BtnBuscarProducto.PerformClick()
+        PickInBuscar(prod, fm.BtnBuscarProducto)
         fm.TxtCantidad.Text = "12.5"
         Run(fm, "BtnAgregar_Click_1")
         Assert.Equal(12.5D, CDec(Ui.Scalar("SELECT Cantidad_Producto FROM Detalle_Formulas WHERE Id_Formula = @p0", idf)))
+
+        ' Excel exports the selected formula with its component.
+        Run(fm, "BtnExcel_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPORTE")
+        Assert.Contains("GUACAMOLE " & U, hoja)
+        Assert.Contains(prod, hoja)
 
         Ui.Watch(DialogResult.OK)
         Run(fm, "BtnEliminar_Click")
@@ -125,33 +148,43 @@ Public Class BatchFormulasTests
 
     <Fact>
     Public Sub Formulas_SinSeleccionNoEliminaNinguna()
-        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, EstatusLiberacion) VALUES (@p0, 1002, @p1, 0)", "SALSA " & U, "S" & U)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, FechaEmision, FechaActualizacion, EstatusLiberacion) VALUES (@p0, 1002, @p1, @p2, @p2, 0)", "SALSA " & U, "S" & U, Today)
+        FormulasCompletas()
         Dim antes = CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Formulas"))
         Dim fm = F.FrmFormulas
         fm.Show()
+        Ui.Pump()
         Run(fm, "BtnEliminar_Click")
         Assert.Contains("No se ha seleccionado registro para eliminar", Ui.Messages)
         Assert.Equal(antes, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Formulas")))
     End Sub
 
     <Fact>
-    Public Sub Batch_TomaFormulaYPresentacionDelBuscadorYGuarda()
+    Public Sub Batch_TomaFormulaYPresentacionDelBuscadorGuardaYDistribuyeLotes()
         Dim prod = "LIMON " & U
         Dim idp = Producto(prod)
-        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, LbsMezcladora, EstatusLiberacion) VALUES (@p0, 1002, @p1, 300, 1)", "BATCH " & U, "B" & U)
+        ' A 150 lb lot of the ingredient comes in through the entry capture.
+        Dim ce = F.FrmCapturaEntrada
+        ce.Show()
+        ce.TxtConcepto.Text = "COMPRA " & U : ce.cmbalmacen.Text = "PRODUCCION"
+        Run(ce, "BtnGuardar_Click")
+        ce.TxtProducto.Text = prod : ce.TxtLote.Text = "L" & U : ce.TxtCantidad.Text = "150"
+        Run(ce, "BtnAgregar_Click")
+        ce.Close()
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, FechaEmision, FechaActualizacion, LbsMezcladora, EstatusLiberacion) VALUES (@p0, 1002, @p1, @p2, @p2, 300, 1)", "BATCH " & U, "B" & U, Today)
         Dim idf = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Codigo_Interno = @p0", "B" & U))
         Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 25)", idp, idf)
         Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 16, 1002, @p1, @p2)", "BOLSA " & U, idf, "P" & U)
 
         F.FrmListadoLotes.Show()
+        Ui.Pump()
         Run(F.FrmListadoLotes, "BtnNuevo_Click")
+        Ui.Pump()
         Dim bt = F.FrmBatch
         Run(bt, "BtnNuevo_Click")
-        PickInBuscar("BATCH " & U)
-        bt.Button1.PerformClick()
+        PickInBuscar("BATCH " & U, bt.Button1)
         Assert.Equal("BATCH " & U, bt.TxtFormula.Text)
-        PickInBuscar("BOLSA " & U)
-        bt.Button3.PerformClick()
+        PickInBuscar("BOLSA " & U, bt.Button3)
         Assert.Equal("P" & U, bt.TxtCodigo.Text)
 
         bt.TxtCapacidad.Text = "400"
@@ -162,6 +195,14 @@ Public Class BatchFormulasTests
         Assert.Contains("Informacion guardada correctamente", Ui.Messages)
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Lotificacion WHERE Id_Presentacion = @p0 AND Id_Paquete = @p1", "P" & U, idf)))
         Assert.Equal(100D, CDec(Ui.Scalar("SELECT Libras_Necesarias FROM Lotificacion_Productos WHERE Id_Presentacion = @p0 AND Id_Producto = @p1", "P" & U, idp)))
+
+        ' Distribuir draws the 100 lb from the lot and marks the batch fully covered.
+        Run(bt, "BtnDistribuir_Click")
+        Assert.Equal("L" & U, CStr(bt.Datos_Combo(3, 0).Value))
+        Assert.Equal(100D, CDec(Ui.Scalar("SELECT Libras_descargadas FROM Detalle_LotificacionProductos WHERE Id_Presentacion = @p0 AND Id_Lote = @p1", "P" & U, "L" & U)))
+        Assert.Equal(100D, CDec(Ui.Scalar("SELECT Libras_Proceso FROM Lotificacion_Productos WHERE Id_Presentacion = @p0 AND Id_Producto = @p1", "P" & U, idp)))
+        Assert.Equal(50D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Id_Producto = @p0 AND Lote = @p1", idp, "L" & U)))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Lotificacion WHERE Id_Presentacion = @p0", "P" & U)))
     End Sub
 
     <Fact>
@@ -175,6 +216,7 @@ Public Class BatchFormulasTests
         GalbeRen.Modulo.referencia = "MERMAPRODUCCION"
         Dim cp = F.FrmConsultasProduccion
         cp.Show()
+        Ui.Pump()
         Dim fila = cp.Datos_Grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "M" & U)
         cp.Datos_Grid.CurrentCell = fila.Cells(1)
         Ui.Watch(DialogResult.OK)
@@ -188,11 +230,13 @@ Public Class BatchFormulasTests
         ' FrmConsultaBatch warns when no lot was picked, before starting Excel.
         GalbeRen.Modulo.Reporte = "PREPARACIONINGREDIENTES"
         F.FrmConsultaBatch.Show()
+        Ui.Pump()
         Run(F.FrmConsultaBatch, "BtnAceptar_Click")
         Assert.Contains("Selecciona primero un lote.", Ui.Messages)
 
         Dim ci = F.FrmReporteConsumoInternoIngredientes
         ci.Show()
+        Ui.Pump()
         ci.MaskFInicio.Text = "10/02/2024" : ci.MaskFfin.Text = "01/02/2024"
         Run(ci, "BtnAceptar_Click")
         Assert.Contains("La fecha de inicio no puede ser mayor a la fecha final.", Ui.Messages)
@@ -202,14 +246,47 @@ Public Class BatchFormulasTests
     Public Sub ReporteFormulas_ExportaCadaFormulaConSusComponentes()
         Dim prod = "TOMATE " & U
         Dim idp = Producto(prod)
-        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, EstatusLiberacion) VALUES (@p0, 1002, @p1, 1)", "PICO " & U, "R" & U)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, FechaEmision, FechaActualizacion, EstatusLiberacion) VALUES (@p0, 1002, @p1, @p2, @p2, 1)", "PICO " & U, "R" & U, Today)
+        FormulasCompletas()
         Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) SELECT @p0, Id_Formula, 40 FROM Catalogo_Formulas WHERE Codigo_Interno = @p1", idp, "R" & U)
         Dim rf = F.FrmreporteFormulas
         rf.Show()
+        Ui.Pump()
         Run(rf, "BtnAceptar_Click")
         Assert.Contains("Reporte generado exitosamente", Ui.Messages)
-        Dim hoja = Ui.ExcelSheet()
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPORTE")
         Assert.Contains("PICO " & U, hoja)
         Assert.Contains(prod, hoja)
+    End Sub
+    <Fact>
+    Public Sub SalidaIngredientes_MermaDesdeElMenuYDevolucionesModalConLaVentanaAbierta()
+        Dim prod = "PEREJIL " & U
+        Dim id = Producto(prod)
+        Ui.Exec("INSERT INTO MermaProduccion (Fecha_Salida, Id_Producto, Producto, Lote, Saco, Libras, IExistencia) VALUES (@p0, @p1, @p2, @p3, '2', 7.5, 0)", Today, id, prod, "E" & U)
+        Dim m = F.FrmMenu2
+        m.Show()
+        Ui.Pump()
+        Try
+            m.MermaToolStripMenuItem.PerformClick()
+            Ui.Pump()
+            Run(F.FrmReporteSalidaIngredientes, "BtnAceptar_Click")
+            Ui.Pump()
+            Dim hoja = Ui.ExcelSheet("MERMA INGREDIENTES")
+            Assert.Contains(prod, hoja)
+            Assert.Contains("E" & U, hoja)
+
+            ' The modal entry opens the same form while the modeless one is still open.
+            Dim abiertas As New List(Of String)
+            Ui.OnDialog = Sub(d)
+                              abiertas.Add(d.GetType().Name)
+                              d.Close()
+                          End Sub
+            m.DevolucionesToolStripMenuItem1.PerformClick()
+            Assert.Equal({"FrmReporteSalidaIngredientes"}, abiertas.ToArray())
+            Assert.Equal("DEVOLUCIONESALMACEN", GalbeRen.Modulo.Reporte)
+        Finally
+            m.Hide()
+        End Try
     End Sub
 End Class

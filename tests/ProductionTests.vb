@@ -17,11 +17,27 @@ Public Class ProductionTests
     Public Sub Dispose() Implements IDisposable.Dispose
         F.FrmProduccionEnvasado = Nothing
         F.FrmListadoBatchxDIa = Nothing
+        F.FrmLotes = Nothing
     End Sub
 
     ''' <summary>Calls a form's event handler as its control would.</summary>
     Private Shared Sub Run(target As Object, handler As String, Optional e As EventArgs = Nothing)
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {Nothing, If(e, EventArgs.Empty)})
+    End Sub
+
+    ''' <summary>Handles each modal form once, after the watcher's tick, so that the message boxes
+    ''' it opens are answered too.</summary>
+    Private Sub OnEachDialog(act As Action(Of Form))
+        Dim seen As New HashSet(Of Form)
+        Ui.OnDialog = Sub(d)
+                          IO.File.AppendAllText("/tmp/g3log.txt", "dlg " & d.GetType().Name & " " & d.Text & " msgs=" & String.Join("|", Ui.Messages) & vbLf)
+                          If seen.Add(d) Then d.BeginInvoke(Sub() act(d))
+                      End Sub
+    End Sub
+
+    Private Shared Sub Pick(b As GalbeRen.FrmBuscar, fila As DataGridViewRow)
+        b.Datos_Busqueda.CurrentCell = fila.Cells(1)
+        b.GetType().GetMethod("Aceptar", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b, Nothing)
     End Sub
 
     Private Shared Function Id(sql As String, ParamArray values() As Object) As Integer
@@ -76,10 +92,11 @@ Public Class ProductionTests
         Return Id("SELECT isnull(max(Id_DetallePresentacionProduccion), 0) FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0 AND Id_Formula = @p1", lote, IdFormula)
     End Function
 
-    ''' <summary>Picks the batch row as a click on DatosPresentaciones does.</summary>
+    ''' <summary>Picks the batch row as a double click on DatosPresentaciones does.</summary>
     Private Shared Sub SelectBatch(pe As GalbeRen.FrmProduccionEnvasado)
         pe.DatosPresentaciones.CurrentCell = pe.DatosPresentaciones(1, pe.DatosPresentaciones.RowCount - 1)
         Run(pe, "DatosPresentaciones_Click1")
+        Run(pe, "DatosPresentaciones_DoubleClick")
     End Sub
 
     Private Sub AddPieces(pe As GalbeRen.FrmProduccionEnvasado, piezas As String)
@@ -193,13 +210,13 @@ Public Class ProductionTests
         Dim pe = NewRun()
         AddBatch(pe, "B" & U)
         SelectBatch(pe)
-        Ui.OnDialog = Sub(d)
-                          Dim ad = DirectCast(d, GalbeRen.FrmIngredientesAdicion)
-                          ad.ComboBox1.SelectedIndex = 0
-                          ad.TxtLbs.Text = "12"
-                          ad.BtnAgregar.PerformClick()
-                          ad.Close()
-                      End Sub
+        OnEachDialog(Sub(d)
+                         Dim ad = DirectCast(d, GalbeRen.FrmIngredientesAdicion)
+                         ad.ComboBox1.SelectedIndex = 0
+                         ad.TxtLbs.Text = "12"
+                         ad.BtnAgregar.PerformClick()
+                         If ad.Visible Then ad.Close()
+                     End Sub)
         Run(pe, "Button5_Click_1")
         Assert.Contains(pe.DatosIngredientes.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value) = "AGUA")
     End Sub
@@ -210,15 +227,15 @@ Public Class ProductionTests
         Dim pe = NewRun()
         Dim mezcladora = AddBatch(pe, "B" & U)
         SelectBatch(pe)
-        Ui.OnDialog = Sub(d)
-                          Dim t = DirectCast(d, GalbeRen.FrmTiempoEnvasado)
-                          t.CheckBox1.Checked = True
-                          t.txtlb1.Text = "20"
-                          t.txtrev1.Text = "3"
-                          t.txtT1.Text = "4"
-                          t.BtnAceptar.PerformClick()
-                          t.Close()
-                      End Sub
+        OnEachDialog(Sub(d)
+                         Dim t = DirectCast(d, GalbeRen.FrmTiempoEnvasado)
+                         t.CheckBox1.Checked = True
+                         t.txtlb1.Text = "20"
+                         t.txtrev1.Text = "3"
+                         t.txtT1.Text = "4"
+                         t.BtnAceptar.PerformClick()
+                         If t.Visible Then t.Close()
+                     End Sub)
         Run(pe, "Button6_Click")
         Assert.Equal("20", Ui.Scalar("SELECT A1lbs FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", mezcladora))
     End Sub
@@ -234,19 +251,16 @@ Public Class ProductionTests
         AddPieces(pe, "10")
         pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas(1, 0)
         Run(pe, "Resumen_Piezas_Click")
-        Ui.OnDialog = Sub(d)
-                          If TypeOf d Is GalbeRen.FrmBuscar Then
-                              Dim b = DirectCast(d, GalbeRen.FrmBuscar)
-                              b.TxtBuscar.Text = nuevo
-                              Dim fila = b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = nuevo)
-                              b.Datos_Busqueda.CurrentCell = fila.Cells(1)
-                              b.GetType().GetMethod("Aceptar", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b, Nothing)
-                          Else
-                              If Application.OpenForms.OfType(Of GalbeRen.FrmBuscar).Any(Function(x) x.Visible) Then Return
-                              Dim c = DirectCast(d, GalbeRen.FrmCambiarMateriales)
-                              If c.idProducto = 0 Then c.BtnBuscar.PerformClick() Else c.BtnGuardar.PerformClick()
-                          End If
-                      End Sub
+        OnEachDialog(Sub(d)
+                         If TypeOf d Is GalbeRen.FrmBuscar Then
+                             Dim b = DirectCast(d, GalbeRen.FrmBuscar)
+                             Pick(b, b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = nuevo))
+                         Else
+                             Dim c = DirectCast(d, GalbeRen.FrmCambiarMateriales)
+                             c.BtnBuscar.PerformClick()
+                             c.BtnGuardar.PerformClick()
+                         End If
+                     End Sub)
         Dim col = pe.DatosMateriales.Columns("CHANGE MATERIAL").Index
         Run(pe, "DatosMateriales_CellClick", New DataGridViewCellEventArgs(col, 0))
         Assert.Equal(nuevo, Ui.Scalar("SELECT Producto FROM Lotificacion_Materiales WHERE Lote = @p0", "B" & U))
@@ -263,26 +277,212 @@ Public Class ProductionTests
         pe.LblFoliodestupado.Text = corrida
         Dim mezcladora = AddBatch(pe, "B" & U)
         SelectBatch(pe)
-        Ui.OnDialog = Sub(d)
-                          If TypeOf d Is GalbeRen.FrmBuscar Then
-                              Dim b = DirectCast(d, GalbeRen.FrmBuscar)
-                              b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda(1, 0)
-                              b.GetType().GetMethod("Aceptar", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b, Nothing)
-                          Else
-                              If Application.OpenForms.OfType(Of GalbeRen.FrmBuscar).Any(Function(x) x.Visible) Then Return
-                              Dim m = DirectCast(d, GalbeRen.FrmLotesAguacateMezcladora)
-                              If m.Datos_Lotes.RowCount > 0 Then
-                                  m.Close()
-                              ElseIf m.TxtBin.Text = "" Then
-                                  m.TxtRendimiento.Text = "90"
-                                  m.BtnBuscar.PerformClick()
-                              Else
-                                  m.BtnAgregar.PerformClick()
-                              End If
-                          End If
-                      End Sub
+        OnEachDialog(Sub(d)
+                         If TypeOf d Is GalbeRen.FrmBuscar Then
+                             Dim b = DirectCast(d, GalbeRen.FrmBuscar)
+                             Pick(b, b.Datos_Busqueda.Rows(0))
+                         Else
+                             Dim m = DirectCast(d, GalbeRen.FrmLotesAguacateMezcladora)
+                             m.TxtRendimiento.Text = "90"
+                             m.BtnBuscar.PerformClick()
+                             m.BtnAgregar.PerformClick()
+                             m.Close()
+                         End If
+                     End Sub)
         Run(pe, "BtnLotesAguacate_Click")
         Assert.Equal(900D, CDec(Ui.Scalar("SELECT Libras FROM LotesAguacateMezcladora WHERE id_DetallePresentacionProduccion = @p0", mezcladora)))
         Assert.Equal("LA" & U, Ui.Scalar("SELECT LoteUsado FROM LotesAguacateMezcladora WHERE id_DetallePresentacionProduccion = @p0", mezcladora))
+    End Sub
+
+    <Fact>
+    Public Sub WastePiecesAreRecordedForThePickedPresentation()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Run(pe, "btnPzasDesecho_Click")
+        Assert.Contains("Selecciona la presentacion a desechar", Ui.Messages)
+        AddPieces(pe, "10")
+        pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas(1, 0)
+        Run(pe, "Resumen_Piezas_Click")
+        OnEachDialog(Sub(d)
+                         Dim w = DirectCast(d, GalbeRen.FrmPiezasDesecho)
+                         w.ComboMaterial.SelectedItem = Material
+                         w.TxtCantidadProducto.Text = "2"
+                         w.TxtObservaciones.Text = "GOLPEADO"
+                         w.BtnAgregarPresentacion.PerformClick()
+                         w.Close()
+                     End Sub)
+        Run(pe, "btnPzasDesecho_Click")
+        Assert.Equal(2D, CDec(Ui.Scalar("SELECT Piezas FROM Piezas_DesechoProduccion WHERE Id_PresentacionProduccion = @p0 AND Motivo = 'GOLPEADO'", mezcladora)))
+    End Sub
+
+    <Fact>
+    Public Sub ListingOpensASavedRunWithItsBatches()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim folio = pe.LblFolio.Text
+        AddBatch(pe, "B" & U)
+        F.FrmProduccionEnvasado = Nothing
+        Dim lista = F.FrmListadoBatchxDIa
+        lista.consulta_lotes()
+        Dim fila = lista.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(2).Value) = CInt(folio))
+        lista.Datos_Lotes.CurrentCell = fila.Cells(0)
+        Run(lista, "Datos_Lotes_DoubleClick")
+        Assert.Equal(1, F.FrmProduccionEnvasado.DatosPresentaciones.RowCount)
+        Assert.Equal("B" & U, F.FrmProduccionEnvasado.DatosPresentaciones(3, 0).Value)
+    End Sub
+    ''' <summary>A stock lot of a product in the production warehouse, traced to an entry of
+    ''' the given warehouse as the receiving screens leave it; returns its Existencias id.</summary>
+    Private Function Lot(idProducto As Integer, libras As Decimal, Optional almacen As String = "PRODUCCIÓN") As Integer
+        Ui.Exec("INSERT INTO Entradas (Folio_Entrada, Fecha, Concepto, Almacen) VALUES (1, @p0, @p1, @p2)", Today, "E" & U, almacen)
+        Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Id_Documento, ExistenciaKGS, Almacen, NoSaco) VALUES (@p0, @p1, @p2, @p3, 1, @p2 * 0.4536, 'PRODUCCION', 'S1')", idProducto, "L" & U, libras, Today)
+        Dim existencia = Id("SELECT Id_Existencia FROM Existencias WHERE Lote = @p0", "L" & U)
+        Ui.Exec("INSERT INTO Detalle_Entradas (Folio_Entrada, Id_Producto, Lote, NoSaco, Id_Entrada, Id_Existencia) VALUES (1, @p0, @p1, 'S1', @p2, @p3)", idProducto, "L" & U, Id("SELECT Id_Entrada FROM Entradas WHERE Concepto = @p0", "E" & U), existencia)
+        Return existencia
+    End Function
+
+    ''' <summary>Opens FrmLotes on the batch's ingredient as a double click on DatosIngredientes
+    ''' does and runs act on it; the input boxes it opens get the answers in turn, and
+    ''' FrmTraspasos, if it opens, goes to traspasos.</summary>
+    Private Sub Lots(pe As GalbeRen.FrmProduccionEnvasado, act As Action(Of GalbeRen.FrmLotes), Optional traspasos As Action(Of GalbeRen.FrmTraspasos) = Nothing, Optional respuestas As String() = Nothing)
+        Dim cola As New Queue(Of String)(If(respuestas, {}))
+        OnEachDialog(Sub(d)
+                         If TypeOf d Is GalbeRen.FrmLotes Then
+                             act(DirectCast(d, GalbeRen.FrmLotes))
+                             If d.Visible Then d.Close()
+                         ElseIf TypeOf d Is GalbeRen.FrmTraspasos Then
+                             traspasos(DirectCast(d, GalbeRen.FrmTraspasos))
+                             If d.Visible Then d.Close()
+                         Else
+                             d.Controls.OfType(Of TextBox).First().Text = cola.Dequeue()
+                             d.DialogResult = DialogResult.OK
+                         End If
+                     End Sub)
+        pe.DatosIngredientes.CurrentCell = pe.DatosIngredientes(0, 0)
+        Run(pe, "DatosIngredientes_CellDoubleClick1", New DataGridViewCellEventArgs(0, 0))
+    End Sub
+
+    Private Function Stock(existencia As Integer) As Decimal
+        Return CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Id_Existencia = @p0", existencia))
+    End Function
+
+    <Fact>
+    Public Sub DistributeAssignsTheLotToTheIngredient()
+        Catalogs()
+        Dim existencia = Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Lots(pe, Sub(l)
+                     l.TxtCantLibras.Text = "30"
+                     l.BtnDistribuir.PerformClick()
+                 End Sub)
+        Assert.Equal(70D, Stock(existencia))
+        Assert.Equal(30D, CDec(Ui.Scalar("SELECT Libras_Proceso FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0", mezcladora)))
+        Assert.Equal(20D, CDec(Ui.Scalar("SELECT Libras_Faltantes FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0", mezcladora)))
+        Assert.Equal(30D, CDec(Ui.Scalar("SELECT Libras_descargadas FROM Detalle_LotificacionProductos WHERE Id_Existencia = @p0", existencia)))
+        Assert.Equal(-30D, CDec(Ui.Scalar("SELECT CantidadLBS FROM Movimientos_Inventario WHERE Operacion = 'SALIDAPRODUCCION' AND Lote = @p0", "L" & U)))
+        Assert.Equal("L" & U, pe.DatosIngredientes(3, 0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub DistributeRefusesMoreThanTheLotHolds()
+        Catalogs()
+        Dim existencia = Lot(IdIngrediente, 20)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Lots(pe, Sub(l)
+                     l.TxtCantLibras.Text = "40"
+                     l.BtnDistribuir.PerformClick()
+                 End Sub)
+        Assert.Contains("No hay suficiente existencia de este lote, favor de cambiar a otro lote", Ui.Messages)
+        Assert.Equal(20D, Stock(existencia))
+    End Sub
+
+    <Fact>
+    Public Sub AdjustRaisesTheRequiredPoundsWithAnExtraRow()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Ui.Answer = DialogResult.OK
+        Lots(pe, Sub(l) l.BtnAjustar.PerformClick(), respuestas:={"80"})
+        Assert.Equal(30D, CDec(Ui.Scalar("SELECT AjusteLbs FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0 AND AdicionCantidad = 'SI'", mezcladora)))
+        Assert.Equal(80D, CDec(Ui.Scalar("SELECT Libras_Necesarias FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0 AND AdicionCantidad = 'SI'", mezcladora)))
+        Lots(pe, Sub(l) l.BtnAjustar.PerformClick(), respuestas:={"muchas"})
+        Lots(pe, Sub(l) l.BtnAjustar.PerformClick(), respuestas:={""})
+        Assert.Contains("error", Ui.Messages)
+        Assert.Contains("Verifica la informacion", Ui.Messages)
+        Assert.Equal(2, Id("SELECT count(*) FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0", mezcladora))
+    End Sub
+
+    <Fact>
+    Public Sub ShrinkageAndWasteLowerTheLotAndLeaveAHistory()
+        Catalogs()
+        Dim existencia = Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Lots(pe, Sub(l) l.BtnMermaProduccion.PerformClick(), respuestas:={"10"})
+        Lots(pe, Sub(l) l.BtnDesechoProduccion.PerformClick(), respuestas:={"5"})
+        Assert.Equal(85D, Stock(existencia))
+        Assert.Equal(10D, CDec(Ui.Scalar("SELECT Libras FROM MermaProduccion WHERE IExistencia = @p0", existencia)))
+        Assert.Equal(5D, CDec(Ui.Scalar("SELECT Libras FROM DesechoProduccion WHERE IExistencia = @p0", existencia)))
+        Assert.Equal(2, Id("SELECT count(*) FROM Historial_Traspasos WHERE Id_Existencia = @p0", existencia))
+    End Sub
+
+    <Fact>
+    Public Sub ShrinkageNeedsANumberWithinTheStock()
+        Catalogs()
+        Dim existencia = Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Lots(pe, Sub(l) l.BtnMermaProduccion.PerformClick(), respuestas:={"diez"})
+        Lots(pe, Sub(l) l.BtnMermaProduccion.PerformClick(), respuestas:={"150"})
+        Assert.Contains("Debes escribir un número válido.", Ui.Messages)
+        Assert.Contains("Existencia insuficiente, favor de verificar", Ui.Messages)
+        Assert.Equal(100D, Stock(existencia))
+    End Sub
+
+    <Fact>
+    Public Sub TransfersToIDAndLaboratoryCreateTheirLots()
+        Catalogs()
+        Dim existencia = Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Lots(pe, Sub(l) l.BtnRendiemineto.PerformClick(), respuestas:={"10"})
+        Lots(pe, Sub(l) l.BtnRendimientoLab.PerformClick(), respuestas:={"4"})
+        Assert.Equal(86D, Stock(existencia))
+        Assert.Equal(10D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Lote = @p0 AND Almacen = 'I+D'", "L" & U)))
+        Assert.Equal(4D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Lote = @p0 AND Almacen = 'LABORATORIO'", "L" & U)))
+        Assert.Equal(10D, CDec(Ui.Scalar("SELECT Libras FROM TraspasosImD WHERE IExistencia = @p0", existencia)))
+        Assert.Equal(4D, CDec(Ui.Scalar("SELECT Libras FROM TraspasosLAB WHERE IExistencia = @p0", existencia)))
+    End Sub
+
+    <Fact>
+    Public Sub ReturnsGiveATransferBackToTheLot()
+        Catalogs()
+        Dim existencia = Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Lots(pe, Sub(l) l.BtnRendiemineto.PerformClick(), respuestas:={"10"})
+        Ui.Answer = DialogResult.OK
+        Lots(pe, Sub(l)
+                     l.Datos_Lotes.Rows(0).Selected = True
+                     l.BtnDevoluciones.PerformClick()
+                 End Sub,
+             Sub(t)
+                 t.cmbTraspasos.SelectedItem = "1 + D"
+                 Run(t, "dgvTraspasos_CellContentClick", New DataGridViewCellEventArgs(t.dgvTraspasos.Columns("btnDevolver").Index, 0))
+             End Sub)
+        Assert.Contains("Acción Completa", Ui.Messages)
+        Assert.Equal(100D, Stock(existencia))
+        Assert.Equal(0D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Lote = @p0 AND Almacen = 'I+D'", "L" & U)))
+        Assert.Equal(0, Id("SELECT count(*) FROM TraspasosImD WHERE IExistencia = @p0", existencia))
     End Sub
 End Class

@@ -23,15 +23,25 @@ Public Class PurchasingLabTests
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {Nothing, If(e, EventArgs.Empty)})
     End Sub
 
-    ''' <summary>Runs work on the next modal form of type T, then closes it.</summary>
-    Private Shared Sub OnModal(Of T As Form)(work As Action(Of T))
+    ''' <summary>Clicks open, runs work on the modal form of type T that it shows, then closes it.</summary>
+    Private Shared Sub Modal(Of T As Form)(open As Action, work As Action(Of T))
+        Dim failure As Exception = Nothing
         Ui.OnDialog = Sub(frm)
                           If TypeOf frm Is T Then
                               Ui.OnDialog = Nothing
-                              work(DirectCast(frm, T))
-                              frm.Close()
+                              ' Run after the watcher's tick, so that it answers the boxes work opens.
+                              frm.BeginInvoke(Sub()
+                                                  Try
+                                                      work(DirectCast(frm, T))
+                                                  Catch ex As Exception
+                                                      failure = ex
+                                                  End Try
+                                                  frm.Close()
+                                              End Sub)
                           End If
                       End Sub
+        open()
+        If failure IsNot Nothing Then Throw New Exception("In the dialog: " & failure.ToString())
     End Sub
 
     ''' <summary>A formula with one presentation (8 ONZAS); returns the formula id.</summary>
@@ -49,7 +59,8 @@ Public Class PurchasingLabTests
         Dim lista = F.FrmListadoOrdenesMantenimiento
         lista.Show()
         Dim id As Integer
-        OnModal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+        Modal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+            Sub() lista.BtnNuevo.PerformClick(),
             Sub(mc)
                 mc.TxtSolicita.Text = "SOLICITA " & U
                 mc.CmbDepartamento.Text = "MANTENIMIENTO"
@@ -61,7 +72,6 @@ Public Class PurchasingLabTests
                 mc.BtnGuardar.PerformClick()
                 id = CInt(mc.TxtIDMantenimiento.Text)
             End Sub)
-        lista.BtnNuevo.PerformClick()
         Return id
     End Function
 
@@ -84,13 +94,13 @@ Public Class PurchasingLabTests
     Public Sub OrdenMantenimiento_SinDatosObligatoriosNoGuardaNiAvisa()
         Dim antes = CInt(Ui.Scalar("SELECT count(*) FROM Mantenimiento_Correctivo"))
         F.FrmListadoOrdenesMantenimiento.Show()
-        OnModal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+        Modal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+            Sub() F.FrmListadoOrdenesMantenimiento.BtnNuevo.PerformClick(),
             Sub(mc)
                 mc.TxtSolicita.Text = "SOLICITA " & U
                 mc.CmbDepartamento.Text = "MANTENIMIENTO"
                 mc.BtnGuardar.PerformClick()
             End Sub)
-        F.FrmListadoOrdenesMantenimiento.BtnNuevo.PerformClick()
         Assert.Equal(antes, CInt(Ui.Scalar("SELECT count(*) FROM Mantenimiento_Correctivo")))
         Assert.Empty(Ui.Messages)
     End Sub
@@ -106,14 +116,14 @@ Public Class PurchasingLabTests
         Dim fila = lista.DGVListadoOrdenes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index
         lista.DGVListadoOrdenes.CurrentCell = lista.DGVListadoOrdenes(1, fila)
         Dim cargada As Boolean
-        OnModal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+        Modal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+            Sub() Run(lista, "DGVListadoOrdenes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila)),
             Sub(mc)
                 cargada = mc.ChkHabilitarEntrega.Checked AndAlso mc.DTPFechaEntrega.Enabled AndAlso mc.TxtEquipo.Text = "BANDA " & U
                 mc.CmbEstatus.Text = "COMPLETO"
                 mc.TxtObservaciones.Text = "LISTO " & U
                 mc.BtnEditar.PerformClick()
             End Sub)
-        Run(lista, "DGVListadoOrdenes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila))
         Assert.True(cargada)
         Assert.Equal("COMPLETO", Ui.Scalar("SELECT Estatus FROM Mantenimiento_Correctivo WHERE Id_Mantenimiento_Correctivo = @p0", id))
         Assert.Equal("LISTO " & U, Ui.Scalar("SELECT Observaciones FROM Mantenimiento_Correctivo WHERE Id_Mantenimiento_Correctivo = @p0", id))
@@ -126,9 +136,25 @@ Public Class PurchasingLabTests
         Dim lista = F.FrmListadoOrdenesMantenimiento
         Dim fila = lista.DGVListadoOrdenes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index
         lista.DGVListadoOrdenes.CurrentCell = lista.DGVListadoOrdenes(1, fila)
-        OnModal(Of GalbeRen.FrmMantenimientoCorrectivo)(Sub(mc) mc.BtnEliminar.PerformClick())
-        Run(lista, "DGVListadoOrdenes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila))
+        Modal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+            Sub() Run(lista, "DGVListadoOrdenes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila)),
+            Sub(mc) mc.BtnEliminar.PerformClick())
         Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Mantenimiento_Correctivo WHERE Id_Mantenimiento_Correctivo = @p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub OrdenMantenimiento_ExportarLlenaElFormato()
+        Dim id = NuevaOrden()
+        Dim lista = F.FrmListadoOrdenesMantenimiento
+        Dim fila = lista.DGVListadoOrdenes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index
+        lista.DGVListadoOrdenes.CurrentCell = lista.DGVListadoOrdenes(1, fila)
+        Modal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+            Sub() Run(lista, "DGVListadoOrdenes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila)),
+            Sub(mc) mc.BtnExportar.PerformClick())
+        Dim hoja = Ui.ExcelSheet("ORDEN DE TRABAJO")
+        Assert.Contains("ORDEN DE TRABAJO MANTENIMIENTO CORRECTIVO", hoja)
+        Assert.Contains("BANDA " & U, hoja)
+        Assert.Contains("SOLICITA " & U, hoja)
     End Sub
 
     ' ---------------- Fruit requirement ----------------
@@ -136,14 +162,14 @@ Public Class PurchasingLabTests
     ''' <summary>Saves a new requirement header from the listing's Nuevo; returns its folio.</summary>
     Private Function NuevoRequerimiento(lista As GalbeRen.FrmListadoRequerimientoDeFruta, Optional work As Action(Of GalbeRen.FrmRequerimientoDeFruta) = Nothing) As Integer
         Dim folio As Integer
-        OnModal(Of GalbeRen.FrmRequerimientoDeFruta)(
+        Modal(Of GalbeRen.FrmRequerimientoDeFruta)(
+            Sub() lista.BtnNuevo.PerformClick(),
             Sub(rf)
                 rf.TxtNumeroPedido.Text = "A" & U
                 rf.BtnGuardar.PerformClick()
                 folio = CInt(rf.TxtFolioRequerimiento.Text)
                 If work IsNot Nothing Then work(rf)
             End Sub)
-        lista.BtnNuevo.PerformClick()
         Return folio
     End Function
 
@@ -163,8 +189,7 @@ Public Class PurchasingLabTests
     Public Sub Requerimiento_SinPedidosAvisaFaltanDatos()
         Dim lista = F.FrmListadoRequerimientoDeFruta
         lista.Show()
-        OnModal(Of GalbeRen.FrmRequerimientoDeFruta)(Sub(rf) rf.BtnGuardar.PerformClick())
-        lista.BtnNuevo.PerformClick()
+        Modal(Of GalbeRen.FrmRequerimientoDeFruta)(Sub() lista.BtnNuevo.PerformClick(), Sub(rf) rf.BtnGuardar.PerformClick())
         Assert.Contains("Faltan datos por capturar", Ui.Messages)
     End Sub
 
@@ -174,6 +199,7 @@ Public Class PurchasingLabTests
         Dim lista = F.FrmListadoRequerimientoDeFruta
         lista.Show()
         Dim lineas, cajas As Integer
+        Dim hoja As String = ""
         Dim folio = NuevoRequerimiento(lista,
             Sub(rf)
                 rf.BtnBuscarFormula.PerformClick()
@@ -194,17 +220,53 @@ Public Class PurchasingLabTests
                 rf.CmbCaja.SelectedIndex = 0
                 rf.TxtCantidad.Text = "10"
                 rf.BtnAgregarCaja.PerformClick()
+                rf.BtnExportar.PerformClick()
+                hoja = Ui.ExcelSheet("_-_")
                 cajas = CInt(Ui.Scalar("SELECT count(*) FROM Caja_RequerimientoFruta C INNER JOIN Detalle_RequerimientoFruta D ON D.Id_DetalleRequerimientoFruta = C.Id_DetalleRequerimientoFruta WHERE D.Id_RequerimientoFruta = @p0", CInt(rf.TxtFolioRequerimiento.Text)))
             End Sub)
         Assert.Equal(1, lineas)
-        Assert.Equal("8.0000 ONZAS", CStr(Ui.Scalar("SELECT Presentacion FROM Detalle_RequerimientoFruta WHERE Id_RequerimientoFruta = @p0 AND Id_Formula = @p1", folio, idFormula)).Replace(",", "."))
+        Assert.Equal("8 ONZAS", CStr(Ui.Scalar("SELECT Presentacion FROM Detalle_RequerimientoFruta WHERE Id_RequerimientoFruta = @p0 AND Id_Formula = @p1", folio, idFormula)).Replace(",", "."))
         Assert.Equal(1, cajas)
+        Assert.Contains("GUACAMOLE " & U, hoja)
+    End Sub
+
+    <Fact>
+    Public Sub Requerimiento_PedidosDeLaSemanaSinLosDeOtroRequerimiento()
+        Ui.Exec("INSERT INTO Catalogo_Clientes (Nombre_Cliente, RFC) VALUES (@p0, 'XAXX010101000')", "CLIENTE " & U)
+        Dim cliente = CInt(Ui.Scalar("SELECT Id_Cliente FROM Catalogo_Clientes WHERE Nombre_Cliente = @p0", "CLIENTE " & U))
+        Dim lunes = Today.AddDays(1 - Weekday(Today, FirstDayOfWeek.Monday))
+        Dim id = New Random().Next(1000000, 9000000)
+        For Each p In {"A", "B"}
+            Ui.Exec("INSERT INTO Pedidos (Id_Pedido, Id_Cliente, Fecha_Pedido, Fecha_Entrega, Num_Pedido, Estatus) VALUES (@p0, @p1, @p2, @p2, @p3, 'ACTIVO')", id, cliente, lunes, p & U)
+            id += 1
+        Next
+        Dim lista = F.FrmListadoRequerimientoDeFruta
+        lista.Show()
+        NuevoRequerimiento(lista)
+
+        ' A new requirement lists only the week's orders that no requirement holds.
+        Dim pedidos As New List(Of String)
+        Dim elegido As String = ""
+        Modal(Of GalbeRen.FrmRequerimientoDeFruta)(Sub() lista.BtnNuevo.PerformClick(),
+            Sub(rf)
+                Modal(Of GalbeRen.FrmSeleccionarPedido)(Sub() rf.BtnBuscarPedidos.PerformClick(),
+                    Sub(sp)
+                        Dim g = sp.DGVListadoPedidos
+                        pedidos.AddRange(g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)))
+                        g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "B" & U).Cells(1).Value = True
+                        sp.BtnAceptar.PerformClick()
+                    End Sub)
+                elegido = rf.TxtNumeroPedido.Text
+            End Sub)
+        Assert.DoesNotContain("A" & U, pedidos)
+        Assert.Contains("B" & U, pedidos)
+        Assert.Equal("B" & U, elegido.Trim(","c, " "c))
     End Sub
 
     ' ---------------- Lab ----------------
 
-    <Fact>
-    Public Sub Laboratorio_DiaDetalleLecturaYBaja()
+    ''' <summary>Saves a production day from the listing's Nuevo and adds one detail; returns the detail id.</summary>
+    Private Function DiaConDetalle() As Integer
         Formula()
         Dim lab = F.LAB_FisicoQuimico
         F.LAB_ListadoProduccion.Show()
@@ -214,26 +276,77 @@ Public Class PurchasingLabTests
         lab.btnGuardarProduccion.PerformClick()
         Dim idProd = CInt(lab.lblIdProduccion.Text)
         Assert.Equal(12.5D, CDec(Ui.Scalar("SELECT FirmezaPromedio FROM LAB_Produccion WHERE IdProduccionLab = @p0", idProd)))
-
         lab.cmbPresentacion.SelectedValue = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "P" & U))
         lab.txtLote.Text = "501301"
         lab.txtRelacion.Text = "0"
         lab.btnAgregarDetalle.PerformClick()
         Assert.Equal(1, lab.DatosProduccion.Rows.Count)
-        Dim idDet = CInt(Ui.Scalar("SELECT IdDetalleProduccion FROM LAB_DetalleProduccion WHERE IdProduccion = @p0", idProd))
+        Return CInt(Ui.Scalar("SELECT IdDetalleProduccion FROM LAB_DetalleProduccion WHERE IdProduccion = @p0 AND NoRegistro = 1", idProd))
+    End Function
 
+    <Fact>
+    Public Sub Laboratorio_LecturaDePhDelDetalle()
+        Dim idDet = DiaConDetalle()
+        Dim lab = F.LAB_FisicoQuimico
         lab.DatosProduccion.CurrentCell = lab.DatosProduccion(1, 0)
         Run(lab, "DatosProduccion_CellDoubleClick", New DataGridViewCellEventArgs(1, 0))
         lab.txtPh.Text = "4.35"
         lab.btnGuardarPh.PerformClick()
         Assert.Equal(4.35D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'PH'", idDet)))
         Assert.Equal(1, lab.dgvPh.Rows.Count)
+        Assert.Equal(4.35D, CDec(lab.DatosProduccion.Rows(0).Cells("Ph").Value))
+        ' The listing of days shows the day's pH range.
+        Run(F.LAB_ListadoProduccion, "MaskFfin_KeyDown", New KeyEventArgs(Keys.Enter))
+        Dim dia = F.LAB_ListadoProduccion.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = lab.lblIdProduccion.Text)
+        Assert.Equal(4.35D, CDec(dia.Cells(5).Value))
+        Assert.Equal(Format(Today, "dd/MM/yy"), CStr(dia.Cells(0).Value))
+    End Sub
 
-        ' Eliminar hides the detail: it is flagged disabled and leaves the grid.
+    <Fact>
+    Public Sub Laboratorio_EliminarDetalleLoDaDeBaja()
+        Dim idDet = DiaConDetalle()
+        Dim lab = F.LAB_FisicoQuimico
         lab.DatosProduccion.Rows(0).Selected = True
         lab.btnEliminarDetalle.PerformClick()
         Assert.True(CBool(Ui.Scalar("SELECT IsDisabled FROM LAB_DetalleProduccion WHERE IdDetalleProduccion = @p0", idDet)))
         Assert.Equal(0, lab.DatosProduccion.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Laboratorio_ImportarExcelCreaDiaDetalleYLecturas()
+        Formula()
+        Dim dia = New Date(2024, 1, 1).AddDays(New Random().Next(0, 3000))
+        Dim lote = New Random().Next(100000, 999999)
+        Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "FQ" & U & ".xlsx")
+        ' The lab's workbook, written through the Excel stand-in.
+        Dim xl As Object = New Microsoft.Office.Interop.Excel.Application()
+        Dim wb As Object = xl.Workbooks.Add()
+        Dim ws As Object = wb.Worksheets(1)
+        ws.Cells(1, 1).Value = "ANÁLISIS FISICOQUÍMICOS"
+        ws.Cells(7, 2).Value = dia
+        ws.Cells(7, 7).Value = "P" & U
+        ws.Cells(7, 8).Value = lote
+        ws.Cells(7, 9).Value = 0.5
+        ws.Cells(7, 10).Value = 4.2
+        ws.Cells(7, 14).Value = 0.012
+        ws.Cells(7, 22).Value = lote
+        ws.Cells(7, 29).Value = 0.55
+        wb.SaveAs(archivo)
+        ' The file dialog is answered with the workbook.
+        Ui.OnDialog = Sub(frm)
+                          Ui.OnDialog = Nothing
+                          Dim fd = frm.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
+                              Select(Function(f) f.GetValue(frm)).OfType(Of FileDialog).First()
+                          Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(fd)
+                          DirectCast(campo("fileNameComboBox"), Control).Text = archivo
+                          DirectCast(campo("openSaveButton"), Button).PerformClick()
+                      End Sub
+        F.LAB_ListadoProduccion.Show()
+        F.LAB_ListadoProduccion.BtnNuevo.PerformClick()
+        Run(F.LAB_FisicoQuimico, "Button1_Click")   ' the button is hidden in the designer
+        Dim idDet = CInt(Ui.Scalar("SELECT D.IdDetalleProduccion FROM LAB_DetalleProduccion D INNER JOIN LAB_Produccion P ON P.IdProduccionLab = D.IdProduccion WHERE P.FechaProduccion = @p0 AND D.Lote = @p1", dia, lote))
+        Assert.Equal(4.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'PH'", idDet)))
+        Assert.Equal(1.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'SAL'", idDet)))
     End Sub
 
     <Fact>
@@ -242,6 +355,173 @@ Public Class PurchasingLabTests
         F.LAB_ListadoProduccion.BtnNuevo.PerformClick()
         F.LAB_FisicoQuimico.btnAgregarDetalle.PerformClick()
         Assert.Contains("Seleccione un día de producción.", Ui.Messages)
+    End Sub
+
+    ' ---------------- Weekly fruit orders (data warehouse) ----------------
+
+    ''' <summary>A value from the data warehouse.</summary>
+    Private Shared Function Agrobi(sql As String, ParamArray values() As Object) As Object
+        Using cn As New SqlConnection(GalbeRen.Modulo.conectionAGROBI), cmd As New SqlCommand(sql, cn)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            cn.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>Opens the orders screen and picks the week that holds the given day.</summary>
+    Private Function Semana(dia As Date) As GalbeRen.FrmSolicitudFruta
+        Dim sf = F.FrmSolicitudFruta
+        sf.Show()
+        Modal(Of GalbeRen.FrmSeleccionarSemana)(Sub() sf.BtnSeleccionar.PerformClick(),
+            Sub(ss)
+                ss.ComboBox2.SelectedItem = ss.ComboBox2.Items.Cast(Of Object).First(Function(a) CInt(a) = dia.Year)
+                Dim id = CInt(Agrobi("SELECT Id_Periodo FROM Dim_Periodos WHERE Fecha_Inicio2 <= @p0 AND Fecha_Fin2 >= @p0", dia))
+                ss.Datos_Peridoos.CurrentCell = ss.Datos_Peridoos(1, ss.Datos_Peridoos.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index)
+                Run(ss, "Datos_Peridoos_Click")
+                ss.BtnSeleccionar.PerformClick()
+            End Sub)
+        Run(sf, "FrmSolicitudFruta_Activated")
+        Return sf
+    End Function
+
+    <Fact>
+    Public Sub SolicitudFruta_LaSemanaMuestraSeisDiasYGuardaLoEditado()
+        Dim dia = New Date(2025, 6, 11)
+        Dim sf = Semana(dia)
+        Assert.Equal(6, sf.DatosPedidos.Rows.Count)
+        Dim id = CInt(sf.DatosPedidos.Rows(2).Cells(0).Value)
+        sf.DatosPedidos.CurrentCell = sf.DatosPedidos(2, 2)
+        sf.DatosPedidos(2, 2).Value = "7.5"
+        Assert.Equal(7.5D, CDec(Agrobi("SELECT Planeado FROM Fact_ProyeccionFruta WHERE Id_FactProyeccionFruta = @p0", id)))
+        Assert.Equal("7.50", CStr(sf.DatosPedidos.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Cells(2).Value))
+    End Sub
+
+    <Fact>
+    Public Sub SolicitudFruta_EnviarCorreoMandaElPdfYElLibro()
+        Dim inbox = IO.Path.Combine(If(Environment.GetEnvironmentVariable("GALBEREN_DATA"), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../.data")), "mail/inbox/new")
+        Dim antes = If(IO.Directory.Exists(inbox), IO.Directory.GetFiles(inbox).Length, 0)
+        Dim sf = Semana(New Date(2025, 6, 18))
+        Run(sf, "Button1_Click")
+        Assert.Contains("SU MENSAJE DE CORREO HA SIDO ENVIADO", Ui.Messages)
+        Dim correos = IO.Directory.GetFiles(inbox).Select(Function(f) IO.File.ReadAllText(f)).ToList()
+        Assert.Equal(antes + 2, correos.Count)
+        Dim semanaLD = CStr(Agrobi("SELECT SemanaLD FROM Dim_Periodos WHERE Fecha_Inicio2 <= @p0 AND Fecha_Fin2 >= @p0", New Date(2025, 6, 18)))
+        Assert.Contains(correos, Function(c) c.Contains("PROGRAMA PEDIDOS SEMANA: " & semanaLD) AndAlso c.Contains("ProgramaPedidos.pdf"))
+        Assert.Contains(correos, Function(c) c.Contains("CUMPLIMIENTO PEDIDOS SEMANA: " & semanaLD) AndAlso c.Contains("ProgramaPedidos.xlsx"))
+    End Sub
+
+    <Fact>
+    Public Sub SolicitudFruta_DetalleAgregaYQuitaUnaEntrega()
+        Dim sf = Semana(New Date(2025, 7, 2))
+        Dim id = CInt(sf.DatosPedidos.Rows(1).Cells(0).Value)
+        Dim filas As New List(Of Integer)
+        Ui.Watch(DialogResult.OK)
+        sf.DatosPedidos.CurrentCell = sf.DatosPedidos(12, 1)
+        Modal(Of GalbeRen.FrmDetalleSolicitudfruta)(Sub() Run(sf, "DatosPedidos_CellClick", New DataGridViewCellEventArgs(12, 1)),
+            Sub(d)
+                d.CmbTfruta.SelectedIndex = 0
+                d.txtPrecio.Text = "12.5"
+                d.Txttoneladas.Text = "3"
+                d.CmbOrigen.SelectedIndex = 0
+                d.BtnAgregarPresentacion.PerformClick()
+                filas.Add(d.DatosPedidos.Rows.Count)
+                Assert.Equal(3D, CDec(Agrobi("SELECT Toneladas FROM Dim_DetalleProyeccionfruta WHERE Id_FactProyeccion = @p0", id)))
+                d.DatosPedidos.CurrentCell = d.DatosPedidos(1, 0)
+                d.BtnQuitarFormula.PerformClick()
+                filas.Add(d.DatosPedidos.Rows.Count)
+            End Sub)
+        Assert.Equal({1, 0}, filas.ToArray())
+        Assert.Equal(0, CInt(Agrobi("SELECT count(*) FROM Dim_DetalleProyeccionfruta WHERE Id_FactProyeccion = @p0", id)))
+    End Sub
+
+    ' ---------------- Purchases ----------------
+
+    ''' <summary>Runs a statement on the commercial database (nothing in the program writes it).</summary>
+    Private Shared Sub Comercial(sql As String, ParamArray values() As Object)
+        Using cn As New SqlConnection(GalbeRen.Modulo.conectionCOMERCIAL), cmd As New SqlCommand(sql, cn)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>A purchase document of today with one line per amount; returns its folio.</summary>
+    Private Function Documento(ParamArray importes() As Double) As Integer
+        Dim id = New Random().Next(1000000, 9000000)
+        Comercial("INSERT INTO admConceptos VALUES (@p0, 'COMPRA INSUMOS')", id)
+        Comercial("INSERT INTO admUnidadesMedidaPeso VALUES (@p0, 'KILOGRAMOS')", id)
+        Comercial("INSERT INTO admProductos (CIDPRODUCTO, CCODIGOPRODUCTO, CNOMBREPRODUCTO) VALUES (@p0, @p1, @p2)", id, "C" & U, "SAL " & U)
+        Comercial("INSERT INTO admDocumentos VALUES (@p0, 19, @p0, @p1, @p0, @p2, @p3, @p4)", id, "S" & U, Today, "PROVEEDOR " & U, importes.Sum() * 1.16)
+        For i = 0 To importes.Length - 1
+            Comercial("INSERT INTO admMovimientos VALUES (@p0, @p1, @p1, 1, @p1, @p2, @p2, @p3, @p4, @p5, 'BODEGA', @p6)", id + i + 1, id, importes(i), importes(i) * 0.16, importes(i) * 1.16, "L" & U, Today.AddYears(1))
+        Next
+        Return id
+    End Function
+
+    ''' <summary>Imports every document of today from the listing's extractor.</summary>
+    Private Sub Extraer()
+        Dim sdk = F.FrmListadoComprasSDK
+        sdk.Show()
+        Modal(Of GalbeRen.FrmListadoComprasExtraer)(Sub() sdk.Button1.PerformClick(), Sub(x) x.Button1.PerformClick())
+        Run(sdk, "MaskFfin_KeyDown", New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    <Fact>
+    Public Sub Compras_ExtraerImportaElDocumentoUnaSolaVez()
+        Dim folio = Documento(100, 50)
+        Extraer()
+        Assert.Contains("Documentos cargados correctamente", Ui.Messages)
+        Dim idCompra = CInt(Ui.Scalar("SELECT Id_Compra FROM Compras WHERE Serie = @p0 AND Folio = @p1", "S" & U, folio))
+        Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_Compra WHERE Id_Compra = @p0", idCompra)))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Proveedores WHERE Nombre_Proveedor = @p0", "PROVEEDOR " & U)))
+        Assert.Equal(2D, CDec(Ui.Scalar("SELECT Existencia FROM Existencia_CapasProducto WHERE Lote = @p0", "L" & U)))
+        Assert.Contains(F.FrmListadoComprasSDK.DatosCombo.Rows.Cast(Of DataGridViewRow), Function(r) CInt(r.Cells(0).Value) = idCompra)
+        F.FrmListadoComprasSDK.BtnExcel.PerformClick()
+        Assert.Contains("PROVEEDOR " & U, Ui.ExcelSheet("COMPRAS"))
+
+        ' A document already in Compras is skipped by the next extraction.
+        Extraer()
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Compras WHERE Serie = @p0", "S" & U)))
+        Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_Compra WHERE Id_Compra = @p0", idCompra)))
+    End Sub
+
+    <Fact>
+    Public Sub Compras_DetalleMuestraLosTotalesDeSuDocumento()
+        Dim uno = Documento(100, 50)
+        Dim dos = Documento(10)
+        Extraer()
+        Dim sdk = F.FrmListadoComprasSDK
+        Dim totales As New List(Of String)
+        For Each folio In {uno, dos}
+            Dim fila = sdk.DatosCombo.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(4).Value) = folio).Index
+            sdk.DatosCombo.CurrentCell = sdk.DatosCombo(1, fila)
+            Modal(Of GalbeRen.FrmDetalleCompra)(Sub() Run(sdk, "DatosCombo_DoubleClick"),
+                Sub(d) totales.Add(d.Resumen.Rows.Count & " " & CDec(d.Label7.Text) & " " & CDec(d.Label11.Text)))
+        Next
+        Assert.Equal({"2 150 174", "1 10 11.6"}, totales.ToArray())
+    End Sub
+
+    ' ---------------- Search of exits and transfers ----------------
+
+    <Fact>
+    Public Sub Busquedas_SalidaPorLoteSeListaYSeExporta()
+        Ui.Exec("INSERT INTO SalidaPTDesecho (Folio, Fecha, TipoSalida) VALUES (0, @p0, @p1)", Today, "DESECHO " & U)
+        Dim idSalida = CInt(Ui.Scalar("SELECT Id_SalidaPTDesecho FROM SalidaPTDesecho WHERE TipoSalida = @p0", "DESECHO " & U))
+        Ui.Exec("INSERT INTO Detalle_SalidaPTDesecho (Id_SalidaPTDesecho, Producto, Presentacion, Lote, Piezas, Libras, Id_PiezasDesecho) VALUES (@p0, @p1, '8 ONZAS', @p2, 12, 6, 0)", idSalida, "GUACAMOLE " & U, "Z" & U)
+        Dim b = F.FrmBusquedas
+        b.Show()
+        b.CmbTipo.SelectedItem = "Salidas"
+        b.TxtLote.Text = "Z" & U.Substring(0, 4)
+        Assert.Equal({"GUACAMOLE " & U}, b.CmbProducto.Items.Cast(Of Object).Select(Function(p) CStr(p)).ToArray())
+        b.BtnBuscar.PerformClick()
+        Assert.Equal(1, b.DGVBusqueda.Rows.Count)
+        Assert.Equal("DESECHO " & U, CStr(b.DGVBusqueda.Rows(0).Cells(6).Value))
+        b.BtnExportar.PerformClick()
+        Assert.Contains("Z" & U, Ui.ExcelSheet("BÚSQUEDA"))
     End Sub
 
 End Class

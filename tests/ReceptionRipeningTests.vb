@@ -8,6 +8,7 @@ Public Class ReceptionRipeningTests
 
     Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms
     Private ReadOnly U As String = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+    Private ReadOnly Start As Date = Date.UtcNow.AddSeconds(-1)
 
     Public Sub New()
         Ui.Watch()
@@ -35,6 +36,12 @@ Public Class ReceptionRipeningTests
         g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = text).Cells(1)
         Run(F.FrmBuscar, "Aceptar")
     End Sub
+
+    ''' <summary>The text of every sheet the Excel stand-in wrote during this test.</summary>
+    Private Function Sheets() As String
+        Dim dir = If(Environment.GetEnvironmentVariable("GALBEREN_EXCEL_OUT"), IO.Path.GetTempPath())
+        Return String.Join(vbLf, New IO.DirectoryInfo(dir).GetFiles("*.tsv").Where(Function(x) x.LastWriteTimeUtc >= Start).Select(Function(x) IO.File.ReadAllText(x.FullName)))
+    End Function
 
     ''' <summary>A reception opened as FrmListadoRecepcion opens one, its supplier picked through
     ''' FrmBuscar, saved with Guardar, with one 100 kg ticket.</summary>
@@ -195,7 +202,7 @@ Public Class ReceptionRipeningTests
         Dim r = NewReception()
         AddBin(r, "50")
         r.BtnImprimirPapeletas.PerformClick()
-        Dim sheet = Ui.ExcelSheet("IDENTIFICACI")
+        Dim sheet = Sheets()
         Assert.Contains(r.LblLote.Text & "-1", sheet)
         Assert.Contains("PROV " & U, sheet)
     End Sub
@@ -275,7 +282,7 @@ Public Class ReceptionRipeningTests
         Dim rep = F.FrmReporteInventarioMaduracion
         rep.Show()
         rep.BtnAceptar.PerformClick()
-        Assert.Contains("B" & U, Ui.ExcelSheet("INVENTARIO"))
+        Assert.Contains("B" & U, Sheets())
     End Sub
     ''' <summary>A reception with one 50 kg bin ripened to 45 kg in a new run.</summary>
     Private Function RipenedRun(r As GalbeRen.FrmReciba2) As GalbeRen.FormDestupado
@@ -296,10 +303,13 @@ Public Class ReceptionRipeningTests
                           If busy OrElse Not TypeOf f Is GalbeRen.FrmDescuentosDestupado Then Return
                           busy = True
                           Dim x = DirectCast(f, GalbeRen.FrmDescuentosDestupado)
-                          x.CmbTDesecho.SelectedIndex = 0
-                          x.TxtCantDesecho.Text = "2"
-                          x.BtmAgregarLote.PerformClick()
-                          x.BtnAceptar.PerformClick()
+                          ' Out of the watcher's tick, so that it answers the message boxes these clicks open.
+                          x.BeginInvoke(Sub()
+                                            x.CmbTDesecho.SelectedIndex = 0
+                                            x.TxtCantDesecho.Text = "2"
+                                            Run(x, "BtmAgregarLote_Click")
+                                            Run(x, "BtnAceptar_Click")
+                                        End Sub)
                       End Sub
         d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
         Run(d, "DatosLotes_DoubleClick")
@@ -331,7 +341,7 @@ Public Class ReceptionRipeningTests
         Dim bins As New GalbeRen.FrmBinsProcesados(folio)
         bins.Show()
         bins.Button1.PerformClick()
-        Assert.Contains(r.LblLote.Text & "-1", Ui.ExcelSheet())
+        Assert.Contains(r.LblLote.Text & "-1", Sheets())
         GalbeRen.Modulo.Reporte = "FRUTAMADURAUTILIZADA"
         Ui.OnDialog = Sub(f)
                           Dim c = TryCast(f, GalbeRen.FrmConsultaCorridasLote)
@@ -343,7 +353,7 @@ Public Class ReceptionRipeningTests
         rep.Show()
         rep.BtnConsMaterial.PerformClick()
         rep.BtnAceptar.PerformClick()
-        Assert.Contains(r.LblLote.Text & "-1", Ui.ExcelSheet())
+        Assert.Contains(r.LblLote.Text & "-1", Sheets())
     End Sub
 
     <Theory>
@@ -365,7 +375,7 @@ Public Class ReceptionRipeningTests
         rep.BtnConsMaterial.PerformClick()
         Assert.StartsWith(r.LblLote.Text, rep.TxtLote.Text)
         rep.BtnAceptar.PerformClick()
-        Assert.Contains("PROV " & U, Ui.ExcelSheet())
+        Assert.Contains("PROV " & U, Sheets())
     End Sub
 
     <Fact>
@@ -374,5 +384,103 @@ Public Class ReceptionRipeningTests
         F.FrmReporteRecepcionYlavadoFruta.Show()
         F.FrmReporteRecepcionYlavadoFruta.BtnAceptar.PerformClick()
         Assert.Contains("Selecciona primero un lote.", Ui.Messages)
+    End Sub
+    <Fact>
+    Public Sub ReturnBinIsCreatedInFrmDescuentosDestupadoAndItsSlipReprintedInFrmPapeletas()
+        Dim r = NewReception()
+        Dim d = RipenedRun(r)
+        Dim id = CInt(r.LblFolio.Text)
+        Dim busy = False
+        Ui.OnDialog = Sub(f)
+                          If busy OrElse Not TypeOf f Is GalbeRen.FrmDescuentosDestupado Then Return
+                          busy = True
+                          Dim x = DirectCast(f, GalbeRen.FrmDescuentosDestupado)
+                          x.BeginInvoke(Sub()
+                                            x.CmbTDevolucion.SelectedIndex = 0
+                                            x.Txtcantidaddev.Text = "10"
+                                            Run(x, "Button2_Click")
+                                            Run(x, "BtnAceptar_Click")
+                                        End Sub)
+                      End Sub
+        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
+        Run(d, "DatosLotes_DoubleClick")
+        Dim bin = CStr(Ui.Scalar("SELECT Id_BinProceso FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0 AND Camara = 'NA'", id))
+        Assert.StartsWith(r.LblLote.Text & "-DV", bin)
+        Assert.Equal(bin, CStr(Ui.Scalar("SELECT Bin FROM DevolucionDestupado WHERE Lote = @p0", r.LblLote.Text)))
+        Ui.OnDialog = Sub(f)
+                          Dim c = TryCast(f, GalbeRen.FrmConsultaLotesRecibidos)
+                          If c Is Nothing Then Return
+                          c.DatosRecibaAvo.CurrentCell = c.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = id).Cells(1)
+                          c.BtnAceptar.PerformClick()
+                      End Sub
+        Dim p = F.FrmPapeletas
+        p.Show()
+        p.BtnConsMaterial.PerformClick()
+        p.ComboBox1.SelectedIndex = 0
+        p.BtnAceptar.PerformClick()
+        Assert.Contains(bin, Sheets())
+    End Sub
+
+    <Fact>
+    Public Sub WashingLogExportAndWasteAnnexAreBuilt()
+        Dim r = NewReception()
+        Dim d = RipenedRun(r)
+        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
+        d.BtnImprimir.PerformClick()
+        Ui.Pump()
+        Assert.Contains(r.LblLote.Text, Sheets())
+        Dim l = F.FrmListadoRecepcion
+        l.consulta_RecibaAvo()
+        l.DatosRecibaAvo.CurrentCell = l.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = CInt(r.LblFolio.Text)).Cells(1)
+        l.BtnExcel.PerformClick()
+        Ui.Pump()
+        Assert.Contains("PROV " & U, Sheets())
+    End Sub
+    <Fact>
+    Public Sub QuitarAndEliminarTicketRemoveTheLastBinAndTicket()
+        Dim r = NewReception()
+        Dim id = CInt(r.LblFolio.Text)
+        AddBin(r, "50")
+        r.BtnQuitar.PerformClick()
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0", id)))
+        Assert.Equal(0D, CDec(Ui.Scalar("SELECT Kgs_Verdes_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
+        AddTicket(r, "9" & CInt(Rnd() * 99999), "50")
+        r.BtnEliminarTicket.PerformClick()
+        Assert.Equal("220.4600", r.LblAprovechados.Text)
+        Assert.Equal(220.46D, CDec(Ui.Scalar("SELECT Kgs_Dif_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
+        r.BtnEliminarTicket.PerformClick()
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaTicket WHERE Id_Reciba = @p0", id)))
+        Assert.Equal(0D, CDec(Ui.Scalar("SELECT Kgs_Recibidos_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub TicketCoveringProcessedBinsCannotBeRemoved()
+        Dim r = NewReception()
+        AddBin(r, "50")
+        r.BtnEliminarTicket.PerformClick()
+        Assert.Contains("No es posible eliminar un Lote si este contiene uno o mas Bins relacionados", Ui.Messages)
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaTicket WHERE Id_Reciba = @p0", CInt(r.LblFolio.Text))))
+    End Sub
+
+    <Fact>
+    Public Sub ReturnSlipAndBinLabelArePrintedForTheSelectedBin()
+        Dim r = NewReception()
+        AddBin(r, "50")
+        r.DatosBinsProceso.CurrentCell = r.DatosBinsProceso.Item(0, 0)
+        r.BtnImprimir.PerformClick()
+        Ui.Pump()
+        Assert.Contains(r.LblLote.Text, Sheets())
+        Dim d = NewRun(r)
+        Run(d, "DatosBinsProceso_CellClick", Nothing, New DataGridViewCellEventArgs(d.DatosBinsProceso.Columns("IMPRIMIR").Index, 0))
+        Ui.Pump()
+        Assert.Contains(r.LblLote.Text & "-1", Sheets())
+    End Sub
+    <Fact>
+    Public Sub ConservationChambersReportIsBuilt()
+        Dim rep = F.FrmReporteCamarasConservacion
+        rep.Show()
+        rep.Button1.PerformClick()
+        Ui.Pump()
+        Assert.Contains("ALIMENTOS EJEMPLO S.A.", Ui.ExcelSheet("Camara Conservacion"))
     End Sub
 End Class

@@ -340,7 +340,7 @@ Public Class ShippingOrdersTests
         Dim u = Unico()
         Dim pallet = 90000 + u Mod 9999
         Ui.Exec("INSERT INTO Pedidos(Id_Pedido, Id_Cliente, Fecha_Pedido, Num_Pedido, Estatus) VALUES (@p0, 0, '2026-01-01', @p1, 'COMPLETO')", u, "P" & u)
-        Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Id_Pedido, NoPalletInterno) VALUES (@p0, '2026-01-01', 'COMPLETO', 'SIN ENVIAR', @p1, 'INT1')", pallet, u)
+        Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Id_Pedido, NoPalletInterno, Formula) VALUES (@p0, '2026-01-01', 'COMPLETO', 'SIN ENVIAR', @p1, 'INT1', '')", pallet, u)
         Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion) VALUES (@p0, 12, 50, 10, 1002, @p1)", "GUACAMOLE " & u, "C" & u)
         Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada) VALUES (3, @p0, @p1, @p2, 12, 36, 'NO')", pallet, "L" & u, "C" & u)
         Dim m = NuevoManifiesto(u)
@@ -459,6 +459,67 @@ Public Class ShippingOrdersTests
         Finally
             sm.Close()
             lista.Close()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub Pedidos_AgregaYQuitaLineaConTotales()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Catalogo_Clientes(Nombre_Cliente, RFC) VALUES (@p0, '')", "CLIENTE " & u)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, 1002, @p1, @p2)", "PULPA " & u, u, "S" & u)
+        Dim lista = F.FrmListadoPedidos
+        lista.Show()
+        lista.BtnNuevo.PerformClick()
+        Dim p = F.FrmPedidos
+        Try
+            Dim folio = CInt(p.LblFolio.Text)
+            p.TxtCliente.Text = "CLIENTE " & u
+            p.RadioButtonID.Checked = True
+            p.txtNumPedido.Text = "PED-" & u
+            p.BtnGuardar.PerformClick()
+
+            p.TxtCodigo.Text = "S" & u
+            p.TxtProducto.Text = "PULPA " & u
+            p.TxtCantidad.Text = "2"
+            p.ComboUnidad.SelectedItem = "CAJAS"
+            p.BtnAgregar.PerformClick()
+            ' 2 boxes of 12 one-pound pieces are 24 lb.
+            Assert.Equal(24D, CDec(Ui.Scalar("SELECT Cantidad FROM Detalle_Pedido where Id_Pedido = @p0", folio)))
+            Assert.Equal({"24", "2", "24"}, {p.lblLibras.Text, p.lblCajas.Text, p.lblPiezas.Text})
+            p.BtnAgregar.PerformClick()
+            Assert.Equal("Este Producto ya esta en la lista", Ui.Messages.Last())
+
+            p.Datos_Combo.CurrentCell = p.Datos_Combo.Rows(0).Cells(0)
+            p.BtnQuitar.PerformClick()
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_Pedido where Id_Pedido = @p0", folio)))
+            Assert.Equal("0", p.lblLibras.Text)
+        Finally
+            p.Close()
+            lista.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReporteFacturacion_PedidoSinManifiestoSeExporta()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Pedidos(Id_Pedido, Id_Cliente, Fecha_Pedido, Num_Pedido, Estatus) VALUES (@p0, 0, '2026-01-01', @p1, 'COMPLETO')", u, "PF" & u)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Fajillas, Id_Paquete, Codigo_Presentacion, PesoBruto_Cajas, Presentacion) VALUES (@p0, 12, 50, 1, 1002, 0, @p1, @p2, 13, @p0)", "PULPA " & u, u, "B" & u)
+        Dim pres = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones where Codigo_Presentacion = @p0", "B" & u))
+        Ui.Exec("INSERT INTO Detalle_Pedido(Id_Pedido, Id_Presentacion, Cantidad) VALUES (@p0, @p1, 24)", u, pres)
+        GalbeRen.Modulo.Reporte = "FACTURACION"
+        GalbeRen.Modulo.referencia = CStr(u)
+        Dim r = F.FrmReporteManifiesto
+        Try
+            r.Show()
+            r.TxtLote.Text = "PF" & u
+            r.BtnAceptar.PerformClick()
+            ' No manifest: the shipment number shows manifest 0, and 24 lb of 12 one-pound pieces are 2 boxes.
+            Dim hoja = Ui.ExcelSheet("FACTURACI")
+            Assert.Contains("PF" & u & " (0)", hoja)
+            Assert.Matches("B" & u & "\t+PULPA " & u & "\t+12 - 1 LB\t+24\t+PF" & u & "\t+2\t", hoja)
+        Finally
+            r.Close()
         End Try
     End Sub
 End Class

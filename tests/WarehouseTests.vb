@@ -8,10 +8,6 @@ Public Class WarehouseTests
     Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms
     Private ReadOnly U As String = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
 
-    Public Sub New()
-        Ui.Watch()
-    End Sub
-
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Close()
@@ -40,6 +36,7 @@ Public Class WarehouseTests
 
     <Fact>
     Public Sub SalidaDeAlmacen_AgregaYQuitaUnaLinea()
+        Ui.Watch()
         Dim prod = "HARINA " & U
         Dim id = Producto(prod)
         Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Id_Documento, ExistenciaKGS, Almacen, NoSaco) VALUES (@p0, @p1, 100, @p2, 1, 45.36, 'INGREDIENTES', '1')", id, "L" & U, Today)
@@ -71,6 +68,7 @@ Public Class WarehouseTests
 
     <Fact>
     Public Sub SalidaDirecta_GuardaLineaYLaListaLaReabre()
+        Ui.Watch()
         Dim prod = "PULPA " & U
         Dim id = Producto(prod)
         Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, CantidadLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'ENTRADA', '0', @p1, @p2, 50, 110.23, 'ENTRADA', 'NA', 'ACTIVO', 'PT')", Today, id, prod)
@@ -102,6 +100,7 @@ Public Class WarehouseTests
 
     <Fact>
     Public Sub EntradaDeIngredientes_GuardaLineaYLaListaLaReabre()
+        Ui.Watch()
         Dim prod = "AZUCAR " & U
         Dim id = Producto(prod)
         Dim lista = F.FrmListadoEntradasSalidas
@@ -133,6 +132,7 @@ Public Class WarehouseTests
 
     <Fact>
     Public Sub Capturas_SinEncabezadoOExistencia_AvisanYNoGuardan()
+        Ui.Watch()
         F.FrmListadoSalidas2.Show()
         Dim cs = F.FrmCapturaSalida2
         cs.Show()
@@ -148,6 +148,7 @@ Public Class WarehouseTests
 
     <Fact>
     Public Sub Materiales_GuardaYRechazaCodigoRepetido()
+        Ui.Watch()
         GalbeRen.Modulo.FamiliaAlmacen = "INGREDIENTES"
         Dim m = F.FrmMateriales
         m.Show()
@@ -173,6 +174,7 @@ Public Class WarehouseTests
 
     <Fact>
     Public Sub ReportesDeMateriales_ValidanFechasTipoYFuente()
+        Ui.Watch()
         Dim r = F.FrmMaterialIngredienteSalida
         r.Show()
         r.DTPFechaInicio.Value = Today.AddDays(1)
@@ -195,9 +197,437 @@ Public Class WarehouseTests
 
     <Fact>
     Public Sub ReportePorFecha_CancelarCierra()
+        Ui.Watch()
         Dim r = F.FrmReportePorFecha
         r.Show()
         Run(r, "BtnCancelar_Click")
         Assert.True(r.IsDisposed)
+    End Sub
+    <Fact>
+    Public Sub ReporteSalidas_PulpaSumaIngredientesYMateriales()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim ing = Producto("CHILE " & U)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F" & U)
+        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "F" & U))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 40)", ing, formula)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Estatus) VALUES (@p0, 2, 5, @p1, @p0, 1)", "P" & U, formula)
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Tapa " & U, "T" & U)
+        Dim tapa = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Tapa " & U))
+        Ui.Exec("INSERT INTO Reproceso_Pulpa (Id_Produccion, Id_producto, Lote) VALUES (0, @p0, @p1)", tapa, U)
+        Ui.Exec("INSERT INTO SalidaPTPulpa (Folio, Fecha) VALUES (1, @p0)", fecha)
+        Ui.Exec("INSERT INTO Detalle_SalidaPTPulpa (Id_SalidaPTPulpa, Presentacion, Piezas, Libras, Id_PulpaReproceso) VALUES ((SELECT MAX(Id_SalidaPTPulpa) FROM SalidaPTPulpa), @p0, 100, 50, (SELECT Id_PulpaReproceso FROM Reproceso_Pulpa WHERE Lote = @p1))", "P" & U, U)
+        Dim r = F.FrmMaterialIngredienteSalida
+        r.Show()
+        r.DTPFechaInicio.Value = fecha
+        r.DTPFechaFin.Value = fecha
+        r.CmbTipoSalida.Text = "SALIDA DE PULPA 100%"
+        r.Rb2023.Checked = True
+        Run(r, "BtnAceptar2_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("PULPA")
+        ' 40 % of 50 lb of pulp, and 2 caps for each of the 100 pieces.
+        Assert.Contains("C" & U & vbTab & "CHILE " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
+        Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "200" & vbTab & "PIEZAS", hoja)
+    End Sub
+    <Fact>
+    Public Sub ReporteReprocesos_PeliculaDe2OnzasPorPieza()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
+        Dim ing = Producto("AJO " & U)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F" & U)
+        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "F" & U))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 40)", ing, formula)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Estatus) VALUES (@p0, 2, 5, @p1, @p0, 1)", "P" & U, formula)
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Film " & U, "M" & U)
+        Dim film = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Film " & U))
+        Ui.Exec("INSERT INTO Detalle_Presentaciones (Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor, Tipo_Material) VALUES ((SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0), @p1, @p2, 1, 'PIEZA', 'M. Envasado')", "P" & U, film, "Film " & U)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, @p0, @p1, @p2)", formula, U, fecha)
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso) VALUES ((SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0), @p0, 'PT')", U)
+        Ui.Exec("INSERT INTO TraspasosPT (Folio, Fecha) VALUES (@p0, @p1)", folio, fecha)
+        Ui.Exec("INSERT INTO Detalle_TraspasosPT (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_Reproceso) VALUES (@p0, @p1, @p2, 180, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p2))", folio, "P" & U, U)
+        Dim r = F.FrmMaterialIngredienteReproceso
+        r.Show()
+        r.DTPFechaInicio.Value = fecha
+        r.DTPFechaFin.Value = fecha
+        r.CmbTipoProceso.Text = "REPROCESO 1 Y PULPA"
+        r.Rb2023.Checked = True
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPROCESO 1")
+        ' 40 % of 50 lb; the presentation's film for "2 ONZAS" is 180 pieces * 0.93 / 18.
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
+        Assert.Contains("M" & U & vbTab & "Film " & U & vbTab & vbTab & vbTab & vbTab & "9.3" & vbTab & "PIEZAS", hoja)
+    End Sub
+    <Fact>
+    Public Sub Almacenes_GuardaYModifica()
+        Ui.Watch(DialogResult.OK)
+        Dim a = F.FrmAlmacenes
+        a.Show()
+        Run(a, "BtnGuardar_Click")
+        Assert.Contains("informacion incompleta, verifica todos los campos", Ui.Messages)
+        a.TxtNombreAlmacen.Text = "CAMARA " & U
+        a.TxtTipoAlmacen.Text = "FRIO"
+        a.TxtUbicacionAlmacen.Text = "NAVE 1"
+        Run(a, "BtnGuardar_Click")
+        Dim id = CInt(Ui.Scalar("SELECT Id_Almacen FROM Catalogo_Almacenes WHERE Nombre_Almacen = @p0", "CAMARA " & U))
+        Assert.Contains(CStr(id), Ui.Messages)
+        Dim fila = a.Datos_Almacenes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id)
+        a.Datos_Almacenes.CurrentCell = fila.Cells(0)
+        Run(a, "Datos_Almacenes_DoubleClick")
+        a.TxtUbicacionAlmacen.Text = "NAVE 2"
+        Run(a, "BtnEditar_Click")
+        Assert.Equal("NAVE 2", Ui.Scalar("SELECT Ubicacion_Almacen FROM Catalogo_Almacenes WHERE Id_Almacen = @p0", id))
+    End Sub
+
+    <Fact>
+    Public Sub Presentaciones_GuardaYRechazaCodigoRepetido()
+        Ui.Watch()
+        Dim p = F.FrmPresentaciones
+        p.Show()
+        Ui.Pump()
+        Run(p, "BtnGuardar_Click")
+        Assert.Contains("informacion incompleta, verifica todos los campos", Ui.Messages)
+        p.TxtCodigo.Text = "PR" & U
+        p.TxtDescripcion.Text = "SALSA " & U
+        p.TxtCajasxPallet.Text = "90"
+        p.TxtCajasProducto.Text = "12"
+        p.TxtCantidad.Text = "2"
+        p.CmbUnidadMedida.Text = "ONZAS"
+        p.TxtFajillas.Text = "0"
+        p.TxtPesoBrutoCajas.Text = "1.5"
+        p.TxtVidaUtil.Text = "30"
+        Run(p, "BtnGuardar_Click")
+        Assert.Contains("Registros Satisfactorio", Ui.Messages)
+        Assert.Equal("2 ONZAS", CStr(Ui.Scalar("SELECT CONCAT(CP.Cantidad, ' ', CU.Unidad_Medida) FROM Catalogo_Presentaciones CP INNER JOIN Catalogo_UnidadMedida CU ON CP.Id_UnidadMedida = CU.Id_UnidadMedida WHERE Codigo_Presentacion = @p0", "PR" & U)))
+        Run(p, "BtnGuardar_Click")
+        Assert.Contains("El codigo de Producto ya existe", Ui.Messages)
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "PR" & U)))
+    End Sub
+
+    <Fact>
+    Public Sub ListadoEntradas_ReabreLaEntradaConSusLineas()
+        Ui.Watch()
+        Dim prod = "SAL " & U
+        Producto(prod)
+        Dim lista = F.frmListadoEntradas
+        lista.Show()
+        Run(lista, "BtnNuevo_Click")
+        Dim ce = F.FrmCapturaEntrada
+        ce.TxtConcepto.Text = "DEVOLUCION " & U
+        ce.cmbalmacen.Text = "INGREDIENTES"
+        Run(ce, "BtnGuardar_Click")
+        Dim folio = CInt(ce.LblFolio.Text)
+        ce.TxtProducto.Text = prod
+        ce.TxtLote.Text = "L" & U
+        ce.TxtCantidad.Text = "11"
+        Run(ce, "BtnAgregar_Click")
+        ce.Close()
+
+        Dim fila = lista.DatosCombo.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = folio)
+        lista.DatosCombo.CurrentCell = fila.Cells(0)
+        Run(lista, "DatosCombo_DoubleClick")
+        Dim abierta = F.FrmCapturaEntrada
+        Assert.Equal("DEVOLUCION " & U, abierta.TxtConcepto.Text)
+        Assert.Equal(prod, abierta.Datos_CapturaEntrada(0, 0).Value)
+        Assert.Equal("L" & U, abierta.Datos_CapturaEntrada(1, 0).Value)
+    End Sub
+    <Fact>
+    Public Sub ReportePresentaciones_PorFormulaListaSusPresentaciones()
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "FR" & U)
+        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "FR" & U))
+        For Each codigo In {"A" & U, "B" & U}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 90, 8, 5, @p1, @p0)", codigo, formula)
+        Next
+        Ui.Exec("INSERT INTO Detalle_Presentaciones (Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor, Tipo_Material) VALUES ((SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0), 1, @p1, 1, 'CAJA', 'M. Envasado')", "A" & U, "Caja " & U)
+        Dim r = F.FrmReportePresentaciones
+        r.Show()
+        r.Opcion2.Checked = True
+        r.CmbFormula.Text = "FR" & U
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        Assert.Contains("Reporte generado exitosamente", Ui.Messages)
+        Dim hoja = Ui.ExcelSheet("REPORTE")
+        Assert.Contains("A" & U & vbTab & vbTab & "A" & U & vbTab & vbTab & vbTab & "12" & vbTab & vbTab & "90", hoja)
+        Assert.Contains("B" & U & vbTab, hoja)
+        Assert.Contains("Caja " & U, hoja)
+    End Sub
+    <Fact>
+    Public Sub ReportePorFecha_UnaColumnaPorLotificacion()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 90, 8, 5, 0, @p1)", "GUACAMOLE " & U, "G" & U)
+        Ui.Exec("INSERT INTO Lotificacion (Id_Batch, Id_Paquete, Fecha_Lotificacion, Cantidad_Batch, Id_Presentacion, Piezas) VALUES (@p0, 0, @p1, 250, @p2, 500)", U, fecha, "G" & U)
+        Dim r = F.FrmReportePorFecha
+        r.Show()
+        r.FechaInicio.Value = fecha
+        r.FechaFin.Value = fecha
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None)
+        Assert.Equal("GUACAMOLE " & U, hoja(6).Split(vbTab)(1))
+        Assert.Equal("G" & U, hoja(8).Split(vbTab)(1))
+        Assert.Equal("500", hoja(10).Split(vbTab)(1))
+        Assert.Equal("250", hoja(11).Split(vbTab)(1))
+    End Sub
+    <Fact>
+    Public Sub ReporteEstatusCaptura_MarcaLoQueFaltaCapturar()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
+        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Tipo_Proceso) VALUES (@p0, @p1, 'PRODUCCION')", folio, fecha)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Codigo_Presentacion, No_Batch, Fecha_Produccion, A1lbs, A1Rev) VALUES (@p0, 0, @p1, '7', @p2, '10', 'OK')", folio, "E" & U, fecha)
+        Dim r = F.FrmReporteEstatusCaptura
+        r.Show()
+        r.DTHInicio.Value = fecha
+        r.DTHFin.Value = fecha
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim fila = Ui.ExcelSheet("Hoja2").Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("E" & U)).Split(vbTab)
+        Assert.Equal(CStr(folio), fila(0))
+        Assert.Equal({"Ok", "X", "X", "Ok", "X", "Ok", "Ok"}, fila.Skip(5).Take(7).ToArray())
+    End Sub
+    <Fact>
+    Public Sub DistribuirLotes_DivideEnCapasYQuitaLaUltima()
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Existencia_CapasProducto (Producto, Lote, Existencia, EstatusDistribuir) VALUES (@p0, @p1, 100, 0)", "SAL " & U, "L" & U)
+        Dim capa = CInt(Ui.Scalar("SELECT Id_Capa FROM Existencia_CapasProducto WHERE Lote = @p0", "L" & U))
+        Dim d = F.FrmDistribuirLotes
+        d.Show()
+        ' What FrmBuscar's "DISTRIBUIR" pick writes into the form.
+        d.TxtProducto.Text = "SAL " & U : d.TxtLote.Text = "L" & U : d.TxtTotal.Text = "100"
+        GalbeRen.Modulo.referenciaInteger = capa
+        d.TxtCantidad.Text = "3"
+        Run(d, "BtnAgregar_Click")
+        Assert.Equal(3, CInt(Ui.Scalar("SELECT count(*) FROM Capa_Producto WHERE Id_ExistenciaCapa = @p0 AND Cantidad = 33.33", capa)))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT EstatusDistribuir FROM Existencia_CapasProducto WHERE Id_Capa = @p0", capa)))
+        Run(d, "BtnQuitar_Click")
+        Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Capa_Producto WHERE Id_ExistenciaCapa = @p0", capa)))
+        Assert.Equal(2, d.Datos_CapturaEntrada.RowCount)
+    End Sub
+    <Fact>
+    Public Sub Kardex_DeUnProductoListaEntradasYSalidas()
+        Ui.Watch()
+        Dim prod = "OREGANO " & U
+        Dim id = Producto(prod)
+        Dim ayer = Today.AddDays(-1)
+        Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'ENTRADA DE ALMACEN', '7', @p1, @p2, 10, 10, 22.046, 22.046, 'ENTRADA DIRECTA', 'L1', 'ACTIVO', 'INGREDIENTES')", ayer, id, prod)
+        Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'SALIDA POR MERMA', '8', @p1, @p2, -4, 6, -8.8184, 13.2276, 'SALIDA DIRECTA', 'L1', 'ACTIVO', 'INGREDIENTES')", Today, id, prod)
+        Dim k = F.FrmKardex
+        k.Show()
+        k.FechaInicio.Value = ayer
+        k.FechaFin.Value = Today
+        k.Opcion2.Checked = True
+        k.cmbalmacen.Text = "INGREDIENTES"
+        k.TxtProducto.Text = prod
+        Run(k, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPORTE")
+        Assert.Contains("ENTRADA DE ALMACEN", hoja)
+        Assert.Contains("SALIDA POR MERMA", hoja)
+        Assert.Contains(vbTab & "6" & vbTab & "13.228", hoja.Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("EXISTENCIA TOTAL")))
+    End Sub
+    <Fact>
+    Public Sub InventarioGeneral_BuscaUnProductoYListaSusLotes()
+        Ui.Watch()
+        Dim prod = "COMINO " & U
+        Dim id = Producto(prod)
+        Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Id_Documento, ExistenciaKGS, Almacen, NoSaco) VALUES (@p0, @p1, 22.046, @p2, 5, 10, 'INGREDIENTES', '4')", id, "L" & U, Today)
+        Dim inv = F.FrmInventarioActualGeneral
+        inv.Show()
+        GalbeRen.Modulo.Reporte = "PRODUCTO"
+        inv.Opcion2.Checked = True
+        Ui.OnDialog = Sub(d As Form)
+                          Dim b = TryCast(d, GalbeRen.FrmBuscar)
+                          If b Is Nothing Then Return
+                          b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = prod).Cells(1)
+                          Run(b, "Datos_Busqueda_DoubleClick")
+                          If b.Visible Then b.Close()
+                      End Sub
+        inv.BtnBuscarProducto.PerformClick()
+        Assert.Equal(prod, inv.TxtProducto.Text)
+        Run(inv, "BtnAceptar_Click")
+        Ui.Pump()
+        Assert.Contains("Reporte generado exitosamente", Ui.Messages)
+        Dim fila = Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("L" & U)).Split(vbTab)
+        Assert.Equal({prod, "10", "22.046", "INGREDIENTES"}, {fila(0), fila(8), fila(10), fila(12)})
+    End Sub
+    <Fact>
+    Public Sub Requisicion_ImprimeLaEntradaSeleccionada()
+        Ui.Watch()
+        Dim prod = "PIMIENTA " & U
+        Producto(prod)
+        Dim lista = F.FrmListadoEntradasSalidas
+        lista.Show()
+        lista.MaskFfin.Text = Format(Today, "dd/MM/yyyy")
+        Run(lista, "BtnNuevo_Click")
+        Dim ci = F.FrmCompraIngredientes
+        ci.CmbConcenpto.Text = "REQ " & U
+        ci.cmbAlmacen.Text = "INGREDIENTES"
+        Run(ci, "BtnGuardar_Click")
+        Dim folio = CInt(ci.LblFolio.Text)
+        GalbeRen.Modulo.referencia = "INGREDIENTES"
+        ci.TxtProducto.Text = prod : ci.TxtLote.Text = "L" & U : ci.TxtBin.Text = "B2" : ci.TxtCantidad.Text = "22.046"
+        Run(ci, "BtnAgregar_Click")
+        ci.Close()
+        Dim fila = lista.DatosCombo.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(2).Value) = folio)
+        lista.DatosCombo.CurrentCell = fila.Cells(1)
+        lista.BtnExcel.PerformClick()
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None)
+        Assert.Contains("Bit 65 - Requerimiento", String.Join(vbLf, hoja))
+        Assert.Equal({"CONCEPTO:", "REQ " & U}, hoja(9).Split(vbTab).Skip(1).Take(2).ToArray())
+        Assert.Equal(CStr(folio), hoja(9).Split(vbTab)(10))
+        Assert.Equal({prod, "L" & U, "22.046", "10"}, {hoja(12).Split(vbTab)(1), hoja(12).Split(vbTab)(5), hoja(12).Split(vbTab)(7), hoja(12).Split(vbTab)(9)})
+    End Sub
+    <Fact>
+    Public Sub DistribuirLotes_ImprimeLaPapeletaDeUnaCapa()
+        Ui.Watch()
+        Producto("ACEITE " & U)
+        Ui.Exec("INSERT INTO Compras (Fecha, Folio) VALUES (@p0, 1)", New Date(2024, 3, 5))
+        Ui.Exec("INSERT INTO Detalle_Compra (Id_Compra, Codigo_producto, Producto, Id_UnidadMedida, Lote, Ubicacion, Fecha_Caducidad) VALUES ((SELECT MAX(Id_Compra) FROM Compras), @p0, @p1, 1002, @p2, 'RACK 3', @p3)", "C" & U, "ACEITE " & U, "L" & U, New Date(2025, 3, 5))
+        Ui.Exec("INSERT INTO Existencia_CapasProducto (Producto, Lote, Existencia, EstatusDistribuir, Id_DetalleCompra) VALUES (@p0, @p1, 60, 0, (SELECT Id_DetalleCompra FROM Detalle_Compra WHERE Lote = @p1))", "ACEITE " & U, "L" & U)
+        Dim d = F.FrmDistribuirLotes
+        d.Show()
+        d.TxtProducto.Text = "ACEITE " & U : d.TxtLote.Text = "L" & U : d.TxtTotal.Text = "60"
+        GalbeRen.Modulo.referenciaInteger = CInt(Ui.Scalar("SELECT Id_Capa FROM Existencia_CapasProducto WHERE Lote = @p0", "L" & U))
+        d.TxtCantidad.Text = "2"
+        Run(d, "BtnAgregar_Click")
+        Dim capa = CStr(d.Datos_CapturaEntrada(0, 1).Value)
+        Dim imprimir = d.Datos_CapturaEntrada.Columns("IMPRIMIR").Index
+        d.Datos_CapturaEntrada.CurrentCell = d.Datos_CapturaEntrada(imprimir, 1)
+        Run(d, "Datos_CapturaEntrada_CellClick", New DataGridViewCellEventArgs(imprimir, 1))
+        Assert.Contains("¿Deseas reimprimir papeleta?", Ui.Messages)
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("IDENTIFICA")
+        For Each valor In {capa, "C" & U, "ACEITE " & U, "L" & U, "LIBRAS", "RACK 3", "05-03-2024", "05-03-2025", "*" & capa & "*"}
+            Assert.Contains(vbTab & valor & vbTab, hoja & vbTab)
+        Next
+    End Sub
+    <Fact>
+    Public Sub InventarioActual_UnRenglonPorLoteConSuExistencia()
+        Ui.Watch()
+        Dim prod = "CLAVO " & U
+        Dim id = Producto(prod)
+        For Each lbs In {10D, 20D}
+            Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Id_Documento, ExistenciaKGS, Almacen, NoSaco) VALUES (@p0, @p1, @p2, @p3, 1, @p4, 'INGREDIENTES', '1')", id, "L" & U, lbs, Today, lbs / 2D)
+        Next
+        Dim inv = F.FrmInventarioActual
+        inv.Show()
+        inv.Opcion1.Checked = True
+        Run(inv, "BtnAceptar_Click")
+        Ui.Pump()
+        Assert.Contains("Reporte generado exitosamente", Ui.Messages)
+        Dim filas = Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.Contains("L" & U)).ToArray()
+        Assert.Single(filas)
+        Dim c = filas(0).Split(vbTab)
+        Assert.Equal({prod, "L" & U, "15", "30", "INGREDIENTES"}, {c(0), c(4), c(6), c(8), c(10)})
+    End Sub
+    <Fact>
+    Public Sub CatalogoUbicaciones_GuardaModificaYRechazaDuplicado()
+        Ui.Watch()
+        Dim c = F.FrmCatalogoUbicaciones
+        c.Show()
+        Run(c, "BtnGuardar_Click")
+        Assert.Contains("Necesita completar todos los campos para continuar con el registro", Ui.Messages)
+        c.TxtCodigo.Text = "PC" & U : c.TxtNombre.Text = "BASCULA " & U
+        Run(c, "BtnGuardar_Click")
+        c.TxtCodigo.Text = "PC" & U : c.TxtNombre.Text = "OTRA"
+        Run(c, "BtnGuardar_Click")
+        Assert.Contains("Ya existe un punto de control con el mismo codigo", Ui.Messages)
+        Dim fila = c.Datos_PControl.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "PC" & U)
+        c.Datos_PControl.CurrentCell = fila.Cells(1)
+        Run(c, "Datos_PControl_Click")
+        c.TxtNombre.Text = "ANDEN " & U
+        Run(c, "BtnModificar_Click")
+        Assert.Equal("ANDEN " & U, Ui.Scalar("SELECT Nombre FROM Rec_PuntosControl WHERE Codigo = @p0", "PC" & U))
+    End Sub
+    <Fact>
+    Public Sub Almacen2Controlado_IngredientesYMaterialesDeLaProduccion()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
+        Dim ing = Producto("ACHIOTE " & U)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F2" & U)
+        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "F2" & U))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 40)", ing, formula)
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Tapa " & U, "T" & U)
+        Dim tapa = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Tapa " & U))
+        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Tipo_Proceso) VALUES (@p0, @p1, 'PRODUCCION')", folio, fecha)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, @p1, @p2, 200, @p3)", folio, formula, U, fecha)
+        Dim dpp = CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", U))
+        Ui.Exec("INSERT INTO Detalle_PresentacionesPiezas (Id_PresentacionProduccion, PiezasEnviadas, Presentacion, Fecha) VALUES (@p0, 120, '8 ONZAS', @p1)", dpp, fecha)
+        Ui.Exec("INSERT INTO Lotificacion_Materiales (Id_Producto, Producto, Id_PresentacionPiezas) VALUES (@p0, @p1, (SELECT Id_DetallePresentacionPiezas FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = @p2))", tapa, "Tapa " & U, dpp)
+        Dim r = F.FrmAlmacen2Controlado
+        r.Show()
+        r.DTPFechaInicio.Value = fecha.AddDays(1)
+        r.DTPFechaFin.Value = fecha
+        Run(r, "BtnAceptar_Click")
+        Assert.Contains("Rango de fecha incorrecto", Ui.Messages)
+        r.DTPFechaInicio.Value = fecha
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("ALMAC")
+        ' 40 % of the 200 lb batch; one cap per piece sent.
+        Assert.Contains("C" & U & vbTab & "ACHIOTE " & U & vbTab & vbTab & vbTab & "80" & vbTab & "36.2874", hoja)
+        Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "120" & vbTab & "PIEZAS", hoja)
+        Assert.Contains("Total Piezas Envasadas" & vbTab & vbTab & "120", hoja)
+    End Sub
+    ''' <summary>A lot in an older year's database (BD_GalbeRen22 or BD_GalbeRen): a 40 % one-ingredient formula,
+    ''' its presentation, batch and packing, and one packing material; returns the batch id.</summary>
+    Private Function LoteAnterior(db As String, fecha As Date) As Integer
+        Dim t = db & ".dbo."
+        Ui.Exec("INSERT INTO " & t & "Catalogo_UnidadMedida (Unidad_Medida) VALUES (@p0)", "PZA" & U)
+        Dim um = CInt(Ui.Scalar("SELECT Id_UnidadMedida FROM " & t & "Catalogo_UnidadMedida WHERE Unidad_Medida = @p0", "PZA" & U))
+        Ui.Exec("INSERT INTO " & t & "Catalogo_Productos (Nombre_Producto, Calidad_Producto, Id_UnidadMedida, CodigoInterno) VALUES (@p0, 'INGREDIENTES', @p1, @p2)", "SAL " & U, um, "C" & U)
+        Ui.Exec("INSERT INTO " & t & "Catalogo_Productos (Nombre_Producto, Calidad_Producto, Id_UnidadMedida, CodigoInterno) VALUES (@p0, 'M. Envasado', @p1, @p2)", "Vaso " & U, um, "M" & U)
+        Ui.Exec("INSERT INTO " & t & "Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F" & U)
+        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM " & t & "Catalogo_Formulas WHERE Nombre_Formula = @p0", "F" & U))
+        Ui.Exec("INSERT INTO " & t & "Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES ((SELECT Id_Producto FROM " & t & "Catalogo_Productos WHERE Nombre_Producto = @p0), @p1, 40)", "SAL " & U, formula)
+        Ui.Exec("INSERT INTO " & t & "Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Codigo_Presentacion) VALUES (@p0, 8, @p1, @p0)", "P" & U, um)
+        Ui.Exec("INSERT INTO " & t & "Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, @p0, @p1, @p2)", formula, U, fecha)
+        Dim dpp = CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM " & t & "Detalle_PresentacionesProduccion WHERE No_Batch = @p0", U))
+        Ui.Exec("INSERT INTO " & t & "Envazado_Lotes (Id_Lotificacion, Id_Lote, Presentacion, Id_PresentacionProduccion) VALUES (1, @p0, @p1, @p2)", U, "P" & U, dpp)
+        Ui.Exec("INSERT INTO " & t & "Lotificacion_Materiales (Id_Producto, Producto, Id_PresentacionProduccion) VALUES ((SELECT Id_Producto FROM " & t & "Catalogo_Productos WHERE Nombre_Producto = @p0), @p0, @p1)", "Vaso " & U, dpp)
+        Return dpp
+    End Function
+    <Fact>
+    Public Sub ReporteSalidas_Desecho2022LeeLaBaseDe2022()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim dpp = LoteAnterior("BD_GalbeRen22", fecha)
+        Ui.Exec("INSERT INTO BD_GalbeRen22.dbo.Piezas_Desecho (Lote, Presentacion, Piezas, Libras, OrigenDesecho, Fecha, Id_Producto, Id_PresentacionProduccion) VALUES (@p0, @p1, 100, 50, 'PT', @p2, 0, @p3)", U, "P" & U, fecha, dpp)
+        Dim r = F.FrmMaterialIngredienteSalida
+        r.Show()
+        r.DTPFechaInicio.Value = fecha
+        r.DTPFechaFin.Value = fecha
+        r.CmbTipoSalida.Text = "SALIDA DE DESECHO"
+        r.Rb2022.Checked = True
+        Run(r, "BtnAceptar2_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("DESECHO")
+        ' 40 % of 50 lb of waste, and one cup for each of the 100 pieces.
+        Assert.Contains("C" & U & vbTab & "SAL " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
+        Assert.Contains("M" & U & vbTab & "Vaso " & U & vbTab & vbTab & vbTab & vbTab & "100" & vbTab & "PZA" & U, hoja)
+    End Sub
+    <Fact>
+    Public Sub ReporteReprocesos_Reproceso2021LeeLaBaseDe2021()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim dpp = LoteAnterior("BD_GalbeRen", fecha)
+        Ui.Exec("INSERT INTO BD_GalbeRen.dbo.Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, OrigenReproceso, Piezas, Id_Producto, Fecha, Tipo_Reproceso) VALUES (@p0, @p1, @p2, 50, 'PT', 100, 0, @p3, 'REPROCESO 1')", dpp, U, "P" & U, fecha)
+        Dim r = F.FrmMaterialIngredienteReproceso
+        r.Show()
+        r.DTPFechaInicio.Value = fecha
+        r.DTPFechaFin.Value = fecha
+        r.CmbTipoProceso.Text = "REPROCESO 1 Y PULPA"
+        r.Rb2021.Checked = True
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPROCESO 1")
+        Assert.Contains("C" & U & vbTab & "SAL " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
+        Assert.Contains("M" & U & vbTab & "Vaso " & U & vbTab & vbTab & vbTab & vbTab & "100" & vbTab & "PZA" & U, hoja)
     End Sub
 End Class

@@ -18,7 +18,7 @@ Namespace Microsoft.Office.Interop.Excel
         Friend Clipboard As Object
         Friend BookCount As Integer
         Private Shared FileCount As Integer
-        Private _visible, _interactive As Boolean
+        Private _visible As Boolean, _interactive As Boolean = True
 
         Public Property WindowState As XlWindowState
         Public Property Cursor As XlMousePointer
@@ -47,13 +47,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public ReadOnly Property Cells As Range
-            Get
-                Return Active.ActiveSheet.Cells
-            End Get
-        End Property
-
-        ''' <summary>Cleared (False or 0) once a copy has been pasted.</summary>
+        ''' <summary>Set to False (0) it forgets what was copied.</summary>
         Public Property CutCopyMode As Object
             Get
                 Return Clipboard IsNot Nothing
@@ -138,18 +132,6 @@ Namespace Microsoft.Office.Interop.Excel
         Friend Sub New(app As Application)
             Me.App = app
         End Sub
-
-        Default Public ReadOnly Property Item(Index As Object) As Workbook
-            Get
-                Return If(TypeOf Index Is String, App.Books.First(Function(b) b.Name = CStr(Index)), App.Books(CInt(Index) - 1))
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return App.Books.Count
-            End Get
-        End Property
 
         ''' <summary>A new workbook, named Libro1, Libro2... as Spanish Excel does, with one sheet, Hoja1.</summary>
         Public Function Add(Optional Template As Object = Nothing) As Workbook

@@ -249,12 +249,21 @@ Namespace Microsoft.Office.Interop.Excel
         Private Shared Sub Put(cell As IXLCell, v As Object)
             Dim s = TryCast(v, String)
             If s IsNot Nothing AndAlso s.Length > 1 AndAlso s(0) = "="c Then
+                Try
+                    cell.Worksheet.Workbook.Evaluate(s.Substring(1))
+                Catch ex As CalcEngine.ExpressionParseException ' what is no formula stays text
+                    cell.Value = s
+                    Return
+                Catch ex As Exception ' a formula that needs its cell to be worked out
+                End Try
                 cell.FormulaA1 = s
                 Return
             End If
             If s IsNot Nothing AndAlso s.StartsWith("'") Then v = s.Substring(1)
             If TypeOf v Is DBNull Then v = Nothing
             If TypeOf v Is Char Then v = v.ToString()
+            ' An error value (#N/A past an array laid over a larger range) stays an error, not its number.
+            If TypeOf v Is XLError Then cell.Value = DirectCast(v, XLError) : Return
             If v IsNot Nothing AndAlso Not TypeOf v Is String AndAlso Not TypeOf v Is Boolean AndAlso IsNumeric(v) Then v = CDbl(v)
             cell.Value = XLCellValue.FromObject(v)
         End Sub
@@ -291,7 +300,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Dim rich = Ws.Cell(R1, C1).GetRichText()
                 Start = Math.Min(Math.Max(Start, 1), rich.Length)
                 If Length < 0 OrElse Start - 1 + Length > rich.Length Then Length = rich.Length - Start + 1
-                Return New Characters With {.Font = New Font(rich.Substring(Start - 1, Length).Cast(Of IXLFontBase)().ToArray())}
+                Return New Characters(New Font(rich.Substring(Start - 1, Length).Cast(Of IXLFontBase)().ToArray()))
             End Get
         End Property
 
@@ -305,7 +314,7 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>xlCenter, xlLeft, xlRight (XlHAlign or Constants).</summary>
         Public Property HorizontalAlignment As Object
             Get
-                Return HAligns.First(Function(p) p.Value = Style().Alignment.Horizontal).Key
+                Return HAligns.FirstOrDefault(Function(p) p.Value = Style().Alignment.Horizontal).Key
             End Get
             Set(value As Object)
                 Style().Alignment.Horizontal = HAligns(CInt(value))
@@ -314,7 +323,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public Property VerticalAlignment As Object
             Get
-                Return VAligns.First(Function(p) p.Value = Style().Alignment.Vertical).Key
+                Return VAligns.FirstOrDefault(Function(p) p.Value = Style().Alignment.Vertical).Key
             End Get
             Set(value As Object)
                 Style().Alignment.Vertical = VAligns(CInt(value))
@@ -459,7 +468,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Friend Shared Function Bgr(c As XLColor) As Integer
             If c.ColorType <> XLColorType.Color Then Return &HFFFFFF
-            Return c.Color.R Or (c.Color.G << 8) Or (CInt(c.Color.B) << 16)
+            Return CInt(c.Color.R) Or (CInt(c.Color.G) << 8) Or (CInt(c.Color.B) << 16)
         End Function
     End Class
 
@@ -654,7 +663,11 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Characters
-        Public Property Font As Font
+        Public ReadOnly Property Font As Font
+
+        Friend Sub New(font As Font)
+            Me.Font = font
+        End Sub
     End Class
 
     Public Class FormatConditions
@@ -668,13 +681,18 @@ Namespace Microsoft.Office.Interop.Excel
         Public Function Add(Type As XlFormatConditionType, Optional [Operator] As Object = Nothing, Optional Formula1 As Object = Nothing, Optional Formula2 As Object = Nothing) As FormatCondition
             If Type <> XlFormatConditionType.xlCellValue OrElse CInt([Operator]) <> XlFormatConditionOperator.xlEqual Then Throw New NotSupportedException("Only xlCellValue/xlEqual rules are supported")
             Dim s = Cells.AddConditionalFormat().WhenEquals(CStr(Formula1))
-            Return New FormatCondition With {.Font = New Font(s.Font), .Interior = New Interior(s.Fill)}
+            Return New FormatCondition(s)
         End Function
     End Class
 
     Public Class FormatCondition
-        Public Property Font As Font
-        Public Property Interior As Interior
+        Public ReadOnly Property Font As Font
+        Public ReadOnly Property Interior As Interior
+
+        Friend Sub New(style As IXLStyle)
+            Font = New Font(style.Font)
+            Interior = New Interior(style.Fill)
+        End Sub
     End Class
 
 End Namespace

@@ -16,8 +16,7 @@ Namespace Microsoft.Office.Interop.Excel
         Friend ReadOnly SheetList As New List(Of Worksheet)
         Friend ActiveSheet As Worksheet
         Friend SheetCount As Integer
-
-        Public Property Name As String
+        Friend Name As String
 
         Friend Sub New(app As Application, wb As XLWorkbook, name As String)
             Me.App = app
@@ -71,8 +70,8 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub ExportAsFixedFormat(Type As XlFixedFormatType, Optional Filename As Object = Nothing, Optional Quality As Object = Nothing,
                                        Optional IncludeDocProperties As Object = Nothing, Optional IgnorePrintAreas As Object = Nothing,
                                        Optional From As Object = Nothing, Optional [To] As Object = Nothing, Optional OpenAfterPublish As Object = Nothing)
-            Dim file = If(CStr(Filename), Name)
-            If Path.GetExtension(file.Split("\"c, "/"c).Last()) = "" Then file &= ".pdf"
+            Dim target = If(CStr(Filename), Name)
+            If Path.GetExtension(target.Split("\"c, "/"c).Last()) = "" Then target &= ".pdf"
             If GlobalFontSettings.FontResolver Is Nothing Then GlobalFontSettings.FontResolver = New Fonts()
             Dim first = If(From Is Nothing, 1, CInt(From)), last = If([To] Is Nothing, Integer.MaxValue, CInt([To]))
             Dim doc As New PdfDocument(), pageNo = 0
@@ -86,7 +85,9 @@ Namespace Microsoft.Office.Interop.Excel
                 For c = 1 To lastCol
                     x(c + 1) = x(c) + s.ColumnPoints(c)
                 Next
+                ' Scaled down to the page's width, as FitToPagesWide = 1 prints.
                 Dim k = Math.Min(1.0, (pageW - left - ps.Margins.Right * 72) / Math.Max(1.0, x(lastCol + 1)))
+                x = x.Select(Function(v) v * k).ToArray()
                 Dim g As XGraphics = Nothing, y = Double.MaxValue
                 For r = 1 To lastRow
                     Dim h = If(ws.Row(r).IsHidden, 0, ws.Row(r).Height) * k
@@ -113,9 +114,15 @@ Namespace Microsoft.Office.Interop.Excel
                             hh = Enumerable.Range(r, m.RowNumber - r + 1).Sum(Function(i) ws.Row(i).Height) * k
                         End If
                         Dim st = cell.Style, f = New XFont("Arial", Math.Max(1.0, st.Font.FontSize * k), If(st.Font.Bold, XFontStyleEx.Bold, XFontStyleEx.Regular))
-                        Dim fmt = If(st.Alignment.Horizontal = XLAlignmentHorizontalValues.Center, XStringFormats.Center,
-                                     If(st.Alignment.Horizontal = XLAlignmentHorizontalValues.Right, XStringFormats.CenterRight, XStringFormats.CenterLeft))
-                        g.DrawString(text, f, XBrushes.Black, New XRect(left + x(c) + 1, y, w - 2, hh), fmt)
+                        Dim place = New XRect(left + x(c) + 1, y, w - 2, hh), align = st.Alignment.Horizontal
+                        If st.Alignment.WrapText Then
+                            Dim lines As New Layout.XTextFormatter(g) With {.Alignment = If(align = XLAlignmentHorizontalValues.Center, Layout.XParagraphAlignment.Center,
+                                If(align = XLAlignmentHorizontalValues.Right, Layout.XParagraphAlignment.Right, Layout.XParagraphAlignment.Left))}
+                            lines.DrawString(s.CellText(r, c, False), f, XBrushes.Black, place)
+                        Else
+                            g.DrawString(text, f, XBrushes.Black, place, If(align = XLAlignmentHorizontalValues.Center, XStringFormats.Center,
+                                         If(align = XLAlignmentHorizontalValues.Right, XStringFormats.CenterRight, XStringFormats.CenterLeft)))
+                        End If
                     Next
                     y += h
                 Next
@@ -123,7 +130,7 @@ Namespace Microsoft.Office.Interop.Excel
                 If pageNo >= last Then Exit For
             Next
             If doc.PageCount = 0 Then doc.AddPage()
-            doc.Save(file)
+            doc.Save(target)
         End Sub
     End Class
 
@@ -157,12 +164,6 @@ Namespace Microsoft.Office.Interop.Excel
         Default Public ReadOnly Property Item(Index As Object) As Worksheet
             Get
                 Return If(TypeOf Index Is String, Book.SheetList.First(Function(s) s.Name = CStr(Index)), Book.SheetList(CInt(Index) - 1))
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Book.SheetList.Count
             End Get
         End Property
 

@@ -106,22 +106,24 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
 
         ''' <summary>The text a cell shows: formatted, formulas worked out; the hidden cells of a merged area show nothing.</summary>
-        Friend Function CellText(r As Integer, c As Integer) As String
+        Friend Function CellText(r As Integer, c As Integer, Optional oneLine As Boolean = True) As String
             Dim cell = Ws.Cell(r, c)
             If cell.IsMerged() AndAlso Not cell.MergedRange().FirstCell().Address.Equals(cell.Address) Then Return ""
             Dim text As String
             Try
                 Dim v = cell.Value
-                If v.IsDateTime AndAlso cell.Style.NumberFormat.Format = "" Then
+                If v.IsError Then
+                    text = v.ToString()
+                ElseIf v.IsDateTime AndAlso cell.Style.NumberFormat.Format = "" Then
                     Dim d = v.GetDateTime()
                     text = d.ToString("d", CultureInfo.CurrentCulture) & If(d.TimeOfDay = TimeSpan.Zero, "", d.ToString(" H:mm"))
                 Else
                     text = cell.GetFormattedString(CultureInfo.CurrentCulture)
                 End If
-            Catch ex As Exception
+            Catch ex As Exception ' a formula ClosedXML cannot read shows as written
                 text = "=" & cell.FormulaA1
             End Try
-            Return Regex.Replace(text, "[\t\r\n]+", " ")
+            Return If(oneLine, Regex.Replace(text, "[\t\r\n]+", " "), text.Replace(vbCr, ""))
         End Function
 
         ''' <summary>The sheet from A1 to its last used row and column, one line a row, cells split by tabs.</summary>
@@ -273,7 +275,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         Public Function Item(Index As Object) As Shape
-            Return If(TypeOf Index Is String, Sheet.ShapeList.First(Function(s) s.Name = CStr(Index)), Sheet.ShapeList(CInt(Index) - 1))
+            Return Sheet.ShapeList.First(Function(s) s.Name = CStr(Index))
         End Function
 
         ''' <summary>
@@ -295,8 +297,7 @@ Namespace Microsoft.Office.Interop.Excel
         Public Property Name As String
         Public Property Left As Single
         Public Property Top As Single
-        Public Property Width As Single
-        Public Property Height As Single
+        Friend Width, Height As Single
 
         Public Sub Copy()
             Sheet.Book.App.Clipboard = Me

@@ -340,7 +340,11 @@ Public Class Translator
         Dim distinct = If(fc.UniqueRowFilter = UniqueRowFilter.Distinct, "DISTINCT ", "")
         Dim over = If(fc.OverClause IsNot Nothing, " " & E(fc.OverClause), "")
         Select Case name
-            Case "ISNULL" : Return "IFNULL(" & args() & ")"
+            Case "ISNULL"
+                ' ISNULL has the first argument's type: the second is converted to it.
+                Dim t0 = TypeOfExpr(a(0))
+                If a.Count = 2 AndAlso t0 IsNot Nothing AndAlso Not t0.IsString Then Return "IFNULL(" & E(a(0)) & ", " & IsNullDefault(a(1), t0) & ")"
+                Return "IFNULL(" & args() & ")"
             Case "GETDATE", "SYSDATETIME", "CURRENT_TIMESTAMP", "SYSDATETIMEOFFSET" : Return "NOW(3)"
             Case "GETUTCDATE", "SYSUTCDATETIME" : Return "UTC_TIMESTAMP(3)"
             Case "LEN" : Return "CHAR_LENGTH(RTRIM(" & E(a(0)) & "))"
@@ -478,7 +482,28 @@ Public Class Translator
 
     ''' <summary>CONVERT/CAST, with the date styles the program uses (8/108 hh:mi:ss, 103 dd/mm/yyyy, 114 ...).</summary>
     Private Function Conv(dt As DataTypeReference, arg As ScalarExpression, style As ScalarExpression) As String
-        Dim t = TypeOfRef(dt)
+        Return ConvTo(TypeOfRef(dt), arg, style)
+    End Function
+
+    ''' <summary>ISNULL's second argument as the first argument's type t, as SQL Server converts it: '' is 0 for a
+    ''' number (SQL Server refuses it for a decimal), 1900-01-01 for a date. Text that cannot be converted stays as it is.</summary>
+    Private Function IsNullDefault(ex As ScalarExpression, t As TType) As String
+        Dim src = TypeOfExpr(ex)
+        If src Is Nothing OrElse src.Kind = t.Kind OrElse t.Kind = SqlKind.VarBinary OrElse t.Kind = SqlKind.Guid Then Return E(ex)
+        If src.IsNumeric AndAlso Not t.IsInteger Then Return E(ex)
+        If TypeOf ex Is StringLiteral Then
+            Dim s = DirectCast(ex, StringLiteral).Value
+            If (t.Kind = SqlKind.Decimal OrElse t.Kind = SqlKind.Money) AndAlso s.Trim() = "" Then Return Lit(0D, t)
+            Try
+                Return Lit(Coerce(s, t), t)
+            Catch ce As TsqlError
+                Return E(ex)
+            End Try
+        End If
+        Return ConvTo(t, ex, Nothing)
+    End Function
+
+    Private Function ConvTo(t As TType, arg As ScalarExpression, style As ScalarExpression) As String
         Dim src = TypeOfExpr(arg)
         Dim st = -1
         If style IsNot Nothing Then st = CInt(Val(E(style).Trim("("c, ")"c, " "c)))
@@ -543,7 +568,7 @@ Public Class Translator
             End If
             Return "CAST(" & EmitTo(arg, t) & " AS " & t.MariaCast() & ")"
         End If
-        If t.Kind = SqlKind.Bit Then Return "(CASE WHEN " & E(arg) & " IS NULL THEN NULL WHEN " & E(arg) & " IN ('true','1') OR " & E(arg) & " <> 0 THEN 1 ELSE 0 END)"
+        If t.Kind = SqlKind.Bit Then Return "(CASE WHEN " & E(arg) & " IS NULL THEN NULL WHEN CAST(" & E(arg) & " AS CHAR) IN ('true','1') OR " & E(arg) & " <> 0 THEN 1 ELSE 0 END)"
         If t.IsInteger AndAlso src IsNot Nothing AndAlso Not src.IsInteger AndAlso Not src.IsString Then Return "CAST(TRUNCATE(" & E(arg) & ", 0) AS SIGNED)"
         Return "CAST(" & E(arg) & " AS " & t.MariaCast() & ")"
     End Function
@@ -910,7 +935,11 @@ Public Class Translator
     ''' <summary>The name SQL Server gives a select-list column: its alias, else the column's name, else ''.</summary>
     Public Shared Function ElementName(s As SelectScalarExpression) As String
         If s.ColumnName IsNot Nothing Then Return s.ColumnName.Value
-        Dim c = TryCast(s.Expression, ColumnReferenceExpression)
+        Dim x = s.Expression
+        While TypeOf x Is ParenthesisExpression   ' distinct(col) names the column col
+            x = DirectCast(x, ParenthesisExpression).Expression
+        End While
+        Dim c = TryCast(x, ColumnReferenceExpression)
         If c IsNot Nothing AndAlso c.MultiPartIdentifier IsNot Nothing Then Return c.MultiPartIdentifier.Identifiers.Last().Value
         Return ""
     End Function
