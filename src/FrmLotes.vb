@@ -513,6 +513,10 @@ Public Class FrmLotes
     Private Sub formato_lotes()
         With Datos_Lotes
 
+            ' Mono's grid cannot end the edit that EditOnEnter opens, so it keeps the current
+            ' cell and fails to clear the columns under it; the edit is dropped first.
+            .CancelEdit()
+            .CurrentCell = Nothing
             .Columns.Clear()
             .Columns.Add("ID", "ID")
             .Columns.Add("FECHA", "FECHA LOTE")

@@ -15,10 +15,10 @@ Partial Public Class FrmPalletsLote
                 Dim Conexion As New SqlClient.SqlConnection
                 Conexion.ConnectionString = conection
                 Conexion.Open()
+                ICaja = Datos_Cajas.Item(0, e.RowIndex).Value
                 Dim comando12 As New SqlClient.SqlCommand("select Estado_Caja from Cajas_Pallet where Id_CajaPallet= @IdCaja", Conexion)
                 comando12.Parameters.AddWithValue("@IdCaja", ICaja)
                 If comando12.ExecuteScalar = "INCOMPLETO" Then
-                    ICaja = Datos_Cajas.Item(0, e.RowIndex).Value
                     ' Box weight in pounds is the sum over its joined rows of No_Piezas ×
                     ' Cantidad, with ounce amounts divided by 16. For example, rows of 10 × 8 oz
                     ' (80 / 16 = 5 lb) and 3 × 2 lb (6 lb) give 11 lb.

@@ -5,11 +5,6 @@ Imports GalbeRen
 Public Class PalletsTests
 
     Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms
-    Sub New() ' DIAG
-        Dim w = GetType(Ui).GetField("_Watcher", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
-        Dim t = If(w Is Nothing, Nothing, w.GetType().GetField("thread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(w))
-        IO.File.AppendAllText("/tmp/g5thr.log", Threading.Thread.CurrentThread.ManagedThreadId & " watcher:" & If(t Is Nothing, "-", CType(t, Threading.Thread).ManagedThreadId.ToString()) & vbLf)
-    End Sub
 
     ''' <summary>Raises a grid's CellClick on a cell, as a user's click does.</summary>
     Private Shared Sub ClickCelda(g As DataGridView, col As Integer, row As Integer)
@@ -77,35 +72,52 @@ Public Class PalletsTests
         End Try
     End Sub
 
+    ''' <summary>A 12 oz code of the test formula, 12 pieces a box, with its cap lot; and the pallet material.</summary>
+    Private Shared Function NuevoCodigo() As String
+        Dim codigo = "C" & DateTime.Now.ToString("HHmmssfff")
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Estatus, LoteTapa, Fajillas) VALUES ('GUACAMOLE 12 OZ', 12, 100, 12, (SELECT Id_UnidadMedida FROM Catalogo_UnidadMedida WHERE Unidad_Medida = 'ONZAS'), 1, @p0, 1, 'T-9', 1)", codigo)
+        If CInt(Ui.Scalar("SELECT COUNT(*) FROM Catalogo_Productos WHERE Nombre_Producto = 'TARIMA PRUEBA'")) = 0 Then Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto) VALUES ('TARIMA PRUEBA')")
+        Return codigo
+    End Function
+
+    ''' <summary>Adds the code to the open lot and picks it in the summary grid.</summary>
+    Private Shared Sub EligeCodigo(frm As FrmPalletsLote, codigo As String)
+        frm.CmbCodigoProducto.SelectedItem = frm.CmbCodigoProducto.Items.Cast(Of String).First(Function(i) i.Contains(codigo))
+        frm.BtnAgregarCodigoProducto.PerformClick()
+        ClickCelda(frm.Datos_ResumenPresentacion, 1, 0)
+    End Sub
+
+    ''' <summary>Registers a pallet of TARIMA PRUEBA and picks its row; returns its number.</summary>
+    Private Shared Function RegistraPallet(frm As FrmPalletsLote) As Integer
+        frm.Tabcontrol.SelectedTab = frm.Paletizado
+        Dim folio = CInt(Ui.Scalar("SELECT Folio_Pallet FROM Folios")) + 1
+        frm.CmbTarimas.Text = "TARIMA PRUEBA"
+        frm.BtnRegistrarPallet.PerformClick()
+        ClickCelda(frm.Datos_Pallets, 1, frm.Datos_Pallets.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = folio).Index)
+        Return folio
+    End Function
+
     ' Job: add a product code to the lot, pick it, register a pallet with its pallet material and
     ' pack complete boxes into it; a pallet with boxes is not deleted.
     <Fact>
     Public Sub PalletsLote_RegistraPallet_y_AgregaCajas()
         Dim lote = "PC" & DateTime.Now.ToString("HHmmssfff")
-        Dim codigo = "C" & DateTime.Now.ToString("HHmmssfff")
+        Dim codigo = NuevoCodigo()
         Dim ids = LoteEnvasado(lote)
-        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Estatus) VALUES ('GUACAMOLE 12 OZ', 12, 100, 12, (SELECT Id_UnidadMedida FROM Catalogo_UnidadMedida WHERE Unidad_Medida = 'ONZAS'), 1, @p0, 1)", codigo)
-        If CInt(Ui.Scalar("SELECT COUNT(*) FROM Catalogo_Productos WHERE Nombre_Producto = 'TARIMA PRUEBA'")) = 0 Then Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto) VALUES ('TARIMA PRUEBA')")
         Ui.Watch()
-        Dim frm = AbrePalletsLote(ids(0), lote)
+        Dim frm = F.FrmPalletsLote
         Try
+            AbrePalletsLote(ids(0), lote)
             ClickCelda(frm.Datos_Lotes, 1, 1)
-            frm.CmbCodigoProducto.SelectedItem = frm.CmbCodigoProducto.Items.Cast(Of String).First(Function(i) i.Contains(codigo))
-            frm.BtnAgregarCodigoProducto.PerformClick()
+            EligeCodigo(frm, codigo)
             Assert.Equal(1, CInt(Ui.Scalar("SELECT COUNT(*) FROM Detalle_Envasado WHERE Id_Envasado = @p0 AND Codigo_Presentacion = @p1", ids(1), codigo)))
+            Assert.Equal(codigo, frm.Lblcodigopresentacion.Text)
             frm.BtnAgregarCodigoProducto.PerformClick()
             Assert.Contains("El codigo ya se encuentra en la lista", Ui.Messages)
-            ClickCelda(frm.Datos_ResumenPresentacion, 1, 0)
-            Assert.Equal(codigo, frm.Lblcodigopresentacion.Text)
 
-            frm.Tabcontrol.SelectedTab = frm.Paletizado
-            Dim folio = CInt(Ui.Scalar("SELECT Folio_Pallet FROM Folios")) + 1
-            frm.CmbTarimas.Text = "TARIMA PRUEBA"
-            frm.BtnRegistrarPallet.PerformClick()
+            Dim folio = RegistraPallet(frm)
             Assert.Equal("INCOMPLETO", Ui.Scalar("SELECT Estado_Pallet FROM Pallets_Lote WHERE No_Pallet = @p0", folio))
             Assert.Equal(1, CInt(Ui.Scalar("SELECT COUNT(*) FROM Detalle_MaterialPallet WHERE Id_Pallet = @p0 AND Producto = 'TARIMA PRUEBA'", folio)))
-            Dim fila = frm.Datos_Pallets.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = folio).Index
-            ClickCelda(frm.Datos_Pallets, 1, fila)
             frm.TxtCajasDescargar.Text = "2"
             frm.BtnAgregarDetPal.PerformClick()
             ' one row holds the boxes packed at once, with their pieces
@@ -119,6 +131,154 @@ Public Class PalletsTests
         Finally
             frm.Close()
         End Try
+    End Sub
+
+    ' Job: a combined box is filled piece by piece until complete, a MIX box is filled and marked
+    ' complete from its check column (its pounds from its pieces), and the pallet closes only once
+    ' no box is left incomplete.
+    <Fact>
+    Public Sub PalletsLote_CajasCombinadaYMix_y_CierraPallet()
+        Dim lote = "PX" & DateTime.Now.ToString("HHmmssfff")
+        Dim codigo = NuevoCodigo()
+        Dim ids = LoteEnvasado(lote)
+        Ui.Watch()
+        Dim frm = F.FrmPalletsLote
+        Try
+            AbrePalletsLote(ids(0), lote)
+            ClickCelda(frm.Datos_Lotes, 1, 1)
+            EligeCodigo(frm, codigo)
+            Dim folio = RegistraPallet(frm)
+            Dim caja = Function(tipo As String) frm.Datos_Cajas.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(5).Value) = tipo).Index
+
+            frm.CheckCaja.Checked = True
+            frm.TxtCajasDescargar.Text = "1"
+            frm.BtnAgregarDetPal.PerformClick()
+            Assert.Equal("INCOMPLETO", Ui.Scalar("SELECT Estado_Caja FROM Cajas_Pallet WHERE Id_Pallet = @p0 AND Caja_Combinada = 'SI'", folio))
+            frm.Datos_Cajas.CurrentCell = frm.Datos_Cajas.Item(1, caja("SI"))
+            frm.TxtPiezasDescargar.Text = "12"
+            frm.Button3.PerformClick()
+            Assert.Equal("COMPLETO", Ui.Scalar("SELECT Estado_Caja FROM Cajas_Pallet WHERE Id_Pallet = @p0 AND Caja_Combinada = 'SI'", folio))
+            Assert.Equal(12, CInt(Ui.Scalar("SELECT SUM(No_Piezas) FROM Piezas_Cajas WHERE Id_Pallet = @p0", folio)))
+
+            frm.CheckMix.Checked = True
+            frm.TxtCajasDescargar.Text = "2"
+            frm.BtnAgregarDetPal.PerformClick()
+            frm.Datos_Cajas.CurrentCell = frm.Datos_Cajas.Item(1, caja("MIX"))
+            frm.TxtPiezasDescargar.Text = "5"
+            frm.Button3.PerformClick()
+            Assert.Equal(5, CInt(Ui.Scalar("SELECT No_Piezas FROM Cajas_Pallet WHERE Id_Pallet = @p0 AND Caja_Combinada = 'MIX'", folio)))
+            Assert.Equal(17, CInt(Ui.Scalar("SELECT Pzas_EmpacadasDescargadas FROM Envazado_Lotes WHERE Id_Envasado = @p0", ids(1))))
+
+            Dim fila = frm.Datos_Pallets.CurrentRow.Index
+            ClickCelda(frm.Datos_Pallets, 5, fila)
+            Assert.Contains("El Pallet contiene cajas incompletas, favor de verificar", Ui.Messages)
+            ClickCelda(frm.Datos_Cajas, 11, caja("MIX"))
+            Assert.Contains("LA CAJA SE HA COMPLETADO", Ui.Messages)
+            Assert.Equal(3.75D, CDec(Ui.Scalar("SELECT Libras FROM Cajas_Pallet WHERE Id_Pallet = @p0 AND Caja_Combinada = 'MIX'", folio)))
+            ClickCelda(frm.Datos_Pallets, 5, fila)
+            Assert.Equal("COMPLETO", Ui.Scalar("SELECT Estado_Pallet FROM Pallets_Lote WHERE No_Pallet = @p0", folio))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ' Job: secondary packing of the picked code is recorded with the cap lot of its catalog row,
+    ' and removed again.
+    <Fact>
+    Public Sub PalletsLote_EmpaqueSecundario_AgregaYQuita()
+        Dim lote = "PS" & DateTime.Now.ToString("HHmmssfff")
+        Dim codigo = NuevoCodigo()
+        Dim ids = LoteEnvasado(lote)
+        Ui.Watch()
+        Dim frm = F.FrmPalletsLote
+        Try
+            AbrePalletsLote(ids(0), lote)
+            ClickCelda(frm.Datos_Lotes, 1, 1)
+            EligeCodigo(frm, codigo)
+            frm.TxtSecEtiquetado.Text = "10"
+            frm.TxtSecTapadas.Text = "9"
+            frm.TxtSecEnfajillado.Text = "8"
+            frm.TxtTempSecundario.Text = "5"
+            frm.DTSecInicio.Value = Date.Today.AddHours(8)
+            frm.DTSecFin.Value = Date.Today.AddHours(8).AddMinutes(20)
+            frm.BtnAgregarSecundario.PerformClick()
+            Assert.Equal("T-9", Ui.Scalar("SELECT LoteTapa FROM Piezas_EmpSecundario WHERE Codigo_Presentacion = @p0 AND Lote = @p1 AND PzasEtiquetadas = 10 AND TiempoAcum = 20", codigo, lote))
+            Assert.Equal("10", frm.LblPzasTEtiq.Text)
+            frm.Datos_Secundario.CurrentCell = frm.Datos_Secundario.Item(1, 0)
+            frm.BtnEliminarSecundario.PerformClick()
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Piezas_EmpSecundario WHERE Codigo_Presentacion = @p0", codigo)))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Opens a fresh lot, fills an entry of it, adds it and checks its row (query on @p0 Id_Envasado,
+    ''' @p1 lot, @p2 presentation id) and the lot's total column; then removes it (confirmed) and checks both again.</summary>
+    Private Sub EntradaDelLote(llena As Action(Of FrmPalletsLote), agrega As Func(Of FrmPalletsLote, Button), quita As Func(Of FrmPalletsLote, Button), grid As Func(Of FrmPalletsLote, DataGridView), filas As String, total As String, piezas As Integer)
+        Dim lote = "PE" & DateTime.Now.ToString("HHmmssfff")
+        Dim ids = LoteEnvasado(lote)
+        Ui.Watch()
+        Dim frm = F.FrmPalletsLote
+        Try
+            AbrePalletsLote(ids(0), lote)
+            ClickCelda(frm.Datos_Lotes, 1, 1)
+            llena(frm)
+            agrega(frm).PerformClick()
+            Assert.Equal(1, CInt(Ui.Scalar(filas, ids(1), lote, ids(0))))
+            Assert.Equal(piezas, CInt(Ui.Scalar("SELECT " & total & " FROM Envazado_Lotes WHERE Id_Envasado = @p0", ids(1))))
+            Ui.Answer = DialogResult.OK
+            grid(frm).CurrentCell = grid(frm).Item(1, 0)
+            quita(frm).PerformClick()
+            Assert.Equal(0, CInt(Ui.Scalar(filas, ids(1), lote, ids(0))))
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT " & total & " FROM Envazado_Lotes WHERE Id_Envasado = @p0", ids(1))))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ' Job: pressurized pieces (recoded) are added to the lot and removed.
+    <Fact>
+    Public Sub PalletsLote_Presurizado_AgregaYQuita()
+        EntradaDelLote(Sub(f)
+                           f.TxtPzasPresurizadas.Text = "20"
+                           f.TxtLbsPresurizadas.Text = "15"
+                           f.ChkRecodificado.Checked = True
+                       End Sub,
+                       Function(f) f.Button6, Function(f) f.Button5, Function(f) f.Datos_Presurizado,
+                       "SELECT COUNT(*) FROM Piezas_Presurizadas WHERE Id_Envasado = @p0 AND Lote = @p1 AND PiezasPresurizadas = 20 AND Observaciones = 'RECODIFICADO'", "Pzas_Prezurizadas", 20)
+    End Sub
+
+    ' Job: a reprocess entry of the lot ('PT', with the type and motive Load selects) is added and removed.
+    <Fact>
+    Public Sub PalletsLote_Reproceso_AgregaYQuita()
+        EntradaDelLote(Sub(f)
+                           f.TxtReprocesoT.Text = "5"
+                           f.TxtLibrasReprocesoT.Text = "3.75"
+                       End Sub,
+                       Function(f) f.Button9, Function(f) f.Button8, Function(f) f.Datos_Reproceso,
+                       "SELECT COUNT(*) FROM Reproceso WHERE Id_PresentacionProduccion = @p2 AND Lote = @p1 AND Piezas = 5 AND OrigenReproceso = 'PT' AND Tipo_Reproceso = 'REPROCESO ENV. A CAMARAS' AND motivo = 'RESELLADO'", "Reproceso", 5)
+    End Sub
+
+    ' Job: a discard entry of the lot ('PT') is added and removed.
+    <Fact>
+    Public Sub PalletsLote_Desecho_AgregaYQuita()
+        EntradaDelLote(Sub(f)
+                           f.TxtPzasDesecho.Text = "4"
+                           f.TxtLibrasDesecho.Text = "3"
+                       End Sub,
+                       Function(f) f.Button11, Function(f) f.Button10, Function(f) f.Datos_Desecho,
+                       "SELECT COUNT(*) FROM Piezas_Desecho WHERE Id_Envasado = @p0 AND Lote = @p1 AND Piezas = 4 AND OrigenDesecho = 'PT'", "Desecho", 4)
+    End Sub
+
+    ' Job: a sample of the lot is added and removed.
+    <Fact>
+    Public Sub PalletsLote_Muestras_AgregaYQuita()
+        EntradaDelLote(Sub(f)
+                           f.TxtPzasMuestra.Text = "3"
+                           f.TxtLibrasMuestra.Text = "2.25"
+                       End Sub,
+                       Function(f) f.Button13, Function(f) f.Button12, Function(f) f.Datos_Muestra,
+                       "SELECT COUNT(*) FROM Piezas_Muestra WHERE Id_Envasado = @p0 AND Lote = @p1 AND Piezas = 3", "Muestras", 3)
     End Sub
 
     ' Job: the packing-material lots of a formula, opened from FrmPalletsLote, are saved through

@@ -18,20 +18,30 @@ Public Class ProductionTests
         F.FrmProduccionEnvasado = Nothing
         F.FrmListadoBatchxDIa = Nothing
         F.FrmLotes = Nothing
+        F.FrmMaterialReproceso = Nothing
+        F.FrmPresentacionReproceso = Nothing
+        F.FrmLotesReproceso2 = Nothing
+        F.FrmLotesReproceso = Nothing
+        F.FrmAdicionReproceso2 = Nothing
     End Sub
 
     ''' <summary>Calls a form's event handler as its control would.</summary>
-    Private Shared Sub Run(target As Object, handler As String, Optional e As EventArgs = Nothing)
-        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {Nothing, If(e, EventArgs.Empty)})
+    Private Shared Sub Run(target As Object, handler As String, Optional e As EventArgs = Nothing, Optional sender As Object = Nothing)
+        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {sender, If(e, EventArgs.Empty)})
     End Sub
 
     ''' <summary>Handles each modal form once, after the watcher's tick, so that the message boxes
-    ''' it opens are answered too.</summary>
+    ''' it opens are answered too; a failing handler closes the form, so the test does not hang.</summary>
     Private Sub OnEachDialog(act As Action(Of Form))
         Dim seen As New HashSet(Of Form)
         Ui.OnDialog = Sub(d)
-                          IO.File.AppendAllText("/tmp/g3log.txt", "dlg " & d.GetType().Name & " " & d.Text & " msgs=" & String.Join("|", Ui.Messages) & vbLf)
-                          If seen.Add(d) Then d.BeginInvoke(Sub() act(d))
+                          If seen.Add(d) Then d.BeginInvoke(Sub()
+                                                                Try
+                                                                    act(d)
+                                                                Catch ex As Exception
+                                                                    d.Close()
+                                                                End Try
+                                                            End Sub)
                       End Sub
     End Sub
 
@@ -478,11 +488,144 @@ Public Class ProductionTests
                  End Sub,
              Sub(t)
                  t.cmbTraspasos.SelectedItem = "1 + D"
-                 Run(t, "dgvTraspasos_CellContentClick", New DataGridViewCellEventArgs(t.dgvTraspasos.Columns("btnDevolver").Index, 0))
+                 Run(t, "dgvTraspasos_CellContentClick", New DataGridViewCellEventArgs(t.dgvTraspasos.Columns("btnDevolver").Index, 0), t.dgvTraspasos)
              End Sub)
         Assert.Contains("Acción Completa", Ui.Messages)
         Assert.Equal(100D, Stock(existencia))
         Assert.Equal(0D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Lote = @p0 AND Almacen = 'I+D'", "L" & U)))
         Assert.Equal(0, Id("SELECT count(*) FROM TraspasosImD WHERE IExistencia = @p0", existencia))
+    End Sub
+
+    <Fact>
+    Public Sub PackingTimesAreUpdatedOnEveryBasketOfTheMixer()
+        Catalogs()
+        Dim pe = NewRun()
+        Run(pe, "Button2_Click_2")
+        Assert.Contains("Selecciona la presentacion para actualizar las horas", Ui.Messages)
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        AddPieces(pe, "10")
+        AddPieces(pe, "6")
+        pe.DTHInicio.Value = Today.AddHours(11)
+        pe.DTHFin.Value = Today.AddHours(11).AddMinutes(30).AddSeconds(15)
+        Run(pe, "Button2_Click_2")
+        Assert.Contains("Informacion actualizada!!", Ui.Messages)
+        Assert.Equal(2, Id("SELECT count(*) FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = @p0 AND TiempoEnvasado = 30.15", mezcladora))
+        Assert.Equal(11, CDate(Ui.Scalar("SELECT max(HoraIniEnvasado) FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = @p0", mezcladora)).Hour)
+    End Sub
+
+    <Fact>
+    Public Sub AjusteCellEditSavesTheAdjustmentAndTheShrinkage()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        Dim col = pe.DatosPresentaciones.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.HeaderText = "Ajuste(LB)").Index
+        pe.DatosPresentaciones.CurrentCell = pe.DatosPresentaciones(col, 0)
+        pe.DatosPresentaciones(col, 0).Value = "7"
+        Run(pe, "DatosPresentaciones_CellEndEdit", New DataGridViewCellEventArgs(col, 0))
+        Assert.Equal(7D, CDec(Ui.Scalar("SELECT AjusteAguacate FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", mezcladora)))
+        Assert.Equal(507D, CDec(Ui.Scalar("SELECT Merma FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", mezcladora)))
+    End Sub
+
+    ''' <summary>Fills FrmMaterialReproceso's send row (material, pieces, reason, basket) and adds it.</summary>
+    Private Sub Send(m As GalbeRen.FrmMaterialReproceso, piezas As String)
+        m.ComboMaterial.SelectedItem = Material
+        m.TxtCantidadProducto.Text = piezas
+        m.CmbMotivoRepro.SelectedIndex = 2
+        If m.CmbCanasto.Enabled AndAlso m.CmbCanasto.Items.Count > 0 Then m.CmbCanasto.SelectedIndex = 0
+        m.BtnAgregarPresentacion.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ReprocessToColdRoomsSendsPiecesOfThePickedPresentationAndPrintsItsSlip()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        AddPieces(pe, "10")
+        OnEachDialog(Sub(d)
+                         If TypeOf d Is GalbeRen.FrmPresentacionReproceso Then
+                             Dim p = DirectCast(d, GalbeRen.FrmPresentacionReproceso)
+                             p.ComboBox1.SelectedItem = "16 ONZAS"
+                             p.Button1.PerformClick()
+                         Else
+                             Dim m = DirectCast(d, GalbeRen.FrmMaterialReproceso)
+                             Send(m, "4")
+                             Dim col = m.DatosReproceso.Columns("IMPRIMIR").Index
+                             m.DatosReproceso.CurrentCell = m.DatosReproceso(0, 0)
+                             Run(m, "DatosReproceso_CellClick", New DataGridViewCellEventArgs(col, 0))
+                             Ui.Pump()
+                             m.Close()
+                         End If
+                     End Sub)
+        Run(pe, "BtnEnvRepro1_Click")
+        Assert.Equal(4D, CDec(Ui.Scalar("SELECT LibrasTotal FROM Reproceso WHERE Id_PresentacionProduccion = @p0 AND Tipo_Reproceso = 'REPROCESO ENV. A CAMARAS'", mezcladora)))
+        Assert.Equal("16 ONZAS", Ui.Scalar("SELECT Presentacion FROM Reproceso WHERE Id_PresentacionProduccion = @p0", mezcladora))
+        Assert.Equal(1, Id("SELECT No_Canasto FROM Reproceso WHERE Id_PresentacionProduccion = @p0", mezcladora))
+        Assert.Equal(4D, CDec(Ui.Scalar("SELECT ProductoAReprocesoLB FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", mezcladora)))
+        Dim hoja = Ui.ExcelSheet("IDENTIFICACION")
+        Assert.Contains("FORMULA " & U, hoja)
+        Assert.Contains("B" & U, hoja)
+        Assert.Contains("ENTREGO:", hoja)
+    End Sub
+
+    <Fact>
+    Public Sub ReprocessTwoIsSentOnlyWithItsDataComplete()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        AddPieces(pe, "10")
+        OnEachDialog(Sub(d)
+                         Dim m = DirectCast(d, GalbeRen.FrmMaterialReproceso)
+                         Send(m, "0")
+                         Send(m, "2")
+                         m.Close()
+                     End Sub)
+        pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas(1, 0)
+        Run(pe, "btnenvrepro2_Click")
+        Assert.Contains("Informacion incompleta, favor de verificar", Ui.Messages)
+        Assert.Equal(1, Id("SELECT count(*) FROM Reproceso WHERE Id_PresentacionProduccion = @p0 AND Tipo_Reproceso = 'REPROCESO 2'", mezcladora))
+        Assert.Equal(2D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_PresentacionProduccion = @p0", mezcladora)))
+    End Sub
+
+    ''' <summary>Sends pieces of the selected batch's presentation to reprocess 2, as btnenvrepro2 does.</summary>
+    Private Sub SendReprocessTwo(pe As GalbeRen.FrmProduccionEnvasado, piezas As String)
+        AddPieces(pe, "10")
+        OnEachDialog(Sub(d)
+                         Send(DirectCast(d, GalbeRen.FrmMaterialReproceso), piezas)
+                         d.Close()
+                     End Sub)
+        pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas(1, 0)
+        Run(pe, "btnenvrepro2_Click")
+    End Sub
+
+    <Fact>
+    Public Sub ReprocessTwoIsAddedToAnotherBatchWithinWhatIsLeft()
+        Catalogs()
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        SendReprocessTwo(pe, "2")
+        Dim reproceso = Id("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "B" & U)
+        Dim otra = AddBatch(pe, "C" & U)
+        SelectBatch(pe)
+        OnEachDialog(Sub(d)
+                         Dim r = DirectCast(d, GalbeRen.FrmLotesReproceso2)
+                         Dim fila = r.Datos_Reproceso.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = reproceso)
+                         r.Datos_Reproceso.CurrentCell = fila.Cells(0)
+                         Run(r, "Datos_Reproceso_Click")
+                         r.txtcantidad.Text = "5"
+                         r.BtnAgregar.PerformClick()
+                         r.txtcantidad.Text = "1.5"
+                         r.txtpzas.Text = "1"
+                         r.BtnAgregar.PerformClick()
+                         r.Close()
+                     End Sub)
+        Run(pe, "BtnReproceso2_Click")
+        Assert.Contains("La cantidad es mayor a la existencias, favor de verificar", Ui.Messages)
+        Assert.Equal(1.5D, CDec(Ui.Scalar("SELECT Libras FROM Reproceso_Agregado WHERE Id_Reproceso = @p0 AND Id_PresentacionProduccion = @p1", reproceso, otra)))
+        Assert.Equal(0.5D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
+        Assert.Equal(1.5D, CDec(Ui.Scalar("SELECT ReprocesoUtilizadoLB FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", otra)))
     End Sub
 End Class

@@ -526,7 +526,7 @@ Public Class WarehouseTests
         Assert.Equal({prod, "L" & U, "15", "30", "INGREDIENTES"}, {c(0), c(4), c(6), c(8), c(10)})
     End Sub
     <Fact>
-    Public Sub CatalogoUbicaciones_GuardaModificaYRechazaDuplicado()
+    Public Sub CatalogoUbicaciones_GuardaModificaYElimina()
         Ui.Watch()
         Dim c = F.FrmCatalogoUbicaciones
         c.Show()
@@ -543,6 +543,10 @@ Public Class WarehouseTests
         c.TxtNombre.Text = "ANDEN " & U
         Run(c, "BtnModificar_Click")
         Assert.Equal("ANDEN " & U, Ui.Scalar("SELECT Nombre FROM Rec_PuntosControl WHERE Codigo = @p0", "PC" & U))
+        c.Datos_PControl.CurrentCell = c.Datos_PControl.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "PC" & U).Cells(1)
+        Run(c, "Datos_PControl_Click")
+        Run(c, "BtnEliminar_Click")
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Rec_PuntosControl WHERE Codigo = @p0", "PC" & U)))
     End Sub
     <Fact>
     Public Sub Almacen2Controlado_IngredientesYMaterialesDeLaProduccion()

@@ -727,6 +727,12 @@ Public Class Executor
                 body = "VALUES " & String.Join(", ", v.RowValues.Select(Function(r) "(" & String.Join(", ", r.ColumnValues.Select(Function(e, i) tr.EmitTo(e, If(i < colTypes.Count, colTypes(i), Nothing)))) & ")"))
             End If
         ElseIf TypeOf spec.InsertSource Is SelectInsertSource Then
+            Dim qs = TryCast(DirectCast(spec.InsertSource, SelectInsertSource).Select, QuerySpecification)
+            For i = 0 To If(qs Is Nothing, 0, Math.Min(qs.SelectElements.Count, colTypes.Count)) - 1
+                Dim el = TryCast(qs.SelectElements(i), SelectScalarExpression)
+                ' a parameter or literal selected into a date or time column is converted as VALUES converts it
+                If el IsNot Nothing AndAlso (TypeOf el.Expression Is VariableReference OrElse TypeOf el.Expression Is StringLiteral) Then tr.Override(el.Expression) = tr.EmitTo(el.Expression, colTypes(i))
+            Next
             body = Cte(tr, s) & Sql(tr, DirectCast(spec.InsertSource, SelectInsertSource).Select)
         Else
             ' INSERT ... EXEC: the procedure's first result set becomes VALUES.
