@@ -19,7 +19,15 @@ Public Class PalletsTests
         ' a first lot of the same presentation, so that the picked lot's id and the presentation's differ
         Ui.Exec("INSERT INTO Envazado_Lotes(Id_Lote, Presentacion, OrigenPiezas, Id_PresentacionProduccion, Id_Formula, Pzas_Prezurizadas) VALUES (@p0, '12 ONZAS', 'ENVASADO', @p1, 1, 50)", lote & "B", dpp)
         Ui.Exec("INSERT INTO Envazado_Lotes(Id_Lote, Presentacion, OrigenPiezas, Id_PresentacionProduccion, Id_Formula, Pzas_Prezurizadas) VALUES (@p0, '12 ONZAS', 'ENVASADO', @p1, 1, 100)", lote, dpp)
-        Return {dpp, CInt(Ui.Scalar("SELECT Id_Envasado FROM Envazado_Lotes WHERE Id_Lote = @p0", lote))}
+        Dim envasado = CInt(Ui.Scalar("SELECT Id_Envasado FROM Envazado_Lotes WHERE Id_Lote = @p0", lote))
+        ' The lot click ignores a lot whose Id_Envasado equals LblIDMezcladora (the presentation's id). The two
+        ' counters can meet once other tests have added rows, so then the lot is added again under the next id.
+        If envasado = dpp Then
+            Ui.Exec("DELETE FROM Envazado_Lotes WHERE Id_Envasado = @p0", envasado)
+            Ui.Exec("INSERT INTO Envazado_Lotes(Id_Lote, Presentacion, OrigenPiezas, Id_PresentacionProduccion, Id_Formula, Pzas_Prezurizadas) VALUES (@p0, '12 ONZAS', 'ENVASADO', @p1, 1, 100)", lote, dpp)
+            envasado = CInt(Ui.Scalar("SELECT Id_Envasado FROM Envazado_Lotes WHERE Id_Lote = @p0", lote))
+        End If
+        Return {dpp, envasado}
     End Function
 
     ''' <summary>Opens FrmPalletsLote as BuscarLotesEnvasados does and picks the presentation as the FORMULAENVASADO
@@ -43,8 +51,9 @@ Public Class PalletsTests
         Dim lote = "PL" & DateTime.Now.ToString("HHmmssfff")
         Dim ids = LoteEnvasado(lote)
         Ui.Watch()
-        Dim frm = AbrePalletsLote(ids(0), lote)
+        Dim frm = F.FrmPalletsLote
         Try
+            AbrePalletsLote(ids(0), lote)
             Assert.Equal(2, frm.Datos_Lotes.RowCount)
             ClickCelda(frm.Datos_Lotes, 1, 1)
             Assert.Equal(CStr(ids(1)), frm.LblIDEnvazado.Text)

@@ -332,18 +332,31 @@ Public Class PurchasingLabTests
         ws.Cells(7, 22).Value = lote
         ws.Cells(7, 29).Value = 0.55
         wb.SaveAs(archivo)
-        ' The file dialog is answered with the workbook.
+        ' The file dialog is answered with the workbook, after the watcher's tick (so that it answers
+        ' the boxes the dialog may open); the dialog is closed whatever happens.
+        Dim fallo As Exception = Nothing
         Ui.OnDialog = Sub(frm)
                           Ui.OnDialog = Nothing
-                          Dim fd = frm.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
-                              Select(Function(f) f.GetValue(frm)).OfType(Of FileDialog).First()
-                          Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(fd)
-                          DirectCast(campo("fileNameComboBox"), Control).Text = archivo
-                          DirectCast(campo("openSaveButton"), Button).PerformClick()
+                          frm.BeginInvoke(Sub()
+                                              Try
+                                                  Dim fd = frm.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
+                                                      Select(Function(f) f.GetValue(frm)).OfType(Of FileDialog).First()
+                                                  Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(fd)
+                                                  ' Its folder first (Mono's dialog refuses a file while it shows a folder that is missing).
+                                                  For Each nombre In {IO.Path.GetDirectoryName(archivo), archivo}
+                                                      DirectCast(campo("fileNameComboBox"), Control).Text = nombre
+                                                      DirectCast(campo("openSaveButton"), Button).PerformClick()
+                                                  Next
+                                              Catch ex As Exception
+                                                  fallo = ex
+                                              End Try
+                                              If frm.DialogResult = DialogResult.None Then frm.DialogResult = DialogResult.Cancel
+                                          End Sub)
                       End Sub
         F.LAB_ListadoProduccion.Show()
         F.LAB_ListadoProduccion.BtnNuevo.PerformClick()
         Run(F.LAB_FisicoQuimico, "Button1_Click")   ' the button is hidden in the designer
+        If fallo IsNot Nothing Then Throw New Exception("In the file dialog: " & fallo.ToString())
         Dim idDet = CInt(Ui.Scalar("SELECT D.IdDetalleProduccion FROM LAB_DetalleProduccion D INNER JOIN LAB_Produccion P ON P.IdProduccionLab = D.IdProduccion WHERE P.FechaProduccion = @p0 AND D.Lote = @p1", dia, lote))
         Assert.Equal(4.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'PH'", idDet)))
         Assert.Equal(1.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'SAL'", idDet)))

@@ -10,19 +10,52 @@ Public Class ReceptionRipeningTests
     Private ReadOnly U As String = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
     Private ReadOnly Start As Date = Date.UtcNow.AddSeconds(-1)
 
+    ''' <summary>What failed inside a dialog handled by OnDialogOf, thrown again by Rethrow.</summary>
+    Private Failure As Exception
+
     Public Sub New()
         Ui.Watch()
+        Reset()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next
-        F.FrmReciba2 = Nothing
-        F.FrmListadoRecepcion = Nothing
-        F.FormDestupado = Nothing
-        F.FrmListadoMaduracion2 = Nothing
-        F.FrmBuscar = Nothing
+        Reset()
+    End Sub
+
+    ''' <summary>Drops the default instances these tests use, so that none is reused hidden and stale
+    ''' (a closed modal dialog, or one another test left), which would skip its Load and list.</summary>
+    Private Sub Reset()
+        For Each n In {"FrmReciba2", "FrmListadoRecepcion", "FormDestupado", "FrmListadoMaduracion2", "FrmBuscar", "FrmConsultaCorridasLote",
+                       "FrmConsultaLotesRecibidos", "FrmDescuentosDestupado", "FrmReporteDestupado", "FrmReporteRecepcionYlavadoFruta", "FrmPapeletas"}
+            CallByName(F, n, CallType.Set, New Object() {Nothing})
+        Next
+    End Sub
+
+    ''' <summary>Handles the first modal T that opens: act runs out of the watcher's tick (so that the
+    ''' message boxes it opens are answered), and the dialog is closed afterwards whatever happens.</summary>
+    Private Sub OnDialogOf(Of T As Form)(act As Action(Of T))
+        Dim busy = False
+        Ui.OnDialog = Sub(f)
+                          Dim x = TryCast(f, T)
+                          If busy OrElse x Is Nothing Then Return
+                          busy = True
+                          x.BeginInvoke(Sub()
+                                            Try
+                                                act(x)
+                                            Catch ex As Exception
+                                                Failure = ex
+                                            Finally
+                                                If Not x.IsDisposed AndAlso x.Visible Then x.Close()
+                                            End Try
+                                        End Sub)
+                      End Sub
+    End Sub
+
+    Private Sub Rethrow()
+        If Failure IsNot Nothing Then Throw New Exception("In the dialog: " & Failure.Message, Failure)
     End Sub
 
     Private Shared Sub Run(target As Object, handler As String, ParamArray args() As Object)
@@ -30,10 +63,10 @@ Public Class ReceptionRipeningTests
         m.Invoke(target, If(m.GetParameters().Length = 0, Nothing, If(args.Length > 0, args, New Object() {Nothing, EventArgs.Empty})))
     End Sub
 
-    ''' <summary>Takes the row of FrmBuscar's list whose column 1 reads text, as a double-click does.</summary>
-    Private Sub Pick(text As String)
+    ''' <summary>Takes the row of FrmBuscar's list whose column (1 unless told) reads text, as a double-click does.</summary>
+    Private Sub Pick(text As String, Optional column As Integer = 1)
         Dim g = F.FrmBuscar.Datos_Busqueda
-        g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = text).Cells(1)
+        g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(column).Value) = text).Cells(1)
         Run(F.FrmBuscar, "Aceptar")
     End Sub
 
@@ -50,6 +83,10 @@ Public Class ReceptionRipeningTests
         F.FrmListadoRecepcion.Show()
         Dim r = F.FrmReciba2
         r.Show()
+        ' A past day from the 1st of last month (the listings' range), so that no day runs past the 99
+        ' lots its two-digit consecutive allows, however often the tests run on one database.
+        Dim days = (Date.Today - New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(If(Date.Today.Month > 1, -1, 0))).Days
+        r.FechaReciba.Value = Date.Today.AddDays(-New Random().Next(Math.Min(1, days), days + 1))
         r.BtnBuscaProveedor.PerformClick()
         Pick("PROV " & U)
         r.TxtBICO.Text = "B" & U
@@ -82,7 +119,7 @@ Public Class ReceptionRipeningTests
         Assert.Equal("PROV " & U, r.TxtProveedor.Text)
         Dim id = CInt(r.LblFolio.Text)
         Assert.Equal(r.LblLote.Text, CStr(Ui.Scalar("SELECT Lote_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
-        Assert.Equal(Format(Date.Today, "yyMMdd"), r.LblLote.Text.Substring(0, 6))
+        Assert.Equal(Format(r.FechaReciba.Value, "yyMMdd"), r.LblLote.Text.Substring(0, 6))
         Assert.Equal("F" & U, CStr(Ui.Scalar("SELECT Nofactura FROM Reciba R JOIN Catalogo_Proveedores P ON P.Id_Proveedor = R.Id_Proveedor_REC WHERE Id_Reciba = @p0 AND Nombre_Proveedor = @p1", id, "PROV " & U)))
         Assert.Contains("Informacion Guardada", Ui.Messages)
         Assert.False(r.BtnGuardar.Enabled)
@@ -118,7 +155,7 @@ Public Class ReceptionRipeningTests
         Dim id = CInt(r.LblFolio.Text)
         Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0 AND Id_BinProceso IN (@p1, @p2)", id, r.LblLote.Text & "-1", r.LblLote.Text & "-2")))
         Assert.Equal(154.322D, CDec(Ui.Scalar("SELECT Kgs_Verdes_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
-        Assert.Equal("12.45", CStr(Ui.Scalar("SELECT Tiempo_acumulado FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso = @p0", r.LblLote.Text & "-1")))
+        Assert.Equal("12.45", CStr(Ui.Scalar("SELECT Tiempo_acumulado FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso = @p0 AND Id_Reciba = @p1", r.LblLote.Text & "-1", id)))
         Assert.Equal("IMPRIMIR", r.DatosBinsProceso.Columns(10).Name)
     End Sub
 
@@ -170,14 +207,9 @@ Public Class ReceptionRipeningTests
     Public Sub NuevoFromTheListingOpensAnUnsavedReceptionWithItsBodyLocked()
         F.FrmListadoRecepcion.Show()
         Dim locked As Boolean? = Nothing
-        Ui.OnDialog = Sub(d)
-                          If TypeOf d Is GalbeRen.FrmReciba2 AndAlso locked Is Nothing Then
-                              Dim r = DirectCast(d, GalbeRen.FrmReciba2)
-                              locked = Not r.GroupBox3.Enabled AndAlso r.BtnGuardar.Enabled AndAlso r.LblLote.Text.Length = 8
-                              r.Close()
-                          End If
-                      End Sub
+        OnDialogOf(Of GalbeRen.FrmReciba2)(Sub(r) locked = Not r.GroupBox3.Enabled AndAlso r.BtnGuardar.Enabled AndAlso r.LblLote.Text.StartsWith(Format(Date.Today, "yyMMdd")))
         F.FrmListadoRecepcion.BtnNuevo.PerformClick()
+        Rethrow()
         Assert.True(locked)
         Assert.Equal("NUEVO", GalbeRen.Modulo.Seleccion)
     End Sub
@@ -215,7 +247,7 @@ Public Class ReceptionRipeningTests
         d.RadioButtonProduccion.Checked = True
         d.BtnGuardar.PerformClick()
         d.BtnBuscarLote.PerformClick()
-        Pick(r.LblLote.Text)
+        Pick(CStr(CInt(r.LblFolio.Text)), 0)
         d.BtmAgregarLote.PerformClick()
         Return d
     End Function
@@ -247,15 +279,15 @@ Public Class ReceptionRipeningTests
         Assert.Equal("11.023", d.TxtDif.Text)
         Assert.Equal("10.00", d.TxtProcentajeDesh.Text)
         d.BtnAgregarMaduro.PerformClick()
-        Assert.Equal(99.207D, CDec(Ui.Scalar("SELECT LbsMaduros FROM Detalle_BinCorrida WHERE Bin = @p0", r.LblLote.Text & "-1")))
-        Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso = @p0", r.LblLote.Text & "-1")))
+        Assert.Equal(99.207D, CDec(Ui.Scalar("SELECT LbsMaduros FROM Detalle_BinCorrida WHERE Bin = @p0 AND Id_Lote = @p1", r.LblLote.Text & "-1", id)))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso = @p0 AND Id_Reciba = @p1", r.LblLote.Text & "-1", id)))
         Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Reciba WHERE Id_Reciba = @p0", id)))
         Assert.Equal(99.207D, CDec(Ui.Scalar("SELECT LbsMaduros FROM Detalle_CorridaLote WHERE Id_Lote = @p0", id)))
         Assert.Equal(0, d.DatosBinsProceso.RowCount)
         d.Datos_Maduracion.CurrentCell = d.Datos_Maduracion.Item(0, 0)
         d.DatosLotes.Rows(0).Selected = True
         d.BtnRegresarBin.PerformClick()
-        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_BinCorrida WHERE Bin = @p0", r.LblLote.Text & "-1")))
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_BinCorrida WHERE Bin = @p0 AND Id_Lote = @p1", r.LblLote.Text & "-1", id)))
         Assert.Equal(0, CInt(Ui.Scalar("SELECT Estatus FROM Reciba WHERE Id_Reciba = @p0", id)))
     End Sub
 
@@ -281,6 +313,7 @@ Public Class ReceptionRipeningTests
         AddBin(r, "50")
         Dim rep = F.FrmReporteInventarioMaduracion
         rep.Show()
+        rep.DTPFechaInicio.Value = r.FechaReciba.Value
         rep.BtnAceptar.PerformClick()
         Assert.Contains("B" & U, Sheets())
     End Sub
@@ -298,21 +331,15 @@ Public Class ReceptionRipeningTests
     Public Sub WasteOfALotIsBookedInFrmDescuentosDestupado()
         Dim r = NewReception()
         Dim d = RipenedRun(r)
-        Dim busy = False
-        Ui.OnDialog = Sub(f)
-                          If busy OrElse Not TypeOf f Is GalbeRen.FrmDescuentosDestupado Then Return
-                          busy = True
-                          Dim x = DirectCast(f, GalbeRen.FrmDescuentosDestupado)
-                          ' Out of the watcher's tick, so that it answers the message boxes these clicks open.
-                          x.BeginInvoke(Sub()
-                                            x.CmbTDesecho.SelectedIndex = 0
-                                            x.TxtCantDesecho.Text = "2"
-                                            Run(x, "BtmAgregarLote_Click")
-                                            Run(x, "BtnAceptar_Click")
-                                        End Sub)
-                      End Sub
+        OnDialogOf(Of GalbeRen.FrmDescuentosDestupado)(Sub(x)
+                                                            x.CmbTDesecho.SelectedIndex = 0
+                                                            x.TxtCantDesecho.Text = "2"
+                                                            Run(x, "BtmAgregarLote_Click")
+                                                            Run(x, "BtnAceptar_Click")
+                                                        End Sub)
         d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
         Run(d, "DatosLotes_DoubleClick")
+        Rethrow()
         Dim idDetalle = CInt(Ui.Scalar("SELECT Id_DetalleCorridaLote FROM Detalle_CorridaLote WHERE Folio_Corrida = @p0", CInt(d.LblFolio.Text)))
         Assert.Equal(2D, CDec(Ui.Scalar("SELECT Cantidad FROM DesechoDestupado WHERE Id_DetalleCorridaLote = @p0", idDetalle)))
         Assert.True(CDec(Ui.Scalar("SELECT LbsDesecho + LbsBasura + LbsMuestra + LbsDesechoTupo FROM Detalle_CorridaLote WHERE Id_DetalleCorridaLote = @p0", idDetalle)) > 0)
@@ -343,15 +370,14 @@ Public Class ReceptionRipeningTests
         bins.Button1.PerformClick()
         Assert.Contains(r.LblLote.Text & "-1", Sheets())
         GalbeRen.Modulo.Reporte = "FRUTAMADURAUTILIZADA"
-        Ui.OnDialog = Sub(f)
-                          Dim c = TryCast(f, GalbeRen.FrmConsultaCorridasLote)
-                          If c Is Nothing Then Return
-                          c.DatosRecibaAvo.CurrentCell = c.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = folio).Cells(1)
-                          c.BtnAceptar.PerformClick()
-                      End Sub
+        OnDialogOf(Of GalbeRen.FrmConsultaCorridasLote)(Sub(c)
+                                                             c.DatosRecibaAvo.CurrentCell = c.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = folio).Cells(1)
+                                                             c.BtnAceptar.PerformClick()
+                                                         End Sub)
         Dim rep = F.FrmReporteDestupado
         rep.Show()
         rep.BtnConsMaterial.PerformClick()
+        Rethrow()
         rep.BtnAceptar.PerformClick()
         Assert.Contains(r.LblLote.Text & "-1", Sheets())
     End Sub
@@ -364,18 +390,22 @@ Public Class ReceptionRipeningTests
         AddBin(r, "50")
         Dim id = CInt(r.LblFolio.Text)
         GalbeRen.Modulo.Reporte = reporte
-        Ui.OnDialog = Sub(f)
-                          Dim c = TryCast(f, GalbeRen.FrmConsultaLotesRecibidos)
-                          If c Is Nothing Then Return
-                          c.DatosRecibaAvo.CurrentCell = c.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = id).Cells(1)
-                          c.BtnAceptar.PerformClick()
-                      End Sub
+        PickLot(id)
         Dim rep = F.FrmReporteRecepcionYlavadoFruta
         rep.Show()
         rep.BtnConsMaterial.PerformClick()
+        Rethrow()
         Assert.StartsWith(r.LblLote.Text, rep.TxtLote.Text)
         rep.BtnAceptar.PerformClick()
         Assert.Contains("PROV " & U, Sheets())
+    End Sub
+
+    ''' <summary>Picks the reception id in the FrmConsultaLotesRecibidos dialog the next click opens.</summary>
+    Private Sub PickLot(id As Integer)
+        OnDialogOf(Of GalbeRen.FrmConsultaLotesRecibidos)(Sub(c)
+                                                               c.DatosRecibaAvo.CurrentCell = c.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = id).Cells(1)
+                                                               c.BtnAceptar.PerformClick()
+                                                           End Sub)
     End Sub
 
     <Fact>
@@ -390,32 +420,23 @@ Public Class ReceptionRipeningTests
         Dim r = NewReception()
         Dim d = RipenedRun(r)
         Dim id = CInt(r.LblFolio.Text)
-        Dim busy = False
-        Ui.OnDialog = Sub(f)
-                          If busy OrElse Not TypeOf f Is GalbeRen.FrmDescuentosDestupado Then Return
-                          busy = True
-                          Dim x = DirectCast(f, GalbeRen.FrmDescuentosDestupado)
-                          x.BeginInvoke(Sub()
-                                            x.CmbTDevolucion.SelectedIndex = 0
-                                            x.Txtcantidaddev.Text = "10"
-                                            Run(x, "Button2_Click")
-                                            Run(x, "BtnAceptar_Click")
-                                        End Sub)
-                      End Sub
+        OnDialogOf(Of GalbeRen.FrmDescuentosDestupado)(Sub(x)
+                                                            x.CmbTDevolucion.SelectedIndex = 0
+                                                            x.Txtcantidaddev.Text = "10"
+                                                            Run(x, "Button2_Click")
+                                                            Run(x, "BtnAceptar_Click")
+                                                        End Sub)
         d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
         Run(d, "DatosLotes_DoubleClick")
+        Rethrow()
         Dim bin = CStr(Ui.Scalar("SELECT Id_BinProceso FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0 AND Camara = 'NA'", id))
         Assert.StartsWith(r.LblLote.Text & "-DV", bin)
-        Assert.Equal(bin, CStr(Ui.Scalar("SELECT Bin FROM DevolucionDestupado WHERE Lote = @p0", r.LblLote.Text)))
-        Ui.OnDialog = Sub(f)
-                          Dim c = TryCast(f, GalbeRen.FrmConsultaLotesRecibidos)
-                          If c Is Nothing Then Return
-                          c.DatosRecibaAvo.CurrentCell = c.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = id).Cells(1)
-                          c.BtnAceptar.PerformClick()
-                      End Sub
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM DevolucionDestupado WHERE Lote = @p0 AND Bin = @p1", r.LblLote.Text, bin)))
+        PickLot(id)
         Dim p = F.FrmPapeletas
         p.Show()
         p.BtnConsMaterial.PerformClick()
+        Rethrow()
         p.ComboBox1.SelectedIndex = 0
         p.BtnAceptar.PerformClick()
         Assert.Contains(bin, Sheets())
