@@ -18,10 +18,6 @@ Public Class BatchFormulasTests
         Next
     End Sub
 
-    Private Shared Sub Run(target As Object, handler As String, Optional e As EventArgs = Nothing)
-        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {Nothing, If(e, EventArgs.Empty)})
-    End Sub
-
     Private Function Producto(nombre As String) As Integer
         Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'INGREDIENTES', 'INGREDIENTES', 1002, 'ACTIVO', @p1)", nombre, "C" & U)
         Return CInt(Ui.Scalar("SELECT MAX(Id_Producto) FROM Catalogo_Productos WHERE Nombre_Producto = @p0", nombre))

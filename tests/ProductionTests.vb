@@ -25,11 +25,6 @@ Public Class ProductionTests
         F.FrmAdicionReproceso2 = Nothing
     End Sub
 
-    ''' <summary>Calls a form's event handler as its control would.</summary>
-    Private Shared Sub Run(target As Object, handler As String, Optional e As EventArgs = Nothing, Optional sender As Object = Nothing)
-        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {sender, If(e, EventArgs.Empty)})
-    End Sub
-
     ''' <summary>Handles each modal form once, after the watcher's tick, so that the message boxes
     ''' it opens are answered too; a failing handler closes the form, so the test does not hang.</summary>
     Private Sub OnEachDialog(act As Action(Of Form))

@@ -18,11 +18,6 @@ Public Class PurchasingLabTests
         Next
     End Sub
 
-    ''' <summary>Calls a form's event handler as its control would.</summary>
-    Private Shared Sub Run(target As Object, handler As String, Optional e As EventArgs = Nothing)
-        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {Nothing, If(e, EventArgs.Empty)})
-    End Sub
-
     ''' <summary>Clicks open, runs work on the modal form of type T that it shows, then closes it.</summary>
     Private Shared Sub Modal(Of T As Form)(open As Action, work As Action(Of T))
         Dim failure As Exception = Nothing

@@ -61,6 +61,11 @@ Public Module Ui
         GetType(Application).GetMethod("RaiseIdle", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static)?.Invoke(Nothing, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Calls a form's event handler as its control would.</summary>
+    Public Sub Run(target As Object, handler As String, Optional e As EventArgs = Nothing, Optional sender As Object = Nothing)
+        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {sender, If(e, EventArgs.Empty)})
+    End Sub
+
     ''' <summary>The first column of the first row of a query on the program's database.</summary>
     Public Function Scalar(sql As String, ParamArray values() As Object) As Object
         Using cn As New SqlConnection(GalbeRen.Modulo.conection), cmd As New SqlCommand(sql, cn)

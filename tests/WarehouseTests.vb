@@ -14,11 +14,6 @@ Public Class WarehouseTests
         Next
     End Sub
 
-    ''' <summary>Calls a form's event handler as its control would.</summary>
-    Private Shared Sub Run(target As Object, handler As String, Optional e As EventArgs = Nothing)
-        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {Nothing, If(e, EventArgs.Empty)})
-    End Sub
-
     ''' <summary>A catalog product of the given family; returns its id.</summary>
     Private Function Producto(nombre As String, Optional familia As String = "INGREDIENTES") As Integer
         Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, @p1, 'INGREDIENTES', 1002, 'ACTIVO', @p2)", nombre, familia, "C" & U)
