@@ -459,8 +459,11 @@ Public Class FrmBatch
     End Sub
 
     Private Sub Datos_Combo_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Datos_Combo.CellDoubleClick
-        BusquedaProducto = "BATCH"
-        FrmLotes.ShowDialog()
+        ' FrmLotes' BATCH mode serves FrmProduccionEnvasado; the lot pick comes back through FrmBuscar.
+        Buscar = "LOTESBATCH"
+        BusquedaProducto = "LOTESBATCH"
+        Producto = Datos_Combo.Item(0, e.RowIndex).Value
+        FrmBuscar.ShowDialog()
     End Sub
 
     ''' <summary>

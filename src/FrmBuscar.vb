@@ -496,6 +496,20 @@ Public Class FrmBuscar
             End While
             cn.Close()
 
+        ElseIf Buscar = "LOTESBATCH" Then
+            formato_buscar()
+            Dim cn As New SqlConnection
+            cn.ConnectionString = conection
+            cn.Open()
+            ' The stock lots of the ingredient FrmBatch put in Producto, in the order Distribuir takes them.
+            Dim cdm As New SqlCommand("SELECT E.Id_Existencia, E.Lote, E.Existencia FROM Existencias E inner join Catalogo_Productos CP on CP.Id_Producto = E.Id_Producto where CP.Nombre_Producto = @producto and E.Existencia > 0 order by E.Id_Corrida", cn)
+            cdm.Parameters.AddWithValue("@producto", If(Producto, ""))
+            Dim dr As SqlDataReader = cdm.ExecuteReader
+            While dr.Read
+                Datos_Busqueda.Rows.Add(dr(0), dr(1), dr(2))
+            End While
+            cn.Close()
+
         ElseIf Buscar = "EXISTENCIA" Then
             formato_buscar()
             Dim lote As String = ""
@@ -1019,7 +1033,7 @@ Public Class FrmBuscar
 
             Datos_Busqueda.Columns(0).Width = 60
             Datos_Busqueda.Columns(1).Width = 120
-        ElseIf Buscar = "EXISTENCIA" Then
+        ElseIf Buscar = "EXISTENCIA" Or Buscar = "LOTESBATCH" Then
             Datos_Busqueda.Columns.Clear()
             Datos_Busqueda.RowHeadersVisible = False
             Datos_Busqueda.Columns.Add("FECHA", "ID")
@@ -1176,6 +1190,12 @@ Public Class FrmBuscar
             lote = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
             FormDestupado.Txtlote.Text = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
             FormDestupado.LblTotalLote.Text = Datos_Busqueda.Item(2, Datos_Busqueda.CurrentRow.Index).Value
+        ElseIf BusquedaProducto = "LOTESBATCH" Then
+            ' Lot and pounds go into the first empty lot/pounds pair (3/4, 5/6, 7/8) of FrmBatch's current row.
+            Dim columna As Integer = 3
+            While columna < 7 AndAlso FrmBatch.Datos_Combo.Item(columna, FrmBatch.Datos_Combo.CurrentRow.Index).Value <> "" : columna += 2 : End While
+            FrmBatch.Datos_Combo.Item(columna, FrmBatch.Datos_Combo.CurrentRow.Index).Value = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
+            FrmBatch.Datos_Combo.Item(columna + 1, FrmBatch.Datos_Combo.CurrentRow.Index).Value = Datos_Busqueda.Item(2, Datos_Busqueda.CurrentRow.Index).Value
 
             'Termina Modulo de Formulas
             'Inicia Modulo de Catalogo Productos / Ingredientes / Productos / MP

@@ -33,6 +33,10 @@ Public Class BatchFormulasTests
     ''' texto. The window activations of forms and message boxes shown just before are let through first (a
     ''' late one deactivates FrmBuscar, which then closes itself).</summary>
     Private Sub PickInBuscar(texto As String, boton As Button)
+        PickInBuscar(texto, AddressOf boton.PerformClick)
+    End Sub
+
+    Private Sub PickInBuscar(texto As String, abrir As Action)
         Dim elige = Sub(d As Form)
                         Dim b = TryCast(d, GalbeRen.FrmBuscar)
                         If b Is Nothing Then Return
@@ -43,7 +47,7 @@ Public Class BatchFormulasTests
                     End Sub
         Ui.OnDialog = elige
         Ui.Pump()
-        boton.PerformClick()
+        abrir()
         Dim abierto = Application.OpenForms.OfType(Of GalbeRen.FrmBuscar).FirstOrDefault(Function(x) x.Visible)
         If abierto IsNot Nothing Then elige(abierto)
     End Sub
@@ -199,6 +203,24 @@ Public Class BatchFormulasTests
         Assert.Equal(100D, CDec(Ui.Scalar("SELECT Libras_Proceso FROM Lotificacion_Productos WHERE Id_Presentacion = @p0 AND Id_Producto = @p1", "P" & U, idp)))
         Assert.Equal(50D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Id_Producto = @p0 AND Lote = @p1", idp, "L" & U)))
         Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Lotificacion WHERE Id_Presentacion = @p0", "P" & U)))
+    End Sub
+
+    <Fact>
+    Public Sub Batch_ElLoteDelBuscadorLlenaElSiguientePardeLaFila()
+        Dim prod = "PAPA " & U
+        Dim idp = Producto(prod)
+        Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Almacen) VALUES (@p0, @p1, 80, @p2, 'PRODUCCION')", idp, "K" & U, Today)
+        Dim bt = F.FrmBatch
+        bt.Show()
+        Ui.Pump()
+        bt.Datos_Combo.Rows.Add(prod, "25 %", 100)
+        bt.Datos_Combo.CurrentCell = bt.Datos_Combo(3, 0)
+        ' Double-clicking the ingredient lists its stock lots; the pick fills lot 1, a second pick lot 2.
+        PickInBuscar("K" & U, Sub() Run(bt, "Datos_Combo_CellDoubleClick", New DataGridViewCellEventArgs(3, 0)))
+        Assert.Equal("K" & U, CStr(bt.Datos_Combo(3, 0).Value))
+        Assert.Equal(80D, CDec(bt.Datos_Combo(4, 0).Value))
+        PickInBuscar("K" & U, Sub() Run(bt, "Datos_Combo_CellDoubleClick", New DataGridViewCellEventArgs(3, 0)))
+        Assert.Equal("K" & U, CStr(bt.Datos_Combo(5, 0).Value))
     End Sub
 
     <Fact>

@@ -66,6 +66,33 @@ Public Class MenusAccessTests
     End Sub
 
     <Fact>
+    Public Sub Menu_BordeCambiaElCursorYElCentroNiMueveNiRedimensiona()
+        Dim m = F.FrmMenu2
+        m.Show()
+        Try
+            ' Xvfb's screen is narrower than the menu as laid out, so it is first put wholly on screen.
+            m.Bounds = New Drawing.Rectangle(10, 10, 1150, 700)
+            Dim r0 As Drawing.Rectangle = m.Bounds, w As Integer = m.ClientSize.Width, h As Integer = m.ClientSize.Height
+            Dim mueve = Sub(x As Integer, y As Integer)
+                            Cursor.Position = m.PointToScreen(New Drawing.Point(x, y))
+                            Raise(m, "FrmMenu2_MouseMove", New MouseEventArgs(MouseButtons.None, 0, x, y, 0))
+                        End Sub
+            mueve(w - 2, h \ 2)
+            Assert.Same(Cursors.SizeWE, GalbeRen.Modulo.resizeDir(m))
+            mueve(w - 2, h - 2)
+            Assert.Same(Cursors.SizeNWSE, GalbeRen.Modulo.resizeDir(m))
+            mueve(w \ 2, h - 2)
+            Assert.Same(Cursors.SizeNS, GalbeRen.Modulo.resizeDir(m))
+            mueve(w \ 2, h \ 2)
+            Assert.Same(Cursors.Default, GalbeRen.Modulo.resizeDir(m))
+            Raise(m, "FrmMenu2_MouseDown", New MouseEventArgs(MouseButtons.Left, 1, w \ 2, h \ 2, 0))
+            Assert.Equal(r0, m.Bounds)
+        Finally
+            m.Hide()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Trabajadores_GuardaModificaYElimina()
         Ui.Watch()
         Dim n = "TRAB " & Unico()

@@ -23,6 +23,7 @@ Public Class ProductionTests
         F.FrmLotesReproceso2 = Nothing
         F.FrmLotesReproceso = Nothing
         F.FrmAdicionReproceso2 = Nothing
+        GalbeRen.Modulo.referencia = ""
     End Sub
 
     ''' <summary>Handles each modal form once, after the watcher's tick, so that the message boxes
@@ -622,5 +623,69 @@ Public Class ProductionTests
         Assert.Equal(1.5D, CDec(Ui.Scalar("SELECT Libras FROM Reproceso_Agregado WHERE Id_Reproceso = @p0 AND Id_PresentacionProduccion = @p1", reproceso, otra)))
         Assert.Equal(0.5D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
         Assert.Equal(1.5D, CDec(Ui.Scalar("SELECT ReprocesoUtilizadoLB FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", otra)))
+    End Sub
+
+    <Fact>
+    Public Sub AdditionOfReprocessTwoAssignsATransferLineToABatchLot()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        ' A reprocess-2 transfer line, saved through FrmTraspasosPT as its pick of a source leaves it.
+        Dim lote = (Today.Year Mod 10) & Today.DayOfYear.ToString("000") & U
+        GalbeRen.Modulo.referencia = "REPROCESO 2"
+        F.FrmListadoTraspasos.Show()
+        F.FrmListadoTraspasos.BtnNuevo.PerformClick()
+        Dim t = F.FrmTraspasosPT
+        Try
+            t.TxtFolio.Text = CStr(CInt(Date.Now.ToString("HHmmssf")))
+            t.BtnGuardar.PerformClick()
+            GalbeRen.Modulo.folio = 0
+            t.TxtProducto.Text = "FORMULA " & U
+            t.LblPresentacion.Text = "16 ONZAS"
+            t.txtlote.Text = lote
+            t.TxtLbsExistencia.Text = "10"
+            t.TxtPzasExistencia.Text = "5"
+            t.TxtPzasDes.Text = "6"
+            t.BtnAgregar.PerformClick()
+        Finally
+            t.Dispose()
+            F.FrmListadoTraspasos.Dispose()
+        End Try
+        Dim detalle = Id("SELECT Id_DetalleTraspaso FROM Detalle_TraspasosPTReproceso2 WHERE Lote = @p0", lote)
+        OnEachDialog(Sub(d)
+                         Dim a = DirectCast(d, GalbeRen.FrmAdicionReproceso2)
+                         a.Datos_Reprocesos2.CurrentCell = a.Datos_Reprocesos2.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = detalle).Cells(0)
+                         Run(a, "Datos_Reprocesos2_Click")
+                         a.txtcantidad.Text = "4"
+                         a.txtpzas.Text = "2"
+                         a.CmbLote.SelectedItem = "B" & U
+                         a.BtnAgregar.PerformClick()
+                         a.Close()
+                     End Sub)
+        Ui.Messages.Clear()
+        Run(pe, "Button5_Click_2")
+        Assert.Contains("Informacion guardada correctamente", Ui.Messages)
+        Assert.Equal(4D, CDec(Ui.Scalar("SELECT Libras FROM Reproceso_AgregadoReproceso2 WHERE Id_DetalleTraspaso = @p0 AND Id_FolioProduccion = @p1", detalle, CInt(pe.LblFolio.Text))))
+        Assert.Equal(mezcladora, Id("SELECT Id_DetallePresentacionProduccion FROM Reproceso_AgregadoReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle))
+        Assert.Equal(2D, CDec(Ui.Scalar("SELECT LibrasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle)))
+    End Sub
+
+    <Fact>
+    Public Sub PulpIsSentToConservationWithTheRunFolio()
+        Dim bolsa = "BOLSA PULPA " & U
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto) VALUES (@p0, 'M. ENVASADO', 1, 'ACTIVO')", bolsa)
+        Dim pe = NewRun()
+        OnEachDialog(Sub(d)
+                         Dim m = DirectCast(d, GalbeRen.FrmMaterialReproceso)
+                         m.ComboMaterial.SelectedItem = bolsa
+                         m.TxtCantidadProducto.Text = "3"
+                         m.TxtLibrasProducto.Text = "12"
+                         m.CmbMotivoRepro.SelectedIndex = 2
+                         m.BtnAgregarPresentacion.PerformClick()
+                         m.Close()
+                     End Sub)
+        Run(pe, "Button4_Click")
+        Assert.Contains("Informacion guardada correctamente", Ui.Messages)
+        Assert.Equal(12D, CDec(Ui.Scalar("SELECT Libras_Restantes FROM Reproceso_Pulpa WHERE Id_Produccion = @p0 AND Producto = @p1 AND Tipo_Reproceso = 'PULPA ENV. A CAMARAS'", CInt(pe.LblFolio.Text), bolsa)))
     End Sub
 End Class
