@@ -13,9 +13,7 @@ Public Class BatchFormulasTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Close()
-        Next
+        Ui.CloseForms()
     End Sub
 
     Private Function Producto(nombre As String) As Integer

@@ -13,9 +13,7 @@ Public Class PurchasingLabTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Close()
-        Next
+        Ui.CloseForms()
     End Sub
 
     ''' <summary>Clicks open, runs work on the modal form of type T that it shows, then closes it.</summary>

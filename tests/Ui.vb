@@ -61,6 +61,13 @@ Public Module Ui
         GetType(Application).GetMethod("RaiseIdle", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static)?.Invoke(Nothing, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Closes the forms a test left open.</summary>
+    Public Sub CloseForms()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Close()
+        Next
+    End Sub
+
     ''' <summary>Calls a form's event handler as its control would.</summary>
     Public Sub Run(target As Object, handler As String, Optional e As EventArgs = Nothing, Optional sender As Object = Nothing)
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {sender, If(e, EventArgs.Empty)})

@@ -9,9 +9,7 @@ Public Class WarehouseTests
     Private ReadOnly U As String = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Close()
-        Next
+        Ui.CloseForms()
     End Sub
 
     ''' <summary>A catalog product of the given family; returns its id.</summary>
