@@ -136,8 +136,7 @@ Public Class BuscarLotesEnvasados
         With FrmPalletsLote
             'mandar datos a los controles del formulario
             .LblFolioProceso.Text = Datos_Lotes.Item(2, Datos_Lotes.CurrentRow.Index).Value
-            ' DTFecha receives the dd/MM/yy text shown in column 0.
-            .DTFecha.Text = Datos_Lotes.Item(0, Datos_Lotes.CurrentRow.Index).Value
+            .DTFecha.Value = CDate(Datos_Lotes.Item(0, Datos_Lotes.CurrentRow.Index).Value)
             .LblLote2.Text = Datos_Lotes.Item(3, Datos_Lotes.CurrentRow.Index).Value
             .ShowDialog()
         End With
