@@ -793,7 +793,7 @@ Public Class FrmBuscar
                     End If
                 Next
                 Datos_Busqueda.Rows(Cell).Cells(Columna).Selected = False
-                Datos_Busqueda.Rows(Cell + 1).Cells(Columna).Selected = True
+                Datos_Busqueda.CurrentCell = Datos_Busqueda.Rows(Cell + 1).Cells(Columna)
                 e.Handled = True
             End If
         End If
@@ -808,7 +808,7 @@ Public Class FrmBuscar
                     End If
                 Next
                 Datos_Busqueda.Rows(Cell).Cells(Columna).Selected = False
-                Datos_Busqueda.Rows(Cell - 1).Cells(Columna).Selected = True
+                Datos_Busqueda.CurrentCell = Datos_Busqueda.Rows(Cell - 1).Cells(Columna)
                 e.Handled = True
             End If
         End If
@@ -823,8 +823,8 @@ Public Class FrmBuscar
                     End If
                 Next
                 Datos_Busqueda.Rows(Cell).Cells(Columna).Selected = True
-                e.Handled = True
             End If
+            e.Handled = True
             Aceptar()
         End If
     End Sub
@@ -847,8 +847,10 @@ Public Class FrmBuscar
             GroupTraspasos.Visible = False
         End If
         ' Fills the unfiltered list once per Load. Later narrowing comes from
-        ' TxtBuscar_TextChanged, Shown and the radio buttons.
+        ' TxtBuscar_TextChanged, Shown and the radio buttons. Showing starts in the search box, so
+        ' Mono does not focus (and so check) the first radio button, which would replace this list.
         consultar()
+        ActiveControl = TxtBuscar
     End Sub
 
     ''' <summary>
@@ -1650,8 +1652,9 @@ Public Class FrmBuscar
 
             End With
         End If
-        ' Same hide-or-close rule as Deactivate, so the popup goes away once a row is taken.
-        If BusquedaFormulario = "SalidasPT" Or BusquedaFormulario = "TraspasosPT" Then : Me.Hide() : Else : Me.Close() : End If
+        ' Same hide-or-close rule as Deactivate, so the popup goes away once a row is taken. The close
+        ' waits until the grid's own double-click or key code has returned (Mono's goes on using the grid).
+        If BusquedaFormulario = "SalidasPT" Or BusquedaFormulario = "TraspasosPT" Then : Me.Hide() : Else : BeginInvoke(New MethodInvoker(AddressOf Close)) : End If
     End Sub
 
     Private Sub Datos_Busqueda_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Datos_Busqueda.CellContentClick

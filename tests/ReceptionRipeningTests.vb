@@ -68,6 +68,7 @@ Public Class ReceptionRipeningTests
         Dim g = F.FrmBuscar.Datos_Busqueda
         g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(column).Value) = text).Cells(1)
         Run(F.FrmBuscar, "Aceptar")
+        Ui.Pump(50)
     End Sub
 
     ''' <summary>The text of every sheet the Excel stand-in wrote during this test.</summary>

@@ -1,0 +1,101 @@
+' The shared pick-list FrmBuscar driven as a user drives it: shown as its caller shows it, its grid
+' and search box given the double-click and the keys through their own event code.
+Imports System.Reflection
+
+Public Class PickListTests
+    Implements IDisposable
+
+    Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms
+    Private ReadOnly U As String = "X" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpper()
+
+    Public Sub New()
+        Ui.Watch(DialogResult.OK)
+        Dispose()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.CloseForms()
+        For Each n In {"FrmBuscar", "FrmPedidos", "FrmBatch", "FrmTraspasosPT", "FrmListadoTraspasos", "SalidasPT", "FrmListadoSalidaPT"}
+            CallByName(F, n, CallType.Set, New Object() {Nothing})
+        Next
+    End Sub
+
+    ''' <summary>A key pressed in c: its WM_KEYDOWN goes through the form's KeyPreview, then c's own OnKeyDown.</summary>
+    Private Shared Sub Key(c As Control, k As Keys)
+        Dim m = Message.Create(c.Handle, &H100, New IntPtr(k), IntPtr.Zero)
+        GetType(Control).GetMethod("ProcessKeyMessage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {m})
+    End Sub
+
+    ''' <summary>FrmPedidos' customer search (shown with Show), narrowed to two new customers A and B.</summary>
+    Private Function BuscaCliente() As GalbeRen.FrmBuscar
+        Ui.Exec("INSERT INTO Catalogo_Clientes (Nombre_Cliente, RFC) VALUES (@p0, 'RFCA'), (@p1, 'RFCB')", "A " & U, "B " & U)
+        F.FrmPedidos.Show()
+        Ui.Pump()
+        F.FrmPedidos.BtnBuscaCliente.PerformClick()
+        Ui.Pump()
+        Dim b = F.FrmBuscar
+        b.TxtBuscar.Text = U
+        Assert.Equal(2, b.Datos_Busqueda.RowCount)
+        Return b
+    End Function
+
+    <Fact>
+    Public Sub DobleClic_EntregaLaFila()
+        Dim b = BuscaCliente()
+        b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda.Rows(1).Cells(1)
+        GetType(DataGridView).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b.Datos_Busqueda, {EventArgs.Empty})
+        Ui.Pump()
+        Assert.Equal("B " & U, F.FrmPedidos.TxtCliente.Text)
+        Assert.True(b.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub EnterEnLaPrimeraFila_AceptaUnaVez()
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Id_UnidadMedida, Estatus_Producto) VALUES (@p0, 1002, 'ACTIVO')", "PAPA " & U)
+        Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Almacen) VALUES ((SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0), @p1, 80, @p2, 'PRODUCCION')", "PAPA " & U, "K" & U, Today)
+        Dim bt = F.FrmBatch
+        bt.Show()
+        Ui.Pump()
+        bt.Datos_Combo.Rows.Add("PAPA " & U, "25 %", 100)
+        bt.Datos_Combo.CurrentCell = bt.Datos_Combo(3, 0)
+        ' Double-clicking the ingredient opens its lots (one) modally; Enter on the grid takes the first row.
+        Ui.OnDialog = Sub(d)
+                          Ui.OnDialog = Nothing
+                          Dim g = DirectCast(d, GalbeRen.FrmBuscar).Datos_Busqueda
+                          g.CurrentCell = g(1, 0)
+                          Key(g, Keys.Enter)
+                      End Sub
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(bt.Datos_Combo, {New DataGridViewCellEventArgs(3, 0)})
+        ' The lot fills the first pair only: a second Aceptar would fill the next one too.
+        Assert.Equal("K" & U, CStr(bt.Datos_Combo(3, 0).Value))
+        Assert.Null(bt.Datos_Combo(5, 0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub FlechaAbajo_MueveLaFilaQueSeToma()
+        Dim b = BuscaCliente()
+        Key(b.TxtBuscar, Keys.Down)
+        Key(b.TxtBuscar, Keys.Enter)
+        Ui.Pump()
+        Assert.Equal("B " & U, F.FrmPedidos.TxtCliente.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Reprocesos_NoSeCambianPorPulpaAlMostrar()
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F" & U)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch) VALUES (0, (SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p1), @p0)", U, "F" & U)
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, LibrasRestantes, Tipo_Reproceso, Presentacion) VALUES ((SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0), @p0, 10, 'REPROCESO', '16 ONZAS')", U)
+        Ui.Exec("INSERT INTO Reproceso_Pulpa (Id_Produccion, Libras_Restantes, Lote) VALUES (0, 10, @p0)", "P" & U)
+        GalbeRen.Modulo.referencia = "REPROCESO"
+        F.FrmListadoTraspasos.Show()
+        F.FrmListadoTraspasos.BtnNuevo.PerformClick()
+        Ui.Pump()
+        F.FrmTraspasosPT.TxtFolio.Text = CStr(CInt(Date.Now.ToString("HHmmssf")))
+        F.FrmTraspasosPT.BtnGuardar.PerformClick()
+        F.FrmTraspasosPT.BtnBuscarProducto.PerformClick()
+        Ui.Pump()
+        Dim lotes = F.FrmBuscar.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).ToList()
+        Assert.Contains(U, lotes)
+        Assert.DoesNotContain("P" & U, lotes)
+    End Sub
+End Class
