@@ -112,7 +112,7 @@ Public Class FrmCapturaEntrada
                     Existencialbs = dr(1)
                 End While
                 dr.Close()
-                command.CommandText = "INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen, NoSaco) VALUES (@fecha, 'ENTRADA DE ALMACEN', @folio, @idproducto, @producto, @kgs, @totalkgs, @lbs, @totallbs, 'ENTRADA DIRECTA', @lote, 'ACTIVO', @almacen, @saco)"
+                command.CommandText = "INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen, NoSaco) VALUES (@fecha, 'ENTRADA', @folio, @idproducto, @producto, @kgs, @totalkgs, @lbs, @totallbs, 'ENTRADA DIRECTA', @lote, 'ACTIVO', @almacen, @saco)"
                 command.Parameters.AddWithValue("@totalkgs", Existencia + kgs)
                 command.Parameters.AddWithValue("@totallbs", Existencialbs + lbs)
                 command.ExecuteNonQuery()
@@ -145,7 +145,7 @@ Public Class FrmCapturaEntrada
             command.ExecuteNonQuery()
             command.CommandText = "DELETE FROM Detalle_EntradasDOS where Folio_Entrada = @folio and Lote = @lote and Id_Producto = @idproducto"
             command.ExecuteNonQuery()
-            command.CommandText = "DELETE FROM Movimientos_Inventario where Referencia = @folio and Operacion = 'ENTRADA DE ALMACEN' and Id_Producto = @idproducto and Lote = @lote"
+            command.CommandText = "DELETE FROM Movimientos_Inventario where Referencia = @folio and Operacion = 'ENTRADA' and Id_Producto = @idproducto and Lote = @lote"
             command.ExecuteNonQuery()
             conn.Close()
             Datos_CapturaEntrada.Rows.Remove(Datos_CapturaEntrada.CurrentRow)

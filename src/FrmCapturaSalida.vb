@@ -179,7 +179,7 @@ Public Class FrmCapturaSalida
                     connp.Open()
                     ' Modulo.folio is stored as Id_Existencia, and the same value goes into hidden
                     ' grid column 5 so BtnQuitar can return stock to that Existencias row.
-                    Dim commandp As New SqlCommand("INSERT INTO Detalle_Salidas(Id_Salida, Id_Producto, CantidadLbs, Lote, Estatus, CantidadKGPzas, Id_Existencia, NoSaco) VALUES (" + LblFolio.Text + "," + CStr(IProducto) + ",@cantidad,@lote," & 0 & ", " + CStr(CDec(TxtKgsPzas.Text)) + ", " + CStr(Modulo.folio) + ", @saco)", connp)
+                    Dim commandp As New SqlCommand("INSERT INTO Detalle_Salidas(Id_Salida, Id_Producto, CantidadLbs, Lote, Estatus, CantidadKGPzas, Id_Existencia, NoSaco) VALUES (" + LblFolio.Text + "," + CStr(IProducto) + ",@cantidad,@lote," & 0 & ", " + CStr(CDec(TxtCantidadkg.Text)) + ", " + CStr(Modulo.folio) + ", @saco)", connp)
                     commandp.Parameters.AddWithValue("@cantidad", TxtCantidad.Text)
                     commandp.Parameters.AddWithValue("@lote", TxtLote.Text)
                     commandp.Parameters.AddWithValue("@saco", TxtSaco.Text)

@@ -75,7 +75,7 @@ Partial Class FrmCapturaSalida2
         Me.Label4.Location = New System.Drawing.Point(12, 105)
         Me.Label4.Text = "Almacen:"
         Me.cmbalmacen.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbalmacen.Items.AddRange(New Object() {"PT", "INGREDIENTES", "ENVASADO", "I+D"})
+        Me.cmbalmacen.Items.AddRange(New Object() {"PT"})
         Me.cmbalmacen.Location = New System.Drawing.Point(110, 101)
         Me.cmbalmacen.Name = "cmbalmacen"
         Me.cmbalmacen.Size = New System.Drawing.Size(250, 21)

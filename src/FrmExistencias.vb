@@ -120,8 +120,9 @@ Public Class FrmExistencias
             reader = Cmconsulta.ExecuteReader()
 
             While reader.Read()
-                tmpcantidad = reader(0)
-                tmpsaco = reader(1)
+                ' A product with no PT movement sums to NULL: its stock is 0.
+                tmpcantidad = If(IsDBNull(reader(0)), 0, reader(0))
+                tmpsaco = If(IsDBNull(reader(1)), 0, reader(1))
                 Datos_Lotes.Rows.Add("", "NA", "NA", tmpcantidad, tmpsaco)
             End While
             Cnconsulta.Close()

@@ -209,11 +209,8 @@ Public Class FrmInventarioActualGeneral
                         conexionB.ConnectionString = conection
                         conexionB.Open()
 
-                        ' Rows are grouped by Existencia, ExistenciaKGS and almacen together, so
-                        ' one sheet line is one distinct combination of the three. For example,
-                        ' two rows with Existencia 10, ExistenciaKGS 4.5 and almacen A give one
-                        ' line showing 20 and 9. A row with Existencia 12 gets a separate line.
-                        Dim sqlB As New SqlCommand("SELECT SUM(Existencia), SUM(ExistenciaKGS), almacen  FROM Existencias where Id_Producto  =  " & IProducto & " and existencia > " & 0 & " group by Existencia, ExistenciaKGS ,almacen", conexionB)
+                        ' One sheet line per almacen holds the product's total over its lots.
+                        Dim sqlB As New SqlCommand("SELECT SUM(Existencia), SUM(ExistenciaKGS), almacen  FROM Existencias where Id_Producto  =  " & IProducto & " and existencia > " & 0 & " group by almacen", conexionB)
                         Dim LectorB As SqlDataReader = sqlB.ExecuteReader
 
                         Do While LectorB.Read

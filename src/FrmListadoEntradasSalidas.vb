@@ -434,8 +434,8 @@ Public Class FrmListadoEntradasSalidas
                 ' Detail columns are read by ordinal: 2 product id, 3 and 4 the two quantities, 5
                 ' lot.
                 IProducto = Convert.ToInt32(reader.Item(2))
-                Korigen = Convert.ToDecimal(reader.Item(3))
-                Efinal = Convert.ToDecimal(reader.Item(4))
+                Korigen = Convert.ToDecimal(reader.Item(4))
+                Efinal = Convert.ToDecimal(reader.Item(3))
                 lote = Convert.ToString(reader.Item(5))
 
                 ' Separate connection for the same reason as in DoubleClick: the detail reader

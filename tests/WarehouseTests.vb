@@ -473,7 +473,7 @@ Public Class WarehouseTests
         Assert.Contains("Bit 65 - Requerimiento", String.Join(vbLf, hoja))
         Assert.Equal({"CONCEPTO:", "REQ " & U}, hoja(9).Split(vbTab).Skip(1).Take(2).ToArray())
         Assert.Equal(CStr(folio), hoja(9).Split(vbTab)(10))
-        Assert.Equal({prod, "L" & U, "22.046", "10"}, {hoja(12).Split(vbTab)(1), hoja(12).Split(vbTab)(5), hoja(12).Split(vbTab)(7), hoja(12).Split(vbTab)(9)})
+        Assert.Equal({prod, "L" & U, "10", "22.046"}, {hoja(12).Split(vbTab)(1), hoja(12).Split(vbTab)(5), hoja(12).Split(vbTab)(7), hoja(12).Split(vbTab)(9)})
     End Sub
     <Fact>
     Public Sub DistribuirLotes_ImprimeLaPapeletaDeUnaCapa()

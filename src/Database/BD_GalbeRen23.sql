@@ -1593,8 +1593,8 @@ CREATE TABLE dbo.Movimientos_Inventario (
     Lote varchar(30) NULL,
     Estatus varchar(20) NULL,
     Almacen varchar(50) NULL,
-    Subalmacen varchar(50) NULL,
-    NoSaco varchar(20) NULL,
+    Subalmacen varchar(50) NULL DEFAULT '',
+    NoSaco varchar(20) NULL DEFAULT '',
     Codigo_Presentacion varchar(30) NULL
 )
 GO
