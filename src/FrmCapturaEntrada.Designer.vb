@@ -27,6 +27,8 @@ Partial Class FrmCapturaEntrada
         Me.TxtConcepto = New System.Windows.Forms.TextBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.cmbalmacen = New System.Windows.Forms.ComboBox()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.CmbProveedor = New System.Windows.Forms.ComboBox()
         Me.BtnGuardar = New System.Windows.Forms.Button()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.TxtProducto = New System.Windows.Forms.TextBox()
@@ -77,6 +79,13 @@ Partial Class FrmCapturaEntrada
         Me.cmbalmacen.Name = "cmbalmacen"
         Me.cmbalmacen.Size = New System.Drawing.Size(200, 21)
         Me.cmbalmacen.Items.AddRange(New Object() {"INGREDIENTES", "ENVASADO", "I+D", "PRODUCTO TERMINADO"})
+        Me.Label10.AutoSize = True
+        Me.Label10.Location = New System.Drawing.Point(245, 45)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Text = "Proveedor:"
+        Me.CmbProveedor.Location = New System.Drawing.Point(310, 41)
+        Me.CmbProveedor.Name = "CmbProveedor"
+        Me.CmbProveedor.Size = New System.Drawing.Size(340, 21)
         Me.BtnGuardar.Location = New System.Drawing.Point(670, 68)
         Me.BtnGuardar.Name = "BtnGuardar"
         Me.BtnGuardar.Size = New System.Drawing.Size(90, 26)
@@ -156,6 +165,8 @@ Partial Class FrmCapturaEntrada
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.TxtConcepto)
         Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.CmbProveedor)
         Me.Controls.Add(Me.cmbalmacen)
         Me.Controls.Add(Me.BtnGuardar)
         Me.Controls.Add(Me.Label5)
@@ -189,6 +200,8 @@ Partial Class FrmCapturaEntrada
     Friend WithEvents TxtConcepto As System.Windows.Forms.TextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents cmbalmacen As System.Windows.Forms.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents CmbProveedor As System.Windows.Forms.ComboBox
     Friend WithEvents BtnGuardar As System.Windows.Forms.Button
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents TxtProducto As System.Windows.Forms.TextBox

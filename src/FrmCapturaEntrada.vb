@@ -21,6 +21,14 @@ Public Class FrmCapturaEntrada
         conn.Open()
         Dim command As New SqlCommand("SELECT ISNULL(MAX(Folio_Entrada), 0) + 1 FROM Entradas", conn)
         LblFolio.Text = String.Format("{0:000}", command.ExecuteScalar())
+        ' The supplier's name and type go with the header: Preparación de Ingredientes lists the
+        ' entries of 'INGREDIENTES FRESCOS' suppliers.
+        command.CommandText = "SELECT Nombre_Proveedor FROM Catalogo_Proveedores order by Nombre_Proveedor"
+        Dim dr As SqlDataReader = command.ExecuteReader()
+        CmbProveedor.Items.Clear()
+        While dr.Read
+            CmbProveedor.Items.Add(dr(0))
+        End While
         conn.Close()
     End Sub
 
@@ -60,7 +68,8 @@ Public Class FrmCapturaEntrada
         If TxtConcepto.Text <> "" And cmbalmacen.Text <> "" Then
             Dim conn As New SqlConnection(conection)
             conn.Open()
-            Dim command As New SqlCommand("INSERT INTO Entradas(Folio_Entrada, Fecha, Concepto, Almacen, Estatus) VALUES (@folio, @fecha, @concepto, @almacen, 0)", conn)
+            Dim command As New SqlCommand("INSERT INTO Entradas(Folio_Entrada, Fecha, Concepto, Almacen, Estatus, Proveedor, Tipo_Proveedor) VALUES (@folio, @fecha, @concepto, @almacen, 0, @proveedor, (SELECT MAX(Tipo_Proveedor) FROM Catalogo_Proveedores where Nombre_Proveedor = @proveedor))", conn)
+            command.Parameters.AddWithValue("@proveedor", CmbProveedor.Text)
             command.Parameters.AddWithValue("@folio", CInt(LblFolio.Text))
             command.Parameters.AddWithValue("@fecha", FechaEntrada.Value.Date)
             command.Parameters.AddWithValue("@concepto", TxtConcepto.Text)

@@ -25,12 +25,12 @@ Public Class FrmListadoPIngredientes
         ConsultaMaestro.Parameters.AddWithValue("@FechaFin", Format(fechaF, "yyyy/MM/dd"))
         LecturadeDatos = ConsultaMaestro.ExecuteReader
         Do While LecturadeDatos.Read
-            ' Fields are read by position from SELECT *, so the column order of Entradas must stay
-            ' Id, unused, supplier, date, lot.
+            ' Fields are read by position from SELECT *: Entradas is Id, folio, date, concept,
+            ' supplier; it holds no lot, so the concept fills the LOTE column.
             i = LecturadeDatos(0)
-            Hproveedor = LecturadeDatos(2) ' Proveedor
-            fecha = LecturadeDatos(3) ' Obtenemos la fecha
-            lote = LecturadeDatos(4)
+            Hproveedor = LecturadeDatos(4) ' Proveedor
+            fecha = LecturadeDatos(2) ' Obtenemos la fecha
+            lote = LecturadeDatos(3)
             DatosCombo.Rows.Add(Format(fecha, "dd/MM/yyyy"), i, Hproveedor, lote)
 
         Loop
@@ -95,7 +95,7 @@ Public Class FrmListadoPIngredientes
                         ConsultaProducto.Parameters.AddWithValue("@Folio", folio)
                         LecturadeDatos = ConsultaProducto.ExecuteReader
                         Do While LecturadeDatos.Read
-                            IProducto = LecturadeDatos(1)
+                            IProducto = LecturadeDatos(2)
                             Dim conexionProductos As SqlConnection = New SqlConnection
                             Dim ConsultaProductos As SqlCommand
                             Dim ConsultaLeer As SqlDataReader
@@ -112,7 +112,13 @@ Public Class FrmListadoPIngredientes
                             ' The value order must match Datos_Combo's column order. The five "0"
                             ' entries fill the columns that are entered later on the preparation
                             ' screen.
-                            .Datos_Combo.Rows.Add(producto, LecturadeDatos(3), LecturadeDatos(2), LecturadeDatos(8), "0", "0", "0", "0", "0", LecturadeDatos(4), LecturadeDatos(5), LecturadeDatos(6), LecturadeDatos(12), LecturadeDatos(7))
+                            ' The row is filled before it joins the grid, as .NET's Rows.Add(values) does (Mono's
+                            ' raises CellValueChanged per value); .NET also makes the first cell current, which
+                            ' CellValueChanged of the check box below reads.
+                            Dim fila As New DataGridViewRow
+                            fila.CreateCells(.Datos_Combo, producto, LecturadeDatos(3), LecturadeDatos(2), LecturadeDatos(8), "0", "0", "0", "0", "0", LecturadeDatos(4), LecturadeDatos(5), LecturadeDatos(6), LecturadeDatos(12), LecturadeDatos(7))
+                            .Datos_Combo.Rows.Add(fila)
+                            .Datos_Combo.CurrentCell = .Datos_Combo(0, 0)
                             ' Row index 14 is the check box column after the fourteen values added
                             ' above. The counter starts at 0, which is correct only because the
                             ' grid was empty when filling began.

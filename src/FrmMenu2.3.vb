@@ -7,6 +7,14 @@ Partial Public Class FrmMenu2
 
     End Sub
 
+    Private Sub PorBatchToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PorBatchToolStripMenuItem.Click
+        FrmReporteTrazabilidad.ShowDialog()
+    End Sub
+
+    Private Sub ReprocesosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReprocesosToolStripMenuItem.Click
+        FrmReporteExistenciasPT.ShowDialog()
+    End Sub
+
     Private Sub DesechosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DesechosToolStripMenuItem1.Click
         ' referencia is set before the dialog opens, so the form already holds this entry's value
         ' when it loads. The value stays set after the dialog closes.

@@ -28,6 +28,7 @@ Partial Class FrmMenu2
     Friend WithEvents ReporteDeReprocesoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TrazabilidadToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PorIngredienteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PorBatchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DesechosToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MuestrasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ReprocesosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

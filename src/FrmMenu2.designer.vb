@@ -159,6 +159,7 @@ Partial Class FrmMenu2
         Me.FormulasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TrazabilidadToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.PorIngredienteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PorBatchToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ControlDeCalidadToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DisposiciónDeProductoToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ReporteMuestrasRetenciónToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -826,7 +827,7 @@ Partial Class FrmMenu2
         Me.FormulasToolStripMenuItem.Size = New System.Drawing.Size(153, 22)
         Me.FormulasToolStripMenuItem.Text = "Formulas"
         'TrazabilidadToolStripMenuItem1
-        Me.TrazabilidadToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PorIngredienteToolStripMenuItem})
+        Me.TrazabilidadToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PorIngredienteToolStripMenuItem, Me.PorBatchToolStripMenuItem})
         Me.TrazabilidadToolStripMenuItem1.Name = "TrazabilidadToolStripMenuItem1"
         Me.TrazabilidadToolStripMenuItem1.Size = New System.Drawing.Size(209, 22)
         Me.TrazabilidadToolStripMenuItem1.Text = "Trazabilidad"
@@ -834,6 +835,9 @@ Partial Class FrmMenu2
         Me.PorIngredienteToolStripMenuItem.Name = "PorIngredienteToolStripMenuItem"
         Me.PorIngredienteToolStripMenuItem.Size = New System.Drawing.Size(156, 22)
         Me.PorIngredienteToolStripMenuItem.Text = "Por Ingrediente"
+        Me.PorBatchToolStripMenuItem.Name = "PorBatchToolStripMenuItem"
+        Me.PorBatchToolStripMenuItem.Size = New System.Drawing.Size(156, 22)
+        Me.PorBatchToolStripMenuItem.Text = "Por Batch"
         'ControlDeCalidadToolStripMenuItem
         Me.ControlDeCalidadToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DisposiciónDeProductoToolStripMenuItem1, Me.ReporteMuestrasRetenciónToolStripMenuItem})
         Me.ControlDeCalidadToolStripMenuItem.Name = "ControlDeCalidadToolStripMenuItem"

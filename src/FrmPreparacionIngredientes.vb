@@ -302,6 +302,8 @@ Public Class FrmPreparacionIngredientes
         ' 2 = 90, written to col 8, which the save reads as this entry's production.
         Total_Restante = (Procesadas_gr - DevolucionMas - Total_Desecho - Total_MermaD)
 
-        Datos_Combo.Item(8, Datos_Combo.CurrentRow.Index).Value = Total_Restante
+        ' Written only when it changes: Mono raises CellValueChanged again for an equal value
+        ' (.NET does not), and this handler would call itself without end.
+        If Not Object.Equals(Datos_Combo.Item(8, Datos_Combo.CurrentRow.Index).Value, Total_Restante) Then Datos_Combo.Item(8, Datos_Combo.CurrentRow.Index).Value = Total_Restante
     End Sub
 End Class
