@@ -109,14 +109,14 @@ Public Class FrmListadoPIngredientes
                             Do While ConsultaLeer.Read
                                 producto = ConsultaLeer(1)
                             Loop
-                            ' The value order must match Datos_Combo's column order. The five "0"
-                            ' entries fill the columns that are entered later on the preparation
-                            ' screen.
+                            ' The value order must match Datos_Combo's column order: Detalle_Entradas gives lot 5,
+                            ' lb 8, remaining 15, returned 11, waste 12, shrink 13, yield 16 and total 14. The
+                            ' five "0" entries fill the columns that are entered later on the preparation screen.
                             ' The row is filled before it joins the grid, as .NET's Rows.Add(values) does (Mono's
                             ' raises CellValueChanged per value); .NET also makes the first cell current, which
                             ' CellValueChanged of the check box below reads.
                             Dim fila As New DataGridViewRow
-                            fila.CreateCells(.Datos_Combo, producto, LecturadeDatos(3), LecturadeDatos(2), LecturadeDatos(8), "0", "0", "0", "0", "0", LecturadeDatos(4), LecturadeDatos(5), LecturadeDatos(6), LecturadeDatos(12), LecturadeDatos(7))
+                            fila.CreateCells(.Datos_Combo, producto, LecturadeDatos(5), LecturadeDatos(8), LecturadeDatos(15), "0", "0", "0", "0", "0", LecturadeDatos(11), LecturadeDatos(12), LecturadeDatos(13), LecturadeDatos(16), LecturadeDatos(14))
                             .Datos_Combo.Rows.Add(fila)
                             .Datos_Combo.CurrentCell = .Datos_Combo(0, 0)
                             ' Row index 14 is the check box column after the fourteen values added

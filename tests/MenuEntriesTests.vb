@@ -110,10 +110,11 @@ Public Class MenuEntriesTests
                  Dim lp = CType(d, GalbeRen.FrmListadoPIngredientes)
                  lp.DatosCombo.CurrentCell = lp.DatosCombo.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "HUERTO " & U).Cells(0)
                  GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lp.DatosCombo, {EventArgs.Empty})
-                 linea = CStr(F.FrmPreparacionIngredientes.Datos_Combo(0, 0).Value)
+                 Dim g = F.FrmPreparacionIngredientes.Datos_Combo
+                 linea = String.Join("|", g(0, 0).Value, g(1, 0).Value, g(3, 0).Value)
                  F.FrmPreparacionIngredientes.Close()
                  lp.Close()
              End Sub)
-        Assert.Equal("CILANTRO " & U, linea)
+        Assert.Equal("CILANTRO " & U & "|F" & U & "|20.0000", linea)
     End Sub
 End Class
