@@ -140,7 +140,7 @@ Public Class FrmReporteExistenciasPT
         hoja.Cells(renglon, 7) = "N° Lote"
         hoja.Cells(renglon, 8) = "N° Piezas"
         hoja.Cells(renglon, 9) = "Libras"
-        hoja.Cells(renglon, 11) = "Material"
+        hoja.Cells(renglon, 10) = "Material"
         hoja.Range(hoja.Cells(renglon, 10), hoja.Cells(renglon, 12)).Merge()
 
         hoja.Range(hoja.Cells(renglon, 1), hoja.Cells(renglon, 12)).Interior.ColorIndex = 15

@@ -90,6 +90,7 @@ Public Class MenuEntriesTests
                  d.Close()
              End Sub)
         Assert.Contains("R" & U, hoja)
+        Assert.Contains("Material", hoja)
     End Sub
 
     <Fact>
