@@ -221,6 +221,10 @@ Public Class FrmReporteExistenciasPT
 
     End Sub
 
+    Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
+        Me.Close()
+    End Sub
+
     Private Sub FrmReporteExistenciasPT_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
     End Sub

@@ -81,16 +81,19 @@ Public Class MenuEntriesTests
     <Fact>
     Public Sub ExistenciasPT_ListaElReprocesoConLibras()
         Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasRestantes, Fecha, Piezas_Faltantes) VALUES (0, @p0, 'P1', 30, 'PT', 3, 0, 'GUACAMOLE', 30, @p1, 3)", "R" & U, Today)
-        Dim hoja = ""
+        Dim hoja = "", cerrada = False
         Menu(F.FrmMenu2.ReprocesosToolStripMenuItem,
              Sub(d)
                  CType(d, GalbeRen.FrmReporteExistenciasPT).BtnAceptar.PerformClick()
                  Ui.Pump()
                  hoja = Ui.ExcelSheet("REPORTE")
-                 d.Close()
+                 CType(d, GalbeRen.FrmReporteExistenciasPT).BtnCancelar.PerformClick()
+                 cerrada = Not d.Visible
+                 If d.Visible Then d.Close()
              End Sub)
         Assert.Contains("R" & U, hoja)
         Assert.Contains("Material", hoja)
+        Assert.True(cerrada)
     End Sub
 
     <Fact>
