@@ -140,7 +140,7 @@ Public Class FrmReporteExistenciasPT
         hoja.Cells(renglon, 7) = "N° Lote"
         hoja.Cells(renglon, 8) = "N° Piezas"
         hoja.Cells(renglon, 9) = "Libras"
-        hoja.Cells(renglon, 11) = "Material"
+        hoja.Cells(renglon, 10) = "Material"
         hoja.Range(hoja.Cells(renglon, 10), hoja.Cells(renglon, 12)).Merge()
 
         hoja.Range(hoja.Cells(renglon, 1), hoja.Cells(renglon, 12)).Interior.ColorIndex = 15
@@ -219,6 +219,10 @@ Public Class FrmReporteExistenciasPT
         End While
         conect.Close()
 
+    End Sub
+
+    Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
+        Me.Close()
     End Sub
 
     Private Sub FrmReporteExistenciasPT_Load(sender As Object, e As EventArgs) Handles MyBase.Load
