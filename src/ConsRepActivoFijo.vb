@@ -1,3 +1,5 @@
+Imports Microsoft.Office.Interop
+
 Public Class ConsRepActivoFijo
     Private conexion As New EnlaceDatos
     ''' <summary>
@@ -40,8 +42,32 @@ Public Class ConsRepActivoFijo
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' The sheet of ConsExpActivoFijo: every asset (op 1) or those of the chosen classification (op 2).
+    ''' </summary>
     Private Sub BtnAceptar_Click(sender As System.Object, e As System.EventArgs) Handles BtnAceptar.Click
-      
+        Dim appExcel = New Excel.Application
+        appExcel.Visible = True
+        Dim hojaExcel As Excel.Worksheet = appExcel.Workbooks.Add.Worksheets.Add
+        hojaExcel.Name = "REPORTE ACTIVO FIJO"
+        hojaExcel.Cells(1, 1) = "REPORTE ACTIVO FIJO"
+        Dim titulos() As String = {"CODIGO", "FECHA", "FACTURA", "DESCRIPCION", "MODELO", "SERIE", "COSTO", "PROVEEDOR", "CLASIFICACION"}
+        For c As Integer = 0 To 8
+            hojaExcel.Cells(3, c + 1) = titulos(c)
+        Next
+        Dim fila As Integer = 4
+        For Each cons In (From a In conexion.Catalogo_ActivoF Select a).ToList
+            If op = 1 Or cons.Id_Clasificacion = IClasificacion Then
+                Dim proveedor = (From p In conexion.Catalogo_ProveedoresActivos Where p.Id_ProveedorAct = cons.Id_Proveedor Select p.Razon_Social).FirstOrDefault
+                Dim clase = (From k In conexion.Catalogo_ClasificacionActivos Where k.Id_Clasificacion = cons.Id_Clasificacion Select k.Clasificacion).FirstOrDefault
+                Dim valores() As Object = {cons.Codigo, cons.Fecha, cons.Factura, cons.Descripcion_Activo, cons.Modelo, cons.Serie, cons.Monto_Original, proveedor, clase}
+                For c As Integer = 0 To 8
+                    hojaExcel.Cells(fila, c + 1) = valores(c)
+                Next
+                fila += 1
+            End If
+        Next
+        hojaExcel.Range("A:Z").EntireColumn.AutoFit()
     End Sub
 
     Private Sub Opcion1_Click(sender As System.Object, e As System.EventArgs) Handles Opcion1.Click

@@ -235,8 +235,12 @@ Public Class ConsultarVFrecuentes
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Accepts the clicked visitor as Aceptar does, once the grid's own double-click is over: Mono's
+    ''' grid still uses itself after this event, and Aceptar closes (disposes) the form.
+    ''' </summary>
     Private Sub Detalle_VFrecuentes_DoubleClick(sender As Object, e As EventArgs) Handles Detalle_VFrecuentes.DoubleClick
-
+        BeginInvoke(New MethodInvoker(AddressOf BtnAceptar.PerformClick))
     End Sub
 
     ''' <summary>

@@ -43,8 +43,14 @@ Partial Public Class FormDestupado
         End If
     End Sub
 
+    ''' <summary>
+    ''' A new run, as FrmReciba2's Nuevo does: Load's empty grids and next folio, then the form's
+    ''' own clearing routines.
+    ''' </summary>
     Private Sub BtnNuevo_Click(sender As System.Object, e As System.EventArgs) Handles BtnNuevo.Click
-
+        FormDestupado_Load(sender, e)
+        limpiaencabezado()
+        limpiacajas()
     End Sub
 
     Private Sub Panel1_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint

@@ -28,7 +28,7 @@ Public Class FrmConsRepRecorridos
     End Function
 
     Private Sub BtnConsultar_Click(sender As Object, e As EventArgs) Handles BtnConsultar.Click
-        If PbSeleccionSelRuta = False Then
+        If TxtRuta.Text = "" Then
             MsgBox("Seleccione una ruta", MsgBoxStyle.Exclamation)
             Exit Sub
         End If

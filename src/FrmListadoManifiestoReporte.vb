@@ -241,7 +241,7 @@ Public Class FrmListadoManifiestoReporte
     End Sub
 
     Private Sub Datos_Manifiesto_DoubleClick(sender As Object, e As EventArgs) Handles Datos_Manifiesto.DoubleClick
-
+        aceptar()
     End Sub
 
     Private Sub MaskFfin_KeyDown(sender As Object, e As KeyEventArgs) Handles MaskFfin.KeyDown

@@ -150,7 +150,7 @@ Public Class FrmListadoPIngredientes
     End Sub
 
     Private Sub BtnEditar_Click(sender As Object, e As EventArgs) Handles BtnEditar.Click
-
+        DatosCombo_DoubleClick(sender, e)
     End Sub
 
     Private Sub DatosCombo_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DatosCombo.CellContentClick

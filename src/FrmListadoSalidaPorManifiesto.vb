@@ -158,6 +158,20 @@ Public Class FrmListadoSalidaPorManifiesto
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' The listed exits to a sheet, as FrmListadoComprasSDK writes its list.
+    ''' </summary>
     Private Sub BtnExcel_Click(sender As Object, e As EventArgs) Handles BtnExcel.Click
+        Dim ExcelApp As New Microsoft.Office.Interop.Excel.Application
+        Dim libro As Microsoft.Office.Interop.Excel.Workbook = ExcelApp.Workbooks.Add
+        Dim hoja As Microsoft.Office.Interop.Excel.Worksheet = libro.Worksheets.Add
+        Encabezado_SGCI(hoja, "SALIDAS POR MANIFIESTO", 2, "LISTADO DE SALIDAS POR MANIFIESTO", "-", "-", "-", "Almacen", 1, 1, 65, 30)
+        For c As Integer = 0 To Datos_Manifiesto.Columns.Count - 1
+            hoja.Cells(9, c + 2) = Datos_Manifiesto.Columns(c).HeaderText
+            For r As Integer = 0 To Datos_Manifiesto.Rows.Count - 1
+                hoja.Cells(r + 10, c + 2) = Datos_Manifiesto(c, r).Value
+            Next
+        Next
+        ExcelApp.Visible = True
     End Sub
 End Class

@@ -278,12 +278,12 @@ Partial Public Class Visitas_Actuales
 
             ' A check-in is refused when the last one was on the same day and fewer than five hour
             ' boundaries ago.
+            ' Clearing the code, refused or not, makes the next keystrokes build a new badge code.
+            Code = ""
             If Wdias = 0 And Whoras < 5 Then
                 FrmAccesoError.Show()
             Else
                 FrmAccesoTrabajador.Show()
-                ' Clearing the code here makes the next keystrokes build a new badge code.
-                Code = ""
                 consultar_accesos()
 
             End If

@@ -210,15 +210,35 @@ Partial Public Class Visitas_Actuales
     End Sub
 
     Private Sub BtnRegEntrada_Click(sender As System.Object, e As System.EventArgs) Handles BtnRegEntrada.Click
-
+        registrar_visita("Entrada", 1)
     End Sub
 
     Private Sub BtnRegSalida_Click(sender As System.Object, e As System.EventArgs) Handles BtnRegSalida.Click
-
+        registrar_visita("Salida", 2)
     End Sub
 
-    Private Sub BtnNuevo_Click(sender As System.Object, e As System.EventArgs) Handles BtnNuevo.Click
+    ''' <summary>
+    ''' Gives the chosen visit (hidden CLAVE) its status, 1 in or 2 out, and the time, as
+    ''' ConsultarVFrecuentes writes a visit; Status 2 moves it to the concluded list.
+    ''' </summary>
+    Private Sub registrar_visita(ByVal columna As String, ByVal status As Integer)
+        If Datos_Visitas.CurrentRow Is Nothing Then Exit Sub
+        Dim Cn As New SqlConnection(conection)
+        Cn.Open()
+        Dim VisitaE As New SqlCommand("UPDATE Visitas_Empaque SET Status = @Status, " & columna & " = @Hora WHERE id = @Id", Cn)
+        VisitaE.Parameters.AddWithValue("@Status", status)
+        VisitaE.Parameters.AddWithValue("@Hora", Format(TimeOfDay, "HH:mm"))
+        VisitaE.Parameters.AddWithValue("@Id", Datos_Visitas.Item(0, Datos_Visitas.CurrentRow.Index).Value)
+        VisitaE.ExecuteNonQuery()
+        Cn.Close()
+        consultar_visitas()
+    End Sub
 
+    ''' <summary>
+    ''' A new visit is made from the frequent visitors, as F3 and F4 do.
+    ''' </summary>
+    Private Sub BtnNuevo_Click(sender As System.Object, e As System.EventArgs) Handles BtnNuevo.Click
+        ConsultarVFrecuentes.Show()
     End Sub
 
     Private Sub Opcion1_Click(sender As System.Object, e As System.EventArgs) Handles Opcion1.Click
