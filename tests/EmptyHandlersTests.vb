@@ -16,7 +16,8 @@ Public Class EmptyHandlersTests
     Public Sub ActivoFijo_ReporteDaLosActivosDeLaClasificacionElegida()
         Ui.Watch()
         Dim u = Unico()
-        Dim id = CInt(Ui.Scalar("SELECT COALESCE(MAX(Id_AFijo), 0) + 1 FROM Catalogo_ActivoF"))
+        ' Ids far above the catalog's folio, which Catalogo_ActivoFijo's Guardar takes next.
+        Dim id = CInt(u)
         Ui.Exec("INSERT INTO Catalogo_ActivoF (Id_AFijo, Codigo, Fecha, Factura, Descripcion_Activo, Modelo, Serie, Monto_Original, Id_Proveedor, Id_Departamento, Id_Moneda, Responsable, RutaImg, Id_Clasificacion) VALUES (@p0, @p1, @p4, 'F', 'D', 'M', 'S', 1, 0, 1, 1, 'R', '', 1), (@p2, @p3, @p4, 'F', 'D', 'M', 'S', 1, 0, 1, 1, 'R', '', 2)", id, "MAQ" & u, id + 1, "PC" & u, Today)
         Ui.OnDialog = Sub(d)
                           Dim r = DirectCast(d, GalbeRen.ConsRepActivoFijo)
