@@ -892,8 +892,9 @@ Public Class FrmBatch
     End Sub
 
     ''' <summary>
-    ''' Undoes the lot distribution of this batch. It removes the detail rows for the lots in
-    ''' columns 3 and 5, lowers Libras_Proceso, returns stock and then rebuilds the grid.
+    ''' Undoes the lot distribution of this batch. For each lot in columns 3, 5 and 7 it removes
+    ''' the detail row, lowers Libras_Proceso, returns the pounds drawn from that lot to its stock
+    ''' and then rebuilds the grid.
     ''' </summary>
     Private Sub BtnEliminarDist_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEliminarDist.Click
         Dim Id_corridacancelada As Integer = 0
@@ -928,7 +929,6 @@ Public Class FrmBatch
             For Each row As DataGridViewRow In Datos_Combo.Rows
                 libranec3 = Datos_Combo.Item(2, contador).Value
                 producto = Datos_Combo.Item(0, contador).Value
-                lote = Datos_Combo.Item(3, contador).Value
                 ' The shared presentation code is set from TxtCodigo, so the later queries and
                 ' consulta_lotificacion use the presentation the header check used.
                 codigopresentacion = TxtCodigo.Text
@@ -947,6 +947,9 @@ Public Class FrmBatch
                 End While
                 cnn1.Close()
 
+                For Each numcolumna In {3, 5, 7}
+                lote = Datos_Combo.Item(numcolumna, contador).Value
+                If lote = "" Then Continue For
                 ' consultar libras proceso
                 Dim cnn5 As New SqlClient.SqlConnection
                 cnn5.ConnectionString = conection
@@ -1006,71 +1009,6 @@ Public Class FrmBatch
                 cmd15.ExecuteNonQuery()
                 cnn15.Close()
 
-                ''''''elimina re distribucion'''''''''
-                If Datos_Combo.Item(5, contador).Value <> "" Then
-                    lote = Datos_Combo.Item(5, contador).Value
-
-                    ' consultar libras proceso
-                    Dim cnn55 As New SqlClient.SqlConnection
-                    cnn55.ConnectionString = conection
-                    cnn55.Open()
-
-                    Dim cmd55 As New SqlClient.SqlCommand("SELECT * FROM Detalle_LotificacionProductos where Id_Producto = @producto and Id_Batch = @batch and Id_Presentacion = @presentacion and Id_Lote = @lote", cnn55)
-                    cmd55.Parameters.AddWithValue("@producto", columnaCant)
-                    cmd55.Parameters.AddWithValue("@batch", LblFolio.Text)
-                    cmd55.Parameters.AddWithValue("@presentacion", If(codigopresentacion, ""))
-                    cmd55.Parameters.AddWithValue("@lote", If(lote, ""))
-                    Dim reader55 As SqlDataReader = cmd55.ExecuteReader
-                    While reader55.Read
-                        libranec2 = reader55(4)
-                    End While
-                    cnn55.Close()
-
-                    'consultar libras proceso menos la cantidad de la distribucion
-                    Dim cnn56 As New SqlClient.SqlConnection
-                    cnn56.ConnectionString = conection
-                    cnn56.Open()
-
-                    Dim cmd56 As New SqlClient.SqlCommand("SELECT * FROM Lotificacion_Productos where Id_Producto = @producto and Id_Batch = @batch and Id_Presentacion = @presentacion", cnn56)
-                    cmd56.Parameters.AddWithValue("@producto", columnaCant)
-                    cmd56.Parameters.AddWithValue("@batch", LblFolio.Text)
-                    cmd56.Parameters.AddWithValue("@presentacion", If(codigopresentacion, ""))
-                    Dim reader56 As SqlDataReader = cmd56.ExecuteReader
-                    While reader56.Read
-                        libranec = reader56(4)
-                    End While
-                    cnn56.Close()
-
-                    libranec = libranec - libranec2
-
-                    ' actualizacion de libras en proceso actuales
-                    Dim cnn57 As New SqlClient.SqlConnection
-                    cnn57.ConnectionString = conection
-                    cnn57.Open()
-
-                    Dim cmd57 As New SqlClient.SqlCommand("UPDATE Lotificacion_Productos SET Libras_Proceso = @libras where Id_Producto = @producto and Id_Batch = @batch and Id_Presentacion = @presentacion", cnn57)
-                    cmd57.Parameters.AddWithValue("@libras", libranec)
-                    cmd57.Parameters.AddWithValue("@producto", columnaCant)
-                    cmd57.Parameters.AddWithValue("@batch", LblFolio.Text)
-                    cmd57.Parameters.AddWithValue("@presentacion", If(codigopresentacion, ""))
-                    cmd57.ExecuteNonQuery()
-                    cnn57.Close()
-
-                    'elimina registro 
-                    Dim cnn58 As New SqlClient.SqlConnection
-                    cnn58.ConnectionString = conection
-                    cnn58.Open()
-
-                    Dim cmd58 As New SqlClient.SqlCommand("DELETE From  Detalle_LotificacionProductos where Id_Producto = @producto and Id_Batch = @batch and Id_Presentacion = @presentacion and Id_Lote = @lote", cnn58)
-                    cmd58.Parameters.AddWithValue("@producto", columnaCant)
-                    cmd58.Parameters.AddWithValue("@batch", LblFolio.Text)
-                    cmd58.Parameters.AddWithValue("@presentacion", If(codigopresentacion, ""))
-                    cmd58.Parameters.AddWithValue("@lote", If(lote, ""))
-                    cmd58.ExecuteNonQuery()
-                    cnn58.Close()
-
-                End If
-
                 'consultar existencia
                 Dim cnn3 As New SqlClient.SqlConnection
                 cnn3.ConnectionString = conection
@@ -1085,7 +1023,7 @@ Public Class FrmBatch
                 End While
                 cnn3.Close()
 
-                libraexist = libraexist + libranec3
+                libraexist = libraexist + libranec2
                 Dim cnn16 As New SqlClient.SqlConnection
                 cnn16.ConnectionString = conection
                 cnn16.Open()
@@ -1097,6 +1035,7 @@ Public Class FrmBatch
 
                 cmd16.ExecuteNonQuery()
                 cnn16.Close()
+                Next
 
 
                 contador = contador + 1

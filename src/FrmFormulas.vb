@@ -309,7 +309,7 @@ Public Class FrmFormulas
 
             If match = 1 Then
 
-                MsgBox("Ya existe un registro con la informacion deseada, ¡deseas continuar?", MsgBoxStyle.YesNo)
+                If MsgBox("Ya existe un registro con la informacion deseada, ¡deseas continuar?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
 
                 Dim vr As Boolean = True
 

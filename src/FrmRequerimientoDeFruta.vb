@@ -306,8 +306,7 @@ Public Class FrmRequerimientoDeFruta
                 sql2.Parameters.AddWithValue("@Id_DetalleRequerimientoFruta", IdDetalle)
                 Dim ContadorCajas As Integer
 
-                ' A detail with no boxes still gets its grid row with IDs, formula and
-                ' presentation, but no quantities or calculations.
+                ' A detail with no boxes gets no box cells, and its pieces, pounds and fruit below come out as 0.
                 ContadorCajas = sql2.ExecuteScalar()
 
                 If ContadorCajas <> 0 Then
@@ -374,6 +373,7 @@ Public Class FrmRequerimientoDeFruta
                     Loop
 
                     SqlConexion12.Close()
+                End If
 
                     ' Both piece counts are scaled by Cajas, which is also shown as CONFIGURACIÓN.
                     ' Example: boxes #1 = 10, #2 = 5, EXTRA = 2 with Cajas = 12 give 15 × 12 = 180
@@ -443,8 +443,7 @@ Public Class FrmRequerimientoDeFruta
                     DGVRequerimientoDeFruta.Rows(Fila).Cells(AumentoColumna + 12).Value = PorcentajeRendimiento
                     DGVRequerimientoDeFruta.Rows(Fila).Cells(AumentoColumna + 13).Value = FrutaReqKg
 
-                    ' Writes the recomputed figures back to this detail on every load. Details
-                    ' without boxes are never updated here.
+                    ' Writes the recomputed figures back to this detail on every load.
                     Call ActualizarDetalleRequerimientoFruta()
 
                     ' These are form fields shared with ActualizarDetalleRequerimientoFruta and
@@ -466,7 +465,6 @@ Public Class FrmRequerimientoDeFruta
 
                     Fila = Fila + 1
 
-                End If
                 ' Runs after every detail, so the header row ends holding the final running
                 ' totals. The labels show them rounded.
                 Call ActualizarRequerimientoFruta()
@@ -1274,7 +1272,7 @@ Public Class FrmRequerimientoDeFruta
 
         'LIMPIAR DISPOSICION DE FÓRMULA
 
-        For Each tp As TabPage In TbRequerimientoFruta.TabPages
+        For Each tp As TabPage In TbRequerimientoFruta.TabPages.Cast(Of TabPage).ToList()
             Dim Contenidotb As String = ""
             Dim Indextb As String = ""
             Dim Text As String = ""
@@ -1804,7 +1802,7 @@ Public Class FrmRequerimientoDeFruta
 
     Private Sub FrmRequerimientoDeFruta_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
-        For Each tp As TabPage In TbRequerimientoFruta.TabPages
+        For Each tp As TabPage In TbRequerimientoFruta.TabPages.Cast(Of TabPage).ToList()
             Dim Contenidotb As String = ""
             Dim Indextb As String = ""
             Dim Text As String = ""

@@ -63,9 +63,7 @@ Public Class FrmTransportistas
         conec1.Open()
 
         Dim cmd1 As New SqlCommand("SELECT * FROM Catalogo_Transporte where Id_Transportista = @IdTransportista", conec1)
-        ' The key here comes from LblFolio's text, not from PIDTransportista. The row click sets
-        ' the label to the same key just before this runs.
-        cmd1.Parameters.AddWithValue("@IdTransportista", LblFolio.Text)
+        cmd1.Parameters.AddWithValue("@IdTransportista", PIDTransportista)
         Dim ListaRegistros As SqlDataReader
         ListaRegistros = cmd1.ExecuteReader
 
@@ -466,8 +464,8 @@ Public Class FrmTransportistas
         formato_chofer()
         formato_transportes()
         ' This empties the company grid as well. Rows return only after the next save or reload.
-        ' The text boxes are not cleared here.
         formato_transportista()
+        limpiar()
     End Sub
 
     Private Sub BtnGuardar_Click(sender As Object, e As EventArgs) Handles BtnGuardar.Click
@@ -605,6 +603,7 @@ Public Class FrmTransportistas
             cmd1.ExecuteNonQuery()
             MsgBox("Registros Satisfactorio")
             conec1.Close()
+            consulta_Transporte()
             TxtCamion.Focus()
 
         Else

@@ -1,0 +1,132 @@
+' Formulas, batches, carriers and the fruit requirement (issue 23): a refused formula edit, the lots
+' a batch's undone distribution gives back, a new carrier and its trucks, and a requirement's lines.
+Public Class FormulasManifestsTests
+    Implements IDisposable
+
+    Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms
+    Private ReadOnly U As String = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+
+    Public Sub New()
+        Ui.Watch()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.CloseForms()
+    End Sub
+
+    Private Function Producto() As Integer
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'INGREDIENTES', 'INGREDIENTES', 1002, 'ACTIVO', @p1)", "SAL " & U, "C" & U)
+        Return CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "SAL " & U))
+    End Function
+
+    Private Function Formula(idProducto As Integer) As Integer
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, FechaEmision, FechaActualizacion, LbsMezcladora, EstatusLiberacion) VALUES (@p0, 1002, @p1, @p2, @p2, 300, 0)", "MEZCLA " & U, "M" & U, Today)
+        Dim id = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Codigo_Interno = @p0", "M" & U))
+        If idProducto > 0 Then Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 100)", idProducto, id)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 100, 8, 5, @p1, @p2)", "VASO " & U, id, "P" & U)
+        Return id
+    End Function
+
+    <Fact>
+    Public Sub Formulas_EditarRespondidoNoNoGuarda()
+        Dim prod = "SAL " & U
+        Producto()
+        Dim idf = Formula(0)
+        Ui.Exec("UPDATE Catalogo_Formulas SET Id_UnidadMedida = ISNULL(Id_UnidadMedida, 1002), Codigo_Interno = ISNULL(Codigo_Interno, ''), FechaEmision = ISNULL(FechaEmision, @p0), FechaActualizacion = ISNULL(FechaActualizacion, @p0), EstatusLiberacion = ISNULL(EstatusLiberacion, 0)", Today)
+        Dim fm = F.FrmFormulas
+        fm.Show()
+        Ui.Pump()
+        Dim fila = fm.Datos_Paquetes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = idf)
+        fm.Datos_Paquetes.CurrentCell = fila.Cells(1)
+        Run(fm, "Datos_Paquetes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila.Index))
+        fm.TxtProducto.Text = prod : fm.TxtCantidad.Text = "100"
+        Run(fm, "BtnAgregar_Click_1")
+        fm.TxtLbsMezcladora.Text = "450"
+        Ui.Watch(DialogResult.No)
+        fm.BtnEditar.PerformClick()
+        Assert.Contains("Ya existe un registro con la informacion deseada, ¡deseas continuar?", Ui.Messages)
+        Assert.Equal(300D, CDec(Ui.Scalar("SELECT LbsMezcladora FROM Catalogo_Formulas WHERE Id_Formula = @p0", idf)))
+        Ui.Watch(DialogResult.Yes)
+        fm.BtnEditar.PerformClick()
+        Assert.Equal(450D, CDec(Ui.Scalar("SELECT LbsMezcladora FROM Catalogo_Formulas WHERE Id_Formula = @p0", idf)))
+    End Sub
+
+    <Fact>
+    Public Sub Batch_EliminarDistribucionDevuelveACadaLoteLoQueDio()
+        Dim idp = Producto()
+        Formula(idp)
+        Dim corrida = New Random().Next(1000000, 9000000)
+        For Each l In {10, 6, 8}
+            Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Almacen, Id_Documento, Id_Corrida) VALUES (@p0, @p1, @p2, @p3, 'INGREDIENTES', 1, @p4)", idp, "L" & l & U, l, Today, corrida + l)
+        Next
+        F.FrmListadoLotes.Show()
+        Ui.Pump()
+        Run(F.FrmListadoLotes, "BtnNuevo_Click")
+        Dim bt = F.FrmBatch
+        GalbeRen.Modulo.codigopresentacion = "P" & U
+        Run(bt, "BtnNuevo_Click")
+        bt.TxtFormula.Text = "MEZCLA " & U : bt.TxtCodigo.Text = "P" & U : bt.TxtPresentacion.Text = "VASO " & U
+        bt.TxtCapacidad.Text = "20"
+        bt.Button2.PerformClick()
+        Run(bt, "BtnGuardar_Click")
+        Run(bt, "BtnDistribuir_Click")
+        Dim existencia = Function(l As Integer) CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Lote = @p0", "L" & l & U))
+        Assert.Equal({0D, 0D, 4D}, {existencia(6), existencia(8), existencia(10)})
+        Run(bt, "BtnEliminarDist_Click")
+        Assert.Equal({6D, 8D, 10D}, {existencia(6), existencia(8), existencia(10)})
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_LotificacionProductos WHERE Id_Presentacion = @p0", "P" & U)))
+        Assert.Equal(0D, CDec(Ui.Scalar("SELECT Libras_Proceso FROM Lotificacion_Productos WHERE Id_Presentacion = @p0", "P" & U)))
+    End Sub
+
+    <Fact>
+    Public Sub Transportistas_CamionesSeRecarganYNuevoLimpia()
+        Dim tr = F.FrmTransportistas
+        tr.Show()
+        Ui.Pump()
+        tr.TxtEmpresa.Text = "FLETES " & U : tr.TxtContacto.Text = "ANA" : tr.TxtDomicilio.Text = "CALLE 1" : tr.TxtCiudad.Text = "URUAPAN"
+        tr.CmbEstado.SelectedIndex = 0
+        Run(tr, "BtnGuardar_Click")
+        Dim fila = tr.Datos_Transportistas.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "FLETES " & U).Index
+        tr.Datos_Transportistas.CurrentCell = tr.Datos_Transportistas(1, fila)
+        Run(tr, "Datos_Transportistas_CellClick", New DataGridViewCellEventArgs(1, fila))
+        For Each t In {"T1", "T2"}
+            tr.TxtTractor.Text = t
+            Run(tr, "AgregarTransporte_Click")
+        Next
+        Assert.Equal({"T1", "T2"}, tr.Datos_Transportes.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
+        Run(tr, "BtnNuevo_Click")
+        Assert.Equal("", tr.TxtEmpresa.Text & tr.TxtContacto.Text & tr.TxtDomicilio.Text & tr.TxtCiudad.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Requerimiento_LineaSinCajasNoTomaElPlanDeOtra()
+        Dim idf = Formula(Producto())
+        Dim idPres = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "P" & U))
+        Ui.Exec("INSERT INTO Requerimiento_Fruta (Fecha, NumerosPedidos) VALUES (@p0, @p1)", Today, "R" & U)
+        Dim folio = CInt(Ui.Scalar("SELECT Id_RequerimientoFruta FROM Requerimiento_Fruta WHERE NumerosPedidos = @p0", "R" & U))
+        Dim lineas(1) As Integer
+        For i = 0 To 1
+            Ui.Exec("INSERT INTO Detalle_RequerimientoFruta (Id_RequerimientoFruta, Id_Formula, Id_Presentacion, Presentacion, Orden) VALUES (@p0, @p1, @p2, '8 ONZAS', @p3)", folio, idf, idPres, i + 1)
+            lineas(i) = CInt(Ui.Scalar("SELECT MAX(Id_DetalleRequerimientoFruta) FROM Detalle_RequerimientoFruta"))
+            Ui.Exec("INSERT INTO Caja_RequerimientoFruta (Id_DetalleRequerimientoFruta, NumCaja, CantidadCaja) VALUES (@p0, '#1', @p1)", lineas(i), 5 * (i + 1))
+        Next
+        Dim lista = F.FrmListadoRequerimientoDeFruta
+        lista.StatusForm = "EDITAR"
+        Dim rf = F.FrmRequerimientoDeFruta
+        rf.TxtFolioRequerimiento.Text = CStr(folio)
+        rf.Show()
+        Ui.Pump()
+        Dim pestanas = rf.TbRequerimientoFruta.TabCount
+        Assert.Equal(60D, CDec(rf.DGVRequerimientoDeFruta(43, 0).Value))
+
+        ' The first line's only box is removed: its row and stored totals come to 0, the second keeps its own.
+        Dim col = rf.DGVRequerimientoDeFruta.Columns("CAJA").Index
+        rf.DGVRequerimientoDeFruta.CurrentCell = rf.DGVRequerimientoDeFruta(col, 0)
+        Run(rf, "DGVRequerimientoDeFruta_CellClick", New DataGridViewCellEventArgs(col, 0))
+        Ui.Watch(DialogResult.OK)
+        rf.BtnQuitarCaja.PerformClick()
+        Assert.Equal({0D, 120D}, {CDec(rf.DGVRequerimientoDeFruta(43, 0).Value), CDec(rf.DGVRequerimientoDeFruta(43, 1).Value)})
+        Assert.Equal(0D, CDec(Ui.Scalar("SELECT Piezas_Totales FROM Detalle_RequerimientoFruta WHERE Id_DetalleRequerimientoFruta = @p0", lineas(0))))
+        Assert.Equal(pestanas, rf.TbRequerimientoFruta.TabCount)
+    End Sub
+End Class
