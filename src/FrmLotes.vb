@@ -1535,7 +1535,7 @@ Public Class FrmLotes
                         Dim cmx1 As SqlClient.SqlCommand
                         conx1.ConnectionString = conection
                         conx1.Open()
-                        cmx1 = New SqlClient.SqlCommand("UPDATE Lotificacion_Productos SET Libras_Proceso = " & val & ", libras_Faltantes = " & lbsInventario & " where Id_lotificacionproductos = " & CInt(LblIdIngrediente.Text) & "", conx1)
+                        cmx1 = New SqlClient.SqlCommand("UPDATE Lotificacion_Productos SET Libras_Proceso = " & val & ", libras_Faltantes = libras_Faltantes + " & lbsInventario & " where Id_lotificacionproductos = " & CInt(LblIdIngrediente.Text) & "", conx1)
                         cmx1.ExecuteNonQuery()
                         conx1.Close()
 

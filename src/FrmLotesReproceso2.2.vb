@@ -201,7 +201,7 @@ Partial Public Class FrmLotesReproceso2
 
                 consulta_reproceso()
 
-            ElseIf Tipo_Reproceso = "PULPA ENV. A CAMARAS" Then
+            ElseIf Tipo_Reproceso = "PULPA ENV. A CAMARAS" Or Tipo_Reproceso = "PULPA" Then
 
 
                 Dim conexion5 As System.Data.SqlClient.SqlConnection

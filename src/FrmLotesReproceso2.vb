@@ -355,8 +355,9 @@ Partial Public Class FrmLotesReproceso2
 
 
                     ' The reason text picks the target table. It must match one of the four
-                    ' strings exactly. Any other text inserts nothing and leaves stock unchanged,
-                    ' but the batch totals below are still recalculated and saved.
+                    ' strings exactly (pulp also as "PULPA", as FrmTraspasosPT writes it). Any
+                    ' other text inserts nothing and leaves stock unchanged, but the batch totals
+                    ' below are still recalculated and saved.
                     If Txtmotivo.Text = "REPROCESO 2" Then
                         Dim cn20 As New System.Data.SqlClient.SqlConnection
                         cn20.ConnectionString = conection
@@ -368,7 +369,7 @@ Partial Public Class FrmLotesReproceso2
                         Insertar.ExecuteNonQuery()
 
                         cn20.Close()
-                    ElseIf Txtmotivo.Text = "PULPA ENV. A CAMARAS" Then
+                    ElseIf Txtmotivo.Text = "PULPA ENV. A CAMARAS" Or Txtmotivo.Text = "PULPA" Then
                         Dim cn14 As New System.Data.SqlClient.SqlConnection
                         cn14.ConnectionString = conection
                         cn14.Open()
@@ -464,7 +465,7 @@ Partial Public Class FrmLotesReproceso2
                         ' The lot list is rebuilt from the same source family it came from. A lot
                         ' that reached zero disappears from the list.
                         consulta_reproceso2()
-                    ElseIf Txtmotivo.Text = "PULPA ENV. A CAMARAS" Then
+                    ElseIf Txtmotivo.Text = "PULPA ENV. A CAMARAS" Or Txtmotivo.Text = "PULPA" Then
                         Actualizar = New SqlClient.SqlCommand("UPDATE Detalle_TraspasosPTPulpa " & _
                                                               "SET PiezasFaltantes  = " & PiezasRestantes & ", " & _
                                                               "LibrasFaltantes  = " & LibrasRestantes & _

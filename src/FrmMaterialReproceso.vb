@@ -996,11 +996,10 @@ Public Class FrmMaterialReproceso
         Dim LecturaIngresoFF As SqlClient.SqlDataReader
         LecturaIngresoFF = SqlIngresoFF.ExecuteReader
         While LecturaIngresoFF.Read
-            ' Product, presentation and lot on the sheet come from the production detail row;
-            ' column 4 of that row also overwrites codigopresentacion.
+            ' Product and lot on the sheet come from the production detail row; column 4 of
+            ' that row also overwrites codigopresentacion.
             productoreproFF = LecturaIngresoFF(3)
             codigopresentacion = LecturaIngresoFF(4)
-            presentacionFF = LecturaIngresoFF(5)
             codigopresentacionFF = LecturaIngresoFF(6)
         End While
         CnnIngresoFF.Close()
@@ -1017,10 +1016,11 @@ Public Class FrmMaterialReproceso
         lectura = sql.ExecuteReader
 
         ' When several reprocess rows exist for this production ID, the last one read sets the
-        ' pieces shown, whichever grid row was clicked.
+        ' pieces and presentation shown, whichever grid row was clicked.
         While lectura.Read
             NumeroTotalCajasF = lectura(7)
             MermaAducalho = lectura(4)
+            presentacionFF = lectura(3)
 
         End While
 

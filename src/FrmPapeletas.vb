@@ -123,17 +123,16 @@ Public Class FrmPapeletas
             Dim binNoSeleccionado As String = ComboBox1.Text
             Dim Texto As String = ""
 
-            ' Mid is 1-based, so this tests characters 10-11 for "DV" and characters 10-12 for
-            ' "DPR" or "DPL". "DV" is tested first. A shorter Id makes Mid return a shorter
-            ' string, not an error. If nothing matches, Texto stays "" and the weight label prints
-            ' as " (LB)".
-            If Mid(binNoSeleccionado, 10, 2) = "DV" Then
+            ' The type follows the lot's dash: "DV" is tested first, then "DPR" or "DPL", for
+            ' an 8-character lot (26121401-DV1) as for an organic one (26121402ORG-DV1). If
+            ' nothing matches, Texto stays "" and the weight label prints as " (LB)".
+            If Mid(binNoSeleccionado, InStr(binNoSeleccionado, "-") + 1, 2) = "DV" Then
                 Texto = "DEVOLUCIÓN FRUTA VERDE"
             Else
-                If Mid(binNoSeleccionado, 10, 3) = "DPR" Then
+                If Mid(binNoSeleccionado, InStr(binNoSeleccionado, "-") + 1, 3) = "DPR" Then
                     Texto = "DEVOLUCIÓN POR PRODUCCIÓN"
                 Else
-                    If Mid(binNoSeleccionado, 10, 3) = "DPL" Then
+                    If Mid(binNoSeleccionado, InStr(binNoSeleccionado, "-") + 1, 3) = "DPL" Then
                         Texto = "DEVOLUCIÓN POR PLANEACIÓN"
                     End If
                 End If

@@ -272,9 +272,9 @@ Partial Public Class FrmProduccionEnvasado
             ' The label text is converted to a number for this comparison, so an empty label
             ' throws.
             If LblTotalLbs.Text > 0 Then
-                ' Format returns text rounded to two places, which is then converted back to
-                ' Decimal. For example, 10 / 0.4536 = 22.0458… becomes 22.05.
-                libras = Format(CDec(LblTotalLbs.Text) / 0.4536, "#.##")
+                ' Pounds to kilograms for FrutaMaduraKG, rounded to two places: 1000 lb * 0.4536
+                ' gives 453.6.
+                libras = Format(CDec(LblTotalLbs.Text) * 0.4536, "#.##")
 
             End If
 

@@ -76,6 +76,8 @@ Partial Public Class FrmProduccionEnvasado
                     comandUp1.Parameters.AddWithValue("@Presentacion", If(Presentacion, ""))
                     comandUp1.ExecuteNonQuery()
                     ModificarR.Close()
+                End If
+                ' The grid is reloaded with every entry left in the mixer, of any presentation.
                     formato_prentacionesenvasado()
                     Dim Pzasenviadast As Integer = 0
                     Dim Modificar As New SqlClient.SqlConnection
@@ -90,6 +92,7 @@ Partial Public Class FrmProduccionEnvasado
                         Pzasenviadast = DR.Item(2) + Pzasenviadast
                     Loop
                     Modificar.Close()
+                If CodigoRepetido <> 0 Then
                     Presentacion = Datos_PEnvasado(3, Me.Datos_PEnvasado.RowCount - 1).Value
                     ' The presentation text is parsed by position: the first two characters are
                     ' the amount and the last five are the unit. "16 ONZAS" gives 16 and "ONZAS",
@@ -109,8 +112,6 @@ Partial Public Class FrmProduccionEnvasado
                     ElseIf referencia = "ONZAS" Then
                         LibrasT = (PublicLibras / 16) * Pzasenviadas
                     End If
-                Else
-                    formato_prentacionesenvasado()
                 End If
                 ModificarR.Close()
                 LibrasT = 0

@@ -45,11 +45,11 @@ Partial Public Class FrmReciba2
                 Dim dt As SqlDataReader
                 conexion.ConnectionString = conection
                 conexion.Open()
-                comando = New SqlCommand("SELECT * FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @IdReciba", conexion)
+                comando = New SqlCommand("SELECT * FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @IdReciba and Camara <> 'NA' ORDER BY Id_RecibaBinProceso", conexion)
                 comando.Parameters.AddWithValue("@IdReciba", CInt(LblFolio.Text))
                 dt = comando.ExecuteReader
-                ' There is no ORDER BY, so LoteFolio ends as column 2 of whichever row the server
-                ' returns last. With no rows it stays empty and numbering restarts at 1.
+                ' LoteFolio ends as column 2 of the last reception bin added; return bins (camara
+                ' 'NA', "-DV1") are left out. With no rows it stays empty and numbering restarts at 1.
                 Do While dt.Read
                     LoteFolio = dt.Item(2)
                 Loop

@@ -459,8 +459,9 @@ Partial Public Class FrmReciba2
                     Dim con As New SqlConnection
                     con.ConnectionString = conection
                     con.Open()
-                    Dim cmd As New SqlCommand("DELETE FROM Detalle_RecibaTicket where No_Ticket = @NoTicket", con)
+                    Dim cmd As New SqlCommand("DELETE FROM Detalle_RecibaTicket where No_Ticket = @NoTicket and Id_Reciba = @IdReciba", con)
                     cmd.Parameters.AddWithValue("@NoTicket", NO_TICKET)
+                    cmd.Parameters.AddWithValue("@IdReciba", CInt(LblFolio.Text))
                     cmd.ExecuteNonQuery()
                     con.Close()
 

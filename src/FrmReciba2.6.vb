@@ -19,7 +19,7 @@ Partial Public Class FrmReciba2
         End If
 
         'Verficamos que sea diferente de cero
-        If CDec(LblTotalLote.Text) <> 0 Then
+        If CDec(LblTotalLote.Text) <> 0 And control = False Then
             ' Pounds received minus the lot total, stored as ticket difference. Example: 1000 -
             ' 998.5 gives 1.5. The "#.0000" format drops the leading zero, so 0.5 shows as
             ' ".5000", which CDec still reads back.

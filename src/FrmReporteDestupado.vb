@@ -255,6 +255,11 @@ Public Class FrmReporteDestupado
                     ' 10 gives 910. TotalInicio 1100 with the same returns and quality gives 1045.
                     FMU_calculo = TotalFinal - DesechoSD - DesechoPD - DesechoTD - DevolucionDPL - DevolucionDPR - DevolucionFV - DesechoCalidad
                     FVU_calculo = TotalInicio - DevolucionDPL - DevolucionDPR - DevolucionFV - DesechoCalidad
+                    ' The closing totals of the run add up every lot's.
+                    FMuTotal += FMU_calculo
+                    EnviadaTotal += TotalFinal
+                    DeshidratacionTotal += TotalPerdida
+                    ProduccionTotal += TotalInicio
 
                     ' The reader for this lot's bins closes with its connection, freeing the way
                     ' for the next lot's query.
