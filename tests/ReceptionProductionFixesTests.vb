@@ -136,9 +136,10 @@ Public Class ReceptionProductionFixesTests
     <Fact>
     Public Sub DestupadoReportPrintsTheRunsClosingTotals()
         Dim folio = CInt(Date.Now.ToString("HHmmssf"))
-        Ui.Exec("INSERT INTO Reciba (Id_Proveedor_REC, Lote_REC, Fecha_Reciba_REC) VALUES (0, @p0, @p1)", U, Date.Today)
+        ' A past day keeps these rows out of the listings' ranges and of the day's lot numbering.
+        Ui.Exec("INSERT INTO Reciba (Id_Proveedor_REC, Lote_REC, Fecha_Reciba_REC) VALUES (0, @p0, '2019-01-02')", U)
         Dim reciba = CInt(Id("SELECT Id_Reciba FROM Reciba WHERE Lote_REC = @p0", U))
-        Ui.Exec("INSERT INTO Corrida_Lote (Folio_Corrida, Fecha_Corrida) VALUES (@p0, @p1)", folio, Date.Today)
+        Ui.Exec("INSERT INTO Corrida_Lote (Folio_Corrida, Fecha_Corrida, Tipo_Proceso) VALUES (@p0, '2019-01-02', 'PRODUCCION')", folio)
         Ui.Exec("INSERT INTO Detalle_CorridaLote (Folio_Corrida, Id_Lote, Lote) VALUES (@p0, @p1, @p2)", folio, reciba, U)
         Ui.Exec("INSERT INTO Detalle_BinCorrida (Id_Corrida, Id_Lote, Bin, LbsVerdes, LbsMaduros, LbsDiferiencia, Hora_IniVaciado, Hora_FinVaciado) VALUES (@p0, @p1, @p2, 100, 90, 10, @p3, @p3)", folio, reciba, U & "-1", Date.Today)
         GalbeRen.Modulo.Reporte = "FRUTAMADURAUTILIZADA"
@@ -238,7 +239,7 @@ Public Class ReceptionProductionFixesTests
         Dim pe = RunWithBatch()
         ' A pulp transfer line of type PULPA, as FrmTraspasosPT saves it.
         Dim folio = CInt(Date.Now.ToString("HHmmssf"))
-        Ui.Exec("INSERT INTO TraspasosPulpaPT (Folio, Fecha) VALUES (@p0, @p1)", folio, Date.Today)
+        Ui.Exec("INSERT INTO TraspasosPulpaPT (Folio, Fecha, Observaciones, Tipo_Traspaso) VALUES (@p0, @p1, '', 'PULPA')", folio, Date.Today)
         Ui.Exec("INSERT INTO Detalle_TraspasosPTPulpa (Id_Traspaso, Formula, Presentacion, Lote, Piezas, Libras, Id_PulpaReproceso, LibrasFaltantes, PiezasFaltantes, Tipo) VALUES (@p0, 'PULPA 100%', 'NA', @p1, 4, 8, 0, 8, 4, 'PULPA')", folio, "P" & U)
         OnEachDialog(Sub(d)
                          Dim r = DirectCast(d, GalbeRen.FrmLotesReproceso2)
