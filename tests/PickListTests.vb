@@ -84,7 +84,7 @@ Public Class PickListTests
     Public Sub Reprocesos_NoSeCambianPorPulpaAlMostrar()
         Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F" & U)
         Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch) VALUES (0, (SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p1), @p0)", U, "F" & U)
-        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, LibrasRestantes, Tipo_Reproceso, Presentacion) VALUES ((SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0), @p0, 10, 'REPROCESO', '16 ONZAS')", U)
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, LibrasRestantes, Tipo_Reproceso, Presentacion, Fecha, Id_Producto, Producto) VALUES ((SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0), @p0, 10, 'REPROCESO', '16 ONZAS', @p1, 0, 'GUACAMOLE')", U, Today)
         Ui.Exec("INSERT INTO Reproceso_Pulpa (Id_Produccion, Libras_Restantes, Lote) VALUES (0, 10, @p0)", "P" & U)
         GalbeRen.Modulo.referencia = "REPROCESO"
         F.FrmListadoTraspasos.Show()

@@ -60,6 +60,7 @@ Public Class ReceptionProductionFixesTests
         Dim g = F.FrmBuscar.Datos_Busqueda
         g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(1).Value) = proveedor).Cells(1)
         Run(F.FrmBuscar, "Aceptar")
+        Ui.Pump(50)
         r.TxtBICO.Text = "B" & U
         r.TxtNoFactura.Text = "F" & U
         r.BtnGuardar.PerformClick()
