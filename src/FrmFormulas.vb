@@ -535,7 +535,7 @@ Public Class FrmFormulas
             End While
             cn3.Close()
 
-            Datos_Combo.Rows.Add(cantidad, Producto, Unidad)
+            Datos_Combo.Rows.Add(cantidad, Producto)
 
         End While
 

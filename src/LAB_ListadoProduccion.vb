@@ -159,7 +159,7 @@ Public Class LAB_ListadoProduccion
             .Show()
             .txtTemperatura.Text = Convert.ToString(Datos_Lotes.Item("Temperatura", Datos_Lotes.CurrentRow.Index).Value)
             .txtFirmeza.Text = Convert.ToString(Datos_Lotes.Item("Firmeza", Datos_Lotes.CurrentRow.Index).Value)
-            .dtpFechaProduccion.Text = Datos_Lotes.Item("FechaProduccion", Datos_Lotes.CurrentRow.Index).Value
+            .dtpFechaProduccion.Value = CDate(Datos_Lotes.Item("FechaProduccion", Datos_Lotes.CurrentRow.Index).Value)
             Dim id As Integer = Convert.ToInt32(Datos_Lotes.Item("IdProduccion", Datos_Lotes.CurrentRow.Index).Value)
             .idProduccion = id
             .lblIdProduccion.Text = id

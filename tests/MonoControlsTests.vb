@@ -1,0 +1,94 @@
+' Faults of Windows Forms under Mono (issue 17): each test shows the form as its caller does and raises the
+' control's own event (OnDoubleClick, OnKeyDown, OnClick...), as a user's mouse or key would.
+Imports System.Reflection
+
+Public Class MonoControlsTests
+    Implements IDisposable
+
+    Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms
+    Private ReadOnly U As String = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+
+    Public Sub New()
+        Ui.Watch()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.CloseForms()
+    End Sub
+
+    ''' <summary>Raises a control's own event through its protected On... method.</summary>
+    Private Shared Sub Raise(c As Control, metodo As String, Optional e As EventArgs = Nothing)
+        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {If(e, EventArgs.Empty)})
+    End Sub
+
+    ''' <summary>Double-clicks a grid's cell: it becomes current, then the grid raises CellDoubleClick and DoubleClick.</summary>
+    Private Shared Sub DobleClic(g As DataGridView, col As Integer, row As Integer)
+        g.CurrentCell = g.Item(col, row)
+        Raise(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(col, row))
+        Raise(g, "OnDoubleClick")
+    End Sub
+
+    ''' <summary>Runs abrir (which shows a modal form) and hands each modal form that opens, once, to accion; an
+    ''' exception there closes the dialogs and is thrown again here.</summary>
+    Private Shared Sub Modal(abrir As Action, accion As Action(Of Form))
+        Dim vistos As New List(Of Form), falla As Exception = Nothing
+        Ui.OnDialog = Sub(d)
+                          If vistos.Contains(d) Then Return
+                          vistos.Add(d)
+                          Try
+                              accion(d)
+                          Catch ex As Exception
+                              falla = If(falla, ex)
+                              For Each v In vistos : v.Close() : Next
+                          End Try
+                      End Sub
+        abrir()
+        Ui.OnDialog = Nothing
+        If falla IsNot Nothing Then Throw falla
+    End Sub
+
+    ' Item 1: a stored formula with a component is reopened by double-click (Rows.Add had one value too many).
+    <Fact>
+    Public Sub Formulas_DobleClicAbreFormulaConComponentes()
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'INGREDIENTES', 'INGREDIENTES', 1002, 'ACTIVO', @p1)", "SAL " & U, "C" & U)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, FechaEmision, FechaActualizacion, LbsMezcladora, EstatusLiberacion) VALUES (@p0, 1002, @p1, @p2, @p2, 300, 0)", "MOLE " & U, "M" & U, Today)
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) SELECT (SELECT MAX(Id_Producto) FROM Catalogo_Productos WHERE CodigoInterno = @p0), Id_Formula, 100 FROM Catalogo_Formulas WHERE Codigo_Interno = @p1", "C" & U, "M" & U)
+        Ui.Exec("UPDATE Catalogo_Formulas SET Codigo_Interno = ISNULL(Codigo_Interno, ''), FechaEmision = ISNULL(FechaEmision, @p0), FechaActualizacion = ISNULL(FechaActualizacion, @p0), Id_UnidadMedida = ISNULL(Id_UnidadMedida, 1002), EstatusLiberacion = ISNULL(EstatusLiberacion, 0)", Today)
+        Dim fm = F.FrmFormulas
+        fm.Show()
+        Ui.Pump()
+        Dim fila = fm.Datos_Paquetes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "M" & U)
+        DobleClic(fm.Datos_Paquetes, 1, fila.Index)
+        Assert.Equal("SAL " & U, CStr(fm.Datos_Combo(1, 0).Value))
+    End Sub
+
+    ' Item 3: the packed-lot list opens FrmPalletsLote, and the lab listing opens its day, from the dd/MM/yy grid date.
+    <Fact>
+    Public Sub Fechas_DobleClicAbrePalletsLoteYElDiaDeLaboratorio()
+        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Lote_Aguacate, Estatus_Paletizado, Tipo_Proceso) VALUES (97017, @p0, @p1, 'SIN PROCESAR', 'ENVASADO')", Today, "A" & U)
+        Dim fecha As Date
+        ' FrmPalletsLote opens modal inside the double-click: it is read and closed once shown.
+        AddHandler F.FrmPalletsLote.Shown, Sub(s, e)
+                                               fecha = F.FrmPalletsLote.DTFecha.Value.Date
+                                               F.FrmPalletsLote.Close()
+                                           End Sub
+        Modal(AddressOf F.BuscarLotesEnvasados.ShowDialog,
+              Sub(d)
+                  Dim g = F.BuscarLotesEnvasados.Datos_Lotes
+                  DobleClic(g, 0, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "A" & U).Index)
+                  d.Close()
+              End Sub)
+        Assert.Equal(Today, fecha)
+
+        Ui.Exec("INSERT INTO LAB_Produccion (FechaProduccion, FirmezaPromedio, TemperaturaPromedio) VALUES (@p0, 11, 19)", Today)
+        Dim id = CInt(Ui.Scalar("SELECT MAX(IdProduccionLab) FROM LAB_Produccion"))
+        Modal(AddressOf F.LAB_ListadoProduccion.ShowDialog,
+              Sub(d)
+                  Dim g = F.LAB_ListadoProduccion.Datos_Lotes
+                  DobleClic(g, 0, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = id).Index)
+                  d.Close()
+              End Sub)
+        Assert.Equal(CStr(id), F.LAB_FisicoQuimico.lblIdProduccion.Text)
+        Assert.Equal(Today, F.LAB_FisicoQuimico.dtpFechaProduccion.Value.Date)
+    End Sub
+End Class
