@@ -11,10 +11,13 @@ Public Class FrmExistencias
     Dim LblsProceso As Decimal = 0.0
     Dim LblsProcesados As Decimal = 0.0
     ''' <summary>
-    ''' Reads CurrentRow rather than e.RowIndex, so a double-click on a header still acts on the
-    ''' selected row. The window closes afterwards in every mode.
+    ''' The double-clicked row becomes the current row first: under Mono the cell left in edit mode
+    ''' (EditOnEnter) keeps the current row from following the mouse until its edit is cancelled. A
+    ''' double-click on a header acts on the selected row. The window closes afterwards in every mode.
     ''' </summary>
     Private Sub Datos_Lotes_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Lotes.CellDoubleClick
+        Datos_Lotes.CancelEdit()
+        If e.RowIndex >= 0 Then Datos_Lotes.CurrentCell = Datos_Lotes.Item(0, e.RowIndex)
         If BusquedaProducto = "CAPTURASALIDA2" Then
             With FrmCapturaSalida2
                 .TxtLote.Text = Datos_Lotes.Item(2, Datos_Lotes.CurrentRow.Index).Value
@@ -62,6 +65,7 @@ Public Class FrmExistencias
     Private Sub formato_lotes()
         With Datos_Lotes
 
+            .Rows.Clear()
             .Columns.Clear()
             ' Column names repeat, so columns must be addressed by index, never by name.
             .Columns.Add("FECHA", "ID")

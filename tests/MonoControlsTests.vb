@@ -91,4 +91,22 @@ Public Class MonoControlsTests
         Assert.Equal(CStr(id), F.LAB_FisicoQuimico.lblIdProduccion.Text)
         Assert.Equal(Today, F.LAB_FisicoQuimico.dtpFechaProduccion.Value.Date)
     End Sub
+    ' Items 2 and 7: the lot list takes the double-clicked row's lot, and a second pick refills its grid.
+    <Fact>
+    Public Sub Existencias_TomaElLoteDelRenglonYSeReabre()
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'INGREDIENTES', 'INGREDIENTES', 1002, 'ACTIVO', @p1)", "ANIS " & U, "C" & U)
+        Dim id = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "ANIS " & U))
+        For Each lote In {"L1" & U, "L2" & U}
+            Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Id_Documento, ExistenciaKGS, Almacen, NoSaco) VALUES (@p0, @p1, 100, @p2, 1, 45.36, 'INGREDIENTES', '1')", id, lote, Today)
+        Next
+        Dim cs = F.FrmCapturaSalida
+        cs.Show()
+        cs.TxtProducto.Text = "ANIS " & U
+        cs.BtnBuscarLote.Enabled = True   ' as FrmBuscar's product pick leaves it
+        For Each fila In {1, 0}
+            ' The double-click names its row; the current row is still the first, whose cell is being edited.
+            Modal(AddressOf cs.BtnBuscarLote.PerformClick, Sub(d) Raise(F.FrmExistencias.Datos_Lotes, "OnCellDoubleClick", New DataGridViewCellEventArgs(2, fila)))
+            Assert.Equal("L" & (fila + 1) & U, cs.TxtLote.Text)
+        Next
+    End Sub
 End Class
