@@ -437,6 +437,7 @@ Public Class FrmListadoManifiestos
     ''' demora checkbox and the motivo combo can be edited.
     ''' </summary>
     Private Sub formato_embarques()
+        Datos_Manifiesto.Rows.Clear()
         Datos_Manifiesto.Columns.Clear()
         Dim columnaDemora As New DataGridViewCheckBoxColumn()
         columnaDemora.HeaderText = "DEMORADO"
@@ -556,6 +557,14 @@ Public Class FrmListadoManifiestos
         If Datos_Manifiesto.IsCurrentCellDirty Then
             Datos_Manifiesto.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Mono's check box cell does not mark itself dirty when ticked, so the tick is marked here and the
+    ''' handler above commits it at once, as on .NET.
+    ''' </summary>
+    Private Sub Datos_Manifiesto_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Manifiesto.CellContentClick
+        If TypeOf Datos_Manifiesto.CurrentCell Is DataGridViewCheckBoxCell Then Datos_Manifiesto.EndEdit()
     End Sub
 
     Private Sub Datos_Manifiesto_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Manifiesto.CellValueChanged

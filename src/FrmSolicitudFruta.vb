@@ -783,8 +783,9 @@ Public Class FrmSolicitudFruta
             End If
 
             ' Rebuilds columns, rows, colours and totals from the database, so the grid shows what
-            ' was stored.
-            consultar_proyeccion()
+            ' was stored; it runs once the grid has finished moving off the edited cell (Mono
+            ' raises this event in the middle of that move).
+            BeginInvoke(New MethodInvoker(AddressOf consultar_proyeccion))
 
         End If
         Conexion3.Close()

@@ -44,7 +44,7 @@ Public Class MonoControlsTests
                       End Sub
         abrir()
         Ui.OnDialog = Nothing
-        If falla IsNot Nothing Then Throw falla
+        If falla IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(falla).Throw()
     End Sub
 
     ' Item 1: a stored formula with a component is reopened by double-click (Rows.Add had one value too many).
@@ -108,5 +108,51 @@ Public Class MonoControlsTests
             Modal(AddressOf cs.BtnBuscarLote.PerformClick, Sub(d) Raise(F.FrmExistencias.Datos_Lotes, "OnCellDoubleClick", New DataGridViewCellEventArgs(2, fila)))
             Assert.Equal("L" & (fila + 1) & U, cs.TxtLote.Text)
         Next
+    End Sub
+    ' Item 2: the manifest list rebuilds its columns while a cell is current (the DEMORADO tick, the way back to manifests).
+    <Fact>
+    Public Sub Manifiestos_DemoraYVueltaALaListaRehacenLaRejilla()
+        Dim folio = CInt(Ui.Scalar("SELECT ISNULL(MAX(Id_Manifiesto), 0) + 1 FROM Manifiestos"))
+        Ui.Exec("INSERT INTO Manifiestos (Id_Manifiesto, Fecha_Embarque, Fecha_Llegada, No_Contenedor, Demora) VALUES (@p0, @p1, @p1, @p2, 0)", folio, Today, "C" & U)
+        Modal(AddressOf F.FrmListadoManifiestos.ShowDialog,
+              Sub(d)
+                  Dim lm = F.FrmListadoManifiestos, g = lm.Datos_Manifiesto
+                  lm.BtnVerEmbarques.PerformClick()
+                  Dim fila = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "C" & U).Index
+                  g.CurrentCell = g(5, fila)
+                  Raise(g, "OnCellContentClick", New DataGridViewCellEventArgs(5, fila))
+                  Assert.Equal("CON DEMORA", CStr(g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "C" & U).Cells(4).Value))
+                  lm.BtnVerEmbarques.PerformClick()
+                  Assert.Contains(g.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value) = CStr(folio))
+                  d.Close()
+              End Sub)
+        Assert.True(CBool(Ui.Scalar("SELECT Demora FROM Manifiestos WHERE Id_Manifiesto = @p0", folio)))
+    End Sub
+    ''' <summary>Opens the weekly fruit orders as the menu does and picks the week of dia in FrmSeleccionarSemana.</summary>
+    Private Function Semana(dia As Date) As GalbeRen.FrmSolicitudFruta
+        Dim sf = F.FrmSolicitudFruta
+        sf.Show()
+        Modal(AddressOf sf.BtnSeleccionar.PerformClick,
+              Sub(d)
+                  Dim ss = F.FrmSeleccionarSemana, g = ss.Datos_Peridoos
+                  ss.ComboBox2.SelectedItem = ss.ComboBox2.Items.Cast(Of Object).First(Function(a) CInt(a) = dia.Year)
+                  g.CurrentCell = g(1, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CDate(r.Cells(2).Value) <= dia AndAlso CDate(r.Cells(3).Value) >= dia).Index)
+                  Raise(g, "OnClick")
+                  ss.BtnSeleccionar.PerformClick()
+              End Sub)
+        Raise(sf, "OnActivated")
+        Return sf
+    End Function
+
+    ' Item 2: a Planeado typed into the week's grid and ended with Enter is saved and the grid rebuilt.
+    <Fact>
+    Public Sub SolicitudFruta_PlaneadoTecleadoReconstruyeLaSemana()
+        Dim p = Semana(New Date(2025, 6, 25)).DatosPedidos, id = CInt(p(0, 2).Value)
+        p.CurrentCell = p(2, 2)
+        p.BeginEdit(True)
+        p.EditingControl.Text = "6.5"
+        Raise(p, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Ui.Pump()
+        Assert.Equal("6.50", CStr(p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Cells(2).Value))
     End Sub
 End Class

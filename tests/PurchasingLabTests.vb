@@ -400,6 +400,7 @@ Public Class PurchasingLabTests
         Dim id = CInt(sf.DatosPedidos.Rows(2).Cells(0).Value)
         sf.DatosPedidos.CurrentCell = sf.DatosPedidos(2, 2)
         sf.DatosPedidos(2, 2).Value = "7.5"
+        Ui.Pump()   ' the grid is rebuilt once the edit is over
         Assert.Equal(7.5D, CDec(Agrobi("SELECT Planeado FROM Fact_ProyeccionFruta WHERE Id_FactProyeccionFruta = @p0", id)))
         Assert.Equal("7.50", CStr(sf.DatosPedidos.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Cells(2).Value))
     End Sub
