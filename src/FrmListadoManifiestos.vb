@@ -560,8 +560,8 @@ Public Class FrmListadoManifiestos
     End Sub
 
     ''' <summary>
-    ''' Mono's check box cell does not mark itself dirty when ticked, so the tick is marked here and the
-    ''' handler above commits it at once, as on .NET.
+    ''' Mono's check box cell never marks itself dirty when ticked, so the handler above never runs:
+    ''' the tick's edit is ended here, which saves it at once, as on .NET.
     ''' </summary>
     Private Sub Datos_Manifiesto_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Manifiesto.CellContentClick
         If TypeOf Datos_Manifiesto.CurrentCell Is DataGridViewCheckBoxCell Then Datos_Manifiesto.EndEdit()

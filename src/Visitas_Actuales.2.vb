@@ -310,8 +310,11 @@ Partial Public Class Visitas_Actuales
     End Sub
     ''' <summary>
     ''' All four pages are removed so that only the page the caller adds back afterwards is visible.
+    ''' The focus moves from the clicked button to the tab control first (Mono's TabControl throws
+    ''' when it loses the page that holds the focused control).
     ''' </summary>
     Private Sub limpiar_formularios()
+        Contenedor.Focus()
         Contenedor.TabPages.Remove(TbVisPendientes)
         Contenedor.TabPages.Remove(TbVisConcluidas)
         Contenedor.TabPages.Remove(TbVisAcceso)

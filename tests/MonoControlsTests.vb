@@ -155,4 +155,21 @@ Public Class MonoControlsTests
         Ui.Pump()
         Assert.Equal("6.50", CStr(p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Cells(2).Value))
     End Sub
+
+    ' Item 4: the visit screen's tab buttons swap its pages while the clicked button has the focus.
+    <Fact>
+    Public Sub Visitas_LosBotonesCambianDePestana()
+        Dim paginas As New List(Of String)
+        Modal(AddressOf F.Visitas_Actuales.ShowDialog,
+              Sub(d)
+                  Dim v = F.Visitas_Actuales
+                  For Each b In {v.Btn3VisC, v.Btn2Rep, v.Btn4VisP, v.Btn1AccT}
+                      b.Focus()
+                      b.PerformClick()
+                      paginas.Add(String.Join(",", v.Contenedor.TabPages.Cast(Of TabPage).Select(Function(t) t.Name)))
+                  Next
+                  d.Close()
+              End Sub)
+        Assert.Equal({"TbVisConcluidas", "TbVisReportes", "TbVisPendientes", "TbVisAcceso"}, paginas.ToArray())
+    End Sub
 End Class
