@@ -343,7 +343,7 @@ Public Class FrmDisposicionProductoCalidad
     End Sub
 
     Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
-        MyBase.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub BtnLimpiar_Click(sender As Object, e As EventArgs) Handles BtnLimpiar.Click

@@ -202,9 +202,9 @@ Public Class FrmMateriales
     Private Sub Datos_Productos_DoubleClick(sender As Object, e As System.EventArgs) Handles Datos_Productos.DoubleClick
         SEstatus = Datos_Productos.Item(6, Datos_Productos.CurrentRow.Index).Value.ToString
         If SEstatus = "ACTIVO" Then
-            RActivo.Select()
+            RActivo.Checked = True
         Else
-            RInactivo.Select()
+            RInactivo.Checked = True
         End If
         ' Converted to Integer so the "000" format pads it, for example 7 becomes "007".
         Dim icodigo As Integer = Datos_Productos.Item(0, Datos_Productos.CurrentRow.Index).Value.ToString
@@ -214,6 +214,7 @@ Public Class FrmMateriales
         CmbFamilia.Text = Datos_Productos.Item(3, Datos_Productos.CurrentRow.Index).Value
         CmbTipoProducto.Text = Datos_Productos.Item(4, Datos_Productos.CurrentRow.Index).Value.ToString
         CmbUnidadMedida.Text = Datos_Productos.Item(5, Datos_Productos.CurrentRow.Index).Value
+        TxtObsevaciones.Text = Datos_Productos.Item(7, Datos_Productos.CurrentRow.Index).Value.ToString
     End Sub
 
     Private Sub limpiarCajas()

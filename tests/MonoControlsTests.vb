@@ -172,4 +172,31 @@ Public Class MonoControlsTests
               End Sub)
         Assert.Equal({"TbVisConcluidas", "TbVisReportes", "TbVisPendientes", "TbVisAcceso"}, paginas.ToArray())
     End Sub
+
+    ' Item 5: Cancelar of the product disposition closes the dialog and gives the main window back.
+    <Fact>
+    Public Sub DisposicionProducto_CancelarDevuelveElMenu()
+        Dim m = F.FrmMenu2
+        m.Show()
+        Modal(AddressOf m.DisposiciónDeProductoToolStripMenuItem1.PerformClick, Sub(d) F.FrmDisposicionProductoCalidad.BtnCancelar.PerformClick())
+        Assert.True(m.Enabled)
+    End Sub
+
+    ' Item 6: a double-clicked material brings its status and description into the fields Editar writes.
+    <Fact>
+    Public Sub Materiales_DobleClicCargaEstatusYDescripcion()
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, Descripcion_Producto, CodigoInterno) VALUES (@p0, 'INGREDIENTES', 'INGREDIENTES', 1002, 'INACTIVO', 'SACO 25 KG', @p1)", "COMINO " & U, "C" & U)
+        Dim m = F.FrmMenu2
+        m.Show()
+        Dim estado = ""
+        Modal(AddressOf m.SubMnuIngSecos.PerformClick,
+              Sub(d)
+                  Dim fm = F.FrmMateriales, g = fm.Datos_Productos
+                  g.CurrentCell = g(2, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "C" & U).Index)
+                  Raise(g, "OnDoubleClick")
+                  estado = fm.RInactivo.Checked & " " & fm.TxtObsevaciones.Text
+                  d.Close()
+              End Sub)
+        Assert.Equal("True SACO 25 KG", estado)
+    End Sub
 End Class
