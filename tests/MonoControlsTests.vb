@@ -199,4 +199,21 @@ Public Class MonoControlsTests
               End Sub)
         Assert.Equal("True SACO 25 KG", estado)
     End Sub
+
+    ' Item 8: Esc typed in the reception closes it.
+    <Fact>
+    Public Sub Reciba_EscLaCierra()
+        Dim lr = F.FrmListadoRecepcion, cerrada = False
+        lr.Show()
+        Modal(AddressOf lr.BtnNuevo.PerformClick,
+              Sub(d)
+                  ' The key reaches the focused control, as X delivers it, as a WM_CHAR message.
+                  Dim c = If(d.ActiveControl, d), tecla = Message.Create(c.Handle, &H102, New IntPtr(27), IntPtr.Zero)
+                  Dim args = New Object() {tecla}
+                  c.GetType().GetMethod("ProcessKeyMessage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, args)
+                  cerrada = Not d.Visible
+                  d.Close()
+              End Sub)
+        Assert.True(cerrada)
+    End Sub
 End Class
