@@ -216,4 +216,22 @@ Public Class MonoControlsTests
               End Sub)
         Assert.True(cerrada)
     End Sub
+
+    ' Item 9: the three database radios of the exits report sit side by side, each wide enough for its text.
+    <Fact>
+    Public Sub MaterialIngredienteSalida_LasBasesNoSeEncimen()
+        Dim m = F.FrmMenu2, cajas As New List(Of Drawing.Rectangle), anchos As New List(Of Boolean)
+        m.Show()
+        Modal(AddressOf m.ReporteDeIngredientesYMaterialesUtilizadosSalidasToolStripMenuItem.PerformClick,
+              Sub(d)
+                  Dim ms = F.FrmMaterialIngredienteSalida
+                  For Each rb In {ms.Rb2021, ms.Rb2022, ms.Rb2023}
+                      cajas.Add(rb.Bounds)
+                      anchos.Add(rb.Width >= rb.PreferredSize.Width AndAlso rb.Right <= ms.ClientSize.Width)
+                  Next
+                  d.Close()
+              End Sub)
+        Assert.False(cajas(0).IntersectsWith(cajas(1)) OrElse cajas(1).IntersectsWith(cajas(2)))
+        Assert.DoesNotContain(False, anchos)
+    End Sub
 End Class
