@@ -127,6 +127,7 @@ Public Class MonoControlsTests
                   d.Close()
               End Sub)
         Assert.True(CBool(Ui.Scalar("SELECT Demora FROM Manifiestos WHERE Id_Manifiesto = @p0", folio)))
+        Ui.Exec("DELETE FROM Manifiestos WHERE Id_Manifiesto = @p0", folio)   ' the next manifest saved takes this folio
     End Sub
     ''' <summary>Opens the weekly fruit orders as the menu does and picks the week of dia in FrmSeleccionarSemana.</summary>
     Private Function Semana(dia As Date) As GalbeRen.FrmSolicitudFruta
@@ -197,6 +198,7 @@ Public Class MonoControlsTests
                   estado = fm.RInactivo.Checked & " " & fm.TxtObsevaciones.Text
                   d.Close()
               End Sub)
+        F.FrmMateriales.Dispose()   ' the closed dialog keeps the loaded fields
         Assert.Equal("True SACO 25 KG", estado)
     End Sub
 
