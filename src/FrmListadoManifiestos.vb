@@ -113,6 +113,7 @@ Public Class FrmListadoManifiestos
     End Sub
 
     Private Sub formato_manifiesto()
+        Datos_Manifiesto.Rows.Clear()
         Datos_Manifiesto.Columns.Clear()
         Datos_Manifiesto.Columns.Add("FOLIO", "FOLIO MANIFIESTO")
         Datos_Manifiesto.Columns.Add("F EMBARQUE", "FECHA EMBARQUE")

@@ -123,6 +123,15 @@ Public Class MonoControlsTests
                   Raise(g, "OnCellContentClick", New DataGridViewCellEventArgs(5, fila))
                   Assert.Equal("CON DEMORA", CStr(g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "C" & U).Cells(4).Value))
                   lm.BtnVerEmbarques.PerformClick()
+                  ' A double-click (two clicks) on a manifest leaves its cell in edit mode; Enter in the end date reloads the list.
+                  fila = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = CStr(folio)).Index
+                  Dim c = g.GetCellDisplayRectangle(0, fila, False)
+                  For Each n In {1, 2}
+                      Dim clic As New MouseEventArgs(MouseButtons.Left, n, c.X + 5, c.Y + 5, 0)
+                      Raise(g, "OnMouseDown", clic)
+                      Raise(g, "OnMouseUp", clic)
+                  Next
+                  Raise(lm.MaskFfin, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                   Assert.Contains(g.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value) = CStr(folio))
                   d.Close()
               End Sub)
