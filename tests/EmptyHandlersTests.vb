@@ -139,7 +139,7 @@ Public Class EmptyHandlersTests
         Ui.Pump(300)
         Assert.Contains("FAC" & u, Ui.ExcelSheet("SALIDAS POR MANIFIESTO"))
 
-        Ui.Exec("INSERT INTO Manifiestos (Id_Manifiesto, Fecha_Embarque) VALUES (@p0, @p1)", CInt(u), Today)
+        Ui.Exec("INSERT INTO Manifiestos (Id_Manifiesto, Fecha_Embarque, Fecha_Llegada, No_Contenedor) VALUES (@p0, @p1, @p1, @p0)", CInt(u), Today)
         Ui.OnDialog = Sub(l)
                           Dim g = DirectCast(l, GalbeRen.FrmListadoManifiestoReporte).Datos_Manifiesto
                           g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = u).Cells(0)
