@@ -671,7 +671,7 @@ Public Class FrmBuscar
                 Dim cn As New SqlConnection
                 cn.ConnectionString = conection
                 cn.Open()
-                Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009) & " and tipo_reproceso <> 'REPROCESO 2'  order by Fecha,lote,r.Presentacion", cn)
+                Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009) & " and tipo_reproceso = 'REPROCESO 2'  order by Fecha,lote,r.Presentacion", cn)
                 Dim dr As SqlDataReader = cdm.ExecuteReader
                 While dr.Read
                     codigo2 = dr(3)
@@ -849,6 +849,8 @@ Public Class FrmBuscar
         ' Fills the unfiltered list once per Load. Later narrowing comes from
         ' TxtBuscar_TextChanged, Shown and the radio buttons.
         consultar()
+        ' Mono would focus (and so check) the first radio button when the form shows, reloading the list.
+        ActiveControl = TxtBuscar
     End Sub
 
     ''' <summary>
@@ -1877,7 +1879,7 @@ Public Class FrmBuscar
                 Dim cn As New SqlConnection
                 cn.ConnectionString = conection
                 cn.Open()
-                Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009) & " and tipo_reproceso <> 'REPROCESO 2' AND Lote like @buscar order by Fecha,lote,r.Presentacion", cn)
+                Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009) & " and tipo_reproceso = 'REPROCESO 2' AND Lote like @buscar order by Fecha,lote,r.Presentacion", cn)
                 cdm.Parameters.AddWithValue("@buscar", TxtBuscar.Text & "%")
                 Dim dr As SqlDataReader = cdm.ExecuteReader
                 While dr.Read
@@ -2204,7 +2206,7 @@ Public Class FrmBuscar
                     Dim cn As New SqlConnection
                     cn.ConnectionString = conection
                     cn.Open()
-                    Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009D) & " and tipo_reproceso <> 'REPROCESO 2' AND Lote like @buscar order by Fecha,lote,r.Presentacion", cn)
+                    Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009D) & " and tipo_reproceso = 'REPROCESO 2' AND Lote like @buscar order by Fecha,lote,r.Presentacion", cn)
                     cdm.Parameters.AddWithValue("@buscar", TxtBuscar.Text & "%")
                     Dim dr As SqlDataReader = cdm.ExecuteReader
                     While dr.Read

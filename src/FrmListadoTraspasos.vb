@@ -20,6 +20,9 @@ Public Class FrmListadoTraspasos
     ''' rows.
     ''' </summary>
     Public Sub consulta_Traspasos()
+        ' FrmTraspasosPT refreshes this list after each change; opened from Traspasos a I+D, this
+        ' list was never opened and has no dates to list by.
+        If Not IsHandleCreated Then Exit Sub
 
         Dim caja As String
         caja = ""

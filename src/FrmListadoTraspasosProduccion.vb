@@ -153,6 +153,8 @@ Public Class FrmListadoTraspasosProduccion
                 ID = String.Format("{0:000}", Datos_Traspasos.Item(2, Datos_Traspasos.CurrentRow.Index).Value)
 
                 FrmT.TxtObservaciones.Text = Datos_Traspasos.Item(3, Datos_Traspasos.CurrentRow.Index).Value
+                FrmT.CmbTipoTraspaso.Text = "REPROCESO"
+                referencia = "REPROCESO"
 
                 '------------------------ CARGANDO PRODUCTOS DE LA FACTURA -------------------------------------
 
@@ -198,6 +200,8 @@ Public Class FrmListadoTraspasosProduccion
 
     Private Sub BtnNuevo_Click(sender As Object, e As EventArgs) Handles BtnNuevo.Click
 
+        referencia = "REPROCESO"
+        FrmTraspasosPT.CmbTipoTraspaso.Text = "REPROCESO"
         FrmTraspasosPT.ShowDialog()
 
     End Sub

@@ -607,8 +607,8 @@ Partial Public Class FrmPalletsLote
             If MsgBox("¡Quieres procesar este codigo de producto?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
 
-                ' If the picked row's column 0 equals LblIDMezcladora, nothing is reloaded.
-                If LblIDMezcladora.Text = Datos_Lotes.Item(0, Datos_Lotes.CurrentRow.Index).Value Then
+                ' If the picked row's column 0 equals the lot already open, nothing is reloaded.
+                If LblIDEnvazado.Text = Datos_Lotes.Item(0, Datos_Lotes.CurrentRow.Index).Value Then
 
                     MsgBox("Esta presentacion ya se esta procesado", MsgBoxStyle.Information)
 

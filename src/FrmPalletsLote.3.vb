@@ -311,7 +311,7 @@ Partial Public Class FrmPalletsLote
         Dim cnn As New SqlConnection
         cnn.ConnectionString = conection
         cnn.Open()
-        Dim cmd As New SqlCommand("SELECT MAX(No_Pallet) FROM Pallets_Lote", cnn)
+        Dim cmd As New SqlCommand("SELECT ISNULL(MAX(No_Pallet), 0) FROM Pallets_Lote", cnn)
         Dim sdr As SqlDataReader = cmd.ExecuteReader
 
         While sdr.Read

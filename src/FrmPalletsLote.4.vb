@@ -38,6 +38,7 @@ Partial Public Class FrmPalletsLote
     End Sub
     Private Sub formato_PalletsCompletos()
         With Datos_PalletsTerminados
+            .CurrentCell = Nothing
             .Columns.Clear()
 
             Dim chk As DataGridViewCheckBoxColumn = New DataGridViewCheckBoxColumn

@@ -161,7 +161,7 @@ Partial Public Class FrmPalletsLote
                                             " order by id_envasado", SQL_LOTES)
             Dim DATA_LOTES As SqlDataReader = COM_LOTES.ExecuteReader
             While DATA_LOTES.Read
-                OrigenPiezas = DATA_LOTES(2)
+                OrigenPiezas = DATA_LOTES(2).ToString
                 ' Remaining pieces are Pzas_Prezurizadas less Reproceso, Desecho, Muestras,
                 ' Pzas_EmpacadasDescargadas and Pzas_Sobrantes; pzas_envazadas and PzasIQFT are
                 ' shown but not subtracted. For example, 500 - 10 - 5 - 2 - 400 - 3 gives 80.

@@ -241,7 +241,7 @@ Partial Public Class FrmProduccionEnvasado
             Dim IdEnvasado As Integer = cm.ExecuteScalar()
             If IdEnvasado = 0 Then
                 IdEnvasado = IdPiezas
-                cm = New SqlCommand("INSERT INTO Envazado_lotes (Id_PresentacionProduccion, Presentacion, Pzas_Envazadas, HoraIniEnvasado, HoraFinEnvasado, TiempoEnvasado, id_DetallePresentacionPiezas) VALUES (@Id, @Presentacion, @Pzas, @HoraIni, @HoraFin, @Tiempo, @IdPiezas)", cn)
+                cm = New SqlCommand("INSERT INTO Envazado_lotes (Id_PresentacionProduccion, Presentacion, Pzas_Envazadas, HoraIniEnvasado, HoraFinEnvasado, TiempoEnvasado, id_DetallePresentacionPiezas, Id_Lote, Id_Lotificacion) VALUES (@Id, @Presentacion, @Pzas, @HoraIni, @HoraFin, @Tiempo, @IdPiezas, @Lote, @Folio)", cn)
             Else
                 cm = New SqlCommand("UPDATE Envazado_lotes SET Pzas_Envazadas = (SELECT sum(PiezasEnviadas) FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = @Id and Presentacion = @Presentacion) where Id_PresentacionProduccion = @Id and Presentacion = @Presentacion", cn)
             End If
@@ -252,6 +252,8 @@ Partial Public Class FrmProduccionEnvasado
             cm.Parameters.AddWithValue("@HoraFin", CStr(dTHFinhora))
             cm.Parameters.AddWithValue("@Tiempo", sTotalMin)
             cm.Parameters.AddWithValue("@IdPiezas", IdPiezas)
+            cm.Parameters.AddWithValue("@Lote", LblLoteEnvasado.Text)
+            cm.Parameters.AddWithValue("@Folio", CInt(LblFolio.Text))
             cm.ExecuteNonQuery()
             ' Packing materials of the presentation for its pieces so far, from distribucionmaterial,
             ' which reads the presentation code from LblIdFormula and the pieces from LblPzastotales.

@@ -157,6 +157,7 @@ Partial Public Class FrmTraspasosPT
         ' header is drawn.
         Folio = TxtFolio.Text
         xlhoja1.Cells(Renglon, 12) = "Folio:"
+        xlhoja1.Cells(Renglon, 14) = Folio
         xlhoja1.Cells(Renglon, 12).Interior.Color = RGB(218, 238, 243)
         xlhoja1.Range(xlhoja1.Cells(Renglon, 12), xlhoja1.Cells(Renglon, 13)).Merge()
         xlhoja1.Range(xlhoja1.Cells(Renglon, 14), xlhoja1.Cells(Renglon, 15)).Merge()

@@ -204,6 +204,7 @@ Partial Public Class FrmTraspasosPT
         FechaSalida.Text = DateTime.Now.ToString("dd/MM/yyyy")
 
         'BUSCAR EL FOLIO DEL TRASPASO CUANDO SALE EL FORMULARIO 
+        limpiacajas()
         consulta_traspasos()
 
         'Buscador

@@ -1,0 +1,283 @@
+' FrmPalletsLote's jobs on lots packed through FrmProduccionEnvasado, with FrmPalletsLote opened as
+' BuscarLotesEnvasados' double-click opens it (ShowDialog): each job runs while the dialog is up.
+Imports GalbeRen
+
+Public Class PalletJobsTests
+    Implements IDisposable
+
+    Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms
+    Private ReadOnly U As String = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+    Private Folio As Integer
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        F.FrmPalletsLote = Nothing
+        F.BuscarLotesEnvasados = Nothing
+        F.FrmProduccionEnvasado = Nothing
+        F.FrmListadoBatchxDIa = Nothing
+        F.FrmListadoProductoTerminado = Nothing
+        F.FrmTraspasosPT = Nothing
+        F.FrmListadoTraspasos = Nothing
+        F.FrmListadoTraspasosProduccion = Nothing
+        F.FrmBuscar = Nothing
+    End Sub
+
+    Private Shared Sub Raise(c As Control, metodo As String, e As EventArgs)
+        c.GetType().GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    Private Shared Sub ClickCelda(g As DataGridView, col As Integer, row As Integer)
+        g.CurrentCell = g.Item(col, row)
+        Raise(g, "OnCellClick", New DataGridViewCellEventArgs(col, row))
+    End Sub
+
+    ''' <summary>A formula with a 12 oz and an 8 oz code (12 pieces a box), packed in one mixer batch of a new
+    ''' run through FrmProduccionEnvasado: 100 pieces of each presentation.</summary>
+    Private Sub Envasa()
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "FORMULA " & U)
+        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "FORMULA " & U))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (1, @p0, 100)", formula)
+        For Each oz In {12, 8}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Presentacion, Estatus, Fajillas) VALUES (@p0, 12, 100, @p1, 5, @p2, @p3, @p0, 1, 1)", oz & " ONZAS", oz, formula, "C" & oz & U)
+        Next
+        If CInt(Ui.Scalar("SELECT COUNT(*) FROM Catalogo_Productos WHERE Nombre_Producto = 'TARIMA PRUEBA'")) = 0 Then Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto) VALUES ('TARIMA PRUEBA')")
+        F.FrmListadoBatchxDIa.Show()
+        F.FrmListadoBatchxDIa.BtnNuevo.PerformClick()
+        Dim pe = F.FrmProduccionEnvasado
+        pe.LblFoliodestupado.Text = "001"
+        pe.LblTotalLbs.Text = "1000"
+        pe.RadioButtonProduccion.Checked = True
+        Ui.Run(pe, "BtnGuardar_Click")
+        Folio = CInt(pe.LblFolio.Text)
+        Modulo.referenciaInteger = formula
+        pe.TxtFormula.Text = "FORMULA " & U
+        pe.TxtCodigo.Text = "C12" & U
+        pe.LblPresentacion.Text = "12 ONZAS"
+        pe.LblBatch.Text = "L" & U
+        pe.TxtlibrasBatch.Text = "500"
+        pe.TxtNPiezasenvasado.Text = "1"
+        pe.TxtTMezclado.Text = "15"
+        pe.Dtinillenado.Value = Today.AddHours(10)
+        pe.DTFinllenado.Value = Today.AddHours(10).AddMinutes(5)
+        Ui.Run(pe, "BtnAgregarPresentacion_Click")
+        pe.DatosPresentaciones.CurrentCell = pe.DatosPresentaciones(1, 0)
+        Ui.Run(pe, "DatosPresentaciones_Click1")
+        Ui.Run(pe, "DatosPresentaciones_DoubleClick")
+        For i = 0 To 1
+            pe.CmbPresentacionPzas.SelectedIndex = i
+            pe.TxtNPiezasenvasado.Text = "100"
+            Ui.Run(pe, "Btnaddpiezas_Click")
+        Next
+        F.FrmProduccionEnvasado = Nothing
+        F.FrmListadoBatchxDIa = Nothing
+    End Sub
+
+    ''' <summary>Double-clicks the run in BuscarLotesEnvasados; in the FrmPalletsLote it shows, picks the batch
+    ''' through BtnFormula and FrmBuscar, opens the lot of the presentation and runs the job.</summary>
+    Private Sub EnPallets(presentacion As String, job As Action(Of FrmPalletsLote))
+        Dim fallo As Exception = Nothing
+        Dim visto = False
+        Ui.Watch()
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d IsNot FrmPalletsLote OrElse visto Then Return
+                          visto = True
+                          d.BeginInvoke(Sub()
+                                            Try
+                                                Dim p = DirectCast(d, FrmPalletsLote)
+                                                p.BtnFormula.PerformClick()
+                                                F.FrmBuscar.Datos_Busqueda.CurrentCell = F.FrmBuscar.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "L" & U).Cells(1)
+                                                F.FrmBuscar.GetType().GetMethod("Aceptar", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.FrmBuscar, Nothing)
+                                                ClickCelda(p.Datos_Lotes, 1, p.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value).StartsWith(presentacion)).Index)
+                                                job(p)
+                                            Catch ex As Exception
+                                                fallo = ex
+                                            Finally
+                                                d.Close()
+                                            End Try
+                                        End Sub)
+                      End Sub
+        Dim b = F.BuscarLotesEnvasados
+        b.Show()
+        b.Datos_Lotes.CurrentCell = b.Datos_Lotes(0, b.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(2).Value) = Folio).Index)
+        Raise(b.Datos_Lotes, "OnDoubleClick", EventArgs.Empty)
+        b.Close()
+        If fallo IsNot Nothing Then Throw New Exception(fallo.ToString())
+    End Sub
+
+    Private Shared Function Q(sql As String, ParamArray v() As Object) As String
+        Return CStr(Ui.Scalar(sql, v))
+    End Function
+
+    ' Jobs: open a lot packed by the program (a second click on it is refused), IQF and leftover
+    ' pieces added and removed, a second sample, saving the lot, and the discard list of Button4.
+    <Fact>
+    Public Sub Lote_IQF_Sobrantes_Muestra_Guardar()
+        Envasa()
+        EnPallets("12", Sub(p)
+                            Dim env = CInt(p.LblIDEnvazado.Text)
+                            Assert.Equal("L" & U, Q("SELECT Id_Lote FROM Envazado_Lotes WHERE Id_Envasado = @p0", env))
+                            ClickCelda(p.Datos_Lotes, 1, p.Datos_Lotes.CurrentRow.Index)
+                            Assert.Contains("Esta presentacion ya se esta procesado", Ui.Messages)
+                            p.TxtPiezasIQF.Text = "10" : p.TxtLibrasIQF.Text = "7.5"
+                            p.TxtTemperaturaAIQF.Text = "5" : p.TxtTemperaturaTIQF.Text = "-10" : p.TxtTemperaturaSIQF.Text = "-18"
+                            p.BtnAgregarIQF.PerformClick()
+                            p.TxtPzasSobrantes.Text = "6" : p.TxtLbsSobrantes.Text = "4.5"
+                            p.Button7.PerformClick()
+                            Assert.Equal("10/6", Q("SELECT CONCAT(PzasIQFT, '/', Pzas_Sobrantes) FROM Envazado_Lotes WHERE Id_Envasado = @p0", env))
+                            Ui.Answer = DialogResult.OK
+                            p.Datos_IQF.CurrentCell = p.Datos_IQF(1, 0)
+                            p.BtnQuitarIQF.PerformClick()
+                            p.Datos_Sobrntes.CurrentCell = p.Datos_Sobrntes(1, 0)
+                            p.Button2.PerformClick()
+                            Assert.Equal("0/0", Q("SELECT CONCAT(PzasIQFT, '/', Pzas_Sobrantes) FROM Envazado_Lotes WHERE Id_Envasado = @p0", env))
+                            p.TxtPzasMuestra2.Text = "2"
+                            p.Button14.PerformClick()
+                            Assert.Equal(2, CInt(Ui.Scalar("SELECT Muestras FROM Envazado_Lotes WHERE Id_Envasado = @p0", env)))
+                            p.BtnGuardar.PerformClick()
+                            Assert.Equal(1, CInt(Ui.Scalar("SELECT EstatusGuardar FROM Envazado_Lotes WHERE Id_Envasado = @p0", env)))
+                            p.TxtPzasDesecho.Text = "4" : p.TxtLibrasDesecho.Text = "3"
+                            p.Button11.PerformClick()
+                            Dim filas = -1
+                            Ui.OnDialog = Sub(d)
+                                              If TypeOf d Is DesechoPT Then filas = DirectCast(d, DesechoPT).Datos_Grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells(1).Value) = "L" & U) : d.Close()
+                                          End Sub
+                            p.Button4.PerformClick()
+                            Assert.Equal(1, filas)
+                        End Sub)
+    End Sub
+
+    ' Jobs: code, pallet, a combined box with pieces put in and taken out, the box and the pallet
+    ' deleted; a pallet closed, corrected from the completed list (CORREGIR), and a code with boxes kept.
+    <Fact>
+    Public Sub Pallets_Cajas_Piezas_Corregir()
+        Envasa()
+        EnPallets("12", Sub(p)
+                            p.CmbCodigoProducto.SelectedItem = p.CmbCodigoProducto.Items.Cast(Of Object).First(Function(i) i.ToString().Contains("C12" & U))
+                            p.BtnAgregarCodigoProducto.PerformClick()
+                            ClickCelda(p.Datos_ResumenPresentacion, 1, 0)
+                            Dim folio = RegistraPallet(p)
+                            p.CheckCaja.Checked = True
+                            p.TxtCajasDescargar.Text = "1"
+                            p.BtnAgregarDetPal.PerformClick()
+                            ClickCelda(p.Datos_Cajas, 1, 0)
+                            p.TxtPiezasDescargar.Text = "5"
+                            p.Button3.PerformClick()
+                            Assert.Equal(5, CInt(Ui.Scalar("SELECT SUM(No_Piezas) FROM Piezas_Cajas WHERE Id_Pallet = @p0", folio)))
+                            ClickCelda(p.Datos_Cajas, 1, 0)
+                            p.Datos_Piezas.CurrentCell = p.Datos_Piezas(1, 0)
+                            p.BtnquitarPieza.PerformClick()
+                            p.CheckCaja.Checked = False
+                            p.BtnEliminarDetPal.PerformClick()
+                            Ui.Answer = DialogResult.OK
+                            p.BtnEliminarPallet.PerformClick()
+                            Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Pallets_Lote WHERE No_Pallet = @p0", folio)))
+                            Ui.Answer = DialogResult.Yes
+                            folio = RegistraPallet(p)
+                            p.TxtCajasDescargar.Text = "1"
+                            p.BtnAgregarDetPal.PerformClick()
+                            ClickCelda(p.Datos_Pallets, 5, p.Datos_Pallets.CurrentRow.Index)
+                            p.Tabcontrol.SelectedTab = p.Completos
+                            Dim k = p.Datos_PalletsTerminados.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = folio).Index
+                            p.Datos_PalletsTerminados.CurrentCell = p.Datos_PalletsTerminados(1, k)
+                            Raise(p.Datos_PalletsTerminados, "OnClick", EventArgs.Empty)
+                            Assert.Equal(1, p.Datos_DetallePalletsTerminados.RowCount)
+                            Dim c = p.Datos_PalletsTerminados.Columns("BtnCheck").Index
+                            p.Datos_PalletsTerminados.CurrentCell = p.Datos_PalletsTerminados(c, k)
+                            Raise(p.Datos_PalletsTerminados, "OnCellContentClick", New DataGridViewCellEventArgs(c, k))
+                            Assert.Equal("INCOMPLETO", Q("SELECT Estado_Pallet FROM Pallets_Lote WHERE No_Pallet = @p0", folio))
+                            p.Tabcontrol.SelectedTab = p.Lotes
+                            Ui.Answer = DialogResult.OK
+                            p.BtnQuitarCodigoProducto.PerformClick()
+                            Assert.Contains("El codigo contiene cajas, es necesario eliminarlas para continuar con el proceso", Ui.Messages)
+                        End Sub)
+    End Sub
+
+    Private Shared Function RegistraPallet(p As FrmPalletsLote) As Integer
+        p.Tabcontrol.SelectedTab = p.Paletizado
+        Dim folio = CInt(Ui.Scalar("SELECT Folio_Pallet FROM Folios")) + 1
+        p.CmbTarimas.Text = "TARIMA PRUEBA"
+        p.BtnRegistrarPallet.PerformClick()
+        ClickCelda(p.Datos_Pallets, 1, p.Datos_Pallets.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = folio).Index)
+        Return folio
+    End Function
+
+    ' Slip: the per-day ingredients and materials report finds the packed lots of the run, both presentations.
+    <Fact>
+    Public Sub ReportePTPorDia_LotesDelEnvasado()
+        Envasa()
+        Modulo.referencia = "REPORTEPTPORDIA"
+        Dim r = F.FrmListadoProductoTerminado
+        r.Show()
+        Try
+            r.Datos_Lotes.CurrentCell = r.Datos_Lotes(1, r.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = Folio).Index)
+            r.BtnAceptar.PerformClick()
+            Ui.Pump()
+            Dim hoja = Ui.ExcelSheet("REPORTE")
+            Assert.Contains(vbLf & "12 ONZAS", hoja)
+            Assert.Contains(vbLf & "8 ONZAS", hoja)
+        Finally
+            r.Close()
+        End Try
+    End Sub
+    ' Slip: reprocess stock of type REPROCESO 2, entered in FrmPalletsLote, is listed by the REPROCESO 2
+    ' transfer's search, also when its lot is typed.
+    <Fact>
+    Public Sub TraspasoReproceso2_ListaSuExistencia()
+        Envasa()
+        EnPallets("12", Sub(p)
+                            p.CmbTReproceso.SelectedIndex = 2
+                            p.TxtReprocesoT.Text = "5" : p.TxtLibrasReprocesoT.Text = "3.75"
+                            p.Button9.PerformClick()
+                        End Sub)
+        F.FrmBuscar = Nothing
+        Modulo.referencia = "REPROCESO 2"
+        F.FrmListadoTraspasos.Show()
+        F.FrmListadoTraspasos.BtnNuevo.PerformClick()
+        Dim t = F.FrmTraspasosPT
+        t.TxtFolio.Text = DateTime.Now.ToString("HHmmssf")
+        t.BtnGuardar.PerformClick()
+        t.BtnBuscarProducto.PerformClick()
+        Dim b = F.FrmBuscar
+        Assert.Contains(b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(3).Value) = "L" & U)
+        b.TxtBuscar.Text = "L" & U
+        Assert.Contains(b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(3).Value) = "L" & U)
+    End Sub
+
+    ' Slips: Traspasos a I+D gives FrmTraspasosPT its type, so Nuevo + Guardar saves the header, and the next
+    ' Nuevo starts without the last notes; a reopened transfer prints its lines and its folio.
+    <Fact>
+    Public Sub TraspasosID_GuardaReabreEImprime()
+        Ui.Watch()
+        Dim folio = CInt(DateTime.Now.ToString("HHmmssf")) * 10
+        Dim notas As New List(Of String)
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d IsNot FrmTraspasosPT OrElse d.Tag IsNot Nothing Then Return
+                          d.Tag = 1
+                          d.BeginInvoke(Sub()
+                                            Dim t = DirectCast(d, FrmTraspasosPT)
+                                            notas.Add(t.TxtObservaciones.Text)
+                                            t.TxtFolio.Text = folio + notas.Count
+                                            t.TxtObservaciones.Text = "NOTA I+D"
+                                            t.BtnGuardar.PerformClick()
+                                            d.Tag = Nothing
+                                            d.Close()
+                                        End Sub)
+                      End Sub
+        Dim listado = F.FrmListadoTraspasosProduccion
+        listado.Show()
+        listado.BtnNuevo.PerformClick()
+        listado.BtnNuevo.PerformClick()
+        Assert.Equal("REPROCESO", Q("SELECT Tipo_Traspaso FROM TraspasosPT WHERE Folio = @p0", folio + 1))
+        Assert.Equal("", notas(1))
+        Ui.Exec("INSERT INTO Detalle_TraspasosPT (Id_Traspaso, Formula, Presentacion, Lote, Piezas, Libras, Id_Reproceso, Tipo) VALUES (@p0, 'F', '12 ONZAS', @p1, 5, 3.75, 0, 'REPROCESO')", folio + 1, "LT" & U)
+        F.FrmTraspasosPT = Nothing
+        listado.consulta_Traspasos()
+        listado.Datos_Traspasos.CurrentCell = listado.Datos_Traspasos(1, listado.Datos_Traspasos.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(2).Value) = folio + 1).Index)
+        Raise(listado.Datos_Traspasos, "OnDoubleClick", EventArgs.Empty)
+        F.FrmTraspasosPT.BtnImprimir.PerformClick()
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPORTE")
+        Assert.Contains("LT" & U, hoja)
+        Assert.Contains("Folio:" & vbTab & vbTab & (folio + 1), hoja)
+    End Sub
+End Class
