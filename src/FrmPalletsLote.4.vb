@@ -5,6 +5,7 @@ Partial Public Class FrmPalletsLote
 
     Private Sub formato_Pallets()
         With Datos_Pallets
+            .CurrentCell = Nothing
             .Columns.Clear()
 
             Dim chk As DataGridViewCheckBoxColumn = New DataGridViewCheckBoxColumn

@@ -175,7 +175,8 @@ Public Class PalletJobsTests
                             folio = RegistraPallet(p)
                             p.TxtCajasDescargar.Text = "1"
                             p.BtnAgregarDetPal.PerformClick()
-                            ClickCelda(p.Datos_Pallets, 5, p.Datos_Pallets.CurrentRow.Index)
+                            Dim rc = p.Datos_Pallets.GetCellDisplayRectangle(5, p.Datos_Pallets.CurrentRow.Index, False)
+                            Raise(p.Datos_Pallets, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, rc.X + 5, rc.Y + 5, 0))
                             p.Tabcontrol.SelectedTab = p.Completos
                             Dim k = p.Datos_PalletsTerminados.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = folio).Index
                             p.Datos_PalletsTerminados.CurrentCell = p.Datos_PalletsTerminados(1, k)
