@@ -77,6 +77,7 @@ Partial Public Class FrmPalletsLote
             chk.HeaderText = "COMPLETAR"
             chk.Name = "BtnCheck"
 
+            .CurrentCell = Nothing
             .Columns.Clear()
             .Columns.Add("ID", "ID")
             .Columns.Add("FECHA", "FECHA")

@@ -175,13 +175,19 @@ Public Class PalletJobsTests
                             folio = RegistraPallet(p)
                             p.TxtCajasDescargar.Text = "1"
                             p.BtnAgregarDetPal.PerformClick()
-                            Dim rc = p.Datos_Pallets.GetCellDisplayRectangle(5, p.Datos_Pallets.CurrentRow.Index, False)
-                            Raise(p.Datos_Pallets, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, rc.X + 5, rc.Y + 5, 0))
+                            p.CheckMix.Checked = True
+                            p.BtnAgregarDetPal.PerformClick()
+                            ClickCelda(p.Datos_Cajas, 1, 1)
+                            p.TxtPiezasDescargar.Text = "5"
+                            p.Button3.PerformClick()
+                            Pulsa(p.Datos_Cajas, 11, 1)
+                            Assert.Equal("COMPLETO", Q("SELECT Estado_Caja FROM Cajas_Pallet WHERE Id_Pallet = @p0 AND Caja_Combinada = 'MIX'", folio))
+                            Pulsa(p.Datos_Pallets, 5, p.Datos_Pallets.CurrentRow.Index)
                             p.Tabcontrol.SelectedTab = p.Completos
                             Dim k = p.Datos_PalletsTerminados.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = folio).Index
                             p.Datos_PalletsTerminados.CurrentCell = p.Datos_PalletsTerminados(1, k)
                             Raise(p.Datos_PalletsTerminados, "OnClick", EventArgs.Empty)
-                            Assert.Equal(1, p.Datos_DetallePalletsTerminados.RowCount)
+                            Assert.Equal(2, p.Datos_DetallePalletsTerminados.RowCount)
                             Dim c = p.Datos_PalletsTerminados.Columns("BtnCheck").Index
                             p.Datos_PalletsTerminados.CurrentCell = p.Datos_PalletsTerminados(c, k)
                             Raise(p.Datos_PalletsTerminados, "OnCellContentClick", New DataGridViewCellEventArgs(c, k))
@@ -191,6 +197,12 @@ Public Class PalletJobsTests
                             p.BtnQuitarCodigoProducto.PerformClick()
                             Assert.Contains("El codigo contiene cajas, es necesario eliminarlas para continuar con el proceso", Ui.Messages)
                         End Sub)
+    End Sub
+
+    ''' <summary>A mouse click on a grid cell (Mono ends the edit of a check or button cell it leaves).</summary>
+    Private Shared Sub Pulsa(g As DataGridView, col As Integer, row As Integer)
+        Dim rc = g.GetCellDisplayRectangle(col, row, False)
+        Raise(g, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, rc.X + 5, rc.Y + 5, 0))
     End Sub
 
     Private Shared Function RegistraPallet(p As FrmPalletsLote) As Integer
