@@ -41,6 +41,7 @@ Public Class PalletJobsTests
             Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Presentacion, Estatus, Fajillas) VALUES (@p0, 12, 100, @p1, 5, @p2, @p3, @p0, 1, 1)", oz & " ONZAS", oz, formula, "C" & oz & U)
         Next
         If CInt(Ui.Scalar("SELECT COUNT(*) FROM Catalogo_Productos WHERE Nombre_Producto = 'TARIMA PRUEBA'")) = 0 Then Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto) VALUES ('TARIMA PRUEBA')")
+        F.FrmProduccionEnvasado = Nothing
         F.FrmListadoBatchxDIa.Show()
         F.FrmListadoBatchxDIa.BtnNuevo.PerformClick()
         Dim pe = F.FrmProduccionEnvasado
@@ -60,7 +61,7 @@ Public Class PalletJobsTests
         pe.Dtinillenado.Value = Today.AddHours(10)
         pe.DTFinllenado.Value = Today.AddHours(10).AddMinutes(5)
         Ui.Run(pe, "BtnAgregarPresentacion_Click")
-        pe.DatosPresentaciones.CurrentCell = pe.DatosPresentaciones(1, 0)
+        pe.DatosPresentaciones.CurrentCell = pe.DatosPresentaciones.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "L" & U).Cells(1)
         Ui.Run(pe, "DatosPresentaciones_Click1")
         Ui.Run(pe, "DatosPresentaciones_DoubleClick")
         For i = 0 To 1
