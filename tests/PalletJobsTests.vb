@@ -64,8 +64,8 @@ Public Class PalletJobsTests
         pe.DatosPresentaciones.CurrentCell = pe.DatosPresentaciones.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "L" & U).Cells(1)
         Ui.Run(pe, "DatosPresentaciones_Click1")
         Ui.Run(pe, "DatosPresentaciones_DoubleClick")
-        For i = 0 To 1
-            pe.CmbPresentacionPzas.SelectedIndex = i
+        For Each oz In {"12 ONZAS", "8 ONZAS"}
+            pe.CmbPresentacionPzas.SelectedIndex = pe.CmbPresentacionPzas.FindStringExact(oz)
             pe.TxtNPiezasenvasado.Text = "100"
             Ui.Run(pe, "Btnaddpiezas_Click")
         Next
