@@ -671,7 +671,7 @@ Public Class FrmBuscar
                 Dim cn As New SqlConnection
                 cn.ConnectionString = conection
                 cn.Open()
-                Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009) & " and tipo_reproceso <> 'REPROCESO 2'  order by Fecha,lote,r.Presentacion", cn)
+                Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009) & " and tipo_reproceso = 'REPROCESO 2'  order by Fecha,lote,r.Presentacion", cn)
                 Dim dr As SqlDataReader = cdm.ExecuteReader
                 While dr.Read
                     codigo2 = dr(3)
@@ -1880,7 +1880,7 @@ Public Class FrmBuscar
                 Dim cn As New SqlConnection
                 cn.ConnectionString = conection
                 cn.Open()
-                Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009) & " and tipo_reproceso <> 'REPROCESO 2' AND Lote like @buscar order by Fecha,lote,r.Presentacion", cn)
+                Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009) & " and tipo_reproceso = 'REPROCESO 2' AND Lote like @buscar order by Fecha,lote,r.Presentacion", cn)
                 cdm.Parameters.AddWithValue("@buscar", TxtBuscar.Text & "%")
                 Dim dr As SqlDataReader = cdm.ExecuteReader
                 While dr.Read
@@ -2207,7 +2207,7 @@ Public Class FrmBuscar
                     Dim cn As New SqlConnection
                     cn.ConnectionString = conection
                     cn.Open()
-                    Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009D) & " and tipo_reproceso <> 'REPROCESO 2' AND Lote like @buscar order by Fecha,lote,r.Presentacion", cn)
+                    Dim cdm As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion  inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula  Where LibrasRestantes > " & (0.009D) & " and tipo_reproceso = 'REPROCESO 2' AND Lote like @buscar order by Fecha,lote,r.Presentacion", cn)
                     cdm.Parameters.AddWithValue("@buscar", TxtBuscar.Text & "%")
                     Dim dr As SqlDataReader = cdm.ExecuteReader
                     While dr.Read

@@ -5,6 +5,7 @@ Partial Public Class FrmPalletsLote
 
     Private Sub formato_Pallets()
         With Datos_Pallets
+            .CurrentCell = Nothing
             .Columns.Clear()
 
             Dim chk As DataGridViewCheckBoxColumn = New DataGridViewCheckBoxColumn
@@ -38,6 +39,7 @@ Partial Public Class FrmPalletsLote
     End Sub
     Private Sub formato_PalletsCompletos()
         With Datos_PalletsTerminados
+            .CurrentCell = Nothing
             .Columns.Clear()
 
             Dim chk As DataGridViewCheckBoxColumn = New DataGridViewCheckBoxColumn
@@ -75,6 +77,7 @@ Partial Public Class FrmPalletsLote
             chk.HeaderText = "COMPLETAR"
             chk.Name = "BtnCheck"
 
+            .CurrentCell = Nothing
             .Columns.Clear()
             .Columns.Add("ID", "ID")
             .Columns.Add("FECHA", "FECHA")
