@@ -324,10 +324,10 @@ Partial Public Class FrmPalletsLote
                             'CONSULTA PARA SABER LA UNIDAD DE MEDIDA DEL PRODUCTO A PALETIZAR
                             consulta_UnidadMedida()
                             If Sunidad = "ONZAS" Then
-                                ' For example, 12 oz per box × 0.0625 × 5 boxes gives 3.75 lb.
-                                ConvOzLibras = icajas * 0.0625 * CInt(TxtCajasDescargar.Text)
+                                ' For example, 12 oz per piece × 0.0625 × 5 boxes × 24 pieces per box gives 90 lb.
+                                ConvOzLibras = icajas * 0.0625 * CInt(TxtCajasDescargar.Text) * piezasPorCaja
                             ElseIf Sunidad = "LIBRAS" Then
-                                ConvOzLibras = icajas * CInt(TxtCajasDescargar.Text)
+                                ConvOzLibras = icajas * CInt(TxtCajasDescargar.Text) * piezasPorCaja
                             End If
 
                             'PARA OBTENER EL FOLIO DE LA CAJA
