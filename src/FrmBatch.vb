@@ -538,11 +538,10 @@ Public Class FrmBatch
                         ' 15.
                         If libranec2 < libraexist Then
 
-                            ' An empty cell holds Nothing, which VB compares equal to "". The jump
-                            ' to the second pair therefore happens only when lot 1 is already
-                            ' filled from an earlier press, and the pounds in column 4 are taken
-                            ' off the need.
-                            If Datos_Combo.Item(numcolumna, contador).Value <> "" Then
+                            ' The jump to the second pair happens only when lot 1 was drawn by an
+                            ' earlier press (stored Libras_Proceso; lots picked in the grid are not
+                            ' drawn yet), and the pounds in column 4 are taken off the need.
+                            If numcolumna = 3 AndAlso reader11(4) > 0 Then
                                 numcolumna = 5
                                 libranec2 = libranec2 - CDec(Datos_Combo.Item(numcolumna - 1, contador).Value)
 
