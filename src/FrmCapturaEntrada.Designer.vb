@@ -78,7 +78,7 @@ Partial Class FrmCapturaEntrada
         Me.cmbalmacen.Location = New System.Drawing.Point(450, 71)
         Me.cmbalmacen.Name = "cmbalmacen"
         Me.cmbalmacen.Size = New System.Drawing.Size(200, 21)
-        Me.cmbalmacen.Items.AddRange(New Object() {"INGREDIENTES", "ENVASADO", "I+D", "PRODUCTO TERMINADO"})
+        Me.cmbalmacen.Items.AddRange(New Object() {"INGREDIENTES", "ENVASADO", "I+D", "PT"})
         Me.Label10.AutoSize = True
         Me.Label10.Location = New System.Drawing.Point(245, 45)
         Me.Label10.Name = "Label10"

@@ -165,6 +165,15 @@ Public Class FrmExistencias
         Call consulta_lotes()
     End Sub
 
+    ' The cell being edited (EditOnEnter) takes a double-click's second click: it picks its row too.
+    Private Sub Datos_Lotes_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles Datos_Lotes.EditingControlShowing
+        cellTextBox = TryCast(e.Control, DataGridViewTextBoxEditingControl)
+    End Sub
+
+    Private Sub cellTextBox_DoubleClick(sender As Object, e As EventArgs) Handles cellTextBox.DoubleClick
+        Datos_Lotes_CellDoubleClick(Datos_Lotes, New DataGridViewCellEventArgs(Datos_Lotes.CurrentCell.ColumnIndex, Datos_Lotes.CurrentCell.RowIndex))
+    End Sub
+
     Private Sub Datos_Lotes_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Lotes.CellContentClick
 
     End Sub

@@ -215,7 +215,7 @@ Partial Class FrmKardex
         'cmbalmacen
         '
         Me.cmbalmacen.FormattingEnabled = True
-        Me.cmbalmacen.Items.AddRange(New Object() {"PRODUCCIÓN", "I+D", "PRODUCTO TERMINADO", "INGREDIENTES"})
+        Me.cmbalmacen.Items.AddRange(New Object() {"PRODUCCIÓN", "I+D", "PRODUCTO TERMINADO", "INGREDIENTES", "PT"})
         Me.cmbalmacen.Location = New System.Drawing.Point(25, 151)
         Me.cmbalmacen.Name = "cmbalmacen"
         Me.cmbalmacen.Size = New System.Drawing.Size(221, 21)
