@@ -305,4 +305,34 @@ Public Class BatchFormulasTests
             m.Hide()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Batch_LotesElegidosAntesDeDistribuirSeDescarganUnaVez()
+        Dim idp = Producto("CHILE " & U)
+        ' Two entries of 30 and 20 lb, as FrmCapturaEntrada writes them.
+        Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Id_Documento, Almacen, Id_Corrida) VALUES (@p0, @p1, 30, @p3, 0, 'INGREDIENTES', 1), (@p0, @p2, 20, @p3, 0, 'INGREDIENTES', 2)", idp, "A" & U, "B" & U, Today)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, FechaEmision, FechaActualizacion, LbsMezcladora, EstatusLiberacion) VALUES (@p0, 1002, @p1, @p2, @p2, 40, 1)", "BATCH " & U, "B" & U, Today)
+        Dim idf = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Codigo_Interno = @p0", "B" & U))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 100)", idp, idf)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 1, 1002, @p1, @p2)", "BOLSA " & U, idf, "P" & U)
+
+        F.FrmListadoLotes.Show()
+        Ui.Pump()
+        F.FrmListadoLotes.BtnNuevo.PerformClick()
+        Dim bt = F.FrmBatch
+        bt.BtnNuevo.PerformClick()
+        PickInBuscar("BATCH " & U, bt.Button1)
+        PickInBuscar("BOLSA " & U, bt.Button3)
+        bt.TxtCapacidad.Text = "40"
+        bt.Button2.PerformClick()
+        bt.BtnGuardar.PerformClick()
+        ' A batch whose lots the user picks in the grid before Distribuir. Both lots picked, then Distribuir: 30 lb from A and the 10 lb left from B.
+        For Each l In {"A", "B"}
+            PickInBuscar(l & U, Sub() Run(bt, "Datos_Combo_CellDoubleClick", New DataGridViewCellEventArgs(0, 0)))
+        Next
+        bt.BtnDistribuir.PerformClick()
+        Assert.Equal(10D, CDec(Ui.Scalar("SELECT Libras_descargadas FROM Detalle_LotificacionProductos WHERE Id_Producto = @p0 AND Id_Lote = @p1", idp, "B" & U)))
+        Assert.Equal(10D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Lote = @p0", "B" & U)))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Lotificacion WHERE Id_Presentacion = @p0", "P" & U)))
+    End Sub
 End Class
