@@ -369,6 +369,7 @@ Public Class FrmSolicitudFruta
         col_5.Name = "Btn"
         col_5.HeaderText = "DETALLE ENTREGA"
 
+        DatosPedidos.Rows.Clear()
         DatosPedidos.Columns.Clear()
         DatosPedidos.Columns.Add("CLAVE", "CLAVE")
         DatosPedidos.Columns.Add("FECHA", "FECHA")
