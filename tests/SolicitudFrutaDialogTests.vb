@@ -36,8 +36,11 @@ Public Class SolicitudFrutaDialogTests
                               Dim ds = F.FrmDetalleSolicitudfruta
                               ds.CmbTfruta.Text = "PRIMERA" : ds.txtPrecio.Text = "12.5" : ds.Txttoneladas.Text = "3"
                               ds.CmbOrigen.SelectedIndex = 0
-                              ds.BtnAgregarPresentacion.PerformClick()
-                              d.Close()
+                              ' Clicked after this tick, so that the message boxes it may show are answered.
+                              d.BeginInvoke(Sub()
+                                                ds.BtnAgregarPresentacion.PerformClick()
+                                                d.Close()
+                                            End Sub)
                           ElseIf Not TypeOf d Is GalbeRen.FrmDetalleSolicitudfruta Then
                               d.Close()
                           End If
