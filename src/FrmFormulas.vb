@@ -171,6 +171,7 @@ Public Class FrmFormulas
         TxtDescripcion.Text = ""
         TxtProducto.Text = ""
         CmbUnidadMedida.Text = ""
+        CmbUnidadMedida.SelectedIndex = -1
         TxtCantidad.Text = ""
         TxtCodigo.Text = ""
         BtnGuardar.Enabled = True

@@ -221,8 +221,11 @@ Public Class FrmMateriales
         TxtCodigoInterno.Text = ""
         TxtProducto.Text = ""
         CmbTipoProducto.Text = ""
+        CmbTipoProducto.SelectedIndex = -1
         CmbFamilia.Text = ""
+        CmbFamilia.SelectedIndex = -1
         CmbUnidadMedida.Text = ""
+        CmbUnidadMedida.SelectedIndex = -1
         TxtObsevaciones.Text = ""
     End Sub
 

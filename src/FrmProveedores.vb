@@ -17,7 +17,7 @@ Public Class FrmProveedores
         End While
         conn.Close()
         LblFolio.Text = ""
-        TxtNombre.Text = "" : TxtRFC.Text = "" : CmbTipo.Text = ""
+        TxtNombre.Text = "" : TxtRFC.Text = "" : CmbTipo.Text = "" : CmbTipo.SelectedIndex = -1
         BtnGuardar.Enabled = True
     End Sub
 

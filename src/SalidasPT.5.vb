@@ -23,6 +23,7 @@ Partial Public Class SalidasPT
         BusquedaProducto = TxtConcepto.Text
         consulta_Salidas()
         CmbDestino.Text = ""
+        CmbDestino.SelectedIndex = -1
         desbloquear_encabezado()
         bloquear_cuerpo()
         BtnGuardar.Enabled = True

@@ -1,0 +1,54 @@
+' Combos cleared with Text = "" (issue 27): under Mono that keeps their selection, so picking the same
+' item again for the next record changed nothing and the record was saved blank.
+
+Public Class ClearedCombosTests
+    Implements IDisposable
+
+    Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms
+    Private ReadOnly U As String = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+
+    Public Sub New()
+        Ui.Watch()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.CloseForms()
+    End Sub
+
+    ' Catálogos › Materiales: two products saved in a row with the same Tipo, Familia and Unidad both store them.
+    <Fact>
+    Public Sub Materiales_DosProductosSeguidosGuardanLaMismaFamiliaTipoYUnidad()
+        Dim falla As Exception = Nothing, unidad As String = Nothing
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d IsNot GalbeRen.FrmMateriales Then Return
+                          Ui.OnDialog = Nothing
+                          ' Run after the watcher's tick, so that it answers Guardar's message boxes.
+                          d.BeginInvoke(Sub()
+                                            Try
+                                                Dim m = DirectCast(d, GalbeRen.FrmMateriales)
+                                                unidad = CStr(m.CmbUnidadMedida.Items(0))
+                                                For Each n In {1, 2}
+                                                    m.TxtCodigoInterno.Text = "M" & n & U
+                                                    m.TxtProducto.Text = "CAJA " & n & U
+                                                    ' A pick from each list sets its SelectedIndex.
+                                                    m.CmbTipoProducto.SelectedIndex = 1
+                                                    m.CmbFamilia.SelectedIndex = 3
+                                                    m.CmbUnidadMedida.SelectedIndex = 0
+                                                    m.BtnGuardar.PerformClick()
+                                                Next
+                                            Catch ex As Exception
+                                                falla = ex
+                                            End Try
+                                            d.Close()
+                                        End Sub)
+                      End Sub
+        GalbeRen.Modulo.FamiliaAlmacen = "EMPAQUE Y EMBALAJE"   ' as Catálogos › Materiales › Materiales de Empaque opens it
+        F.FrmMateriales.ShowDialog()
+        If falla IsNot Nothing Then Throw New Exception("In the dialog: " & falla.ToString())
+        For Each n In {1, 2}
+            Assert.Equal("M. Envasado", CStr(Ui.Scalar("SELECT Calidad_Producto FROM Catalogo_Productos WHERE CodigoInterno = @p0", "M" & n & U)))
+            Assert.Equal("Empaque Y Embalaje", CStr(Ui.Scalar("SELECT Familia_Producto FROM Catalogo_Productos WHERE CodigoInterno = @p0", "M" & n & U)))
+            Assert.Equal(unidad, CStr(Ui.Scalar("SELECT U.Unidad_Medida FROM Catalogo_Productos P JOIN Catalogo_UnidadMedida U ON U.Id_UnidadMedida = P.Id_UnidadMedida WHERE P.CodigoInterno = @p0", "M" & n & U)))
+        Next
+    End Sub
+End Class
