@@ -78,7 +78,7 @@ Partial Class FrmProveedores
         Me.CmbTipo.Name = "CmbTipo"
         Me.CmbTipo.Location = New System.Drawing.Point(100, 102)
         Me.CmbTipo.Size = New System.Drawing.Size(200, 21)
-        Me.CmbTipo.Items.AddRange(New Object() {"INGREDIENTES", "EMPAQUE Y EMBALAJE", "AGUACATE", "TRANSPORTE"})
+        Me.CmbTipo.Items.AddRange(New Object() {"INGREDIENTES", "INGREDIENTES FRESCOS", "EMPAQUE Y EMBALAJE", "AGUACATE", "TRANSPORTE"})
         Me.Controls.Add(Me.CmbTipo)
         Me.Label5.Name = "Label5"
         Me.Label5.Location = New System.Drawing.Point(12, 135)
