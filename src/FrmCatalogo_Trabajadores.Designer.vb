@@ -361,7 +361,7 @@ Partial Class FrmCatalogo_Trabajadores
         Me.BtnGuardar.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.BtnGuardar.Image = CType(resources.GetObject("BtnGuardar.Image"), System.Drawing.Image)
         Me.BtnGuardar.ImageAlign = System.Drawing.ContentAlignment.TopCenter
-        Me.BtnGuardar.Location = New System.Drawing.Point(465, 717)
+        Me.BtnGuardar.Location = New System.Drawing.Point(401, 717)
         Me.BtnGuardar.Name = "BtnGuardar"
         Me.BtnGuardar.Size = New System.Drawing.Size(58, 56)
         Me.BtnGuardar.TabIndex = 1018
