@@ -760,12 +760,11 @@ Public Class FrmBuscar
     End Sub
 
     ''' <summary>
-    ''' Losing focus dismisses the popup. For SalidasPT and TraspasosPT it is only hidden, so that
-    ''' instance keeps its grid, search text and selected radio button for the next showing. For
-    ''' every other caller it closes. Aceptar ends with the same rule.
+    ''' Losing focus dismisses the popup; Aceptar and Escape close it too. It closes for every caller:
+    ''' under Mono, hiding a list shown with ShowDialog ends the dialog but leaves its caller disabled.
     ''' </summary>
     Private Sub FrmBuscar_Deactivate(sender As Object, e As EventArgs) Handles Me.Deactivate
-        If BusquedaFormulario = "SalidasPT" Or BusquedaFormulario = "TraspasosPT" Then : Me.Hide() : Else : Me.Close() : End If
+        Me.Close()
     End Sub
 
     Private Sub FrmBuscar_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
@@ -774,9 +773,8 @@ Public Class FrmBuscar
 
     ''' <summary>
     ''' KeyPreview, set in the designer, gives the form every key first, so arrows and Enter act on
-    ''' the grid while focus stays in the search box. Escape closes even for SalidasPT and
-    ''' TraspasosPT, which Deactivate and Aceptar only hide. Setting e.Handled keeps the key from
-    ''' reaching the focused control.
+    ''' the grid while focus stays in the search box. Escape closes, as Deactivate and Aceptar do.
+    ''' Setting e.Handled keeps the key from reaching the focused control.
     ''' </summary>
     Private Sub FrmBuscar_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then Me.Close()
@@ -1652,9 +1650,9 @@ Public Class FrmBuscar
 
             End With
         End If
-        ' Same hide-or-close rule as Deactivate, so the popup goes away once a row is taken. The close
-        ' waits until the grid's own double-click or key code has returned (Mono's goes on using the grid).
-        If BusquedaFormulario = "SalidasPT" Or BusquedaFormulario = "TraspasosPT" Then : Me.Hide() : Else : BeginInvoke(New MethodInvoker(AddressOf Close)) : End If
+        ' The popup closes once a row is taken, as on Deactivate. The close waits until the grid's own
+        ' double-click or key code has returned (Mono's goes on using the grid).
+        BeginInvoke(New MethodInvoker(AddressOf Close))
     End Sub
 
     Private Sub Datos_Busqueda_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Datos_Busqueda.CellContentClick
@@ -1997,9 +1995,10 @@ Public Class FrmBuscar
     End Sub
 
     ''' <summary>
-    ''' Shown fires only the first time an instance is shown, so a hidden instance brought back does
-    ''' not refilter here. When the search box already holds text at that point, the full list from
-    ''' Load is replaced by the filtered one. The branches repeat TxtBuscar_TextChanged's queries.
+    ''' Shown follows each Load: Mono makes the window anew each time ShowDialog shows the list, and
+    ''' a list that ShowDialog showed is not disposed on closing, so its search box may still hold
+    ''' text; the full list from Load is then replaced by the filtered one. The branches repeat
+    ''' TxtBuscar_TextChanged's queries.
     ''' </summary>
     Private Sub FrmBuscar_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If TxtBuscar.Text <> "" Then

@@ -198,10 +198,10 @@ Public Class FrmListadoSalidaPT
                 ' Detail rows are loaded only when the capture grid is empty, so an edit already
                 ' in progress there is not overwritten.
                 If .Datos_CapturaSalida.RowCount < 1 Then
-                    .Show()
-                    ' This is checked again after Show, so nothing is loaded if showing the form
-                    ' already put rows in the grid.
-                    If .Datos_CapturaSalida.RowCount < 1 Then
+                    ' The form opens modally, and its Load, run by ShowDialog, formats the grid and
+                    ' sets a new folio, today's date and the new-exit buttons; the row is loaded by
+                    ' a Load handler added here, which runs after that.
+                    AddHandler .Load, Sub()
                         ' The row's ID becomes referenciaInteger, which is both the key for the
                         ' detail query below and the value left for the capture form.
                         referenciaInteger = Datos_Salidas.Item(0, Datos_Salidas.CurrentRow.Index).Value
@@ -310,7 +310,10 @@ Public Class FrmListadoSalidaPT
                         .BtnBuscarProducto.Enabled = True
                         .BtnQuitar.Enabled = True
                         .BtnAgregar.Enabled = True
-                    End If
+                    End Sub
+                    .ShowDialog()
+                    ' The next opening gets a fresh form, as it did when this one was modeless.
+                    .Dispose()
                 End If
             End With
         End If
@@ -319,12 +322,14 @@ Public Class FrmListadoSalidaPT
 
     Private Sub BtnNuevo_Click(sender As Object, e As EventArgs) Handles BtnNuevo.Click
         ' New mode enables only Guardar and presets the concept to the listing's type. ShowDialog
-        ' blocks this list until the capture form closes, whereas editing opens it with Show.
+        ' blocks this list until the capture form closes, as editing does; each opening then gets
+        ' a fresh form, so an edit after a new exit finds an empty grid.
         SalidasPT.BtnGuardar.Enabled = True
         SalidasPT.BtnAgregar.Enabled = False
         SalidasPT.BtnQuitar.Enabled = False
         SalidasPT.TxtConcepto.Text = BusquedaProducto
         SalidasPT.ShowDialog()
+        SalidasPT.Dispose()
     End Sub
 
     Private Sub BtnSalir_Click(sender As Object, e As EventArgs) Handles BtnSalir.Click

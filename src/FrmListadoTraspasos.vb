@@ -229,10 +229,10 @@ Public Class FrmListadoTraspasos
         ' A transfer is only loaded into an empty capture grid. If FrmTraspasosPT already holds
         ' lines, the double-click does nothing, so two transfers never get mixed.
         If datosfrmTra.Datos_CapturaSalida.RowCount < 1 Then
-            datosfrmTra.Show()
-            ' This is checked again after Show, so the fill only happens if the grid is still
-            ' empty once the form is on screen.
-            If datosfrmTra.Datos_CapturaSalida.RowCount < 1 Then
+            ' The form opens modally, and its Load, run by ShowDialog, clears the boxes, formats
+            ' the grid and sets a new folio, today's date and the new-transfer buttons; the row is
+            ' loaded by a Load handler added here, which runs after that.
+            AddHandler datosfrmTra.Load, Sub()
                 datosfrmTra.FechaSalida.Text = Datos_Salidas.Item(1, Datos_Salidas.CurrentRow.Index).Value
                 datosfrmTra.TxtFolio.Text = String.Format("{0:000}", Datos_Salidas.Item(2, Datos_Salidas.CurrentRow.Index).Value)
                 ' The zero padding is lost again when the text goes into the Integer: 7 becomes
@@ -347,7 +347,10 @@ Public Class FrmListadoTraspasos
                 datosfrmTra.BtnQuitar.Enabled = True
                 datosfrmTra.BtnAgregar.Enabled = True
                 datosfrmTra.CmbTipoTraspaso.Enabled = False
-            End If
+            End Sub
+            datosfrmTra.ShowDialog()
+            ' The next opening gets a fresh form, as it did when this one was modeless.
+            datosfrmTra.Dispose()
         End If
         datosfrmTra = Nothing
     End Sub
@@ -373,7 +376,8 @@ Public Class FrmListadoTraspasos
             FrmTraspasosPT.CmbTipoTraspaso.Text = "REPROCESO 2"
         End If
 
-        FrmTraspasosPT.Show()
+        FrmTraspasosPT.ShowDialog()
+        FrmTraspasosPT.Dispose()
     End Sub
 
     Private Sub MaskFfin_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles MaskFfin.KeyDown

@@ -137,9 +137,10 @@ Public Class FrmListadoTraspasosProduccion
         If FrmT.Datos_CapturaSalida.RowCount < 1 Then
 
             ' SI no hay registros se muestra el formulario, evita duplicados al dar doble click en grid sin actualizar
-            FrmT.Show()
-
-            If FrmT.Datos_CapturaSalida.RowCount < 1 Then
+            ' The form opens modally, and its Load, run by ShowDialog, clears the boxes, formats the
+            ' grid and sets a new folio, today's date and the new-transfer buttons; the row is
+            ' loaded by a Load handler added here, which runs after that.
+            AddHandler FrmT.Load, Sub()
 
                 '--------------------------------------------- ASGINANDO DATOS DE DATAGRID LISTADO A FORMULARIO TRASPASOS ------
 
@@ -187,10 +188,12 @@ Public Class FrmListadoTraspasosProduccion
                 FrmT.BtnQuitar.Enabled = True
                 FrmT.BtnAgregar.Enabled = True
 
-            End If
+            End Sub
+            FrmT.ShowDialog()
+            ' The next opening gets a fresh form, as it did when this one was modeless.
+            FrmT.Dispose()
 
         End If
-        ' This clears only the local reference; the FrmTraspasosPT default instance stays open.
         FrmT = Nothing
     End Sub
 
@@ -203,6 +206,7 @@ Public Class FrmListadoTraspasosProduccion
         referencia = "REPROCESO"
         FrmTraspasosPT.CmbTipoTraspaso.Text = "REPROCESO"
         FrmTraspasosPT.ShowDialog()
+        FrmTraspasosPT.Dispose()
 
     End Sub
 

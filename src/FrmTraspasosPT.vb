@@ -234,12 +234,13 @@ Partial Public Class FrmTraspasosPT
         FrmBuscar.Datos_Busqueda.Width = 1140
         FrmBuscar.Datos_Busqueda.Height = 580
 
-        FrmBuscar.Show()
-        FrmBuscar.TxtBuscar.Focus()
         ' The search window opens just below TxtProducto, shifted 5 pixels left. PointToScreen
-        ' turns this form's coordinates into screen coordinates.
+        ' turns this form's coordinates into screen coordinates. A modal list keeps its place only
+        ' with a Manual start (its FormClosing sets CenterParent).
         Dim p As Point = Me.PointToScreen(New Point(TxtProducto.Location.X - 5, TxtProducto.Location.Y + TxtProducto.Size.Height))
+        FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = p
+        FrmBuscar.ShowDialog()
     End Sub
 
     ''' <summary>

@@ -18,12 +18,13 @@ Partial Public Class SalidasPT
         FrmBuscar.Datos_Busqueda.Width = 740
         FrmBuscar.Datos_Busqueda.Height = 450
 
-        FrmBuscar.Show()
-        FrmBuscar.TxtBuscar.Focus()
         ' The offsets are in this form's client coordinates and are converted to screen
         ' coordinates, so the search window opens just below and to the right of the product box.
+        ' A modal list keeps its place only with a Manual start (its FormClosing sets CenterParent).
         Dim posicion As Point = Me.PointToScreen(New Point(TxtProducto.Location.X + 5, TxtProducto.Location.Y + 215))
+        FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = posicion
+        FrmBuscar.ShowDialog()
 
     End Sub
 

@@ -246,15 +246,31 @@ Public Class PalletJobsTests
         F.FrmBuscar = Nothing
         Modulo.referencia = "REPROCESO 2"
         F.FrmListadoTraspasos.Show()
+        ' Nuevo opens the transfer, and the transfer its search, modally: the search's lots are read while it
+        ' is up, before and after the lot is typed.
+        Dim lotes As New List(Of String), tecleado As New List(Of String)
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d Is FrmBuscar Then
+                              Dim b = DirectCast(d, FrmBuscar)
+                              lotes.AddRange(b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)))
+                              b.TxtBuscar.Text = "L" & U
+                              tecleado.AddRange(b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)))
+                              b.Close()
+                          ElseIf TypeOf d Is FrmTraspasosPT AndAlso d.Tag Is Nothing Then
+                              d.Tag = 1
+                              d.BeginInvoke(Sub()
+                                                Dim t = DirectCast(d, FrmTraspasosPT)
+                                                t.TxtFolio.Text = DateTime.Now.ToString("HHmmssf")
+                                                t.BtnGuardar.PerformClick()
+                                                t.BtnBuscarProducto.PerformClick()
+                                                d.Close()
+                                            End Sub)
+                          End If
+                      End Sub
         F.FrmListadoTraspasos.BtnNuevo.PerformClick()
-        Dim t = F.FrmTraspasosPT
-        t.TxtFolio.Text = DateTime.Now.ToString("HHmmssf")
-        t.BtnGuardar.PerformClick()
-        t.BtnBuscarProducto.PerformClick()
-        Dim b = F.FrmBuscar
-        Assert.Contains(b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(3).Value) = "L" & U)
-        b.TxtBuscar.Text = "L" & U
-        Assert.Contains(b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(3).Value) = "L" & U)
+        Ui.OnDialog = Nothing
+        Assert.Contains("L" & U, lotes)
+        Assert.Contains("L" & U, tecleado)
     End Sub
 
     ' Slips: Traspasos a I+D gives FrmTraspasosPT its type, so Nuevo + Guardar saves the header, and the next
@@ -263,12 +279,18 @@ Public Class PalletJobsTests
     Public Sub TraspasosID_GuardaReabreEImprime()
         Ui.Watch()
         Dim folio = CInt(DateTime.Now.ToString("HHmmssf")) * 10
-        Dim notas As New List(Of String)
+        Dim notas As New List(Of String), reabierto = False
         Ui.OnDialog = Sub(d)
                           If TypeOf d IsNot FrmTraspasosPT OrElse d.Tag IsNot Nothing Then Return
                           d.Tag = 1
                           d.BeginInvoke(Sub()
                                             Dim t = DirectCast(d, FrmTraspasosPT)
+                                            If reabierto Then
+                                                ' the double-click opens it modally too: it prints while it is up
+                                                t.BtnImprimir.PerformClick()
+                                                d.Close()
+                                                Return
+                                            End If
                                             notas.Add(t.TxtObservaciones.Text)
                                             t.TxtFolio.Text = folio + notas.Count
                                             t.TxtObservaciones.Text = "NOTA I+D"
@@ -287,8 +309,9 @@ Public Class PalletJobsTests
         F.FrmTraspasosPT = Nothing
         listado.consulta_Traspasos()
         listado.Datos_Traspasos.CurrentCell = listado.Datos_Traspasos(1, listado.Datos_Traspasos.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(2).Value) = folio + 1).Index)
+        reabierto = True
         Raise(listado.Datos_Traspasos, "OnDoubleClick", EventArgs.Empty)
-        F.FrmTraspasosPT.BtnImprimir.PerformClick()
+        Ui.OnDialog = Nothing
         Ui.Pump()
         Dim hoja = Ui.ExcelSheet("REPORTE")
         Assert.Contains("LT" & U, hoja)

@@ -416,23 +416,37 @@ Public Class PalletsTests
         Ui.Watch()
         Dim listado = F.FrmListadoTraspasos
         listado.Show()
-        listado.BtnNuevo.PerformClick()
-        Dim frm = F.FrmTraspasosPT
+        ' Nuevo opens the transfer modally: it is saved twice while it is up, and what the first save left is
+        ' read between the two.
+        Dim tipo = "", tipoGuardado As Object = Nothing, contador = 0
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d IsNot FrmTraspasosPT OrElse d.Tag IsNot Nothing Then Return
+                          d.Tag = 1
+                          d.BeginInvoke(Sub()
+                                            Dim frm = DirectCast(d, FrmTraspasosPT)
+                                            tipo = frm.CmbTipoTraspaso.Text
+                                            frm.TxtFolio.Text = folio
+                                            frm.TxtObservaciones.Text = "PRUEBA PT"
+                                            frm.BtnGuardar.PerformClick()
+                                            tipoGuardado = Ui.Scalar("SELECT Tipo_Traspaso FROM TraspasosPT WHERE Folio = @p0", folio)
+                                            contador = CInt(Ui.Scalar("SELECT MAX(Folio_TraspasosPT) FROM Folios"))
+                                            frm.BtnGuardar.Enabled = True
+                                            frm.BtnGuardar.PerformClick()
+                                            d.Close()
+                                        End Sub)
+                      End Sub
         Try
-            Assert.Equal("REPROCESO", frm.CmbTipoTraspaso.Text)
-            frm.TxtFolio.Text = folio
-            frm.TxtObservaciones.Text = "PRUEBA PT"
-            frm.BtnGuardar.PerformClick()
-            Assert.Equal("REPROCESO", Ui.Scalar("SELECT Tipo_Traspaso FROM TraspasosPT WHERE Folio = @p0", folio))
-            Assert.Equal(folio, CInt(Ui.Scalar("SELECT MAX(Folio_TraspasosPT) FROM Folios")))
-            frm.BtnGuardar.Enabled = True
-            frm.BtnGuardar.PerformClick()
+            listado.BtnNuevo.PerformClick()
+            Assert.Equal("REPROCESO", tipo)
+            Assert.Equal("REPROCESO", tipoGuardado)
+            Assert.Equal(folio, contador)
             Assert.Contains("No Folio ya existe, favor de verificar", Ui.Messages)
             Assert.Equal(1, CInt(Ui.Scalar("SELECT COUNT(*) FROM TraspasosPT WHERE Folio = @p0", folio)))
             Assert.Contains(listado.Datos_Salidas.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(2).Value) = CStr(folio))
         Finally
+            Ui.OnDialog = Nothing
             ' closing also closes FrmBuscar, which cannot be made while its resources are missing
-            frm.Dispose()
+            F.FrmTraspasosPT.Dispose()
             listado.Dispose()
         End Try
     End Sub

@@ -80,22 +80,83 @@ Public Class PickListTests
         Assert.Equal("B " & U, F.FrmPedidos.TxtCliente.Text)
     End Sub
 
-    <Fact>
-    Public Sub Reprocesos_NoSeCambianPorPulpaAlMostrar()
+    ''' <summary>Reprocess stock of lot U (and of lot "P" &amp; U in pulp), listed by the REPROCESO transfer's search.</summary>
+    Private Sub Reprocesos(ParamArray libras() As Integer)
         Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F" & U)
-        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch) VALUES (0, (SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p1), @p0)", U, "F" & U)
-        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, LibrasRestantes, Tipo_Reproceso, Presentacion, Fecha, Id_Producto, Producto) VALUES ((SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0), @p0, 10, 'REPROCESO', '16 ONZAS', @p1, 0, 'GUACAMOLE')", U, Today)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Formula, No_Batch) VALUES (0, (SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p1), @p1, @p0)", U, "F" & U)
+        For i = 0 To libras.Length - 1
+            Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, LibrasRestantes, Piezas_Faltantes, Tipo_Reproceso, Presentacion, Fecha, Id_Producto, Producto) VALUES ((SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0), @p1, @p2, @p2, 'REPROCESO', '16 ONZAS', @p3, 0, 'GUACAMOLE')", U, U & If(i = 0, "", CStr(i)), libras(i), Today)
+        Next
         Ui.Exec("INSERT INTO Reproceso_Pulpa (Id_Produccion, Libras_Restantes, Lote) VALUES (0, 10, @p0)", "P" & U)
+    End Sub
+
+    ''' <summary>Opens a new REPROCESO transfer from its listing, as the menu's listing does (modally), saves its
+    ''' header and runs capture on it while it is up; each pick-list it opens goes to pick. A failure in either
+    ''' closes the dialog and is thrown once the listing's Nuevo has returned.</summary>
+    Private Sub NuevoTraspaso(capture As Action(Of GalbeRen.FrmTraspasosPT), pick As Action(Of GalbeRen.FrmBuscar))
+        Dim falla As Exception = Nothing
         GalbeRen.Modulo.referencia = "REPROCESO"
         F.FrmListadoTraspasos.Show()
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d Is GalbeRen.FrmBuscar Then
+                              Try
+                                  pick(DirectCast(d, GalbeRen.FrmBuscar))
+                              Catch ex As Exception
+                                  falla = If(falla, ex)
+                              End Try
+                              If d.Visible Then d.Close()
+                          ElseIf TypeOf d Is GalbeRen.FrmTraspasosPT AndAlso d.Tag Is Nothing Then
+                              d.Tag = 1
+                              d.BeginInvoke(Sub()
+                                                Try
+                                                    Dim t = DirectCast(d, GalbeRen.FrmTraspasosPT)
+                                                    t.TxtFolio.Text = CStr(CInt(Date.Now.ToString("HHmmssf")))
+                                                    t.BtnGuardar.PerformClick()
+                                                    capture(t)
+                                                Catch ex As Exception
+                                                    falla = If(falla, ex)
+                                                End Try
+                                                ' a transfer left disabled by its pick-list would not close: the test fails instead of hanging
+                                                d.Enabled = True
+                                                d.Close()
+                                            End Sub)
+                          End If
+                      End Sub
         F.FrmListadoTraspasos.BtnNuevo.PerformClick()
-        Ui.Pump()
-        F.FrmTraspasosPT.TxtFolio.Text = CStr(CInt(Date.Now.ToString("HHmmssf")))
-        F.FrmTraspasosPT.BtnGuardar.PerformClick()
-        F.FrmTraspasosPT.BtnBuscarProducto.PerformClick()
-        Ui.Pump()
-        Dim lotes = F.FrmBuscar.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).ToList()
+        Ui.OnDialog = Nothing
+        If falla IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(falla).Throw()
+    End Sub
+
+    <Fact>
+    Public Sub Reprocesos_NoSeCambianPorPulpaAlMostrar()
+        Reprocesos(10)
+        Dim lotes As List(Of String) = Nothing
+        NuevoTraspaso(Sub(t) t.BtnBuscarProducto.PerformClick(),
+                      Sub(b) lotes = b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).ToList())
         Assert.Contains(U, lotes)
         Assert.DoesNotContain("P" & U, lotes)
+    End Sub
+
+    ' Two picks in a row from a transfer: each reaches the transfer, whose window is enabled again once the
+    ' list closes (a modal list that only hid itself left its caller disabled under Mono).
+    <Fact>
+    Public Sub TraspasoPT_DosElecciones_LleganYLoDejanActivo()
+        Reprocesos(10, 20)
+        Dim lotes As New List(Of String), activo As New List(Of Boolean), buscado = ""
+        NuevoTraspaso(Sub(t)
+                          For Each lote In {U & "1", U}
+                              buscado = lote
+                              t.BtnBuscarProducto.PerformClick()
+                              lotes.Add(t.txtlote.Text)
+                              activo.Add(t.Enabled AndAlso t.TxtPzasDes.CanFocus)
+                          Next
+                      End Sub,
+                      Sub(b)
+                          Dim g = b.Datos_Busqueda
+                          g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = buscado).Cells(2)
+                          Key(g, Keys.Enter)
+                      End Sub)
+        Assert.Equal({U & "1", U}, lotes.ToArray())
+        Assert.Equal({True, True}, activo.ToArray())
     End Sub
 End Class

@@ -634,21 +634,24 @@ Public Class ProductionTests
         Dim lote = (Today.Year Mod 10) & Today.DayOfYear.ToString("000") & U
         GalbeRen.Modulo.referencia = "REPROCESO 2"
         F.FrmListadoTraspasos.Show()
-        F.FrmListadoTraspasos.BtnNuevo.PerformClick()
-        Dim t = F.FrmTraspasosPT
+        ' Nuevo opens the transfer modally: the line is added while it is up.
+        OnEachDialog(Sub(d)
+                         Dim t = DirectCast(d, GalbeRen.FrmTraspasosPT)
+                         t.TxtFolio.Text = CStr(CInt(Date.Now.ToString("HHmmssf")))
+                         t.BtnGuardar.PerformClick()
+                         GalbeRen.Modulo.folio = 0
+                         t.TxtProducto.Text = "FORMULA " & U
+                         t.LblPresentacion.Text = "16 ONZAS"
+                         t.txtlote.Text = lote
+                         t.TxtLbsExistencia.Text = "10"
+                         t.TxtPzasExistencia.Text = "5"
+                         t.TxtPzasDes.Text = "6"
+                         t.BtnAgregar.PerformClick()
+                         t.Close()
+                     End Sub)
         Try
-            t.TxtFolio.Text = CStr(CInt(Date.Now.ToString("HHmmssf")))
-            t.BtnGuardar.PerformClick()
-            GalbeRen.Modulo.folio = 0
-            t.TxtProducto.Text = "FORMULA " & U
-            t.LblPresentacion.Text = "16 ONZAS"
-            t.txtlote.Text = lote
-            t.TxtLbsExistencia.Text = "10"
-            t.TxtPzasExistencia.Text = "5"
-            t.TxtPzasDes.Text = "6"
-            t.BtnAgregar.PerformClick()
+            F.FrmListadoTraspasos.BtnNuevo.PerformClick()
         Finally
-            t.Dispose()
             F.FrmListadoTraspasos.Dispose()
         End Try
         Dim detalle = Id("SELECT Id_DetalleTraspaso FROM Detalle_TraspasosPTReproceso2 WHERE Lote = @p0", lote)

@@ -114,14 +114,27 @@ Public Class ShippingOrdersTests
 
         Dim lista = F.FrmListadoSalidaPT
         lista.consulta_Salidas()
+        ' The double-click opens the exit modally, after its Load: what it shows is read while it is up.
+        Dim lineas As Integer = 0, ids As Integer() = Nothing, folioVisto = "", guardar = True
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d IsNot GalbeRen.SalidasPT Then Return
+                          Dim grid = DirectCast(d, GalbeRen.SalidasPT).Datos_CapturaSalida
+                          lineas = grid.RowCount
+                          ids = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToArray()
+                          folioVisto = DirectCast(d, GalbeRen.SalidasPT).TxtFolio.Text
+                          guardar = DirectCast(d, GalbeRen.SalidasPT).BtnGuardar.Enabled
+                          d.Close()
+                      End Sub
         Try
             Dim fila = lista.Datos_Salidas.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(2).Value) = folio)
             lista.Datos_Salidas.CurrentCell = fila.Cells(2)
             Raise(lista, "Datos_Salidas_CellDoubleClick", New DataGridViewCellEventArgs(2, fila.Index))
-            Dim grid = F.SalidasPT.Datos_CapturaSalida
-            Assert.Equal(2, grid.RowCount)
-            Assert.Equal({id1, id2}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)).ToArray())
+            Assert.Equal(2, lineas)
+            Assert.Equal({id1, id2}, ids)
+            Assert.Equal(folio, CInt(folioVisto))
+            Assert.False(guardar)
         Finally
+            Ui.OnDialog = Nothing
             F.SalidasPT.Close()
             lista.Close()
         End Try
