@@ -711,11 +711,13 @@ Public Class FrmConsultaBatch
         FrmBuscar.Datos_Busqueda.Size = New Size(520, 192)
         FrmBuscar.Datos_Busqueda.RowHeadersVisible = False
         FrmBuscar.Size = New Size(546, 230)
-        FrmBuscar.Show()
         ' The search form is placed just under the "Mezcladora" label. Label3 at (30,72) with
-        ' height 16 gives client point (25,91), converted to screen coordinates.
+        ' height 16 gives client point (25,91), converted to screen coordinates. A modal list
+        ' keeps its place only with a Manual start (its FormClosing sets CenterParent).
         Dim buscador As System.Drawing.Point = Me.PointToScreen(New System.Drawing.Point(Label3.Location.X - 5, Label3.Location.Y + Label3.Size.Height + 3))
+        FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = buscador
+        FrmBuscar.ShowDialog()
     End Sub
 
     Private Sub FrmConsultaBatch_Load(sender As Object, e As EventArgs) Handles MyBase.Load

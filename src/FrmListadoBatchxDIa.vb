@@ -129,12 +129,14 @@ Public Class FrmListadoBatchxDIa
     End Sub
 
     Private Sub BtnNuevo_Click(sender As Object, e As EventArgs) Handles BtnNuevo.Click
-        FrmProduccionEnvasado.Show()
         FrmProduccionEnvasado.TabControl1.Enabled = False
         FrmProduccionEnvasado.PanelPresentaciones.Enabled = False
         FrmProduccionEnvasado.BtnGuardar.Enabled = False
         FrmProduccionEnvasado.BtnBuscarLoteAguacate.Enabled = True
         FrmProduccionEnvasado.GroupEncabezado.Enabled = False
+        ' Modal, as this listing is; disposed once closed, so the next run opens on a fresh screen.
+        FrmProduccionEnvasado.ShowDialog()
+        FrmProduccionEnvasado.Dispose()
 
     End Sub
 
@@ -155,11 +157,12 @@ Public Class FrmListadoBatchxDIa
         SubT = 0
         TLbs = 0
         With FrmProduccionEnvasado
-            ' The batch is loaded only when the presentations grid is still empty. Otherwise a
-            ' second double-click would append another batch's rows to the open screen. CurrentRow
-            ' is Nothing when the list has no rows.
+            ' The screen opens modally and is disposed once closed, so its grid is still empty
+            ' here. CurrentRow is Nothing when the list has no rows.
             If .DatosPresentaciones.RowCount < 1 AndAlso Datos_Lotes.CurrentRow IsNot Nothing Then
-                .Show()
+                ' The screen's Load lays out its grids and proposes a new folio, so the run is
+                ' filled in once it has run.
+                AddHandler .Load, Sub()
 
                 .FechaLotificacion.Value = CDate(Datos_Lotes.Item(0, Datos_Lotes.CurrentRow.Index).Value)
                 .FechaLotificacion.Enabled = False
@@ -240,7 +243,9 @@ Public Class FrmListadoBatchxDIa
                 .RadioButtonID.Enabled = False
                 .RadioButtonProduccion.Enabled = False
                 .BtnGuardar.Enabled = False
-
+                                  End Sub
+                .ShowDialog()
+                .Dispose()
             End If
         End With
     End Sub

@@ -633,13 +633,13 @@ Partial Public Class FrmProduccionEnvasado
 
         FrmBuscar.Label9.Text = "Codigo Formula"
 
-
-        FrmBuscar.Show()
-
         ' PointToScreen turns panel coordinates into screen ones, placing the search form just
-        ' under TxtFormula and 5 px to its left.
+        ' under TxtFormula and 5 px to its left. A modal list keeps its place only with a Manual
+        ' start (its FormClosing sets CenterParent).
         Dim point1 As System.Drawing.Point = PanelPresentaciones.PointToScreen(New Point(TxtFormula.Location.X - 5, TxtFormula.Location.Y + TxtFormula.Size.Height))
+        FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = point1
+        FrmBuscar.ShowDialog()
 
         consulta_folioFormula()
 
@@ -662,10 +662,10 @@ Partial Public Class FrmProduccionEnvasado
 
         FrmBuscar.Size = New System.Drawing.Size(530, 230)
 
-        FrmBuscar.Show()
-
         Dim point1 As System.Drawing.Point = PanelPresentaciones.PointToScreen(New Point(TxtCodigo.Location.X - 5, TxtCodigo.Location.Y + TxtCodigo.Size.Height))
+        FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = point1
+        FrmBuscar.ShowDialog()
 
         consulta_formula()
         consulta_folioPresentacion()

@@ -23,11 +23,13 @@ Public Class FrmTrazabilidadPorProducto
         FrmBuscar.Datos_Busqueda.Size = New Size(550, 300)
         FrmBuscar.Datos_Busqueda.RowHeadersVisible = False
         FrmBuscar.Size = New Size(550, 300)
-        FrmBuscar.Show()
         ' PointToScreen turns the form-relative spot under TxtProducto into screen coordinates,
-        ' because FrmBuscar is a separate window placed in screen coordinates.
+        ' because FrmBuscar is a separate window placed in screen coordinates. A modal list keeps
+        ' its place only with a Manual start (its FormClosing sets CenterParent).
         Dim puntoNuevo As Point = Me.PointToScreen(New Point(Me.TxtProducto.Location.X - 20, Me.TxtProducto.Location.Y + Me.TxtProducto.Size.Height))
+        FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = puntoNuevo
+        FrmBuscar.ShowDialog()
     End Sub
 
     Private Sub FrmTrazabilidadPorProducto_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -66,12 +66,15 @@ Public Class ProductionTests
         Ui.Exec("INSERT INTO Detalle_Presentaciones (Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor, Tipo_Material) VALUES (@p0, @p1, @p2, 1, 'PIEZA', 'M. ENVASADO')", IdPresentacion, IdMaterial, Material)
     End Sub
 
-    ''' <summary>A new run from FrmListadoBatchxDIa's Nuevo, saved with Guardar, as the avocado-lot
-    ''' pick leaves it.</summary>
-    Private Function NewRun(Optional radio As Boolean = True) As GalbeRen.FrmProduccionEnvasado
-        F.FrmListadoBatchxDIa.Show()
-        F.FrmListadoBatchxDIa.BtnNuevo.PerformClick()
-        Dim pe = F.FrmProduccionEnvasado
+    ''' <summary>A new run, saved with Guardar, as the avocado-lot pick leaves it, on the packing screen
+    ''' given (the one FrmListadoBatchxDIa's Nuevo opens modally) or else shown here over the listing
+    ''' (which Guardar refreshes), so that the test goes on with it.</summary>
+    Private Function NewRun(Optional radio As Boolean = True, Optional pe As GalbeRen.FrmProduccionEnvasado = Nothing) As GalbeRen.FrmProduccionEnvasado
+        If pe Is Nothing Then
+            F.FrmListadoBatchxDIa.Show()
+            pe = F.FrmProduccionEnvasado
+            pe.Show()
+        End If
         pe.LblFoliodestupado.Text = "001"
         pe.LblTotalLbs.Text = "1000"
         pe.GroupEncabezado.Enabled = True
@@ -113,14 +116,22 @@ Public Class ProductionTests
 
     <Fact>
     Public Sub GuardarStartsARunOnlyWithAProcessType()
-        Dim pe = NewRun(radio:=False)
+        ' The listing's Nuevo opens the screen modally: the run is saved while it is up.
+        Dim folio = "", pestanas = False
+        OnEachDialog(Sub(d)
+                         Dim pe = NewRun(False, DirectCast(d, GalbeRen.FrmProduccionEnvasado))
+                         folio = pe.LblFolio.Text
+                         pe.RadioButtonProduccion.Checked = True
+                         Run(pe, "BtnGuardar_Click")
+                         pestanas = pe.TabControl1.Enabled
+                         d.Close()
+                     End Sub)
+        F.FrmListadoBatchxDIa.Show()
+        F.FrmListadoBatchxDIa.BtnNuevo.PerformClick()
         Assert.Contains("Selecciona el tipo de proceso y el número de pedido", Ui.Messages)
-        Dim folio = pe.LblFolio.Text
-        pe.RadioButtonProduccion.Checked = True
-        Run(pe, "BtnGuardar_Click")
         Assert.Equal("SIN PROCESAR", Ui.Scalar("SELECT Estatus_Paletizado FROM Produccion WHERE Folio_Produccion = @p0", CInt(folio)))
         Assert.Equal("PRODUCCION", Ui.Scalar("SELECT Tipo_Proceso FROM Produccion WHERE Folio_Produccion = @p0", CInt(folio)))
-        Assert.True(pe.TabControl1.Enabled)
+        Assert.True(pestanas)
     End Sub
 
     <Fact>
@@ -334,9 +345,19 @@ Public Class ProductionTests
         lista.consulta_lotes()
         Dim fila = lista.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(2).Value) = CInt(folio))
         lista.Datos_Lotes.CurrentCell = fila.Cells(0)
+        ' The run opens modally: it is read while it is up.
+        Dim filas = 0, lote As Object = Nothing, abierto = ""
+        OnEachDialog(Sub(d)
+                         Dim p = DirectCast(d, GalbeRen.FrmProduccionEnvasado)
+                         filas = p.DatosPresentaciones.RowCount
+                         lote = p.DatosPresentaciones(3, 0).Value
+                         abierto = p.LblFolio.Text
+                         d.Close()
+                     End Sub)
         Run(lista, "Datos_Lotes_DoubleClick")
-        Assert.Equal(1, F.FrmProduccionEnvasado.DatosPresentaciones.RowCount)
-        Assert.Equal("B" & U, F.FrmProduccionEnvasado.DatosPresentaciones(3, 0).Value)
+        Assert.Equal(1, filas)
+        Assert.Equal("B" & U, lote)
+        Assert.Equal(CInt(folio), CInt(abierto))
     End Sub
     ''' <summary>A stock lot of a product in the production warehouse, traced to an entry of
     ''' the given warehouse as the receiving screens leave it; returns its Existencias id.</summary>

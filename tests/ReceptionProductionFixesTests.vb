@@ -154,7 +154,9 @@ Public Class ReceptionProductionFixesTests
     End Sub
 
     ''' <summary>A formula of avocado and one ingredient with two presentations (16 oz and 5 lb), and
-    ''' a new run from FrmListadoBatchxDIa's Nuevo saved with Guardar, with a 500 lb batch picked.</summary>
+    ''' a new run saved with Guardar, with a 500 lb batch picked, on the packing screen shown here over
+    ''' the listing, which Guardar refreshes (the listing's Nuevo opens it modally, which ProductionTests
+    ''' drives).</summary>
     Private Function RunWithBatch() As GalbeRen.FrmProduccionEnvasado
         Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto) VALUES (@p0, 'INGREDIENTES', 1002, 'ACTIVO')", "SAL " & U)
         IdIngrediente = CInt(Id("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "SAL " & U))
@@ -165,8 +167,8 @@ Public Class ReceptionProductionFixesTests
         Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (1, @p0, 90), (@p1, @p0, 10)", IdFormula, IdIngrediente)
         Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Presentacion) VALUES ('16 OZ', 12, 100, 16, 5, @p0, @p1, '16 ONZAS'), ('5 LB', 4, 100, 5, 1002, @p0, @p2, '5 LIBRAS')", IdFormula, "P" & U, "Q" & U)
         F.FrmListadoBatchxDIa.Show()
-        F.FrmListadoBatchxDIa.BtnNuevo.PerformClick()
         Dim pe = F.FrmProduccionEnvasado
+        pe.Show()
         pe.LblFoliodestupado.Text = "001"
         pe.LblTotalLbs.Text = "1000"
         pe.RadioButtonProduccion.Checked = True
