@@ -426,8 +426,7 @@ Partial Public Class FrmPalletsLote
         ' The grid is 1000x350 inside a 1100x400 window, which leaves a margin around it.
         FrmBuscar.Datos_Busqueda.Size = New Size(1000, 350)
         FrmBuscar.Size = New Size(1100, 400)
-        ' Show is modeless, so this method returns while the search form is still open.
-        FrmBuscar.Show()
+        FrmBuscar.ShowDialog()
 
     End Sub
 

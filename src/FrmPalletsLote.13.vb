@@ -533,6 +533,9 @@ Partial Public Class FrmPalletsLote
     End Sub
 
     Private Sub Button15_Click(sender As System.Object, e As System.EventArgs) Handles Button15.Click
-        LotesMateriales.Show()
+        ' Modal, as this form is; disposed once closed, so the next opening starts unfiltered and
+        ' reloaded.
+        LotesMateriales.ShowDialog()
+        LotesMateriales.Dispose()
     End Sub
 End Class

@@ -92,16 +92,29 @@ Public Class PalletJobsTests
     Private Sub EnPallets(presentacion As String, job As Action(Of FrmPalletsLote))
         Dim fallo As Exception = Nothing
         Dim visto = False
+        Dim elegido = False
         Ui.Watch()
         Ui.OnDialog = Sub(d)
+                          ' BtnFormula's batch pick, modal over FrmPalletsLote: the batch is taken once.
+                          If TypeOf d Is FrmBuscar AndAlso Not elegido Then
+                              elegido = True
+                              d.BeginInvoke(Sub()
+                                                Try
+                                                    F.FrmBuscar.Datos_Busqueda.CurrentCell = F.FrmBuscar.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "L" & U).Cells(1)
+                                                    F.FrmBuscar.GetType().GetMethod("Aceptar", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.FrmBuscar, Nothing)
+                                                Catch ex As Exception
+                                                    fallo = ex
+                                                    d.Close()
+                                                End Try
+                                            End Sub)
+                          End If
                           If TypeOf d IsNot FrmPalletsLote OrElse visto Then Return
                           visto = True
                           d.BeginInvoke(Sub()
                                             Try
                                                 Dim p = DirectCast(d, FrmPalletsLote)
                                                 p.BtnFormula.PerformClick()
-                                                F.FrmBuscar.Datos_Busqueda.CurrentCell = F.FrmBuscar.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "L" & U).Cells(1)
-                                                F.FrmBuscar.GetType().GetMethod("Aceptar", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.FrmBuscar, Nothing)
+                                                If fallo IsNot Nothing Then Return
                                                 ClickCelda(p.Datos_Lotes, 1, p.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value).StartsWith(presentacion)).Index)
                                                 job(p)
                                             Catch ex As Exception

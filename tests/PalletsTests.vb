@@ -301,20 +301,34 @@ Public Class PalletsTests
         Ui.Watch()
         Dim pallets = F.FrmPalletsLote
         pallets.Show()
-        pallets.Button15.PerformClick()
-        Dim frm = F.LotesMateriales
+        ' LotesMateriales opens modally: its job runs while it is up.
+        Dim fallo As Exception = Nothing
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d IsNot LotesMateriales Then Return
+                          Ui.OnDialog = Nothing
+                          d.BeginInvoke(Sub()
+                                            Try
+                                                Dim frm = DirectCast(d, LotesMateriales)
+                                                frm.TxtBuscar.Text = nombre
+                                                Assert.Equal(1, frm.Datos_Presentacion.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+                                                Assert.Contains("12 ONZAS", CStr(frm.Datos_Presentacion.Rows(0).Cells("Presentaciones").Value))
+                                                frm.Datos_Presentacion.Rows(0).Cells("LoteTapa").Value = "T-77"
+                                                frm.Datos_Presentacion.Rows(0).Cells("LoteFajilla").Value = "F-77"
+                                                frm.BtnGuardar.PerformClick()
+                                            Catch ex As Exception
+                                                fallo = ex
+                                            Finally
+                                                d.Close()
+                                            End Try
+                                        End Sub)
+                      End Sub
         Try
-            frm.TxtBuscar.Text = nombre
-            Assert.Equal(1, frm.Datos_Presentacion.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
-            Assert.Contains("12 ONZAS", CStr(frm.Datos_Presentacion.Rows(0).Cells("Presentaciones").Value))
-            frm.Datos_Presentacion.Rows(0).Cells("LoteTapa").Value = "T-77"
-            frm.Datos_Presentacion.Rows(0).Cells("LoteFajilla").Value = "F-77"
-            frm.BtnGuardar.PerformClick()
+            pallets.Button15.PerformClick()
+            If fallo IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(fallo).Throw()
             Assert.Contains("Los datos se guardaron correctamente.", Ui.Messages)
             Assert.Equal("T-77", Ui.Scalar("SELECT LoteTapa FROM Catalogo_Presentaciones WHERE Id_Paquete = @p0", idf))
             Assert.Equal("F-77", Ui.Scalar("SELECT LoteFajilla FROM Catalogo_Presentaciones WHERE Id_Paquete = @p0", idf))
         Finally
-            frm.Close()
             pallets.Close()
         End Try
     End Sub
