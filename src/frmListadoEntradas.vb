@@ -81,55 +81,61 @@ Public Class frmListadoEntradas
             Seleccion = "EDITAR"
             Dim Ienteros As Integer = 0, FechaSel As String = "", producto As Integer = 0, Nombre As String = "", entro As Decimal = 0
             With FrmCapturaEntrada
-                .Show()
-                .FechaEntrada.Text = DatosCombo.Item(0, DatosCombo.CurrentRow.Index).Value
-                ' The folio is zero-padded, 7 becomes "007", and that text is the query parameter.
-                .LblFolio.Text = String.Format("{0:000}", DatosCombo.Item(1, DatosCombo.CurrentRow.Index).Value)
-                .TxtConcepto.Text = DatosCombo.Item(2, DatosCombo.CurrentRow.Index).Value
-                Dim conectar As New SqlClient.SqlConnection
-                conectar.ConnectionString = conection
-                conectar.Open()
-                Dim cmd As New SqlCommand("SELECT * FROM Detalle_Entradas where Folio_Entrada = @folio", conectar)
-                cmd.Parameters.AddWithValue("@folio", .LblFolio.Text)
-                Dim dr As SqlDataReader
-                dr = cmd.ExecuteReader
-                While dr.Read()
-                    producto = dr(2)
-                    entro = dr(3)
-                    cantidadkg = dr(4)
-                    lote = dr(5)
-                    ' A second connection is needed because the outer reader still holds the first
-                    ' one open.
-                    Dim conectar1 As New SqlClient.SqlConnection
-                    conectar1.ConnectionString = conection
-                    conectar1.Open()
-                    Dim cmd2 As New SqlCommand("SELECT * FROM Catalogo_Productos where id_Producto = @producto", conectar1)
-                    cmd2.Parameters.AddWithValue("@producto", producto)
-                    Dim dr2 As SqlDataReader
-                    dr2 = cmd2.ExecuteReader
-                    While dr2.Read()
-                        ' If no product matches, Nombre keeps the previous line's name.
-                        Nombre = dr2(1)
+                ' Its Load sets today's date, the next folio and an empty grid, so the entry is filled in after it.
+                AddHandler .Load, Sub()
+                    .FechaEntrada.Text = DatosCombo.Item(0, DatosCombo.CurrentRow.Index).Value
+                    ' The folio is zero-padded, 7 becomes "007", and that text is the query parameter.
+                    .LblFolio.Text = String.Format("{0:000}", DatosCombo.Item(1, DatosCombo.CurrentRow.Index).Value)
+                    .TxtConcepto.Text = DatosCombo.Item(2, DatosCombo.CurrentRow.Index).Value
+                    Dim conectar As New SqlClient.SqlConnection
+                    conectar.ConnectionString = conection
+                    conectar.Open()
+                    Dim cmd As New SqlCommand("SELECT * FROM Detalle_Entradas where Folio_Entrada = @folio", conectar)
+                    cmd.Parameters.AddWithValue("@folio", .LblFolio.Text)
+                    Dim dr As SqlDataReader
+                    dr = cmd.ExecuteReader
+                    While dr.Read()
+                        producto = dr(2)
+                        entro = dr(3)
+                        cantidadkg = dr(4)
+                        lote = dr(5)
+                        ' A second connection is needed because the outer reader still holds the first
+                        ' one open.
+                        Dim conectar1 As New SqlClient.SqlConnection
+                        conectar1.ConnectionString = conection
+                        conectar1.Open()
+                        Dim cmd2 As New SqlCommand("SELECT * FROM Catalogo_Productos where id_Producto = @producto", conectar1)
+                        cmd2.Parameters.AddWithValue("@producto", producto)
+                        Dim dr2 As SqlDataReader
+                        dr2 = cmd2.ExecuteReader
+                        While dr2.Read()
+                            ' If no product matches, Nombre keeps the previous line's name.
+                            Nombre = dr2(1)
+                        End While
+                        conectar1.Close()
+                        .Datos_CapturaEntrada.Rows.Add(Nombre, lote, entro, cantidadkg)
                     End While
-                    conectar1.Close()
-                    .Datos_CapturaEntrada.Rows.Add(Nombre, lote, entro, cantidadkg)
-                End While
-                conectar.Close()
-                ' In edit mode saving is disabled and both header and body are unlocked.
-                .BtnGuardar.Enabled = False
-                .desbloquear_cuerpo()
-                .desbloquear_encabezado()
+                    conectar.Close()
+                    ' In edit mode saving is disabled and both header and body are unlocked.
+                    .BtnGuardar.Enabled = False
+                    .desbloquear_cuerpo()
+                    .desbloquear_encabezado()
+                End Sub
+                .ShowDialog()
+                .Dispose()
             End With
         End If
     End Sub
 
     ''' <summary>
-    ''' A new receipt starts with only the header editable.
+    ''' A new receipt starts with only the header editable. The closed form is disposed, so each opening
+    ''' starts from a fresh one.
     ''' </summary>
     Private Sub BtnNuevo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnNuevo.Click
-        FrmCapturaEntrada.Show()
         FrmCapturaEntrada.desbloquear_encabezado()
         FrmCapturaEntrada.bloquear_cuerpo()
+        FrmCapturaEntrada.ShowDialog()
+        FrmCapturaEntrada.Dispose()
     End Sub
 
     Private Sub BtnSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSalir.Click

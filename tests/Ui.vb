@@ -73,6 +73,30 @@ Public Module Ui
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {sender, If(e, EventArgs.Empty)})
     End Sub
 
+    ''' <summary>Runs open, which shows a form of form's type modally; work runs once that form is shown
+    ''' (out of the watcher's tick, so that the boxes it opens are answered), then the form is closed.
+    ''' What failed in work is thrown again here, and so is a form that never opened.</summary>
+    Public Sub InDialog(form As Form, open As Action, work As Action)
+        Dim failure As Exception = Nothing, busy = False
+        OnDialog = Sub(d)
+                       If busy OrElse d.GetType() IsNot form.GetType() Then Return
+                       busy = True
+                       d.BeginInvoke(Sub()
+                                         Try
+                                             work()
+                                         Catch ex As Exception
+                                             failure = ex
+                                         Finally
+                                             d.Close()
+                                         End Try
+                                     End Sub)
+                   End Sub
+        open()
+        OnDialog = Nothing
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+        Assert.True(busy, form.Name & " did not open as a dialog, so nothing was done in it")
+    End Sub
+
     ''' <summary>The first column of the first row of a query on the program's database.</summary>
     Public Function Scalar(sql As String, ParamArray values() As Object) As Object
         Using cn As New SqlConnection(GalbeRen.Modulo.conection), cmd As New SqlCommand(sql, cn)

@@ -16,17 +16,18 @@ Public Class WarehouseFixesTests
         Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto) VALUES (@p0, 'INGREDIENTES', 'INGREDIENTES', 1002, 'ACTIVO')", prod)
         Dim lista = F.frmListadoEntradas
         lista.Show()
-        Run(lista, "BtnNuevo_Click")
         Dim ce = F.FrmCapturaEntrada
-        ce.TxtConcepto.Text = "E " & U
-        ce.cmbalmacen.Text = almacen
-        Run(ce, "BtnGuardar_Click")
-        GalbeRen.Modulo.referencia = "INGREDIENTES"
-        For i = 0 To libras.Length - 1
-            ce.TxtProducto.Text = prod : ce.TxtLote.Text = "L" & i & U : ce.TxtCantidad.Text = libras(i)
-            Run(ce, "BtnAgregar_Click")
-        Next
-        ce.Close()
+        Ui.InDialog(ce, Sub() Run(lista, "BtnNuevo_Click"),
+                    Sub()
+                        ce.TxtConcepto.Text = "E " & U
+                        ce.cmbalmacen.Text = almacen
+                        Run(ce, "BtnGuardar_Click")
+                        GalbeRen.Modulo.referencia = "INGREDIENTES"
+                        For i = 0 To libras.Length - 1
+                            ce.TxtProducto.Text = prod : ce.TxtLote.Text = "L" & i & U : ce.TxtCantidad.Text = libras(i)
+                            Run(ce, "BtnAgregar_Click")
+                        Next
+                    End Sub)
         lista.Close()
         Return prod
     End Function

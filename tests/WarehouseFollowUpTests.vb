@@ -17,14 +17,16 @@ Public Class WarehouseFollowUpTests
         Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto) VALUES (@p0, 'INGREDIENTES', 'INGREDIENTES', 1002, 'ACTIVO')", prod)
         Dim lista = F.frmListadoEntradas
         lista.Show()
-        Run(lista, "BtnNuevo_Click")
         Dim ce = F.FrmCapturaEntrada
-        ce.cmbalmacen.SelectedIndex = ce.cmbalmacen.Items.IndexOf("PT")
-        Assert.Equal("PT", ce.cmbalmacen.Text)   ' the almacén that the direct exit's stock list sums
-        Run(ce, "BtnGuardar_Click")
-        ce.TxtProducto.Text = prod : ce.TxtLote.Text = "L" & U : ce.TxtCantidad.Text = "110.23"
-        Run(ce, "BtnAgregar_Click")
-        ce.Close() : lista.Close()
+        Ui.InDialog(ce, Sub() Run(lista, "BtnNuevo_Click"),
+                    Sub()
+                        ce.cmbalmacen.SelectedIndex = ce.cmbalmacen.Items.IndexOf("PT")
+                        Assert.Equal("PT", ce.cmbalmacen.Text)   ' the almacén that the direct exit's stock list sums
+                        Run(ce, "BtnGuardar_Click")
+                        ce.TxtProducto.Text = prod : ce.TxtLote.Text = "L" & U : ce.TxtCantidad.Text = "110.23"
+                        Run(ce, "BtnAgregar_Click")
+                    End Sub)
+        lista.Close()
         F.FrmListadoSalidas2.Show()
         Dim cs = F.FrmCapturaSalida2
         cs.Show()

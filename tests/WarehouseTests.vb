@@ -306,25 +306,36 @@ Public Class WarehouseTests
         Producto(prod)
         Dim lista = F.frmListadoEntradas
         lista.Show()
-        Run(lista, "BtnNuevo_Click")
-        Dim ce = F.FrmCapturaEntrada
-        ce.TxtConcepto.Text = "DEVOLUCION " & U
-        ce.cmbalmacen.Text = "INGREDIENTES"
-        Run(ce, "BtnGuardar_Click")
-        Dim folio = CInt(ce.LblFolio.Text)
-        ce.TxtProducto.Text = prod
-        ce.TxtLote.Text = "L" & U
-        ce.TxtCantidad.Text = "11"
-        Run(ce, "BtnAgregar_Click")
-        ce.Close()
+        Dim ce = F.FrmCapturaEntrada, folio = 0
+        Ui.InDialog(ce, Sub() Run(lista, "BtnNuevo_Click"),
+                    Sub()
+                        ce.TxtConcepto.Text = "DEVOLUCION " & U
+                        ce.cmbalmacen.Text = "INGREDIENTES"
+                        Run(ce, "BtnGuardar_Click")
+                        folio = CInt(ce.LblFolio.Text)
+                        ce.TxtProducto.Text = prod
+                        ce.TxtLote.Text = "L" & U
+                        ce.TxtCantidad.Text = "11"
+                        Run(ce, "BtnAgregar_Click")
+                    End Sub)
 
         Dim fila = lista.DatosCombo.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = folio)
         lista.DatosCombo.CurrentCell = fila.Cells(0)
-        Run(lista, "DatosCombo_DoubleClick")
         Dim abierta = F.FrmCapturaEntrada
-        Assert.Equal("DEVOLUCION " & U, abierta.TxtConcepto.Text)
-        Assert.Equal(prod, abierta.Datos_CapturaEntrada(0, 0).Value)
-        Assert.Equal("L" & U, abierta.Datos_CapturaEntrada(1, 0).Value)
+        Ui.InDialog(abierta, Sub() Run(lista, "DatosCombo_DoubleClick"),
+                    Sub()
+                        Assert.Equal("DEVOLUCION " & U, abierta.TxtConcepto.Text)
+                        Assert.Equal(prod, abierta.Datos_CapturaEntrada(0, 0).Value)
+                        Assert.Equal("L" & U, abierta.Datos_CapturaEntrada(1, 0).Value)
+                    End Sub)
+        ' Nuevo after the edit opens a fresh entry: the next folio, no lines, Guardar on.
+        Dim nueva = F.FrmCapturaEntrada
+        Ui.InDialog(nueva, Sub() Run(lista, "BtnNuevo_Click"),
+                    Sub()
+                        Assert.Equal(folio + 1, CInt(nueva.LblFolio.Text))
+                        Assert.Equal(0, nueva.Datos_CapturaEntrada.RowCount)
+                        Assert.True(nueva.BtnGuardar.Enabled)
+                    End Sub)
     End Sub
     <Fact>
     Public Sub ReportePresentaciones_PorFormulaListaSusPresentaciones()
