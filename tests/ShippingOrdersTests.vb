@@ -231,27 +231,30 @@ Public Class ShippingOrdersTests
         Dim folio = Unico()
         Dim lista = F.FrmListadoSalidaPorDesecho
         lista.Show()
-        lista.BtnNuevo.PerformClick()
         Dim d = F.FrmSalidaPorDesecho
-        d.TxtFolio.Text = folio
-        d.CmbTSalida.Text = "MUESTRAS I+D"
-        d.TxtObservaciones.Text = "PRUEBA"
-        d.BtnGuardar.PerformClick()
-        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPorDesecho where Folio = @p0 and Concepto_Salida = 'MUESTRAS I+D'", folio)))
-        d.BtnGuardar.Enabled = True
-        d.BtnGuardar.PerformClick()
-        Assert.Equal("No Folio ya existe, favor de verificar", Ui.Messages.Last())
-        d.Close()
+        Ui.InDialog(d, AddressOf lista.BtnNuevo.PerformClick,
+                    Sub()
+                        d.TxtFolio.Text = folio
+                        d.CmbTSalida.Text = "MUESTRAS I+D"
+                        d.TxtObservaciones.Text = "PRUEBA"
+                        d.BtnGuardar.PerformClick()
+                        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPorDesecho where Folio = @p0 and Concepto_Salida = 'MUESTRAS I+D'", folio)))
+                        d.BtnGuardar.Enabled = True
+                        d.BtnGuardar.PerformClick()
+                        Assert.Equal("No Folio ya existe, favor de verificar", Ui.Messages.Last())
+                    End Sub)
         Try
             Dim fila = lista.Datos_Manifiesto.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = folio)
             Assert.Equal("MUESTRAS I+D", fila.Cells(2).Value)
             lista.Datos_Manifiesto.CurrentCell = fila.Cells(0)
-            Raise(lista, "Datos_Manifiesto_DoubleClick")
-            Assert.Equal(CStr(folio), F.FrmSalidaPorDesecho.TxtFolio.Text)
-            Assert.Equal("PRUEBA", F.FrmSalidaPorDesecho.TxtObservaciones.Text)
-            Assert.False(F.FrmSalidaPorDesecho.BtnGuardar.Enabled)
+            Dim abierta = F.FrmSalidaPorDesecho
+            Ui.InDialog(abierta, Sub() Raise(lista, "Datos_Manifiesto_DoubleClick"),
+                        Sub()
+                            Assert.Equal(CStr(folio), abierta.TxtFolio.Text)
+                            Assert.Equal("PRUEBA", abierta.TxtObservaciones.Text)
+                            Assert.False(abierta.BtnGuardar.Enabled)
+                        End Sub)
         Finally
-            F.FrmSalidaPorDesecho.Close()
             lista.Close()
         End Try
     End Sub
@@ -263,18 +266,19 @@ Public Class ShippingOrdersTests
         Ui.Exec("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, Tipo_operacion, Estatus, Almacen) VALUES ('2026-01-01', 'SALIDAMANIFIESTO', @p0, 1, 'OTRO', -1, 0, 'SALIDAXMANIFIESTO', 'ACTIVO', 'PT')", folio)
         Dim lista = F.FrmListadoSalidaPorDesecho
         lista.Show()
-        lista.BtnNuevo.PerformClick()
         Dim d = F.FrmSalidaPorDesecho
         Try
-            d.TxtFolio.Text = folio
-            d.CmbTSalida.Text = "SALIDAS POR MERMA"
-            d.BtnGuardar.PerformClick()
-            d.BtnEliminar.PerformClick()
+            Ui.InDialog(d, AddressOf lista.BtnNuevo.PerformClick,
+                        Sub()
+                            d.TxtFolio.Text = folio
+                            d.CmbTSalida.Text = "SALIDAS POR MERMA"
+                            d.BtnGuardar.PerformClick()
+                            d.BtnEliminar.PerformClick()
+                        End Sub)
             Assert.Equal("Registro Eliminado", Ui.Messages.Last())
             Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPorDesecho where Folio = @p0", folio)))
             Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario where Referencia = @p0", folio)))
         Finally
-            d.Close()
             lista.Close()
         End Try
     End Sub
@@ -431,35 +435,33 @@ Public Class ShippingOrdersTests
         Ui.Exec("INSERT INTO Detalle_Presentaciones(Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor) VALUES (@p0, @p1, 'CHAROLA', 1, 'CAJA')", pres, mat)
         Dim lista = F.FrmListadoSalidaPorManifiesto
         lista.Show()
-        lista.BtnNuevo.PerformClick()
         Dim sm = F.FrmSalidaPorManifiesto
-        Try
-            sm.TxtFolio.Text = u
-            sm.TxtNPedido.Text = "1"
-            sm.TxtNPallets.Text = "1"
-            sm.TxtCliente.Text = "CLIENTE " & u
-            sm.BtnGuardar.PerformClick()
-            Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPorManifiesto where No_Factura = @p0", u)))
+        Ui.InDialog(sm, AddressOf lista.BtnNuevo.PerformClick,
+                    Sub()
+                        sm.TxtFolio.Text = u
+                        sm.TxtNPedido.Text = "1"
+                        sm.TxtNPallets.Text = "1"
+                        sm.TxtCliente.Text = "CLIENTE " & u
+                        sm.BtnGuardar.PerformClick()
+                        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPorManifiesto where No_Factura = @p0", u)))
 
-            sm.TxtFormula.Text = "F" & u
-            sm.TxtCodigo.Text = "S" & u
-            sm.LblPresentacion.Text = "PULPA " & u
-            sm.TxtCajas.Text = "2"
-            sm.BtnAgregarPresentacion.PerformClick()
-            ' 2 boxes of 12 one-pound pieces; the ingredient is 60 % of the 24 lb.
-            Assert.Equal(24D, CDec(Ui.Scalar("SELECT PesoNetoLB FROM Detalle_SalidaPorManifiesto where No_Factura = @p0", u)))
-            Assert.Equal(60D, CDec(Ui.Scalar("SELECT Porcentaje FROM Detalle_ProductosManifiesto where No_Factura = @p0 and Id_Producto = @p1", u, ing)))
-            Assert.Equal(14.4D, CDec(Ui.Scalar("SELECT Cantidad FROM Detalle_ProductosManifiesto where No_Factura = @p0 and Id_Producto = @p1", u, ing)))
-            Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario where Referencia = @p0 and Operacion = 'SALIDAMANIFIESTO'", CStr(u))))
+                        sm.TxtFormula.Text = "F" & u
+                        sm.TxtCodigo.Text = "S" & u
+                        sm.LblPresentacion.Text = "PULPA " & u
+                        sm.TxtCajas.Text = "2"
+                        sm.BtnAgregarPresentacion.PerformClick()
+                        ' 2 boxes of 12 one-pound pieces; the ingredient is 60 % of the 24 lb.
+                        Assert.Equal(24D, CDec(Ui.Scalar("SELECT PesoNetoLB FROM Detalle_SalidaPorManifiesto where No_Factura = @p0", u)))
+                        Assert.Equal(60D, CDec(Ui.Scalar("SELECT Porcentaje FROM Detalle_ProductosManifiesto where No_Factura = @p0 and Id_Producto = @p1", u, ing)))
+                        Assert.Equal(14.4D, CDec(Ui.Scalar("SELECT Cantidad FROM Detalle_ProductosManifiesto where No_Factura = @p0 and Id_Producto = @p1", u, ing)))
+                        Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario where Referencia = @p0 and Operacion = 'SALIDAMANIFIESTO'", CStr(u))))
 
-            sm.DatosPresentaciones.CurrentCell = sm.DatosPresentaciones.Rows(0).Cells(0)
-            sm.BtnQuitarPresentacion.PerformClick()
-            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario where Referencia = @p0 and Operacion = 'SALIDAMANIFIESTO'", CStr(u))))
-            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_SalidaPorManifiesto where No_Factura = @p0", u)))
-        Finally
-            sm.Close()
-            lista.Close()
-        End Try
+                        sm.DatosPresentaciones.CurrentCell = sm.DatosPresentaciones.Rows(0).Cells(0)
+                        sm.BtnQuitarPresentacion.PerformClick()
+                        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario where Referencia = @p0 and Operacion = 'SALIDAMANIFIESTO'", CStr(u))))
+                        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_SalidaPorManifiesto where No_Factura = @p0", u)))
+                    End Sub)
+        lista.Close()
     End Sub
     <Fact>
     Public Sub Pedidos_AgregaYQuitaLineaConTotales()

@@ -85,10 +85,12 @@ Public Class WarehouseTests
         ' The list shows the new exit and a double-click opens it with its line.
         Dim fila = lista.DatosCombo.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = folio)
         lista.DatosCombo.CurrentCell = fila.Cells(0)
-        Run(lista, "DatosCombo_CellDoubleClick", New DataGridViewCellEventArgs(0, fila.Index))
         Dim abierta = F.FrmCapturaSalida2
-        Assert.Equal(folio, CInt(abierta.LblFolio.Text))
-        Assert.Equal(prod, abierta.Datos_CapturaSalida(0, 0).Value)
+        Ui.InDialog(abierta, Sub() Run(lista, "DatosCombo_CellDoubleClick", New DataGridViewCellEventArgs(0, fila.Index)),
+                    Sub()
+                        Assert.Equal(folio, CInt(abierta.LblFolio.Text))
+                        Assert.Equal(prod, abierta.Datos_CapturaSalida(0, 0).Value)
+                    End Sub)
     End Sub
 
     <Fact>
