@@ -243,7 +243,7 @@ Public Class FrmListadoBatchxDIa
                 .RadioButtonID.Enabled = False
                 .RadioButtonProduccion.Enabled = False
                 .BtnGuardar.Enabled = False
-                                  End Sub
+                End Sub
                 .ShowDialog()
                 .Dispose()
             End If
