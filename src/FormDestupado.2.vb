@@ -401,7 +401,6 @@ Partial Public Class FormDestupado
         ' FrmBuscar is shown after these are set, so it opens in lot-search mode.
         Buscar = "LOTES"
         BusquedaProducto = "LOTES"
-        FrmBuscar.Show()
 
         Dim p As New Point
         ' Txtlote.Location is relative to GroupBox3, so the point is converted through GroupBox3
@@ -411,7 +410,10 @@ Partial Public Class FormDestupado
                                        .X = Txtlote.Location.X - 5,
                                        .Y = Txtlote.Location.Y + Txtlote.Size.Height})
 
+        FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = p
+        FrmBuscar.ShowDialog()
+        FrmBuscar.Dispose()
 
     End Sub
 

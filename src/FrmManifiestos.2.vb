@@ -120,21 +120,25 @@ Partial Public Class FrmManifiestos
         Buscar = "CLIENTE"
         BusquedaProducto = "MANIFIESTOS"
         FrmBuscar.Label9.Text = "Codigo Cliente"
-        FrmBuscar.Show()
         ' Puts the search form just below the textbox, 5 pixels to its left. The control's
         ' location is relative to its container, so this lines up only while TxtCliente sits
         ' directly on the form.
         Dim ubicacion As Point = PointToScreen(New Point(TxtCliente.Location.X - 5, TxtCliente.Location.Y + TxtCliente.Size.Height))
+        FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = ubicacion
+        FrmBuscar.ShowDialog()
+        FrmBuscar.Dispose()
     End Sub
 
     Private Sub BtnBuscarTransportista_Click(sender As Object, e As EventArgs) Handles BtnBuscarTransportista.Click
         Buscar = "TRANSPORTISTA"
         BusquedaProducto = "MANIFIESTOS2"
         FrmBuscar.Label9.Text = "Codigo Transportista"
-        FrmBuscar.Show()
         Dim ubicacion As Point = PointToScreen(New Point(TxtTransportista.Location.X - 5, TxtTransportista.Location.Y + TxtTransportista.Size.Height))
+        FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = ubicacion
+        FrmBuscar.ShowDialog()
+        FrmBuscar.Dispose()
     End Sub
 
     ''' <summary>

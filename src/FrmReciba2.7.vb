@@ -96,7 +96,8 @@ Partial Public Class FrmReciba2
     Private Sub BtnBuscaProveedor_Click(sender As Object, e As EventArgs) Handles BtnBuscaProveedor.Click
         Buscar = "PROVEEDOR"
         BusquedaProducto = "RECIBA"
-        FrmBuscar.Show()
+        FrmBuscar.ShowDialog()
+        FrmBuscar.Dispose()
     End Sub
 
     ''' <summary>

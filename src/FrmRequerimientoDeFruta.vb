@@ -886,13 +886,14 @@ Public Class FrmRequerimientoDeFruta
         FrmBuscar.Height = 500
         FrmBuscar.Datos_Busqueda.Width = 480
         FrmBuscar.Datos_Busqueda.Height = 450
-        FrmBuscar.Show()
-        FrmBuscar.TxtBuscar.Focus()
 
         Dim ubicacion As Point
         ' Places the search form just below TxtFormula, converted to screen coordinates.
         ubicacion = Me.PointToScreen(New Point(4, 139 + TxtFormula.Size.Height))
+        FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = ubicacion
+        FrmBuscar.ShowDialog()
+        FrmBuscar.Dispose()
 
     End Sub
 

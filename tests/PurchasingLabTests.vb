@@ -195,12 +195,15 @@ Public Class PurchasingLabTests
         Dim hoja As String = ""
         Dim folio = NuevoRequerimiento(lista,
             Sub(rf)
-                rf.BtnBuscarFormula.PerformClick()
-                Dim b = F.FrmBuscar
-                b.TxtBuscar.Text = "GUACAMOLE " & U
-                Run(b, "TxtBuscar_TextChanged")
-                b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda(1, 0)
-                Run(b, "Datos_Busqueda_DoubleClick")
+                ' The formula list is modal: the pick is made while it is open.
+                Modal(Of GalbeRen.FrmBuscar)(Sub() rf.BtnBuscarFormula.PerformClick(),
+                    Sub(b)
+                        b.TxtBuscar.Text = "GUACAMOLE " & U
+                        Run(b, "TxtBuscar_TextChanged")
+                        b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda(1, 0)
+                        Run(b, "Datos_Busqueda_DoubleClick")
+                        Ui.Pump(50)
+                    End Sub)
                 Assert.Equal(CStr(idFormula), rf.LbIdFormula.Text)
                 rf.CmbDescripcion.SelectedIndex = 0
                 rf.CmbPresentacion.SelectedIndex = 0

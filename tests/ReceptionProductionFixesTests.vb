@@ -56,11 +56,15 @@ Public Class ReceptionProductionFixesTests
         ' A past day from the 1st of last month (the listing's range), as the reception tests pick it.
         Dim days = (Date.Today - New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(If(Date.Today.Month > 1, -1, 0))).Days
         r.FechaReciba.Value = Date.Today.AddDays(-New Random().Next(Math.Min(1, days), days + 1))
+        ' The supplier list is modal: the pick is made while it is open.
+        OnEachDialog(Sub(d)
+                         Dim g = F.FrmBuscar.Datos_Busqueda
+                         g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(1).Value) = proveedor).Cells(1)
+                         Run(F.FrmBuscar, "Aceptar")
+                         Ui.Pump(50)
+                     End Sub)
         r.BtnBuscaProveedor.PerformClick()
-        Dim g = F.FrmBuscar.Datos_Busqueda
-        g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(1).Value) = proveedor).Cells(1)
-        Run(F.FrmBuscar, "Aceptar")
-        Ui.Pump(50)
+        Ui.OnDialog = Nothing
         r.TxtBICO.Text = "B" & U
         r.TxtNoFactura.Text = "F" & U
         r.BtnGuardar.PerformClick()

@@ -88,8 +88,9 @@ Public Class ReceptionRipeningTests
         ' lots its two-digit consecutive allows, however often the tests run on one database.
         Dim days = (Date.Today - New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(If(Date.Today.Month > 1, -1, 0))).Days
         r.FechaReciba.Value = Date.Today.AddDays(-New Random().Next(Math.Min(1, days), days + 1))
+        OnDialogOf(Of GalbeRen.FrmBuscar)(Sub(b) Pick("PROV " & U))
         r.BtnBuscaProveedor.PerformClick()
-        Pick("PROV " & U)
+        Rethrow()
         r.TxtBICO.Text = "B" & U
         r.TxtNoFactura.Text = "F" & U
         r.BtnGuardar.PerformClick()
@@ -125,6 +126,29 @@ Public Class ReceptionRipeningTests
         Assert.Contains("Informacion Guardada", Ui.Messages)
         Assert.False(r.BtnGuardar.Enabled)
         Assert.True(r.GroupBox3.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub SupplierSearchTwiceInARowListsEverySupplierEachTime()
+        Ui.Exec("INSERT INTO Catalogo_Proveedores (Nombre_Proveedor) VALUES (@p0), (@p1)", "PROV " & U, "OTRO " & U)
+        Dim todos = CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Proveedores"))
+        F.FrmListadoRecepcion.Show()
+        Dim r = F.FrmReciba2
+        r.Show()
+        ' Each opening lists every supplier: the filter typed in the first one is gone in the second.
+        Dim filas As New List(Of Integer)
+        For i = 1 To 2
+            OnDialogOf(Of GalbeRen.FrmBuscar)(Sub(b)
+                                                  Ui.Pump(100)
+                                                  filas.Add(b.Datos_Busqueda.RowCount)
+                                                  b.TxtBuscar.Text = "PROV " & U
+                                                  Pick("PROV " & U)
+                                              End Sub)
+            r.BtnBuscaProveedor.PerformClick()
+            Rethrow()
+        Next
+        Assert.Equal({todos, todos}, filas)
+        Assert.Equal("PROV " & U, r.TxtProveedor.Text)
     End Sub
 
     <Fact>
@@ -247,8 +271,9 @@ Public Class ReceptionRipeningTests
         d.Show()
         d.RadioButtonProduccion.Checked = True
         d.BtnGuardar.PerformClick()
+        OnDialogOf(Of GalbeRen.FrmBuscar)(Sub(b) Pick(CStr(CInt(r.LblFolio.Text)), 0))
         d.BtnBuscarLote.PerformClick()
-        Pick(CStr(CInt(r.LblFolio.Text)), 0)
+        Rethrow()
         d.BtmAgregarLote.PerformClick()
         Return d
     End Function
