@@ -187,7 +187,10 @@ Public Class FrmListadoMaduracion2
 
 
         If DatosRecibaAvo.RowCount > 0 Then
-            FormDestupado.Show()
+            ' Load sets the next folio and rebuilds the grids, so the run is filled by a Load
+            ' handler of its own, which runs after it inside ShowDialog. Disposed when closed, the
+            ' next opening is a fresh form.
+            AddHandler FormDestupado.Load, Sub()
             With FormDestupado
                 If .DatosLotes.RowCount < 1 Then
 
@@ -290,6 +293,9 @@ Public Class FrmListadoMaduracion2
                 ' Saving is disabled for a run opened from this list.
                 .BtnGuardar.Enabled = False
             End With
+            End Sub
+            FormDestupado.ShowDialog()
+            FormDestupado.Dispose()
         End If
     End Sub
 

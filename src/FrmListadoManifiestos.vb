@@ -178,8 +178,9 @@ Public Class FrmListadoManifiestos
 
     Private Sub BtnNuevo_Click(sender As Object, e As EventArgs) Handles BtnNuevo.Click
         ' New manifests start with the arrival date disabled; editing an existing one enables it.
-        FrmManifiestos.Show()
         FrmManifiestos.DTFechaLlegada.Enabled = False
+        FrmManifiestos.ShowDialog()
+        FrmManifiestos.Dispose()
     End Sub
 
     Private Sub BtnSalir_Click(sender As Object, e As EventArgs) Handles BtnSalir.Click
@@ -203,8 +204,11 @@ Public Class FrmListadoManifiestos
                 Dim nombreChofer = "", idChofer As Integer = 0
 
 
+                ' Load sets the next folio and rebuilds the pallet grid, so the manifest is filled by
+                ' a Load handler of its own, which runs after it inside ShowDialog. Disposed when
+                ' closed, the next opening is a fresh form.
+                AddHandler FrmManifiestos.Load, Sub()
                 With FrmManifiestos
-                    .Show()
                     'Rutina Para Validar A La Hora De Editar Que El Detalle Del Manifiesto Este Vacio
                     If .Detalle_Manifiesto.RowCount < 1 Then
 
@@ -305,6 +309,9 @@ Public Class FrmListadoManifiestos
                         FrmManifiestos.LblNumPallets.Text = numpallets
                     End If
                 End With
+                End Sub
+                FrmManifiestos.ShowDialog()
+                FrmManifiestos.Dispose()
 
             End If
         End If

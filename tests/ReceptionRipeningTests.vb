@@ -380,11 +380,18 @@ Public Class ReceptionRipeningTests
         Dim l = F.FrmListadoMaduracion2
         l.consulta_Corridas()
         l.DatosRecibaAvo.CurrentCell = l.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = folio).Cells(1)
+        ' The run opens modally: it is read while it is shown.
+        Dim visto = False
+        OnDialogOf(Of GalbeRen.FormDestupado)(Sub(d)
+                                                   Assert.Equal(folio, CInt(d.LblFolio.Text))
+                                                   Assert.Equal(1, d.DatosLotes.RowCount)
+                                                   Assert.Equal(1, d.Datos_Maduracion.RowCount)
+                                                   Assert.False(d.BtnGuardar.Enabled)
+                                                   visto = True
+                                               End Sub)
         l.BtnEditar.PerformClick()
-        Assert.Equal(folio, CInt(F.FormDestupado.LblFolio.Text))
-        Assert.Equal(1, F.FormDestupado.DatosLotes.RowCount)
-        Assert.Equal(1, F.FormDestupado.Datos_Maduracion.RowCount)
-        Assert.False(F.FormDestupado.BtnGuardar.Enabled)
+        Rethrow()
+        Assert.True(visto)
     End Sub
 
     <Fact>

@@ -18,6 +18,26 @@ Public Class ShippingOrdersTests
         f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).Invoke(f, {f, If(args, EventArgs.Empty)})
     End Sub
 
+    ''' <summary>Runs abrir, which opens a T modally, and work on that T while it is shown (after the watcher's tick,
+    ''' so that the boxes work opens are answered); the T is closed afterwards and a failure in work is thrown here.</summary>
+    Private Shared Sub EnDialogo(Of T As Form)(abrir As Action, work As Action(Of T))
+        Dim falla As Exception = Nothing
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d IsNot T Then Return
+                          Ui.OnDialog = Nothing
+                          d.BeginInvoke(Sub()
+                                            Try
+                                                work(DirectCast(d, T))
+                                            Catch ex As Exception
+                                                falla = ex
+                                            End Try
+                                            d.Close()
+                                        End Sub)
+                      End Sub
+        abrir()
+        If falla IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(falla).Throw()
+    End Sub
+
     ''' <summary>A stock record of waste PT, as packing leaves it ('10 LIBRAS' pieces).</summary>
     Private Shared Function StockDesecho(lote As String, piezas As Integer) As Integer
         Ui.Exec("INSERT INTO Piezas_Desecho(Lote, Presentacion, Piezas, Libras, LibrasRestantes, Fecha, Piezas_Restantes, Producto) VALUES (@p0, '10 LIBRAS', @p1, @p2, @p2, '2026-01-01', @p1, 'F-PRUEBA')", lote, piezas, piezas * 10)
@@ -182,9 +202,9 @@ Public Class ShippingOrdersTests
         Ui.Exec("INSERT INTO Catalogo_Clientes(Nombre_Cliente, RFC) VALUES (@p0, '')", "CLIENTE " & u)
         Dim lista = F.FrmListadoManifiestos
         lista.Show()
-        lista.BtnNuevo.PerformClick()
-        Dim m = F.FrmManifiestos
         Try
+            ' Nuevo opens the manifest modally: the job runs while it is shown.
+            EnDialogo(Of GalbeRen.FrmManifiestos)(AddressOf lista.BtnNuevo.PerformClick, Sub(m)
             m.BtnGuardar.PerformClick()
             Assert.Equal("Hacen falta datos obligatorios. Favor de verificar.", Ui.Messages.Last())
 
@@ -219,8 +239,8 @@ Public Class ShippingOrdersTests
             Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Manifiestos where Id_Manifiesto = @p0", folio)))
             m.BtnEliminar.PerformClick()
             Assert.Equal("No se ha seleccionado registro para eliminar", Ui.Messages.Last())
+            End Sub)
         Finally
-            m.Close()
             lista.Close()
         End Try
     End Sub
@@ -314,13 +334,13 @@ Public Class ShippingOrdersTests
             t.Close()
         End Try
     End Sub
-    ''' <summary>Opens FrmManifiestos from its list and saves a header for a new client and carrier.</summary>
-    Private Shared Function NuevoManifiesto(u As Integer) As GalbeRen.FrmManifiestos
+    ''' <summary>Opens FrmManifiestos from its list, saves a header for a new client and carrier and runs work on
+    ''' it while it is shown (Nuevo opens it modally).</summary>
+    Private Shared Sub NuevoManifiesto(u As Integer, work As Action(Of GalbeRen.FrmManifiestos))
         Dim empresa = Transportista(u)
         Ui.Exec("INSERT INTO Catalogo_Clientes(Nombre_Cliente, RFC) VALUES (@p0, '')", "CLIENTE " & u)
         F.FrmListadoManifiestos.Show()
-        F.FrmListadoManifiestos.BtnNuevo.PerformClick()
-        Dim m = F.FrmManifiestos
+        EnDialogo(Of GalbeRen.FrmManifiestos)(AddressOf F.FrmListadoManifiestos.BtnNuevo.PerformClick, Sub(m)
         m.TxtCliente.Text = "CLIENTE " & u
         m.TxtTransportista.Text = empresa
         m.CmbChofer.Text = "CHOFER " & u
@@ -331,8 +351,27 @@ Public Class ShippingOrdersTests
         Next
         m.CmbPais.Text = "USA"
         m.BtnGuardar.PerformClick()
-        Return m
-    End Function
+        work(m)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Manifiestos_EditarDesdeLaListaAbreElManifiestoConSusDatos()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Dim folio = 0
+        NuevoManifiesto(u, Sub(m) folio = CInt(m.LblFolio.Text))
+        Dim lista = F.FrmListadoManifiestos
+        Try
+            lista.Datos_Manifiesto.CurrentCell = lista.Datos_Manifiesto.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = folio).Cells(0)
+            Dim visto = ""
+            EnDialogo(Of GalbeRen.FrmManifiestos)(AddressOf lista.BtnEditar.PerformClick,
+                Sub(m) visto = CInt(m.LblFolio.Text) & " " & m.TxtFactura.Text & " " & m.CmbChofer.Text & " " & m.DTFechaLlegada.Enabled & " " & m.Detalle_Manifiesto.ColumnCount)
+            Assert.Equal(folio & " FAC" & u & " CHOFER " & u & " True 7", visto)
+        Finally
+            lista.Close()
+        End Try
+    End Sub
 
     <Fact>
     Public Sub Manifiestos_AgregaPalletImprimeListaDeEmpaqueYQuitaPallet()
@@ -343,10 +382,10 @@ Public Class ShippingOrdersTests
         Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Id_Pedido, NoPalletInterno, Formula) VALUES (@p0, '2026-01-01', 'COMPLETO', 'SIN ENVIAR', @p1, 'INT1', '')", pallet, u)
         Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion) VALUES (@p0, 12, 50, 10, 1002, @p1)", "GUACAMOLE " & u, "C" & u)
         Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada) VALUES (3, @p0, @p1, @p2, 12, 36, 'NO')", pallet, "L" & u, "C" & u)
-        Dim m = NuevoManifiesto(u)
-        Dim folio = CInt(m.LblFolio.Text)
         Dim r = F.FrmReporteManifiesto
         Try
+            NuevoManifiesto(u, Sub(m)
+            Dim folio = CInt(m.LblFolio.Text)
             m.CmbTAG.SelectedItem = m.CmbTAG.Items.Cast(Of String).Single(Function(t) t.StartsWith(CStr(pallet)))
             m.Agregar_Pallet.PerformClick()
             Assert.Equal("ENVIADO", Ui.Scalar("SELECT Estado_Envio FROM Pallets_Lote where No_Pallet = @p0", pallet))
@@ -366,9 +405,9 @@ Public Class ShippingOrdersTests
             m.Eliminar_Pallet.PerformClick()
             Assert.Equal("SIN ENVIAR", Ui.Scalar("SELECT Estado_Envio FROM Pallets_Lote where No_Pallet = @p0", pallet))
             Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_Manifiesto where Id_Manifiesto = @p0", folio)))
+            End Sub)
         Finally
             r.Close()
-            m.Close()
             F.FrmListadoManifiestos.Close()
         End Try
     End Sub
