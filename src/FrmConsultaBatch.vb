@@ -718,6 +718,7 @@ Public Class FrmConsultaBatch
         FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = buscador
         FrmBuscar.ShowDialog()
+        FrmBuscar.Dispose()
     End Sub
 
     Private Sub FrmConsultaBatch_Load(sender As Object, e As EventArgs) Handles MyBase.Load

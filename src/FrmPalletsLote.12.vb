@@ -427,6 +427,7 @@ Partial Public Class FrmPalletsLote
         FrmBuscar.Datos_Busqueda.Size = New Size(1000, 350)
         FrmBuscar.Size = New Size(1100, 400)
         FrmBuscar.ShowDialog()
+        FrmBuscar.Dispose()
 
     End Sub
 

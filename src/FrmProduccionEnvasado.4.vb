@@ -640,6 +640,7 @@ Partial Public Class FrmProduccionEnvasado
         FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = point1
         FrmBuscar.ShowDialog()
+        FrmBuscar.Dispose()
 
         consulta_folioFormula()
 
@@ -666,6 +667,7 @@ Partial Public Class FrmProduccionEnvasado
         FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = point1
         FrmBuscar.ShowDialog()
+        FrmBuscar.Dispose()
 
         consulta_formula()
         consulta_folioPresentacion()

@@ -30,6 +30,7 @@ Public Class FrmTrazabilidadPorProducto
         FrmBuscar.StartPosition = FormStartPosition.Manual
         FrmBuscar.Location = puntoNuevo
         FrmBuscar.ShowDialog()
+        FrmBuscar.Dispose()
     End Sub
 
     Private Sub FrmTrazabilidadPorProducto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
