@@ -113,7 +113,8 @@ Public Class LAB_ListadoProduccion
     Private Sub BtnNuevo_Click(sender As Object, e As EventArgs) Handles BtnNuevo.Click
         With LAB_FisicoQuimico
             .LimpiarProduccion()
-            .Show()
+            .ShowDialog()
+            .Dispose()
         End With
     End Sub
 
@@ -156,23 +157,26 @@ Public Class LAB_ListadoProduccion
             Exit Sub
         End If
         With LAB_FisicoQuimico
-            .Show()
             .txtTemperatura.Text = Convert.ToString(Datos_Lotes.Item("Temperatura", Datos_Lotes.CurrentRow.Index).Value)
             .txtFirmeza.Text = Convert.ToString(Datos_Lotes.Item("Firmeza", Datos_Lotes.CurrentRow.Index).Value)
             .dtpFechaProduccion.Value = CDate(Datos_Lotes.Item("FechaProduccion", Datos_Lotes.CurrentRow.Index).Value)
             Dim id As Integer = Convert.ToInt32(Datos_Lotes.Item("IdProduccion", Datos_Lotes.CurrentRow.Index).Value)
             .idProduccion = id
             .lblIdProduccion.Text = id
-            .SeedProduccionData()
-            .SeedBaaderData()
+            ' The grids are filled once the form has loaded inside ShowDialog: Mono's grid binds again
+            ' when its handle is made, and a row coloured before that loses its colour.
+            AddHandler .Load, Sub()
+                                  .SeedProduccionData()
+                                  .SeedBaaderData()
+                              End Sub
+            .ShowDialog()
 
             ' After the batch form closes, the list reloads only if that form reports changed
             ' averages.
-            AddHandler .FormClosed, Sub(sender2 As System.Object, e2 As System.Windows.Forms.FormClosedEventArgs)
-                                        If (.promedioModificado) Then
-                                            consulta_lotes()
-                                        End If
-                                    End Sub
+            If (.promedioModificado) Then
+                consulta_lotes()
+            End If
+            .Dispose()
         End With
     End Sub
 

@@ -82,14 +82,26 @@ Public Class MonoControlsTests
 
         Ui.Exec("INSERT INTO LAB_Produccion (FechaProduccion, FirmezaPromedio, TemperaturaPromedio) VALUES (@p0, 11, 19)", Today)
         Dim id = CInt(Ui.Scalar("SELECT MAX(IdProduccionLab) FROM LAB_Produccion"))
+        ' The day opens modal inside the double-click: it is read and closed once shown.
+        Dim idLab = "", fechaLab As Date
+        AddHandler F.LAB_FisicoQuimico.Shown, Sub(s, e)
+                                                  idLab = F.LAB_FisicoQuimico.lblIdProduccion.Text
+                                                  fechaLab = F.LAB_FisicoQuimico.dtpFechaProduccion.Value.Date
+                                                  F.LAB_FisicoQuimico.Close()
+                                              End Sub
         Modal(AddressOf F.LAB_ListadoProduccion.ShowDialog,
               Sub(d)
+                  If d IsNot F.LAB_ListadoProduccion Then Return
                   Dim g = F.LAB_ListadoProduccion.Datos_Lotes
-                  DobleClic(g, 0, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = id).Index)
+                  ' Only the row's CellDoubleClick, which opens the day: the OnDoubleClick that raises it takes the
+                  ' cell under the pointer, which here could be another row (and open a second day).
+                  Dim fila = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = id).Index
+                  g.CurrentCell = g.Item(0, fila)
+                  Raise(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, fila))
                   d.Close()
               End Sub)
-        Assert.Equal(CStr(id), F.LAB_FisicoQuimico.lblIdProduccion.Text)
-        Assert.Equal(Today, F.LAB_FisicoQuimico.dtpFechaProduccion.Value.Date)
+        Assert.Equal(CStr(id), idLab)
+        Assert.Equal(Today, fechaLab)
     End Sub
     ' Items 2 and 7: the lot list takes the double-clicked row's lot, and a second pick refills its grid.
     <Fact>

@@ -258,51 +258,84 @@ Public Class PurchasingLabTests
 
     ' ---------------- Lab ----------------
 
-    ''' <summary>Saves a production day from the listing's Nuevo and adds one detail; returns the detail id.</summary>
-    Private Function DiaConDetalle() As Integer
+    ''' <summary>Saves a production day from the listing's Nuevo (a modal form) and adds one detail; then runs work
+    ''' on the form with the detail id, before the form is closed.</summary>
+    Private Sub DiaConDetalle(work As Action(Of GalbeRen.LAB_FisicoQuimico, Integer))
         Formula()
-        Dim lab = F.LAB_FisicoQuimico
         F.LAB_ListadoProduccion.Show()
-        F.LAB_ListadoProduccion.BtnNuevo.PerformClick()
-        lab.txtFirmeza.Text = "12.5"
-        lab.txtTemperatura.Text = "20"
-        lab.btnGuardarProduccion.PerformClick()
-        Dim idProd = CInt(lab.lblIdProduccion.Text)
-        Assert.Equal(12.5D, CDec(Ui.Scalar("SELECT FirmezaPromedio FROM LAB_Produccion WHERE IdProduccionLab = @p0", idProd)))
-        lab.cmbPresentacion.SelectedValue = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "P" & U))
-        lab.txtLote.Text = "501301"
-        lab.txtRelacion.Text = "0"
-        lab.btnAgregarDetalle.PerformClick()
-        Assert.Equal(1, lab.DatosProduccion.Rows.Count)
-        Return CInt(Ui.Scalar("SELECT IdDetalleProduccion FROM LAB_DetalleProduccion WHERE IdProduccion = @p0 AND NoRegistro = 1", idProd))
-    End Function
+        Modal(Of GalbeRen.LAB_FisicoQuimico)(
+            Sub() F.LAB_ListadoProduccion.BtnNuevo.PerformClick(),
+            Sub(lab)
+                lab.txtFirmeza.Text = "12.5"
+                lab.txtTemperatura.Text = "20"
+                lab.btnGuardarProduccion.PerformClick()
+                Dim idProd = CInt(lab.lblIdProduccion.Text)
+                Assert.Equal(12.5D, CDec(Ui.Scalar("SELECT FirmezaPromedio FROM LAB_Produccion WHERE IdProduccionLab = @p0", idProd)))
+                lab.cmbPresentacion.SelectedValue = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "P" & U))
+                lab.txtLote.Text = "501301"
+                lab.txtRelacion.Text = "0"
+                lab.btnAgregarDetalle.PerformClick()
+                Assert.Equal(1, lab.DatosProduccion.Rows.Count)
+                work(lab, CInt(Ui.Scalar("SELECT IdDetalleProduccion FROM LAB_DetalleProduccion WHERE IdProduccion = @p0 AND NoRegistro = 1", idProd)))
+            End Sub)
+    End Sub
 
     <Fact>
     Public Sub Laboratorio_LecturaDePhDelDetalle()
-        Dim idDet = DiaConDetalle()
-        Dim lab = F.LAB_FisicoQuimico
-        lab.DatosProduccion.CurrentCell = lab.DatosProduccion(1, 0)
-        Run(lab, "DatosProduccion_CellDoubleClick", New DataGridViewCellEventArgs(1, 0))
-        lab.txtPh.Text = "4.35"
-        lab.btnGuardarPh.PerformClick()
-        Assert.Equal(4.35D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'PH'", idDet)))
-        Assert.Equal(1, lab.dgvPh.Rows.Count)
-        Assert.Equal(4.35D, CDec(lab.DatosProduccion.Rows(0).Cells("Ph").Value))
-        ' The listing of days shows the day's pH range.
-        Run(F.LAB_ListadoProduccion, "MaskFfin_KeyDown", New KeyEventArgs(Keys.Enter))
-        Dim dia = F.LAB_ListadoProduccion.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = lab.lblIdProduccion.Text)
-        Assert.Equal(4.35D, CDec(dia.Cells(5).Value))
-        Assert.Equal(Format(Today, "dd/MM/yy"), CStr(dia.Cells(0).Value))
+        DiaConDetalle(
+            Sub(lab, idDet)
+                lab.DatosProduccion.CurrentCell = lab.DatosProduccion(1, 0)
+                Run(lab, "DatosProduccion_CellDoubleClick", New DataGridViewCellEventArgs(1, 0))
+                lab.txtPh.Text = "4.35"
+                lab.btnGuardarPh.PerformClick()
+                Assert.Equal(4.35D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'PH'", idDet)))
+                Assert.Equal(1, lab.dgvPh.Rows.Count)
+                Assert.Equal(4.35D, CDec(lab.DatosProduccion.Rows(0).Cells("Ph").Value))
+                ' The listing of days shows the day's pH range.
+                Run(F.LAB_ListadoProduccion, "MaskFfin_KeyDown", New KeyEventArgs(Keys.Enter))
+                Dim dia = F.LAB_ListadoProduccion.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = lab.lblIdProduccion.Text)
+                Assert.Equal(4.35D, CDec(dia.Cells(5).Value))
+                Assert.Equal(Format(Today, "dd/MM/yy"), CStr(dia.Cells(0).Value))
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub Laboratorio_EliminarDetalleLoDaDeBaja()
-        Dim idDet = DiaConDetalle()
-        Dim lab = F.LAB_FisicoQuimico
-        lab.DatosProduccion.Rows(0).Selected = True
-        lab.btnEliminarDetalle.PerformClick()
-        Assert.True(CBool(Ui.Scalar("SELECT IsDisabled FROM LAB_DetalleProduccion WHERE IdDetalleProduccion = @p0", idDet)))
-        Assert.Equal(0, lab.DatosProduccion.Rows.Count)
+        DiaConDetalle(
+            Sub(lab, idDet)
+                lab.DatosProduccion.Rows(0).Selected = True
+                lab.btnEliminarDetalle.PerformClick()
+                Assert.True(CBool(Ui.Scalar("SELECT IsDisabled FROM LAB_DetalleProduccion WHERE IdDetalleProduccion = @p0", idDet)))
+                Assert.Equal(0, lab.DatosProduccion.Rows.Count)
+            End Sub)
+    End Sub
+
+    ' A day opened from its row of the listing shows its details coloured (a detail and the one it relates to are
+    ' yellow), and once it is closed the listing shows the averages saved in it.
+    <Fact>
+    Public Sub Laboratorio_DiaDesdeLaListaConSusColoresYLaListaAlCerrar()
+        Dim idProd As Integer
+        DiaConDetalle(
+            Sub(lab, idDet)
+                idProd = CInt(lab.lblIdProduccion.Text)
+                lab.cmbPresentacion.SelectedValue = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "P" & U))
+                lab.txtRelacion.Text = "1"
+                lab.btnAgregarDetalle.PerformClick()
+            End Sub)
+        Dim g = F.LAB_ListadoProduccion.Datos_Lotes
+        Run(F.LAB_ListadoProduccion, "MaskFfin_KeyDown", New KeyEventArgs(Keys.Enter))
+        Dim fila = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = idProd).Index
+        Dim colores As New List(Of Drawing.Color)
+        g.CurrentCell = g(0, fila)
+        Modal(Of GalbeRen.LAB_FisicoQuimico)(
+            Sub() g.GetType().GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(0, fila)}),
+            Sub(lab)
+                colores.AddRange(lab.DatosProduccion.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.DefaultCellStyle.BackColor))
+                lab.txtFirmeza.Text = "13.25"
+                lab.btnGuardarProduccion.PerformClick()
+            End Sub)
+        Assert.Equal({Drawing.Color.LightYellow, Drawing.Color.LightYellow}, colores.ToArray())
+        Assert.Equal(13.25D, CDec(g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = idProd).Cells(3).Value))
     End Sub
 
     <Fact>
@@ -325,30 +358,34 @@ Public Class PurchasingLabTests
         ws.Cells(7, 22).Value = lote
         ws.Cells(7, 29).Value = 0.55
         wb.SaveAs(archivo)
-        ' The file dialog is answered with the workbook, after the watcher's tick (so that it answers
-        ' the boxes the dialog may open); the dialog is closed whatever happens.
+        ' In the lab form (modal), the file dialog is answered with the workbook, after the watcher's tick (so that
+        ' it answers the boxes the dialog may open); the dialog is closed whatever happens.
         Dim fallo As Exception = Nothing
-        Ui.OnDialog = Sub(frm)
-                          Ui.OnDialog = Nothing
-                          frm.BeginInvoke(Sub()
-                                              Try
-                                                  Dim fd = frm.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
-                                                      Select(Function(f) f.GetValue(frm)).OfType(Of FileDialog).First()
-                                                  Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(fd)
-                                                  ' Its folder first (Mono's dialog refuses a file while it shows a folder that is missing).
-                                                  For Each nombre In {IO.Path.GetDirectoryName(archivo), archivo}
-                                                      DirectCast(campo("fileNameComboBox"), Control).Text = nombre
-                                                      DirectCast(campo("openSaveButton"), Button).PerformClick()
-                                                  Next
-                                              Catch ex As Exception
-                                                  fallo = ex
-                                              End Try
-                                              If frm.DialogResult = DialogResult.None Then frm.DialogResult = DialogResult.Cancel
-                                          End Sub)
-                      End Sub
         F.LAB_ListadoProduccion.Show()
-        F.LAB_ListadoProduccion.BtnNuevo.PerformClick()
-        Run(F.LAB_FisicoQuimico, "Button1_Click")   ' the button is hidden in the designer
+        Modal(Of GalbeRen.LAB_FisicoQuimico)(
+            Sub() F.LAB_ListadoProduccion.BtnNuevo.PerformClick(),
+            Sub(lab)
+                Ui.OnDialog = Sub(frm)
+                                  If frm Is lab Then Return
+                                  Ui.OnDialog = Nothing
+                                  frm.BeginInvoke(Sub()
+                                                      Try
+                                                          Dim fd = frm.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
+                                                              Select(Function(f) f.GetValue(frm)).OfType(Of FileDialog).First()
+                                                          Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(fd)
+                                                          ' Its folder first (Mono's dialog refuses a file while it shows a folder that is missing).
+                                                          For Each nombre In {IO.Path.GetDirectoryName(archivo), archivo}
+                                                              DirectCast(campo("fileNameComboBox"), Control).Text = nombre
+                                                              DirectCast(campo("openSaveButton"), Button).PerformClick()
+                                                          Next
+                                                      Catch ex As Exception
+                                                          fallo = ex
+                                                      End Try
+                                                      If frm.DialogResult = DialogResult.None Then frm.DialogResult = DialogResult.Cancel
+                                                  End Sub)
+                              End Sub
+                Run(lab, "Button1_Click")   ' the button is hidden in the designer
+            End Sub)
         If fallo IsNot Nothing Then Throw New Exception("In the file dialog: " & fallo.ToString())
         Dim idDet = CInt(Ui.Scalar("SELECT D.IdDetalleProduccion FROM LAB_DetalleProduccion D INNER JOIN LAB_Produccion P ON P.IdProduccionLab = D.IdProduccion WHERE P.FechaProduccion = @p0 AND D.Lote = @p1", dia, lote))
         Assert.Equal(4.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'PH'", idDet)))
@@ -358,8 +395,7 @@ Public Class PurchasingLabTests
     <Fact>
     Public Sub Laboratorio_DetalleSinDiaPideElDia()
         F.LAB_ListadoProduccion.Show()
-        F.LAB_ListadoProduccion.BtnNuevo.PerformClick()
-        F.LAB_FisicoQuimico.btnAgregarDetalle.PerformClick()
+        Modal(Of GalbeRen.LAB_FisicoQuimico)(Sub() F.LAB_ListadoProduccion.BtnNuevo.PerformClick(), Sub(lab) lab.btnAgregarDetalle.PerformClick())
         Assert.Contains("Seleccione un día de producción.", Ui.Messages)
     End Sub
 
