@@ -72,11 +72,12 @@ Public Class FrmListadoPIngredientes
         If EstaAbierto(FrmPreparacionIngredientes) = False Then
             If DatosCombo.RowCount > 0 Then ' Ya que tiene datos se pueden editar
                 Dim row As Integer = 0
-                FrmPreparacionIngredientes.Show()
                 With FrmPreparacionIngredientes
                     ' The grid is filled only when Datos_Combo has no rows, so the same delivery's
                     ' products are never added twice.
                     If .Datos_Combo.RowCount < 1 Then
+                        ' Laid out here, before ShowDialog: the form's Load then keeps these lines and date.
+                        .formato_maduracion()
                         ' The zero padding does not survive CInt: a folio of 7 is formatted as
                         ' "007" and converted back to 7.
                         folio = CInt(String.Format("{0:000}", DatosCombo(1, DatosCombo.CurrentRow.Index).Value))
@@ -130,6 +131,8 @@ Public Class FrmListadoPIngredientes
                         Loop
                         conexionDB.Close()
                     End If
+                    .ShowDialog()
+                    .Dispose()
                 End With
             End If
         End If

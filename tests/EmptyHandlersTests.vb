@@ -152,14 +152,24 @@ Public Class EmptyHandlersTests
         m.Close()
 
         ' The list reads the entry's third column as its date (issue 21), so Concepto holds one.
-        Ui.Exec("INSERT INTO Entradas (Folio_Entrada, Fecha, Concepto, Proveedor, Estatus, Tipo_Proveedor) VALUES (1, @p0, @p1, @p2, 0, 'INGREDIENTES FRESCOS')", Today, Format(Today, "dd/MM/yyyy"), "PROV" & u)
+        ' The entry is of another day of this month than today, which the preparation's Load sets.
+        Dim dia = If(Today.Day = 1, Today.AddDays(1), Today.AddDays(-1))
+        Ui.Exec("INSERT INTO Entradas (Folio_Entrada, Fecha, Concepto, Proveedor, Estatus, Tipo_Proveedor) VALUES (1, @p0, @p1, @p2, 0, 'INGREDIENTES FRESCOS')", dia, Format(dia, "dd/MM/yyyy"), "PROV" & u)
         Dim id = CStr(Ui.Scalar("SELECT MAX(Id_Entrada) FROM Entradas"))
         Dim p As New GalbeRen.FrmListadoPIngredientes
         p.Show()
         p.DatosCombo.CurrentCell = p.DatosCombo.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = id).Cells(1)
+        ' The preparation opens modal, with the entry's folio and date.
+        Dim folio = "", fecha As Date
+        Ui.OnDialog = Sub(d)
+                          Dim pi = DirectCast(d, GalbeRen.FrmPreparacionIngredientes)
+                          folio = pi.LblFolio.Text
+                          fecha = pi.DTFechaProceso.Value.Date
+                          d.Close()
+                      End Sub
         p.BtnEditar.PerformClick()
-        Assert.Equal(id, F.FrmPreparacionIngredientes.LblFolio.Text)
-        F.FrmPreparacionIngredientes.Close()
+        Assert.Equal(id, folio)
+        Assert.Equal(dia, fecha)
         p.Close()
 
         Dim c = F.FrmCatalogo_Usuarios

@@ -111,13 +111,20 @@ Public Class MenuEntriesTests
         Dim linea = ""
         Menu(F.FrmMenu2.PreparacionIngredientesToolStripMenuItem,
              Sub(d)
+                 ' The preparation opens modal inside the double-click.
+                 If TypeOf d Is GalbeRen.FrmPreparacionIngredientes Then
+                     Dim g = F.FrmPreparacionIngredientes.Datos_Combo
+                     linea = String.Join("|", g(0, 0).Value, g(1, 0).Value, g(3, 0).Value)
+                     F.FrmPreparacionIngredientes.Close()
+                     Return
+                 End If
                  Dim lp = CType(d, GalbeRen.FrmListadoPIngredientes)
                  lp.DatosCombo.CurrentCell = lp.DatosCombo.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "HUERTO " & U).Cells(0)
-                 GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lp.DatosCombo, {EventArgs.Empty})
-                 Dim g = F.FrmPreparacionIngredientes.Datos_Combo
-                 linea = String.Join("|", g(0, 0).Value, g(1, 0).Value, g(3, 0).Value)
-                 F.FrmPreparacionIngredientes.Close()
-                 lp.Close()
+                 ' After the watcher's tick, so that it answers the preparation.
+                 lp.BeginInvoke(Sub()
+                                    GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lp.DatosCombo, {EventArgs.Empty})
+                                    lp.Close()
+                                End Sub)
              End Sub)
         Assert.Equal("CILANTRO " & U & "|F" & U & "|20.0000", linea)
     End Sub
