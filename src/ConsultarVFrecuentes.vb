@@ -237,7 +237,7 @@ Public Class ConsultarVFrecuentes
 
     ''' <summary>
     ''' Accepts the clicked visitor as Aceptar does, once the grid's own double-click is over: Mono's
-    ''' grid still uses itself after this event, and Aceptar closes (disposes) the form.
+    ''' grid still uses itself after this event, and Aceptar closes the form (which is then disposed).
     ''' </summary>
     Private Sub Detalle_VFrecuentes_DoubleClick(sender As Object, e As EventArgs) Handles Detalle_VFrecuentes.DoubleClick
         BeginInvoke(New MethodInvoker(AddressOf BtnAceptar.PerformClick))

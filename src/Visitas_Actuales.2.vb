@@ -197,11 +197,13 @@ Partial Public Class Visitas_Actuales
         ' Key code 114 is F3 and 115 is F4, and both open the same window. Setting Handled stops
         ' further handling of the key.
         If e.KeyValue = 114 Then 'ABRIR LAS ULTIMAS VISITAS FRECUENTES F3
-            ConsultarVFrecuentes.Show()
+            ConsultarVFrecuentes.ShowDialog()
+            ConsultarVFrecuentes.Dispose()
             e.Handled = True
         End If
         If e.KeyValue = 115 Then
-            ConsultarVFrecuentes.Show()
+            ConsultarVFrecuentes.ShowDialog()
+            ConsultarVFrecuentes.Dispose()
             e.Handled = True
         End If
     End Sub
@@ -281,9 +283,11 @@ Partial Public Class Visitas_Actuales
             ' Clearing the code, refused or not, makes the next keystrokes build a new badge code.
             Code = ""
             If Wdias = 0 And Whoras < 5 Then
-                FrmAccesoError.Show()
+                FrmAccesoError.ShowDialog()
+                FrmAccesoError.Dispose()
             Else
-                FrmAccesoTrabajador.Show()
+                FrmAccesoTrabajador.ShowDialog()
+                FrmAccesoTrabajador.Dispose()
                 consultar_accesos()
 
             End If

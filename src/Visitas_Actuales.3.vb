@@ -238,7 +238,8 @@ Partial Public Class Visitas_Actuales
     ''' A new visit is made from the frequent visitors, as F3 and F4 do.
     ''' </summary>
     Private Sub BtnNuevo_Click(sender As System.Object, e As System.EventArgs) Handles BtnNuevo.Click
-        ConsultarVFrecuentes.Show()
+        ConsultarVFrecuentes.ShowDialog()
+        ConsultarVFrecuentes.Dispose()
     End Sub
 
     Private Sub Opcion1_Click(sender As System.Object, e As System.EventArgs) Handles Opcion1.Click

@@ -19,7 +19,8 @@ Partial Public Class Visitas_Actuales
     End Sub
 
     Private Sub BtnConsTrabajador_Click(sender As Object, e As EventArgs) Handles BtnConsTrabajador.Click
-        My.Forms.FrmConsultarTrabajador.Show()
+        My.Forms.FrmConsultarTrabajador.ShowDialog()
+        My.Forms.FrmConsultarTrabajador.Dispose()
     End Sub
     Private Sub OpReporte3_CheckedChanged(sender As Object, e As EventArgs) Handles OpReporte3.CheckedChanged
     End Sub
@@ -44,8 +45,6 @@ Partial Public Class Visitas_Actuales
 
 
     Private Sub BtnConsDepartamento_Click(sender As Object, e As EventArgs) Handles BtnConsDepartamento.Click
-        ' This lookup opens modally, while the employee lookup uses Show and leaves this form
-        ' usable.
         My.Forms.FrmConsultaDepartamento.ShowDialog()
     End Sub
     Private Sub Contenedor_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Contenedor.SelectedIndexChanged

@@ -82,14 +82,19 @@ Public Class EmptyHandlersTests
         Dim v As New GalbeRen.Visitas_Actuales
         v.Show()
         Try
+            ' The frequent visitors open modal: the visitor is double-clicked in them.
+            Dim visto = False
+            Ui.OnDialog = Sub(d)
+                              If visto OrElse d IsNot F.ConsultarVFrecuentes Then Return
+                              Dim cv = F.ConsultarVFrecuentes
+                              visto = cv.Visible
+                              Dim g = cv.Detalle_VFrecuentes
+                              g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = nombre).Cells(2)
+                              Evento(g, "OnClick")
+                              Evento(g, "OnDoubleClick")
+                          End Sub
             v.BtnNuevo.PerformClick()
-            Dim cv = F.ConsultarVFrecuentes
-            Assert.True(cv.Visible)
-            Dim g = cv.Detalle_VFrecuentes
-            g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = nombre).Cells(2)
-            Evento(g, "OnClick")
-            Evento(g, "OnDoubleClick")
-            Ui.Pump(300)
+            Assert.True(visto)
             Dim id = CInt(Ui.Scalar("SELECT id FROM Visitas_Empaque where Nombre = @p0 and Status = 0", nombre))
 
             v.Btn3VisP.PerformClick()

@@ -142,15 +142,48 @@ Public Class MenusAccessTests
             Assert.Contains(v.Acceso_Trabajadores.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(1).Value) = n)
             Assert.StartsWith("Semana No. ", v.LFecha2.Text)
 
+            ' The refusal opens modal and closes itself (its timer, 1.8 s); it is closed here only if still open at 5 s.
+            Dim errorVisto = False, desde = Date.Now
+            Ui.OnDialog = Sub(d)
+                              If Not TypeOf d Is GalbeRen.FrmAccesoError Then Return
+                              errorVisto = True
+                              If (Date.Now - desde).TotalSeconds > 5 Then d.Close()
+                          End Sub
             For Each ch In c
                 Raise(v, "Visitas_Actuales_KeyPress", New KeyPressEventArgs(ch))
             Next
-            Ui.Pump(300)
-            Assert.True(F.FrmAccesoError.Visible)
+            Assert.True(errorVisto)
+            Assert.True((Date.Now - desde).TotalSeconds < 5)
             Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Checadas where Id_Trabajador = @p0", id)))
         Finally
             F.FrmAccesoTrabajador.Close()
             F.FrmAccesoError.Close()
+            v.Close()
+        End Try
+    End Sub
+
+    ' The report by worker takes the worker picked in the worker query, which opens modal over the visits screen.
+    <Fact>
+    Public Sub Acceso_ConsultaDeTrabajadorDaElElegidoAlReporte()
+        Ui.Watch()
+        Dim n = "CONS " & Unico()
+        Dim id = NuevoTrabajador(n, "%C" & Unico())
+        Ui.OnDialog = Sub(d)
+                          Dim c = DirectCast(d, GalbeRen.FrmConsultarTrabajador)
+                          c.TxtConsulta.Text = n
+                          Elige(c.Datos_Trabajadores, 1, n)
+                          GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.Datos_Trabajadores, {EventArgs.Empty})
+                          c.BtnAceptar.PerformClick()
+                      End Sub
+        Dim v = F.Visitas_Actuales
+        v.Show()
+        Try
+            v.Btn3Rep.PerformClick()
+            v.OpReporte3.PerformClick()
+            v.BtnConsTrabajador.PerformClick()
+            Assert.Equal(n, v.TxtTrabajador.Text)
+            Assert.Equal(id, GalbeRen.Modulo.PbISelTRabajador)
+        Finally
             v.Close()
         End Try
     End Sub
