@@ -75,9 +75,10 @@ Public Class FrmListadoPIngredientes
                 With FrmPreparacionIngredientes
                     ' The grid is filled only when Datos_Combo has no rows, so the same delivery's
                     ' products are never added twice.
+                    ' The form's Load lays out the grid and sets today's date, so the entry is filled
+                    ' in by a Load handler added here, which runs after that.
+                    AddHandler .Load, Sub()
                     If .Datos_Combo.RowCount < 1 Then
-                        ' Laid out here, before ShowDialog: the form's Load then keeps these lines and date.
-                        .formato_maduracion()
                         ' The zero padding does not survive CInt: a folio of 7 is formatted as
                         ' "007" and converted back to 7.
                         folio = CInt(String.Format("{0:000}", DatosCombo(1, DatosCombo.CurrentRow.Index).Value))
@@ -131,6 +132,7 @@ Public Class FrmListadoPIngredientes
                         Loop
                         conexionDB.Close()
                     End If
+                    End Sub
                     .ShowDialog()
                     .Dispose()
                 End With

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Public Class FrmPreparacionIngredientes
-    Public Sub formato_maduracion()
+    Private Sub formato_maduracion()
         With Datos_Combo
             Dim checkboxColumn As DataGridViewCheckBoxColumn = New DataGridViewCheckBoxColumn()
             Datos_Combo.Columns.Clear()
@@ -78,11 +78,8 @@ Public Class FrmPreparacionIngredientes
     End Sub
 
     Private Sub FrmPreparacionIngredientes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' A grid already laid out was filled by the listing, with the entry's date.
-        If Datos_Combo.ColumnCount = 0 Then
-            DTFechaProceso.Text = DateTime.Now.ToString("dd/MM/yyyy")
-            formato_maduracion()
-        End If
+        DTFechaProceso.Text = DateTime.Now.ToString("dd/MM/yyyy")
+        formato_maduracion()
     End Sub
 
     Private Sub BtnBuscarProducto_Click(sender As Object, e As EventArgs)
