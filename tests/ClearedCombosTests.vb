@@ -18,33 +18,21 @@ Public Class ClearedCombosTests
     ' Catálogos › Materiales: two products saved in a row with the same Tipo, Familia and Unidad both store them.
     <Fact>
     Public Sub Materiales_DosProductosSeguidosGuardanLaMismaFamiliaTipoYUnidad()
-        Dim falla As Exception = Nothing, unidad As String = Nothing
-        Ui.OnDialog = Sub(d)
-                          If TypeOf d IsNot GalbeRen.FrmMateriales Then Return
-                          Ui.OnDialog = Nothing
-                          ' Run after the watcher's tick, so that it answers Guardar's message boxes.
-                          d.BeginInvoke(Sub()
-                                            Try
-                                                Dim m = DirectCast(d, GalbeRen.FrmMateriales)
-                                                unidad = CStr(m.CmbUnidadMedida.Items(0))
-                                                For Each n In {1, 2}
-                                                    m.TxtCodigoInterno.Text = "M" & n & U
-                                                    m.TxtProducto.Text = "CAJA " & n & U
-                                                    ' A pick from each list sets its SelectedIndex.
-                                                    m.CmbTipoProducto.SelectedIndex = 1
-                                                    m.CmbFamilia.SelectedIndex = 3
-                                                    m.CmbUnidadMedida.SelectedIndex = 0
-                                                    m.BtnGuardar.PerformClick()
-                                                Next
-                                            Catch ex As Exception
-                                                falla = ex
-                                            End Try
-                                            d.Close()
-                                        End Sub)
-                      End Sub
+        Dim unidad As String = Nothing
         GalbeRen.Modulo.FamiliaAlmacen = "EMPAQUE Y EMBALAJE"   ' as Catálogos › Materiales › Materiales de Empaque opens it
-        F.FrmMateriales.ShowDialog()
-        If falla IsNot Nothing Then Throw New Exception("In the dialog: " & falla.ToString())
+        Ui.InDialog(Of GalbeRen.FrmMateriales)(AddressOf F.FrmMateriales.ShowDialog,
+                    Sub(m)
+                        unidad = CStr(m.CmbUnidadMedida.Items(0))
+                        For Each n In {1, 2}
+                            m.TxtCodigoInterno.Text = "M" & n & U
+                            m.TxtProducto.Text = "CAJA " & n & U
+                            ' A pick from each list sets its SelectedIndex.
+                            m.CmbTipoProducto.SelectedIndex = 1
+                            m.CmbFamilia.SelectedIndex = 3
+                            m.CmbUnidadMedida.SelectedIndex = 0
+                            m.BtnGuardar.PerformClick()
+                        Next
+                    End Sub)
         For Each n In {1, 2}
             Assert.Equal("M. Envasado", CStr(Ui.Scalar("SELECT Calidad_Producto FROM Catalogo_Productos WHERE CodigoInterno = @p0", "M" & n & U)))
             Assert.Equal("Empaque Y Embalaje", CStr(Ui.Scalar("SELECT Familia_Producto FROM Catalogo_Productos WHERE CodigoInterno = @p0", "M" & n & U)))

@@ -43,48 +43,35 @@ Public Class PalletJobsTests
         Next
         If CInt(Ui.Scalar("SELECT COUNT(*) FROM Catalogo_Productos WHERE Nombre_Producto = 'TARIMA PRUEBA'")) = 0 Then Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto) VALUES ('TARIMA PRUEBA')")
         F.FrmProduccionEnvasado = Nothing
-        Dim fallo As Exception = Nothing
-        Ui.OnDialog = Sub(d)
-                          If TypeOf d IsNot FrmProduccionEnvasado Then Return
-                          Ui.OnDialog = Nothing
-                          d.BeginInvoke(Sub()
-                                            Try
-                                                Dim pe = DirectCast(d, FrmProduccionEnvasado)
-                                                pe.LblFoliodestupado.Text = "001"
-                                                pe.LblTotalLbs.Text = "1000"
-                                                pe.RadioButtonProduccion.Checked = True
-                                                Ui.Run(pe, "BtnGuardar_Click")
-                                                Folio = CInt(pe.LblFolio.Text)
-                                                Modulo.referenciaInteger = formula
-                                                pe.TxtFormula.Text = "FORMULA " & U
-                                                pe.TxtCodigo.Text = "C12" & U
-                                                pe.LblPresentacion.Text = "12 ONZAS"
-                                                pe.LblBatch.Text = "L" & U
-                                                pe.TxtlibrasBatch.Text = "500"
-                                                pe.TxtNPiezasenvasado.Text = "1"
-                                                pe.TxtTMezclado.Text = "15"
-                                                pe.Dtinillenado.Value = Today.AddHours(10)
-                                                pe.DTFinllenado.Value = Today.AddHours(10).AddMinutes(5)
-                                                Ui.Run(pe, "BtnAgregarPresentacion_Click")
-                                                pe.DatosPresentaciones.CurrentCell = pe.DatosPresentaciones.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "L" & U).Cells(1)
-                                                Ui.Run(pe, "DatosPresentaciones_Click1")
-                                                Ui.Run(pe, "DatosPresentaciones_DoubleClick")
-                                                For Each oz In {"12 ONZAS", "8 ONZAS"}
-                                                    pe.CmbPresentacionPzas.SelectedIndex = pe.CmbPresentacionPzas.FindStringExact(oz)
-                                                    pe.TxtNPiezasenvasado.Text = "100"
-                                                    Ui.Run(pe, "Btnaddpiezas_Click")
-                                                Next
-                                            Catch ex As Exception
-                                                fallo = ex
-                                            Finally
-                                                d.Close()
-                                            End Try
-                                        End Sub)
-                      End Sub
         F.FrmListadoBatchxDIa.Show()
-        F.FrmListadoBatchxDIa.BtnNuevo.PerformClick()
+        Ui.InDialog(Of FrmProduccionEnvasado)(AddressOf F.FrmListadoBatchxDIa.BtnNuevo.PerformClick,
+                    Sub(pe)
+                        pe.LblFoliodestupado.Text = "001"
+                        pe.LblTotalLbs.Text = "1000"
+                        pe.RadioButtonProduccion.Checked = True
+                        Ui.Run(pe, "BtnGuardar_Click")
+                        Folio = CInt(pe.LblFolio.Text)
+                        Modulo.referenciaInteger = formula
+                        pe.TxtFormula.Text = "FORMULA " & U
+                        pe.TxtCodigo.Text = "C12" & U
+                        pe.LblPresentacion.Text = "12 ONZAS"
+                        pe.LblBatch.Text = "L" & U
+                        pe.TxtlibrasBatch.Text = "500"
+                        pe.TxtNPiezasenvasado.Text = "1"
+                        pe.TxtTMezclado.Text = "15"
+                        pe.Dtinillenado.Value = Today.AddHours(10)
+                        pe.DTFinllenado.Value = Today.AddHours(10).AddMinutes(5)
+                        Ui.Run(pe, "BtnAgregarPresentacion_Click")
+                        pe.DatosPresentaciones.CurrentCell = pe.DatosPresentaciones.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "L" & U).Cells(1)
+                        Ui.Run(pe, "DatosPresentaciones_Click1")
+                        Ui.Run(pe, "DatosPresentaciones_DoubleClick")
+                        For Each oz In {"12 ONZAS", "8 ONZAS"}
+                            pe.CmbPresentacionPzas.SelectedIndex = pe.CmbPresentacionPzas.FindStringExact(oz)
+                            pe.TxtNPiezasenvasado.Text = "100"
+                            Ui.Run(pe, "Btnaddpiezas_Click")
+                        Next
+                    End Sub)
         F.FrmListadoBatchxDIa = Nothing
-        If fallo IsNot Nothing Then Throw New Exception(fallo.ToString())
     End Sub
 
     ''' <summary>Double-clicks the run in BuscarLotesEnvasados; in the FrmPalletsLote it shows, picks the batch

@@ -16,27 +16,6 @@ Public Class PurchasingLabTests
         Ui.CloseForms()
     End Sub
 
-    ''' <summary>Clicks open, runs work on the modal form of type T that it shows, then closes it.</summary>
-    Private Shared Sub Modal(Of T As Form)(open As Action, work As Action(Of T))
-        Dim failure As Exception = Nothing
-        Ui.OnDialog = Sub(frm)
-                          If TypeOf frm Is T Then
-                              Ui.OnDialog = Nothing
-                              ' Run after the watcher's tick, so that it answers the boxes work opens.
-                              frm.BeginInvoke(Sub()
-                                                  Try
-                                                      work(DirectCast(frm, T))
-                                                  Catch ex As Exception
-                                                      failure = ex
-                                                  End Try
-                                                  frm.Close()
-                                              End Sub)
-                          End If
-                      End Sub
-        open()
-        If failure IsNot Nothing Then Throw New Exception("In the dialog: " & failure.ToString())
-    End Sub
-
     ''' <summary>A formula with one presentation (8 ONZAS); returns the formula id.</summary>
     Private Function Formula() As Integer
         Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno) VALUES (@p0, 1002, @p1)", "GUACAMOLE " & U, "F" & U)
@@ -52,7 +31,7 @@ Public Class PurchasingLabTests
         Dim lista = F.FrmListadoOrdenesMantenimiento
         lista.Show()
         Dim id As Integer
-        Modal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+        Ui.InDialog(Of GalbeRen.FrmMantenimientoCorrectivo)(
             Sub() lista.BtnNuevo.PerformClick(),
             Sub(mc)
                 mc.TxtSolicita.Text = "SOLICITA " & U
@@ -87,7 +66,7 @@ Public Class PurchasingLabTests
     Public Sub OrdenMantenimiento_SinDatosObligatoriosNoGuardaNiAvisa()
         Dim antes = CInt(Ui.Scalar("SELECT count(*) FROM Mantenimiento_Correctivo"))
         F.FrmListadoOrdenesMantenimiento.Show()
-        Modal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+        Ui.InDialog(Of GalbeRen.FrmMantenimientoCorrectivo)(
             Sub() F.FrmListadoOrdenesMantenimiento.BtnNuevo.PerformClick(),
             Sub(mc)
                 mc.TxtSolicita.Text = "SOLICITA " & U
@@ -109,7 +88,7 @@ Public Class PurchasingLabTests
         Dim fila = lista.DGVListadoOrdenes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index
         lista.DGVListadoOrdenes.CurrentCell = lista.DGVListadoOrdenes(1, fila)
         Dim cargada As Boolean
-        Modal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+        Ui.InDialog(Of GalbeRen.FrmMantenimientoCorrectivo)(
             Sub() Run(lista, "DGVListadoOrdenes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila)),
             Sub(mc)
                 cargada = mc.ChkHabilitarEntrega.Checked AndAlso mc.DTPFechaEntrega.Enabled AndAlso mc.TxtEquipo.Text = "BANDA " & U
@@ -129,7 +108,7 @@ Public Class PurchasingLabTests
         Dim lista = F.FrmListadoOrdenesMantenimiento
         Dim fila = lista.DGVListadoOrdenes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index
         lista.DGVListadoOrdenes.CurrentCell = lista.DGVListadoOrdenes(1, fila)
-        Modal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+        Ui.InDialog(Of GalbeRen.FrmMantenimientoCorrectivo)(
             Sub() Run(lista, "DGVListadoOrdenes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila)),
             Sub(mc) mc.BtnEliminar.PerformClick())
         Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Mantenimiento_Correctivo WHERE Id_Mantenimiento_Correctivo = @p0", id)))
@@ -141,7 +120,7 @@ Public Class PurchasingLabTests
         Dim lista = F.FrmListadoOrdenesMantenimiento
         Dim fila = lista.DGVListadoOrdenes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index
         lista.DGVListadoOrdenes.CurrentCell = lista.DGVListadoOrdenes(1, fila)
-        Modal(Of GalbeRen.FrmMantenimientoCorrectivo)(
+        Ui.InDialog(Of GalbeRen.FrmMantenimientoCorrectivo)(
             Sub() Run(lista, "DGVListadoOrdenes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila)),
             Sub(mc) mc.BtnExportar.PerformClick())
         Dim hoja = Ui.ExcelSheet("ORDEN DE TRABAJO")
@@ -155,7 +134,7 @@ Public Class PurchasingLabTests
     ''' <summary>Saves a new requirement header from the listing's Nuevo; returns its folio.</summary>
     Private Function NuevoRequerimiento(lista As GalbeRen.FrmListadoRequerimientoDeFruta, Optional work As Action(Of GalbeRen.FrmRequerimientoDeFruta) = Nothing) As Integer
         Dim folio As Integer
-        Modal(Of GalbeRen.FrmRequerimientoDeFruta)(
+        Ui.InDialog(Of GalbeRen.FrmRequerimientoDeFruta)(
             Sub() lista.BtnNuevo.PerformClick(),
             Sub(rf)
                 rf.TxtNumeroPedido.Text = "A" & U
@@ -182,7 +161,7 @@ Public Class PurchasingLabTests
     Public Sub Requerimiento_SinPedidosAvisaFaltanDatos()
         Dim lista = F.FrmListadoRequerimientoDeFruta
         lista.Show()
-        Modal(Of GalbeRen.FrmRequerimientoDeFruta)(Sub() lista.BtnNuevo.PerformClick(), Sub(rf) rf.BtnGuardar.PerformClick())
+        Ui.InDialog(Of GalbeRen.FrmRequerimientoDeFruta)(Sub() lista.BtnNuevo.PerformClick(), Sub(rf) rf.BtnGuardar.PerformClick())
         Assert.Contains("Faltan datos por capturar", Ui.Messages)
     End Sub
 
@@ -196,7 +175,7 @@ Public Class PurchasingLabTests
         Dim folio = NuevoRequerimiento(lista,
             Sub(rf)
                 ' The formula list is modal: the pick is made while it is open.
-                Modal(Of GalbeRen.FrmBuscar)(Sub() rf.BtnBuscarFormula.PerformClick(),
+                Ui.InDialog(Of GalbeRen.FrmBuscar)(Sub() rf.BtnBuscarFormula.PerformClick(),
                     Sub(b)
                         b.TxtBuscar.Text = "GUACAMOLE " & U
                         Run(b, "TxtBuscar_TextChanged")
@@ -243,9 +222,9 @@ Public Class PurchasingLabTests
         ' A new requirement lists only the week's orders that no requirement holds.
         Dim pedidos As New List(Of String)
         Dim elegido As String = ""
-        Modal(Of GalbeRen.FrmRequerimientoDeFruta)(Sub() lista.BtnNuevo.PerformClick(),
+        Ui.InDialog(Of GalbeRen.FrmRequerimientoDeFruta)(Sub() lista.BtnNuevo.PerformClick(),
             Sub(rf)
-                Modal(Of GalbeRen.FrmSeleccionarPedido)(Sub() rf.BtnBuscarPedidos.PerformClick(),
+                Ui.InDialog(Of GalbeRen.FrmSeleccionarPedido)(Sub() rf.BtnBuscarPedidos.PerformClick(),
                     Sub(sp)
                         Dim g = sp.DGVListadoPedidos
                         pedidos.AddRange(g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)))
@@ -266,7 +245,7 @@ Public Class PurchasingLabTests
     Private Sub DiaConDetalle(work As Action(Of GalbeRen.LAB_FisicoQuimico, Integer))
         Formula()
         F.LAB_ListadoProduccion.Show()
-        Modal(Of GalbeRen.LAB_FisicoQuimico)(
+        Ui.InDialog(Of GalbeRen.LAB_FisicoQuimico)(
             Sub() F.LAB_ListadoProduccion.BtnNuevo.PerformClick(),
             Sub(lab)
                 lab.txtFirmeza.Text = "12.5"
@@ -330,7 +309,7 @@ Public Class PurchasingLabTests
         Dim fila = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = idProd).Index
         Dim colores As New List(Of Drawing.Color)
         g.CurrentCell = g(0, fila)
-        Modal(Of GalbeRen.LAB_FisicoQuimico)(
+        Ui.InDialog(Of GalbeRen.LAB_FisicoQuimico)(
             Sub() g.GetType().GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(0, fila)}),
             Sub(lab)
                 colores.AddRange(lab.DatosProduccion.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.DefaultCellStyle.BackColor))
@@ -365,7 +344,7 @@ Public Class PurchasingLabTests
         ' it answers the boxes the dialog may open); the dialog is closed whatever happens.
         Dim fallo As Exception = Nothing
         F.LAB_ListadoProduccion.Show()
-        Modal(Of GalbeRen.LAB_FisicoQuimico)(
+        Ui.InDialog(Of GalbeRen.LAB_FisicoQuimico)(
             Sub() F.LAB_ListadoProduccion.BtnNuevo.PerformClick(),
             Sub(lab)
                 Ui.OnDialog = Sub(frm)
@@ -398,7 +377,7 @@ Public Class PurchasingLabTests
     <Fact>
     Public Sub Laboratorio_DetalleSinDiaPideElDia()
         F.LAB_ListadoProduccion.Show()
-        Modal(Of GalbeRen.LAB_FisicoQuimico)(Sub() F.LAB_ListadoProduccion.BtnNuevo.PerformClick(), Sub(lab) lab.btnAgregarDetalle.PerformClick())
+        Ui.InDialog(Of GalbeRen.LAB_FisicoQuimico)(Sub() F.LAB_ListadoProduccion.BtnNuevo.PerformClick(), Sub(lab) lab.btnAgregarDetalle.PerformClick())
         Assert.Contains("Seleccione un día de producción.", Ui.Messages)
     End Sub
 
@@ -419,7 +398,7 @@ Public Class PurchasingLabTests
     Private Function Semana(dia As Date) As GalbeRen.FrmSolicitudFruta
         Dim sf = F.FrmSolicitudFruta
         sf.Show()
-        Modal(Of GalbeRen.FrmSeleccionarSemana)(Sub() sf.BtnSeleccionar.PerformClick(),
+        Ui.InDialog(Of GalbeRen.FrmSeleccionarSemana)(Sub() sf.BtnSeleccionar.PerformClick(),
             Sub(ss)
                 ss.ComboBox2.SelectedItem = ss.ComboBox2.Items.Cast(Of Object).First(Function(a) CInt(a) = dia.Year)
                 Dim id = CInt(Agrobi("SELECT Id_Periodo FROM Dim_Periodos WHERE Fecha_Inicio2 <= @p0 AND Fecha_Fin2 >= @p0", dia))
@@ -465,7 +444,7 @@ Public Class PurchasingLabTests
         Dim filas As New List(Of Integer)
         Ui.Watch(DialogResult.OK)
         sf.DatosPedidos.CurrentCell = sf.DatosPedidos(12, 1)
-        Modal(Of GalbeRen.FrmDetalleSolicitudfruta)(Sub() Run(sf, "DatosPedidos_CellClick", New DataGridViewCellEventArgs(12, 1)),
+        Ui.InDialog(Of GalbeRen.FrmDetalleSolicitudfruta)(Sub() Run(sf, "DatosPedidos_CellClick", New DataGridViewCellEventArgs(12, 1)),
             Sub(d)
                 d.CmbTfruta.SelectedIndex = 0
                 d.txtPrecio.Text = "12.5"
@@ -512,7 +491,7 @@ Public Class PurchasingLabTests
     Private Sub Extraer()
         Dim sdk = F.FrmListadoComprasSDK
         sdk.Show()
-        Modal(Of GalbeRen.FrmListadoComprasExtraer)(Sub() sdk.Button1.PerformClick(), Sub(x) x.Button1.PerformClick())
+        Ui.InDialog(Of GalbeRen.FrmListadoComprasExtraer)(Sub() sdk.Button1.PerformClick(), Sub(x) x.Button1.PerformClick())
         Run(sdk, "MaskFfin_KeyDown", New KeyEventArgs(Keys.Enter))
     End Sub
 
@@ -545,7 +524,7 @@ Public Class PurchasingLabTests
         For Each folio In {uno, dos}
             Dim fila = sdk.DatosCombo.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(4).Value) = folio).Index
             sdk.DatosCombo.CurrentCell = sdk.DatosCombo(1, fila)
-            Modal(Of GalbeRen.FrmDetalleCompra)(Sub() Run(sdk, "DatosCombo_DoubleClick"),
+            Ui.InDialog(Of GalbeRen.FrmDetalleCompra)(Sub() Run(sdk, "DatosCombo_DoubleClick"),
                 Sub(d) totales.Add(d.Resumen.Rows.Count & " " & CDec(d.Label7.Text) & " " & CDec(d.Label11.Text)))
         Next
         Assert.Equal({"2 150 174", "1 10 11.6"}, totales.ToArray())

@@ -18,26 +18,6 @@ Public Class ShippingOrdersTests
         f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).Invoke(f, {f, If(args, EventArgs.Empty)})
     End Sub
 
-    ''' <summary>Runs abrir, which opens a T modally, and work on that T while it is shown (after the watcher's tick,
-    ''' so that the boxes work opens are answered); the T is closed afterwards and a failure in work is thrown here.</summary>
-    Private Shared Sub EnDialogo(Of T As Form)(abrir As Action, work As Action(Of T))
-        Dim falla As Exception = Nothing
-        Ui.OnDialog = Sub(d)
-                          If TypeOf d IsNot T Then Return
-                          Ui.OnDialog = Nothing
-                          d.BeginInvoke(Sub()
-                                            Try
-                                                work(DirectCast(d, T))
-                                            Catch ex As Exception
-                                                falla = ex
-                                            End Try
-                                            d.Close()
-                                        End Sub)
-                      End Sub
-        abrir()
-        If falla IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(falla).Throw()
-    End Sub
-
     ''' <summary>A stock record of waste PT, as packing leaves it ('10 LIBRAS' pieces).</summary>
     Private Shared Function StockDesecho(lote As String, piezas As Integer) As Integer
         Ui.Exec("INSERT INTO Piezas_Desecho(Lote, Presentacion, Piezas, Libras, LibrasRestantes, Fecha, Piezas_Restantes, Producto) VALUES (@p0, '10 LIBRAS', @p1, @p2, @p2, '2026-01-01', @p1, 'F-PRUEBA')", lote, piezas, piezas * 10)
@@ -217,7 +197,7 @@ Public Class ShippingOrdersTests
         lista.Show()
         Try
             ' Nuevo opens the manifest modally: the job runs while it is shown.
-            EnDialogo(Of GalbeRen.FrmManifiestos)(AddressOf lista.BtnNuevo.PerformClick, Sub(m)
+            Ui.InDialog(Of GalbeRen.FrmManifiestos)(AddressOf lista.BtnNuevo.PerformClick, Sub(m)
             m.BtnGuardar.PerformClick()
             Assert.Equal("Hacen falta datos obligatorios. Favor de verificar.", Ui.Messages.Last())
 
@@ -357,7 +337,7 @@ Public Class ShippingOrdersTests
         Dim empresa = Transportista(u)
         Ui.Exec("INSERT INTO Catalogo_Clientes(Nombre_Cliente, RFC) VALUES (@p0, '')", "CLIENTE " & u)
         F.FrmListadoManifiestos.Show()
-        EnDialogo(Of GalbeRen.FrmManifiestos)(AddressOf F.FrmListadoManifiestos.BtnNuevo.PerformClick, Sub(m)
+        Ui.InDialog(Of GalbeRen.FrmManifiestos)(AddressOf F.FrmListadoManifiestos.BtnNuevo.PerformClick, Sub(m)
         m.TxtCliente.Text = "CLIENTE " & u
         m.TxtTransportista.Text = empresa
         m.CmbChofer.Text = "CHOFER " & u
@@ -382,7 +362,7 @@ Public Class ShippingOrdersTests
         Try
             lista.Datos_Manifiesto.CurrentCell = lista.Datos_Manifiesto.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = folio).Cells(0)
             Dim visto = ""
-            EnDialogo(Of GalbeRen.FrmManifiestos)(AddressOf lista.BtnEditar.PerformClick,
+            Ui.InDialog(Of GalbeRen.FrmManifiestos)(AddressOf lista.BtnEditar.PerformClick,
                 Sub(m) visto = CInt(m.LblFolio.Text) & " " & m.TxtFactura.Text & " " & m.CmbChofer.Text & " " & m.DTFechaLlegada.Enabled & " " & m.Detalle_Manifiesto.ColumnCount)
             Assert.Equal(folio & " FAC" & u & " CHOFER " & u & " True 7", visto)
         Finally

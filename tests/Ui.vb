@@ -77,13 +77,22 @@ Public Module Ui
     ''' (out of the watcher's tick, so that the boxes it opens are answered), then the form is closed.
     ''' What failed in work is thrown again here, and so is a form that never opened.</summary>
     Public Sub InDialog(form As Form, open As Action, work As Action)
+        InDialog(form.GetType(), open, Sub(d) work())
+    End Sub
+
+    ''' <summary>As above, for the form of type T that open shows; work gets that form.</summary>
+    Public Sub InDialog(Of T As Form)(open As Action, work As Action(Of T))
+        InDialog(GetType(T), open, Sub(d) work(DirectCast(d, T)))
+    End Sub
+
+    Private Sub InDialog(type As Type, open As Action, work As Action(Of Form))
         Dim failure As Exception = Nothing, busy = False
         OnDialog = Sub(d)
-                       If busy OrElse d.GetType() IsNot form.GetType() Then Return
+                       If busy OrElse d.GetType() IsNot type Then Return
                        busy = True
                        d.BeginInvoke(Sub()
                                          Try
-                                             work()
+                                             work(d)
                                          Catch ex As Exception
                                              failure = ex
                                          Finally
@@ -94,7 +103,7 @@ Public Module Ui
         open()
         OnDialog = Nothing
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
-        Assert.True(busy, form.Name & " did not open as a dialog, so nothing was done in it")
+        Assert.True(busy, type.Name & " did not open as a dialog, so nothing was done in it")
     End Sub
 
     ''' <summary>The first column of the first row of a query on the program's database.</summary>
