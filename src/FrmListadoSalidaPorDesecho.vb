@@ -47,27 +47,27 @@ Public Class FrmListadoSalidaPorDesecho
         With FrmSalidaPorDesecho
             ' Its Load builds the grid's columns, so the exit is filled in after it.
             AddHandler .Load, Sub()
-                If .DatosPresentaciones.RowCount < 1 Then
-                    .TxtFolio.Text = Datos_Manifiesto.Item(0, Datos_Manifiesto.CurrentRow.Index).Value
-                    .FechaLotificacion.Text = Datos_Manifiesto.Item(1, Datos_Manifiesto.CurrentRow.Index).Value
-                    .CmbTSalida.Text = Datos_Manifiesto.Item(2, Datos_Manifiesto.CurrentRow.Index).Value
-                    .TxtObservaciones.Text = If(Datos_Manifiesto.Item(3, Datos_Manifiesto.CurrentRow.Index).Value, "").ToString
+            If .DatosPresentaciones.RowCount < 1 Then
+                .TxtFolio.Text = Datos_Manifiesto.Item(0, Datos_Manifiesto.CurrentRow.Index).Value
+                .FechaLotificacion.Text = Datos_Manifiesto.Item(1, Datos_Manifiesto.CurrentRow.Index).Value
+                .CmbTSalida.Text = Datos_Manifiesto.Item(2, Datos_Manifiesto.CurrentRow.Index).Value
+                .TxtObservaciones.Text = If(Datos_Manifiesto.Item(3, Datos_Manifiesto.CurrentRow.Index).Value, "").ToString
 
-                    Dim conexion_bse As New SqlConnection
-                    conexion_bse.ConnectionString = conection
-                    conexion_bse.Open()
-                    Dim consultar_detalle As New SqlCommand("SELECT * FROM Detalle_SalidaPorDesecho where Folio = @Folio", conexion_bse)
-                    consultar_detalle.Parameters.AddWithValue("@Folio", .TxtFolio.Text)
-                    Dim registro As SqlDataReader = consultar_detalle.ExecuteReader()
-                    While registro.Read
-                        .DatosPresentaciones.Rows.Add(registro(2), registro(3), registro(4), registro(5), registro(6), registro(7), registro(8), registro(9))
-                    End While
-                    conexion_bse.Close()
+                Dim conexion_bse As New SqlConnection
+                conexion_bse.ConnectionString = conection
+                conexion_bse.Open()
+                Dim consultar_detalle As New SqlCommand("SELECT * FROM Detalle_SalidaPorDesecho where Folio = @Folio", conexion_bse)
+                consultar_detalle.Parameters.AddWithValue("@Folio", .TxtFolio.Text)
+                Dim registro As SqlDataReader = consultar_detalle.ExecuteReader()
+                While registro.Read
+                    .DatosPresentaciones.Rows.Add(registro(2), registro(3), registro(4), registro(5), registro(6), registro(7), registro(8), registro(9))
+                End While
+                conexion_bse.Close()
 
-                    .bloquear_encabezado()
-                    .desbloquear_cuerpo()
-                    .BtnGuardar.Enabled = False
-                End If
+                .bloquear_encabezado()
+                .desbloquear_cuerpo()
+                .BtnGuardar.Enabled = False
+            End If
             End Sub
             .ShowDialog()
             .Dispose()

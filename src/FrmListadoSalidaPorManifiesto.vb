@@ -90,39 +90,39 @@ Public Class FrmListadoSalidaPorManifiesto
         With FrmSalidaPorManifiesto
             ' Its Load builds the grid's columns, so the manifest is filled in after it.
             AddHandler .Load, Sub()
-                ' The edit form is only filled while its detail grid is empty, so rows already loaded
-                ' there are not overwritten or duplicated.
-                If .DatosPresentaciones.RowCount < 1 Then
-                    .TxtFolio.Text = Datos_Manifiesto.Item(0, Datos_Manifiesto.CurrentRow.Index).Value
-                    No_Factura = Datos_Manifiesto.Item(0, Datos_Manifiesto.CurrentRow.Index).Value
-                    .FechaLotificacion.Text = String.Format("{0:000}", Datos_Manifiesto.Item(1, Datos_Manifiesto.CurrentRow.Index).Value)
-                    .TxtCliente.Text = Datos_Manifiesto.Item(2, Datos_Manifiesto.CurrentRow.Index).Value
-                    .TxtNPedido.Text = Datos_Manifiesto.Item(3, Datos_Manifiesto.CurrentRow.Index).Value
-                    .TxtNPallets.Text = Datos_Manifiesto.Item(4, Datos_Manifiesto.CurrentRow.Index).Value
-                    'CONSULTAS DE DETALLE
+            ' The edit form is only filled while its detail grid is empty, so rows already loaded
+            ' there are not overwritten or duplicated.
+            If .DatosPresentaciones.RowCount < 1 Then
+                .TxtFolio.Text = Datos_Manifiesto.Item(0, Datos_Manifiesto.CurrentRow.Index).Value
+                No_Factura = Datos_Manifiesto.Item(0, Datos_Manifiesto.CurrentRow.Index).Value
+                .FechaLotificacion.Text = String.Format("{0:000}", Datos_Manifiesto.Item(1, Datos_Manifiesto.CurrentRow.Index).Value)
+                .TxtCliente.Text = Datos_Manifiesto.Item(2, Datos_Manifiesto.CurrentRow.Index).Value
+                .TxtNPedido.Text = Datos_Manifiesto.Item(3, Datos_Manifiesto.CurrentRow.Index).Value
+                .TxtNPallets.Text = Datos_Manifiesto.Item(4, Datos_Manifiesto.CurrentRow.Index).Value
+                'CONSULTAS DE DETALLE
 
-                    Dim conexion_bse As New SqlConnection
-                    conexion_bse.ConnectionString = conection
-                    conexion_bse.Open()
+                Dim conexion_bse As New SqlConnection
+                conexion_bse.ConnectionString = conection
+                conexion_bse.Open()
 
-                    ' Detail lines are keyed by the invoice number in column 0 of the selected row.
-                    Dim consultar_detalle As New SqlCommand("SELECT * FROM Detalle_SalidaPorManifiesto where No_Factura = @No_Factura", conexion_bse)
-                    consultar_detalle.Parameters.AddWithValue("@No_Factura", No_Factura)
-                    Dim registro As SqlDataReader
-                    registro = consultar_detalle.ExecuteReader()
-                    While registro.Read
-                        .DatosPresentaciones.Rows.Add(registro(2), registro(3), registro(4), registro(5), registro(6), registro(7))
-                    End While
-                    conexion_bse.Close()
+                ' Detail lines are keyed by the invoice number in column 0 of the selected row.
+                Dim consultar_detalle As New SqlCommand("SELECT * FROM Detalle_SalidaPorManifiesto where No_Factura = @No_Factura", conexion_bse)
+                consultar_detalle.Parameters.AddWithValue("@No_Factura", No_Factura)
+                Dim registro As SqlDataReader
+                registro = consultar_detalle.ExecuteReader()
+                While registro.Read
+                    .DatosPresentaciones.Rows.Add(registro(2), registro(3), registro(4), registro(5), registro(6), registro(7))
+                End While
+                conexion_bse.Close()
 
-                    ' An existing manifest opens with its header locked and its body editable.
-                    ' BtnNuevo_Click sets the opposite.
-                    .bloquear_encabezado()
-                    .desbloquear_cuerpo()
-                    .BtnGuardar.Enabled = False
+                ' An existing manifest opens with its header locked and its body editable.
+                ' BtnNuevo_Click sets the opposite.
+                .bloquear_encabezado()
+                .desbloquear_cuerpo()
+                .BtnGuardar.Enabled = False
 
 
-                End If
+            End If
             End Sub
             .ShowDialog()
             .Dispose()

@@ -127,58 +127,58 @@ Public Class FrmListadoSalidas
                     ' Its Load sets today's date, the next folio, empty columns and the buttons, so the
                     ' exit is filled in after it.
                     AddHandler .Load, Sub()
-                        If .Datos_CapturaSalida.RowCount < 1 Then
-                            ' The grid indexes follow formato_Salidas: 0 is the date, 1 the folio, 2
-                            ' the concept and 3 the warehouse.
-                            .FechaSalida.Text = CStr(DatosCombo.Item(0, DatosCombo.CurrentRow.Index).Value)
-                            ' The folio is padded to three digits, so 7 shows as "007". That padded
-                            ' text is what gets sent as @folio.
-                            .LblFolio.Text = String.Format("{0:000}", DatosCombo.Item(1, DatosCombo.CurrentRow.Index).Value)
-                            .TxtConcepto.Text = CStr(DatosCombo.Item(2, DatosCombo.CurrentRow.Index).Value)
-                            .cmbalmacen.Text = CStr(DatosCombo.Item(3, DatosCombo.CurrentRow.Index).Value)
-                            Dim cnconsulta As New SqlConnection
-                            cnconsulta.ConnectionString = conection
-                            cnconsulta.Open()
-                            Dim cmdconsulta As New SqlCommand("SELECT * FROM Detalle_Salidas where Id_Salida = @folio", cnconsulta)
-                            cmdconsulta.Parameters.AddWithValue("@folio", .LblFolio.Text)
-                            Dim dtrconsulta As SqlDataReader = cmdconsulta.ExecuteReader
-                            Do While dtrconsulta.Read()
-                                ' The code reads Detalle_Salidas by ordinal position: 1 is the product
-                                ' id, 2 the quantity, 3 the lot, 5 the kilos, 6 Ent and 7 the order.
-                                idProductoDetalle = CInt(dtrconsulta.Item(1))
-                                cantidad = CDec(dtrconsulta.Item(2))
-                                lote = CStr(dtrconsulta.Item(3))
-                                kilos = CDec(dtrconsulta.Item(5))
-                                Ent = CInt(dtrconsulta.Item(6))
-                                orden = CStr(dtrconsulta.Item(7))
+                    If .Datos_CapturaSalida.RowCount < 1 Then
+                        ' The grid indexes follow formato_Salidas: 0 is the date, 1 the folio, 2
+                        ' the concept and 3 the warehouse.
+                        .FechaSalida.Text = CStr(DatosCombo.Item(0, DatosCombo.CurrentRow.Index).Value)
+                        ' The folio is padded to three digits, so 7 shows as "007". That padded
+                        ' text is what gets sent as @folio.
+                        .LblFolio.Text = String.Format("{0:000}", DatosCombo.Item(1, DatosCombo.CurrentRow.Index).Value)
+                        .TxtConcepto.Text = CStr(DatosCombo.Item(2, DatosCombo.CurrentRow.Index).Value)
+                        .cmbalmacen.Text = CStr(DatosCombo.Item(3, DatosCombo.CurrentRow.Index).Value)
+                        Dim cnconsulta As New SqlConnection
+                        cnconsulta.ConnectionString = conection
+                        cnconsulta.Open()
+                        Dim cmdconsulta As New SqlCommand("SELECT * FROM Detalle_Salidas where Id_Salida = @folio", cnconsulta)
+                        cmdconsulta.Parameters.AddWithValue("@folio", .LblFolio.Text)
+                        Dim dtrconsulta As SqlDataReader = cmdconsulta.ExecuteReader
+                        Do While dtrconsulta.Read()
+                            ' The code reads Detalle_Salidas by ordinal position: 1 is the product
+                            ' id, 2 the quantity, 3 the lot, 5 the kilos, 6 Ent and 7 the order.
+                            idProductoDetalle = CInt(dtrconsulta.Item(1))
+                            cantidad = CDec(dtrconsulta.Item(2))
+                            lote = CStr(dtrconsulta.Item(3))
+                            kilos = CDec(dtrconsulta.Item(5))
+                            Ent = CInt(dtrconsulta.Item(6))
+                            orden = CStr(dtrconsulta.Item(7))
 
-                                ' A second connection is opened because cnconsulta still has its
-                                ' reader open while this loop runs.
-                                Dim cnproducto As New SqlConnection
-                                cnproducto.ConnectionString = conection
-                                cnproducto.Open()
-                                Dim cmdproducto As New SqlCommand("SELECT * FROM Catalogo_Productos where id_Producto = @id", cnproducto)
-                                cmdproducto.Parameters.AddWithValue("@id", idProductoDetalle)
-                                Dim dtrproducto As SqlDataReader = cmdproducto.ExecuteReader
-                                ' If no catalog row matches, producto keeps the name from the previous
-                                ' line.
-                                Do While dtrproducto.Read()
-                                    producto = CStr(dtrproducto.Item(1))
-                                Loop
-                                cnproducto.Close()
-                                ' With "#0.###", 3 shows as "3", 12.5 as "12.5" and 0.1234 as "0.123".
-                                .Datos_CapturaSalida.Rows.Add(producto, lote, orden, Format(cantidad, "#0.###"), Format(kilos, "#0.###"), Ent)
+                            ' A second connection is opened because cnconsulta still has its
+                            ' reader open while this loop runs.
+                            Dim cnproducto As New SqlConnection
+                            cnproducto.ConnectionString = conection
+                            cnproducto.Open()
+                            Dim cmdproducto As New SqlCommand("SELECT * FROM Catalogo_Productos where id_Producto = @id", cnproducto)
+                            cmdproducto.Parameters.AddWithValue("@id", idProductoDetalle)
+                            Dim dtrproducto As SqlDataReader = cmdproducto.ExecuteReader
+                            ' If no catalog row matches, producto keeps the name from the previous
+                            ' line.
+                            Do While dtrproducto.Read()
+                                producto = CStr(dtrproducto.Item(1))
                             Loop
-                            cnconsulta.Close()
-                            ' In edit mode saving is disabled, and lines can be searched, added and
-                            ' removed.
-                            .BtnGuardar.Enabled = False
-                            .BtnGuardar.ForeColor = Color.White
-                            .BtnBuscarProducto.Enabled = True
-                            .BtnQuitar.Enabled = True
-                            .BtnAgregar.Enabled = True
+                            cnproducto.Close()
+                            ' With "#0.###", 3 shows as "3", 12.5 as "12.5" and 0.1234 as "0.123".
+                            .Datos_CapturaSalida.Rows.Add(producto, lote, orden, Format(cantidad, "#0.###"), Format(kilos, "#0.###"), Ent)
+                        Loop
+                        cnconsulta.Close()
+                        ' In edit mode saving is disabled, and lines can be searched, added and
+                        ' removed.
+                        .BtnGuardar.Enabled = False
+                        .BtnGuardar.ForeColor = Color.White
+                        .BtnBuscarProducto.Enabled = True
+                        .BtnQuitar.Enabled = True
+                        .BtnAgregar.Enabled = True
 
-                        End If
+                    End If
                     End Sub
                     .ShowDialog()
                     .Dispose()

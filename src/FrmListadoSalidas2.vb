@@ -107,60 +107,60 @@ Public Class FrmListadoSalidas2
                 ' Its Load sets today's date, the next folio and empty columns, so the exit is filled in
                 ' after it.
                 AddHandler Fila.Load, Sub()
-                    ' SE VALIDA QUE LA CUENTA DE CARGA SEA MENOS QUE 1 PARA QUE SOLO SE EJECUTE UNA VEZ
-                    If Fila.Datos_CapturaSalida.RowCount < 1 Then
-                        ' CONTADOR PARA LLENAR EL DATAGRID DE LA FORMA CON LA INFORMACION DE SALIDAS
-                        ' CONSTR CON VALORES DE DETALLE COMBOS
-                        Fila.FechaSalida.Text = DatosCombo.Item(0, DatosCombo.CurrentRow.Index).Value
-                        ' The number is padded to three digits, e.g. 7 becomes "007", and CInt turns
-                        ' it back into 7 for the query parameter.
-                        Fila.LblFolio.Text = String.Format("{0:000}", DatosCombo.Item(1, DatosCombo.CurrentRow.Index).Value)
-                        Fila.CmbTSalida.Text = DatosCombo.Item(2, DatosCombo.CurrentRow.Index).Value
-                        Fila.cmbalmacen.Text = DatosCombo.Item(3, DatosCombo.CurrentRow.Index).Value
-                        Dim cnn1 As New SqlClient.SqlConnection
-                        cnn1.ConnectionString = conection
-                        cnn1.Open()
-                        ' VALIDAR FOLIO DEL CAMPO DE FOLIO DE SALIDA
-                        Dim cmd1 As New SqlClient.SqlCommand("SELECT * FROM Detalle_SalidasDOS where Folio_Salida = @folio", cnn1)
-                        cmd1.Parameters.AddWithValue("@folio", CInt(Fila.LblFolio.Text))
-                        Dim reader1 As SqlClient.SqlDataReader
-                        reader1 = cmd1.ExecuteReader
+                ' SE VALIDA QUE LA CUENTA DE CARGA SEA MENOS QUE 1 PARA QUE SOLO SE EJECUTE UNA VEZ
+                If Fila.Datos_CapturaSalida.RowCount < 1 Then
+                    ' CONTADOR PARA LLENAR EL DATAGRID DE LA FORMA CON LA INFORMACION DE SALIDAS
+                    ' CONSTR CON VALORES DE DETALLE COMBOS
+                    Fila.FechaSalida.Text = DatosCombo.Item(0, DatosCombo.CurrentRow.Index).Value
+                    ' The number is padded to three digits, e.g. 7 becomes "007", and CInt turns
+                    ' it back into 7 for the query parameter.
+                    Fila.LblFolio.Text = String.Format("{0:000}", DatosCombo.Item(1, DatosCombo.CurrentRow.Index).Value)
+                    Fila.CmbTSalida.Text = DatosCombo.Item(2, DatosCombo.CurrentRow.Index).Value
+                    Fila.cmbalmacen.Text = DatosCombo.Item(3, DatosCombo.CurrentRow.Index).Value
+                    Dim cnn1 As New SqlClient.SqlConnection
+                    cnn1.ConnectionString = conection
+                    cnn1.Open()
+                    ' VALIDAR FOLIO DEL CAMPO DE FOLIO DE SALIDA
+                    Dim cmd1 As New SqlClient.SqlCommand("SELECT * FROM Detalle_SalidasDOS where Folio_Salida = @folio", cnn1)
+                    cmd1.Parameters.AddWithValue("@folio", CInt(Fila.LblFolio.Text))
+                    Dim reader1 As SqlClient.SqlDataReader
+                    reader1 = cmd1.ExecuteReader
+                    ' LOP
+                    While reader1.Read
+                        ' VARIABLES DE DETALLE DE ACUERDO CON EL NUMERO DE FOLIO
+                        id_producto = reader1(2)
+                        cantidad = reader1(3)
+                        desecho = reader1(4)
+                        lote = reader1(5)
+                        ' A separate connection is opened because reader1 is still open on cnn1,
+                        ' and that connection cannot run a second command meanwhile.
+                        Dim cnnProd As New SqlClient.SqlConnection
+                        cnnProd.ConnectionString = conection
+                        cnnProd.Open()
+                        ' SQL QUE BUSCAR ELEMENTOS DE LA TABLA DE PRODUCTOS BASE ESTO CON CONDICION DE EL ID EN UNA TABLA DE DETALLE
+                        Dim commandprod As New SqlClient.SqlCommand("SELECT * FROM Catalogo_Productos where id_Producto = " & id_producto & "", cnnProd)
+                        Dim readerProd As SqlClient.SqlDataReader
+                        readerProd = commandprod.ExecuteReader
                         ' LOP
-                        While reader1.Read
-                            ' VARIABLES DE DETALLE DE ACUERDO CON EL NUMERO DE FOLIO
-                            id_producto = reader1(2)
-                            cantidad = reader1(3)
-                            desecho = reader1(4)
-                            lote = reader1(5)
-                            ' A separate connection is opened because reader1 is still open on cnn1,
-                            ' and that connection cannot run a second command meanwhile.
-                            Dim cnnProd As New SqlClient.SqlConnection
-                            cnnProd.ConnectionString = conection
-                            cnnProd.Open()
-                            ' SQL QUE BUSCAR ELEMENTOS DE LA TABLA DE PRODUCTOS BASE ESTO CON CONDICION DE EL ID EN UNA TABLA DE DETALLE
-                            Dim commandprod As New SqlClient.SqlCommand("SELECT * FROM Catalogo_Productos where id_Producto = " & id_producto & "", cnnProd)
-                            Dim readerProd As SqlClient.SqlDataReader
-                            readerProd = commandprod.ExecuteReader
-                            ' LOP
-                            While readerProd.Read
-                                descrip = readerProd(1)
-                            End While
-                            'CIERRA CONEXION
-                            cnnProd.Close()
-                            ' VARIABLES PARA INSERTAR INFORMACION A GRID DE DETALLE
-                            Fila.Datos_CapturaSalida.Rows.Add(descrip, lote, cantidad, desecho)
+                        While readerProd.Read
+                            descrip = readerProd(1)
                         End While
-                        ' se cierra la conexion
-                        cnn1.Close()
-                        ' In edit mode Save is off and the concept and warehouse stay locked to the
-                        ' loaded issue. Only line changes are allowed.
-                        Fila.BtnGuardar.Enabled = False
-                        Fila.BtnBuscarProducto.Enabled = True
-                        Fila.BtnQuitar.Enabled = True
-                        Fila.BtnAgregar.Enabled = True
-                        Fila.CmbTSalida.Enabled = False
-                        Fila.cmbalmacen.Enabled = False
-                    End If
+                        'CIERRA CONEXION
+                        cnnProd.Close()
+                        ' VARIABLES PARA INSERTAR INFORMACION A GRID DE DETALLE
+                        Fila.Datos_CapturaSalida.Rows.Add(descrip, lote, cantidad, desecho)
+                    End While
+                    ' se cierra la conexion
+                    cnn1.Close()
+                    ' In edit mode Save is off and the concept and warehouse stay locked to the
+                    ' loaded issue. Only line changes are allowed.
+                    Fila.BtnGuardar.Enabled = False
+                    Fila.BtnBuscarProducto.Enabled = True
+                    Fila.BtnQuitar.Enabled = True
+                    Fila.BtnAgregar.Enabled = True
+                    Fila.CmbTSalida.Enabled = False
+                    Fila.cmbalmacen.Enabled = False
+                End If
                 End Sub
                 Fila.ShowDialog()
                 Fila.Dispose()

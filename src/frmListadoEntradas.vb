@@ -83,43 +83,43 @@ Public Class frmListadoEntradas
             With FrmCapturaEntrada
                 ' Its Load sets today's date, the next folio and an empty grid, so the entry is filled in after it.
                 AddHandler .Load, Sub()
-                    .FechaEntrada.Text = DatosCombo.Item(0, DatosCombo.CurrentRow.Index).Value
-                    ' The folio is zero-padded, 7 becomes "007", and that text is the query parameter.
-                    .LblFolio.Text = String.Format("{0:000}", DatosCombo.Item(1, DatosCombo.CurrentRow.Index).Value)
-                    .TxtConcepto.Text = DatosCombo.Item(2, DatosCombo.CurrentRow.Index).Value
-                    Dim conectar As New SqlClient.SqlConnection
-                    conectar.ConnectionString = conection
-                    conectar.Open()
-                    Dim cmd As New SqlCommand("SELECT * FROM Detalle_Entradas where Folio_Entrada = @folio", conectar)
-                    cmd.Parameters.AddWithValue("@folio", .LblFolio.Text)
-                    Dim dr As SqlDataReader
-                    dr = cmd.ExecuteReader
-                    While dr.Read()
-                        producto = dr(2)
-                        entro = dr(3)
-                        cantidadkg = dr(4)
-                        lote = dr(5)
-                        ' A second connection is needed because the outer reader still holds the first
-                        ' one open.
-                        Dim conectar1 As New SqlClient.SqlConnection
-                        conectar1.ConnectionString = conection
-                        conectar1.Open()
-                        Dim cmd2 As New SqlCommand("SELECT * FROM Catalogo_Productos where id_Producto = @producto", conectar1)
-                        cmd2.Parameters.AddWithValue("@producto", producto)
-                        Dim dr2 As SqlDataReader
-                        dr2 = cmd2.ExecuteReader
-                        While dr2.Read()
-                            ' If no product matches, Nombre keeps the previous line's name.
-                            Nombre = dr2(1)
-                        End While
-                        conectar1.Close()
-                        .Datos_CapturaEntrada.Rows.Add(Nombre, lote, entro, cantidadkg)
+                .FechaEntrada.Text = DatosCombo.Item(0, DatosCombo.CurrentRow.Index).Value
+                ' The folio is zero-padded, 7 becomes "007", and that text is the query parameter.
+                .LblFolio.Text = String.Format("{0:000}", DatosCombo.Item(1, DatosCombo.CurrentRow.Index).Value)
+                .TxtConcepto.Text = DatosCombo.Item(2, DatosCombo.CurrentRow.Index).Value
+                Dim conectar As New SqlClient.SqlConnection
+                conectar.ConnectionString = conection
+                conectar.Open()
+                Dim cmd As New SqlCommand("SELECT * FROM Detalle_Entradas where Folio_Entrada = @folio", conectar)
+                cmd.Parameters.AddWithValue("@folio", .LblFolio.Text)
+                Dim dr As SqlDataReader
+                dr = cmd.ExecuteReader
+                While dr.Read()
+                    producto = dr(2)
+                    entro = dr(3)
+                    cantidadkg = dr(4)
+                    lote = dr(5)
+                    ' A second connection is needed because the outer reader still holds the first
+                    ' one open.
+                    Dim conectar1 As New SqlClient.SqlConnection
+                    conectar1.ConnectionString = conection
+                    conectar1.Open()
+                    Dim cmd2 As New SqlCommand("SELECT * FROM Catalogo_Productos where id_Producto = @producto", conectar1)
+                    cmd2.Parameters.AddWithValue("@producto", producto)
+                    Dim dr2 As SqlDataReader
+                    dr2 = cmd2.ExecuteReader
+                    While dr2.Read()
+                        ' If no product matches, Nombre keeps the previous line's name.
+                        Nombre = dr2(1)
                     End While
-                    conectar.Close()
-                    ' In edit mode saving is disabled and both header and body are unlocked.
-                    .BtnGuardar.Enabled = False
-                    .desbloquear_cuerpo()
-                    .desbloquear_encabezado()
+                    conectar1.Close()
+                    .Datos_CapturaEntrada.Rows.Add(Nombre, lote, entro, cantidadkg)
+                End While
+                conectar.Close()
+                ' In edit mode saving is disabled and both header and body are unlocked.
+                .BtnGuardar.Enabled = False
+                .desbloquear_cuerpo()
+                .desbloquear_encabezado()
                 End Sub
                 .ShowDialog()
                 .Dispose()
