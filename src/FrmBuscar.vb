@@ -1155,7 +1155,7 @@ Public Class FrmBuscar
             Dim LbsTTLCHF As Decimal = 0
             Dim LbsTTLCHM As Decimal = 0
             FrmSalidaPorManifiesto.TxtFormula.Text = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
-            Iformula = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
+            referenciaInteger = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
         ElseIf BusquedaProducto = "FORMULAREQUERIMIENTO" Then
             ' The id goes first: TxtFormula_TextChanged fills the descriptions by LbIdFormula.
             FrmRequerimientoDeFruta.LbIdFormula.Text = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
@@ -1176,7 +1176,7 @@ Public Class FrmBuscar
             Dim LbsTTLCHF As Decimal = 0
             Dim LbsTTLCHM As Decimal = 0
             FrmSalidaPorDesecho.TxtFormula.Text = Datos_Busqueda.Item(1, Datos_Busqueda.CurrentRow.Index).Value
-            Iformula = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
+            referenciaInteger = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
         ElseIf BusquedaProducto = "FORMULAPALETIZADO" Then
             Dim codigo As Integer = 0
             Dim codigo2 As String = ""
