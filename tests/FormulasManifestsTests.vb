@@ -129,4 +129,41 @@ Public Class FormulasManifestsTests
         Assert.Equal(0D, CDec(Ui.Scalar("SELECT Piezas_Totales FROM Detalle_RequerimientoFruta WHERE Id_DetalleRequerimientoFruta = @p0", lineas(0))))
         Assert.Equal(pestanas, rf.TbRequerimientoFruta.TabCount)
     End Sub
+
+    ''' <summary>Salida por Fórmula as the menu opens it (the listing's Nuevo, the screen shown modally): after
+    ''' each formula picked in FrmBuscar, Presentación lists that formula's presentations and no other.</summary>
+    <Fact>
+    Public Sub SalidaPorFormula_PresentacionListaLasDeLaFormulaElegida()
+        Dim codigos As New Dictionary(Of String, String())
+        For Each n In {"A", "B"}
+            Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, Observaciones, FechaEmision, FechaActualizacion, LbsMezcladora, EstatusLiberacion) VALUES (@p0, 1002, @p1, '', @p2, @p2, 300, 0)", "FORMULA " & n & U, n & U, Today)
+            Dim id = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Codigo_Interno = @p0", n & U))
+            codigos(n) = {n & "1" & U, n & "2" & U}
+            For Each c In codigos(n)
+                Ui.Exec("INSERT INTO Catalogo_Presentaciones (VidaUtil, Descripcion, Pzas_Caja, Cajas_Pallet, Id_Material, Cantidad, Id_UnidadMedida, Fajillas, Id_Paquete, Codigo_Presentacion, PesoBruto_Cajas, Presentacion) VALUES (30, @p0, 12, 100, 0, 8, 5, 0, @p1, @p2, 7, '8 ONZAS')", "VASO " & c, id, c)
+            Next
+        Next
+        Dim dobleClic = Sub(b As GalbeRen.FrmBuscar, texto As String)
+                            b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = texto).Cells(1)
+                            GetType(DataGridView).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Datos_Busqueda, {EventArgs.Empty})
+                            Ui.Pump(50)
+                        End Sub
+        Dim listadas As New Dictionary(Of String, String())
+        Dim lista = F.FrmListadoSalidaPorDesecho
+        lista.Show()
+        Ui.InDialog(Of GalbeRen.FrmSalidaPorDesecho)(AddressOf lista.BtnNuevo.PerformClick,
+            Sub(d)
+                d.TxtFolio.Text = CStr(CInt(Date.Now.Ticks \ 10000 Mod 90000000) + 1000000)
+                d.CmbTSalida.Text = "MUESTRAS I+D"
+                d.BtnGuardar.PerformClick()
+                For Each n In {"A", "B"}
+                    Ui.InDialog(Of GalbeRen.FrmBuscar)(AddressOf d.BtnFormula.PerformClick, Sub(b) dobleClic(b, "FORMULA " & n & U))
+                    Ui.InDialog(Of GalbeRen.FrmBuscar)(AddressOf d.BtnPresentacion.PerformClick,
+                        Sub(b) listadas(n) = b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).OrderBy(Function(c) c).ToArray())
+                Next
+            End Sub)
+        lista.Close()
+        Assert.Equal(codigos("A"), listadas("A"))
+        Assert.Equal(codigos("B"), listadas("B"))
+    End Sub
 End Class
