@@ -316,6 +316,7 @@ Public Class FrmListadoMaduracion2
 
         FormDestupado.BtnBuscarLote.Enabled = False
         FormDestupado.ShowDialog()
+        FormDestupado.Dispose()
     End Sub
 
     Private Sub BtnExcel_Click(sender As Object, e As EventArgs)

@@ -145,6 +145,7 @@ Public Class FrmListadoPIngredientes
         FrmCapturaEntrada.BtnAgregar.Enabled = False
         FrmCapturaEntrada.BtnQuitar.Enabled = False
         FrmPreparacionIngredientes.ShowDialog()
+        FrmPreparacionIngredientes.Dispose()
     End Sub
 
     Private Sub BtnSalir_Click(sender As Object, e As EventArgs) Handles BtnSalir.Click

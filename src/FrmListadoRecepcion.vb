@@ -135,6 +135,7 @@ Public Class FrmListadoRecepcion
         FrmReciba2.bloquear_cuerpo()
         Seleccion = "NUEVO"
         FrmReciba2.ShowDialog()
+        FrmReciba2.Dispose()
     End Sub
 
     Private Sub FrmListadoRecepcion_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing

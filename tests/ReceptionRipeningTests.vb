@@ -537,4 +537,28 @@ Public Class ReceptionRipeningTests
         Ui.Pump()
         Assert.Contains("ALIMENTOS EJEMPLO S.A.", Ui.ExcelSheet("Camara Conservacion"))
     End Sub
+    <Fact>
+    Public Sub SecondNuevoFromTheListingStoresTheSecondReceptionWithItsOwnPounds()
+        Ui.Exec("INSERT INTO Catalogo_Proveedores (Nombre_Proveedor) VALUES (@p0), (@p1)", "PROV " & U, "OTRO " & U)
+        Dim l = F.FrmListadoRecepcion
+        l.Show()
+        ' Two receptions as a person makes them: Nuevo, a supplier, Guardar and one ticket, then Atrás.
+        Dim folios As New List(Of Integer)
+        For Each x In {("PROV " & U, "501", "1200"), ("OTRO " & U, "502", "800")}
+            OnDialogOf(Of GalbeRen.FrmReciba2)(Sub(r)
+                                                    OnDialogOf(Of GalbeRen.FrmBuscar)(Sub(b) Pick(x.Item1))
+                                                    r.BtnBuscaProveedor.PerformClick()
+                                                    Rethrow()
+                                                    r.TxtNoFactura.Text = "F" & U
+                                                    r.BtnGuardar.PerformClick()
+                                                    AddTicket(r, x.Item2, x.Item3)
+                                                    folios.Add(CInt(r.LblFolio.Text))
+                                                End Sub)
+            l.BtnNuevo.PerformClick()
+            Rethrow()
+        Next
+        Assert.Equal(2, folios.Distinct().Count())
+        Assert.Equal(2645.52D, CDec(Ui.Scalar("SELECT Kgs_Recibidos_REC FROM Reciba WHERE Id_Reciba = @p0", folios(0))))
+        Assert.Equal(1763.68D, CDec(Ui.Scalar("SELECT Kgs_Recibidos_REC FROM Reciba WHERE Id_Reciba = @p0", folios(1))))
+    End Sub
 End Class
