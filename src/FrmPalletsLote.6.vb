@@ -577,7 +577,9 @@ Partial Public Class FrmPalletsLote
         LblLote.Text = ""
         LblDescripcion.Text = ""
         CmbTarimas.Items.Clear()
+        CONSULTA_TARIMAS()
         CmbPedido.Items.Clear()
+        CONSULTA_PEDIDOS()
 
         formato_ResumenPresentaciones()
         formato_Sobrantes()
@@ -635,7 +637,9 @@ Partial Public Class FrmPalletsLote
 
         limpia_cajas()
         CmbTarimas.Items.Clear()
+        CONSULTA_TARIMAS()
         CmbPedido.Items.Clear()
+        CONSULTA_PEDIDOS()
 
         formato_Lotes()
         formato_ResumenPresentaciones()

@@ -331,4 +331,21 @@ Public Class PalletJobsTests
         Assert.Contains("LT" & U, hoja)
         Assert.Contains("Folio:" & vbTab & vbTab & (folio + 1), hoja)
     End Sub
+
+    ' Slip: once its batch is picked, FrmPalletsLote offers the catalog's pallet materials and the open orders
+    ' (Mono raises no Activated when its modal pick-list closes), so a pallet is registered with both.
+    <Fact>
+    Public Sub Pallets_TarimaYPedidoDeSusListas()
+        Envasa()
+        Ui.Exec("INSERT INTO Pedidos(Id_Pedido, Id_Cliente, Fecha_Pedido, Fecha_Entrega, Num_Pedido, Tipo_Proceso, Estatus, Fecha_Llegada) VALUES (@p0, 0, @p1, @p1, @p2, 'PRODUCCION', 'INCOMPLETO', @p1)", 1000000000 + Convert.ToInt32(U.Substring(0, 7), 16), Today, "P" & U)
+        EnPallets("12", Sub(p)
+                            p.Tabcontrol.SelectedTab = p.Paletizado
+                            p.CmbTarimas.SelectedIndex = p.CmbTarimas.FindStringExact("TARIMA PRUEBA")
+                            p.CmbPedido.SelectedIndex = p.CmbPedido.FindStringExact("P" & U)
+                            Assert.Equal({"TARIMA PRUEBA", "P" & U}, {p.CmbTarimas.Text, p.CmbPedido.Text})
+                            Dim folio = CInt(Ui.Scalar("SELECT Folio_Pallet FROM Folios")) + 1
+                            p.BtnRegistrarPallet.PerformClick()
+                            Assert.Equal("TARIMA PRUEBA/P" & U, Q("SELECT CONCAT(l.Tarima, '/', d.Num_Pedido) FROM Pallets_Lote l JOIN Pedidos d ON d.Id_Pedido = l.Id_Pedido WHERE l.No_Pallet = @p0", folio))
+                        End Sub)
+    End Sub
 End Class
