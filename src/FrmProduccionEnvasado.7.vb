@@ -336,6 +336,7 @@ Partial Public Class FrmProduccionEnvasado
                 .CmbCanasto.Enabled = False
             End With
             FrmMaterialReproceso.ShowDialog()
+            FrmMaterialReproceso.Dispose()
         End If
     End Sub
 
@@ -513,6 +514,7 @@ Partial Public Class FrmProduccionEnvasado
             .CmbCanasto.Enabled = False
         End With
         FrmMaterialReproceso.ShowDialog()
+        FrmMaterialReproceso.Dispose()
 
     End Sub
     Private Sub btnPzasDesecho_Click_1(sender As Object, e As EventArgs)

@@ -81,6 +81,7 @@ Partial Public Class FrmProduccionEnvasado
             ' was chosen, and "NA" counts as a choice.
             If Presentacion <> "" Then
                 FrmMaterialReproceso.ShowDialog()
+                FrmMaterialReproceso.Dispose()
             End If
         End If
 
