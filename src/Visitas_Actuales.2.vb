@@ -288,7 +288,7 @@ Partial Public Class Visitas_Actuales
             Else
                 FrmAccesoTrabajador.ShowDialog()
                 FrmAccesoTrabajador.Dispose()
-                consultar_accesos()
+                Visitas_Actuales_Activated(sender, e)
 
             End If
         End If
