@@ -47,13 +47,15 @@ Public Class MenuEntriesTests
     <Fact>
     Public Sub TrazabilidadPorBatch_PorFechaYPorLote()
         Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 16, 1002, 1, @p1)", "BOLSA " & U, "P" & U)
-        Ui.Exec("INSERT INTO Lotificacion (Id_Batch, Id_Paquete, Fecha_Lotificacion, Cantidad_Batch, Fecha_Caducidad, Estatus, Id_Presentacion) VALUES (@p0, 1, @p1, 400, @p1, 1, @p2)", "T" & U, Today, "P" & U)
+        ' A batch of today as FrmBatch numbers it (year digit, day of the year, the presentation's first of the day).
+        Dim lote = (Today.Year Mod 10) & Today.DayOfYear.ToString("000") & "01"
+        Ui.Exec("INSERT INTO Lotificacion (Id_Batch, Id_Paquete, Fecha_Lotificacion, Cantidad_Batch, Fecha_Caducidad, Estatus, Id_Presentacion) VALUES (@p0, 1, @p1, 400, @p1, 1, @p2)", lote, Today, "P" & U)
         Dim porFecha = "", referencia = "", porLote = ""
         Menu(F.FrmMenu2.PorBatchToolStripMenuItem,
              Sub(d)
                  If TypeOf d Is GalbeRen.FrmListadoBatch Then
                      Dim lb = CType(d, GalbeRen.FrmListadoBatch)
-                     lb.Datos_Lotes.CurrentCell = lb.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "T" & U).Cells(0)
+                     lb.Datos_Lotes.CurrentCell = lb.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "P" & U).Cells(0)
                      lb.BtnAceptar.PerformClick()
                      Return
                  End If
@@ -72,9 +74,9 @@ Public Class MenuEntriesTests
                                                tz.Close()
                                            End Sub))
              End Sub)
-        Assert.Contains("T" & U, porFecha)
-        Assert.Equal("T" & U & " -P" & U & " -BOLSA " & U, referencia)
-        Assert.Contains("T" & U, porLote)
+        Assert.Contains(lote & vbTab & vbTab & "CODIGO PRESENTACION:" & vbTab & vbTab & "P" & U, porFecha)
+        Assert.Equal(lote & " -P" & U & " -BOLSA " & U, referencia)
+        Assert.Contains(lote & vbTab & vbTab & "CODIGO PRESENTACION:" & vbTab & vbTab & "P" & U, porLote)
         Assert.Contains("400", porLote)
     End Sub
 
