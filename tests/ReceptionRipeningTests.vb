@@ -472,6 +472,7 @@ Public Class ReceptionRipeningTests
         Rethrow()
         p.ComboBox1.SelectedIndex = 0
         p.BtnAceptar.PerformClick()
+        p.Close()
         Assert.Contains(bin, Sheets())
     End Sub
 
