@@ -116,6 +116,7 @@ Public Class EmptyHandlersTests
 
     <Fact>
     Public Sub Destupado_NuevoEmpiezaUnaCorridaConElSiguienteFolio()
+        Ui.Watch()
         Dim d = F.FormDestupado
         d.Show()
         Try
