@@ -538,6 +538,7 @@ Public Class ReceptionRipeningTests
         Ui.Pump()
         Assert.Contains("ALIMENTOS EJEMPLO S.A.", Ui.ExcelSheet("Camara Conservacion"))
     End Sub
+
     <Fact>
     Public Sub SecondNuevoFromTheListingStoresTheSecondReceptionWithItsOwnPounds()
         Ui.Exec("INSERT INTO Catalogo_Proveedores (Nombre_Proveedor) VALUES (@p0), (@p1)", "PROV " & U, "OTRO " & U)
