@@ -13,20 +13,23 @@ Public Class BuscarLotesEnvasados
         Dim cont As Integer = 0
         Dim Folio_Errores As String = ""
         'Realizar consulta de lotes de acuerdo a un rango de fechas
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         Dim FFin As Date = MaskFInicio.Text
         Dim FInicio As String = ""
         Dim Ffin2 As Date = MaskFfin.Text
         'aplicar formato para el grid
         formato_lotes()
         'mandar a llamar la coneccion
-        Dim cn2 As New SqlConnection
+        Using cn2 As New SqlConnection
         cn2.ConnectionString = conection
         'abrir la conexion 
         cn2.Open()
         'sql
-        Dim x_Sql3 As New SqlCommand("SELECT * FROM Produccion WHERE Estatus_Paletizado = '" & "SIN PROCESAR" & "' AND Fecha_Produccion BETWEEN '" & Format(FFin, "yyyy/MM/dd") & "' AND '" & Format(Ffin2, "yyyy/MM/dd") & "'", cn2)
-        Dim x_Data3 As SqlDataReader
-        x_Data3 = x_Sql3.ExecuteReader
+        Using x_Sql3 As New SqlCommand("SELECT * FROM Produccion WHERE Estatus_Paletizado = '" & "SIN PROCESAR" & "' AND Fecha_Produccion BETWEEN '" & Format(FFin, "yyyy/MM/dd") & "' AND '" & Format(Ffin2, "yyyy/MM/dd") & "'", cn2)
+        Using x_Data3 As SqlDataReader = x_Sql3.ExecuteReader
         While (x_Data3.Read)
             'enviar variables
             Da = Format(x_Data3(2), "dd/MM/yy")
@@ -43,8 +46,11 @@ Public Class BuscarLotesEnvasados
             'mandar asignar en el Data gridview los datos obtenidos del select
             Datos_Lotes.Rows.Add(Format(x_Data3(2), "dd/MM/yy"), juliano, x_Data3(1), x_Data3(4), x_Data3(7), x_Data3("Tipo_Proceso"))
         End While
+        End Using
+        End Using
         'cerrar la coneccion
         cn2.Close()
+        End Using
     End Sub
 #Region "Metodos para el estilo del grid"
     ''' <summary>

@@ -103,6 +103,17 @@ Public Class MonoControlsTests
         Assert.Equal(CStr(id), idLab)
         Assert.Equal(Today, fechaLab)
     End Sub
+    ' The packed-lot list: an impossible end date and Enter is reported, not thrown out of the key handler.
+    <Fact>
+    Public Sub LotesEnvasados_FechaImposibleYEnterSeAvisa()
+        F.BuscarLotesEnvasados = Nothing
+        Ui.InDialog(Of GalbeRen.BuscarLotesEnvasados)(AddressOf F.BuscarLotesEnvasados.ShowDialog,
+                                                      Sub(b)
+                                                          b.MaskFfin.Text = "31/02/2026"
+                                                          Raise(b.MaskFfin, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                                                      End Sub)
+        Assert.Contains("Fecha no válida", Ui.Messages)
+    End Sub
     ' Items 2 and 7: the lot list takes the double-clicked row's lot, and a second pick refills its grid.
     <Fact>
     Public Sub Existencias_TomaElLoteDelRenglonYSeReabre()
