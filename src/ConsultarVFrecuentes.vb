@@ -102,9 +102,9 @@ Public Class ConsultarVFrecuentes
                 VisitaE.ExecuteNonQuery()
             End While
             dr.Close()
-            Cn.Close()
-            Cn1.Close()
         End If
+        Cn.Close()
+        Cn1.Close()
         Me.Close()
     End Sub
 
