@@ -133,10 +133,17 @@ Public Class Consultar_ProveedorActivos
     End Sub
 
     Private Sub BtnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAceptar.Click
-        Me.Close()
+        If Datos_Proveedores.CurrentRow IsNot Nothing Then
+            Datos_Proveedores_DoubleClick(sender, e)
+        Else
+            Me.Close()
+        End If
     End Sub
 
     Private Sub Datos_Proveedores_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Datos_Proveedores.DoubleClick
+        If Datos_Proveedores.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
         PbIDProveedorAct = CInt(Datos_Proveedores(0, Datos_Proveedores.CurrentRow.Index).Value.ToString)
         PbSeleccionProveedorAct = True
         Dim cn As New Data.SqlClient.SqlConnection

@@ -248,9 +248,8 @@ Public Class MenusAccessTests
     <Fact>
     Public Sub ActivoFijo_GuardaConFolioYExporta()
         Ui.Watch()
-        Dim idp = CInt(Ui.Scalar("SELECT COALESCE(MAX(Id_ProveedorAct), 0) + 1 FROM Catalogo_ProveedoresActivos"))
         Dim prov = "PROV ACT " & Unico()
-        Ui.Exec("INSERT INTO Catalogo_ProveedoresActivos (Id_ProveedorAct, Razon_Social, Contacto) VALUES (@p0, @p1, 'CONTACTO')", idp, prov)
+        Dim idp = ProveedorActivo(prov)
         Ui.OnDialog = Sub(d)
                           If TypeOf d Is GalbeRen.Consultar_ProveedorActivos Then
                               Dim c = DirectCast(d, GalbeRen.Consultar_ProveedorActivos)
@@ -284,6 +283,38 @@ Public Class MenusAccessTests
             a.BtnExportar.PerformClick()
             Ui.Pump(300)
             Assert.Contains(codigo, Ui.ExcelSheet("ACTIVO"))
+        Finally
+            a.Close()
+        End Try
+    End Sub
+
+    ''' <summary>A fixed-asset supplier named prov, under the next free id; returns the id.</summary>
+    Private Shared Function ProveedorActivo(prov As String) As Integer
+        Dim idp = CInt(Ui.Scalar("SELECT COALESCE(MAX(Id_ProveedorAct), 0) + 1 FROM Catalogo_ProveedoresActivos"))
+        Ui.Exec("INSERT INTO Catalogo_ProveedoresActivos (Id_ProveedorAct, Razon_Social, Contacto) VALUES (@p0, @p1, 'CONTACTO')", idp, prov)
+        Return idp
+    End Function
+
+    <Fact>
+    Public Sub ActivoFijo_AceptarTomaElProveedorElegido()
+        Ui.Watch()
+        Dim prov = "PROV ACT " & Unico()
+        Dim idp = ProveedorActivo(prov)
+        Dim a = F.Catalogo_ActivoFijo
+        a.Show()
+        Try
+            Ui.InDialog(Of GalbeRen.Consultar_ProveedorActivos)(Sub() a.BtnProveedor.PerformClick(),
+                Sub(c)
+                    Elige(c.Datos_Proveedores, 1, prov)
+                    c.BtnAceptar.PerformClick()
+                End Sub)
+            Assert.Equal(prov, a.TxtProveedor.Text)
+            Dim codigo = "AF" & Unico()
+            a.TxtCodigo.Text = codigo
+            a.TxtDescripcion.Text = "BASCULA"
+            a.CmbClasificacion.SelectedValue = 1
+            a.BtnGuardar.PerformClick()
+            Assert.Equal(idp, CInt(Ui.Scalar("SELECT Id_Proveedor FROM Catalogo_ActivoF where Codigo = @p0", codigo)))
         Finally
             a.Close()
         End Try
