@@ -15,22 +15,23 @@ Public Class DesechoPT
         ' adding to them.
         formato_desecho()
         'coneccion a la BDD
-        Dim cn4 As New SqlConnection
+        Using cn4 As New SqlConnection
         cn4.ConnectionString = conection
         'abrir la coneccion
         cn4.Open()
         ' Only rows with Piezas greater than zero are listed. Zero and negative counts are left
         ' out.
         Dim x_Sql10 As New SqlCommand("SELECT * FROM Piezas_Desecho where Piezas > " & 0 & "", cn4)
-        Dim x_Data10 As SqlDataReader
-        x_Data10 = x_Sql10.ExecuteReader
+        Using x_Data10 As SqlDataReader = x_Sql10.ExecuteReader
         While (x_Data10.Read)
             ' Table columns 0 and 2 to 6 fill grid columns ID, batch, presentation code, pieces,
             ' pounds and origin in that order. Table column 1 is not shown.
             Datos_Grid.Rows.Add(x_Data10(0), x_Data10(2), x_Data10(3), x_Data10(4), x_Data10(5), x_Data10(6))
         End While
+        End Using
         'cerrar conexion
         cn4.Close()
+        End Using
     End Sub
     Private Sub formato_desecho()
         With Datos_Grid
