@@ -53,6 +53,7 @@ Partial Public Class FormDestupado
         cmd1021B.Parameters.AddWithValue("@IdReciba", folio)
 
         Dim EstatusCorrida As Integer = cmd1021B.ExecuteScalar
+        conn6.Close()
 
 
         If EstatusCorrida = 0 Then
@@ -144,8 +145,8 @@ Partial Public Class FormDestupado
     ''' <summary>
     ''' Builds the next ripening folio as lote &amp; "-R" &amp; n. It reads column 2 of each bin row
     ''' for the receipt whose Id_Reciba equals LblFolio. If lote is 8 characters, "LOTE0001-R1" has
-    ''' "R" at position 10 and "1" at 11, so the result is "LOTE0001-R2". Only that one character is
-    ''' read as the number.
+    ''' "R" at position 10 and "1" at 11, so the result is "LOTE0001-R2". Everything from position 11
+    ''' on is read as the number.
     ''' </summary>
     Private Sub consulta_folioverde()
 
@@ -174,7 +175,7 @@ Partial Public Class FormDestupado
             vardato0 = Mid(folioVB, 10, 1)
 
             If vardato0 = "R" Then
-                GuardFolio = Mid(folioVB, 11, 1)
+                GuardFolio = Mid(folioVB, 11)
                 GuardFolio = GuardFolio + 1
                 FolioVerde = lote & "-R" & GuardFolio
                 vardato1 = 1
@@ -209,6 +210,8 @@ Partial Public Class FormDestupado
 
             LblFolio.Text = String.Format("{0:0000}", FolioProduccion)
         Loop
+        REDE1B.Close()
+        conn6.Close()
 
     End Sub
 #End Region
