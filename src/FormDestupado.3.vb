@@ -160,9 +160,10 @@ Partial Public Class FormDestupado
                     kgsMuestraD = reader(9).ToString
                 End While
                 coneccion.Close()
-                ' Only a bin whose Muestra column is 0 is returned to stock. Any other bin leaves
+                ' Only a bin whose Muestra column is 0 and whose lot is the selected lot row is
+                ' returned to stock. Any other bin leaves
                 ' the grids and database unchanged, and no message is shown.
-                If muestraD = 0 Then
+                If muestraD = 0 AndAlso Id_RecibaD = CInt(DatosLotes.Item(0, DatosLotes.CurrentRow.Index).Value) Then
                     Datos_Maduracion.Rows.Remove(Datos_Maduracion.CurrentRow)
                     ' Moves the bin back to the process-bin grid with its green kg and the sample
                     ' kg read from the database.
@@ -265,6 +266,7 @@ Partial Public Class FormDestupado
                     qry3.Parameters.AddWithValue("@LbsDeshidratacion", CDec(LblKgsDif.Text))
                     qry3.Parameters.AddWithValue("@PorcentajeDeshidratacion", CDec(LblPorcentajeDeshi.Text))
                     qry3.ExecuteNonQuery()
+                    coneccion2.Close()
                     ' Clears the entry boxes and reloads this form's lots before refreshing the
                     ' run list on the other form.
                     limpiacajascuerpo()

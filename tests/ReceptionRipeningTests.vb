@@ -115,6 +115,17 @@ Public Class ReceptionRipeningTests
         r.BtnAgregar.PerformClick()
     End Sub
 
+    ''' <summary>A reception with one bin of kg, closed, and its default instance dropped so that the next one
+    ''' opens afresh; returns its id.</summary>
+    Private Function ClosedReception(kg As String) As Integer
+        Dim r = NewReception()
+        AddBin(r, kg)
+        Dim id = CInt(r.LblFolio.Text)
+        r.Close()
+        F.FrmReciba2 = Nothing
+        Return id
+    End Function
+
     <Fact>
     Public Sub GuardarSavesTheReceptionHeaderWithANewLotAndOpensTheBody()
         Dim r = NewReception(False)
@@ -207,11 +218,7 @@ Public Class ReceptionRipeningTests
 
     <Fact>
     Public Sub ListingOpensAReceptionForEditingAndEditarUpdatesItsHeader()
-        Dim r = NewReception()
-        AddBin(r, "50")
-        Dim id = CInt(r.LblFolio.Text)
-        r.Close()
-        F.FrmReciba2 = Nothing
+        Dim id = ClosedReception("50")
         Dim l = F.FrmListadoRecepcion
         l.consulta_RecibaAvo()
         l.DatosRecibaAvo.CurrentCell = l.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = id).Cells(1)
@@ -315,6 +322,28 @@ Public Class ReceptionRipeningTests
         d.BtnRegresarBin.PerformClick()
         Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_BinCorrida WHERE Bin = @p0 AND Id_Lote = @p1", r.LblLote.Text & "-1", id)))
         Assert.Equal(0, CInt(Ui.Scalar("SELECT Estatus FROM Reciba WHERE Id_Reciba = @p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub RegresarWithAnotherLotSelectedLeavesTheBinsLotAsItWas()
+        Dim id2 = ClosedReception("30")
+        Dim r = NewReception()
+        Dim id = CInt(r.LblFolio.Text)
+        Dim d = RipenedRun(r)
+        Dim folio = CInt(d.LblFolio.Text)
+        ' The second reception's lot joins the run.
+        OnDialogOf(Of GalbeRen.FrmBuscar)(Sub(b) Pick(CStr(id2), 0))
+        d.BtnBuscarLote.PerformClick()
+        Rethrow()
+        d.BtmAgregarLote.PerformClick()
+        Assert.Equal(2, d.DatosLotes.RowCount)
+        Dim antes = CDec(Ui.Scalar("SELECT LbsMaduros FROM Detalle_CorridaLote WHERE Id_Lote = @p0 AND Folio_Corrida = @p1", id, folio))
+        ' The first lot's ripened bin is current while the second lot's row is selected.
+        d.Datos_Maduracion.CurrentCell = d.Datos_Maduracion.Item(0, 0)
+        d.DatosLotes.CurrentCell = d.DatosLotes.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = id2).Cells(1)
+        d.BtnRegresarBin.PerformClick()
+        Assert.Equal(antes, CDec(Ui.Scalar("SELECT LbsMaduros FROM Detalle_CorridaLote WHERE Id_Lote = @p0 AND Folio_Corrida = @p1", id, folio)))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_BinCorrida WHERE Bin = @p0 AND Id_Corrida = @p1", r.LblLote.Text & "-1", folio)))
     End Sub
 
     <Fact>
