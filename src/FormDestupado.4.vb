@@ -48,7 +48,7 @@ Partial Public Class FormDestupado
         Dim tcajas_calibre As Decimal = 0
         Dim total_cejes As Decimal = 0
 
-        Dim bcolor As Color = Color.FromArgb(0, 168, 208, 141)
+        Dim bcolor As Integer = RGB(168, 208, 141)
 
         Modulo.Producto = ""
 
@@ -60,6 +60,7 @@ Partial Public Class FormDestupado
         ' built. Both are reset before printing.
         InstanciaExcel.Cursor = Excel.XlMousePointer.xlWait
         InstanciaExcel.Interactive = False
+        Try
 
         Libro = InstanciaExcel.Workbooks.Add
 
@@ -125,6 +126,7 @@ Partial Public Class FormDestupado
 
         cn.ConnectionString = conection
         cn.Open()
+        Try
         cmd = New SqlCommand("SELECT * FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso  = @id_bin", cn)
         cmd.Parameters.AddWithValue("@id_bin", id_bin)
         record = cmd.ExecuteReader
@@ -133,7 +135,9 @@ Partial Public Class FormDestupado
         While record.Read()
             total_cantidad = record(3)
         End While
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
         x = x + 1
 
@@ -255,8 +259,10 @@ Partial Public Class FormDestupado
             .FitToPagesWide = 1
         End With
 
-        InstanciaExcel.Cursor = Excel.XlMousePointer.xlDefault
-        InstanciaExcel.Interactive = True
+        Finally
+            InstanciaExcel.Cursor = Excel.XlMousePointer.xlDefault
+            InstanciaExcel.Interactive = True
+        End Try
 
         ' SendKeys goes to the active Excel window, so the window must be visible and Interactive
         ' restored before it, or the print dialog gets no input.
