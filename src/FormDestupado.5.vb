@@ -135,11 +135,11 @@ Partial Public Class FormDestupado
 
         Dim conexionMuestrasCorrida As New SqlConnection
         conexionMuestrasCorrida.ConnectionString = Modulo.conection
-        conexionMuestrasCorrida.Open()
         ' CInt throws if LblFolio does not hold a number.
         Dim querysqlMuestrasCorrida As New SqlCommand("SELECT * FROM Detalle_CorridaLote WHERE Id_Lote  = @Id_Lote AND Folio_corrida = @Folio_corrida", conexionMuestrasCorrida)
         querysqlMuestrasCorrida.Parameters.AddWithValue("@Id_Lote", id_llegada)
         querysqlMuestrasCorrida.Parameters.AddWithValue("@Folio_corrida", CInt(LblFolio.Text))
+        conexionMuestrasCorrida.Open()
         Dim readerMuestrasCorrida As SqlDataReader = querysqlMuestrasCorrida.ExecuteReader
         ' Columns 9, 10 and 12 are read by position from SELECT *, so adding or reordering table
         ' columns shifts which values land here. If no row matches, all three stay 0. If several
