@@ -59,7 +59,8 @@ Partial Public Class FormDestupado
 
     Private Sub BtnExcel_Click(sender As Object, e As EventArgs) Handles BtnExcel.Click
         ' LblFolio must hold a whole number; CInt throws on empty or non-numeric text.
-        Dim FrmExcel As New FrmBinsProcesados(CInt(LblFolio.Text))
-        FrmExcel.ShowDialog()
+        Using FrmExcel As New FrmBinsProcesados(CInt(LblFolio.Text))
+            FrmExcel.ShowDialog()
+        End Using
     End Sub
 End Class
