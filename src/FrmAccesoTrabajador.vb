@@ -13,6 +13,7 @@ Public Class FrmAccesoTrabajador
         ' The second connection runs inserts while SQLleer still holds an open reader on Conexion;
         ' without MARS one connection cannot serve both.
         Dim Conexion2 As New SqlConnection
+        Try
         Conexion2.ConnectionString = conection
         Conexion2.Open()
 
@@ -161,8 +162,16 @@ Public Class FrmAccesoTrabajador
         PIDAccesoTrabajador = 0
         PbRegAcceso = True
 
-        Conexion.Close()
-        Conexion2.Close()
+        Finally
+            Conexion.Close()
+            Conexion2.Close()
+        End Try
+    End Sub
+
+    Private Sub FrmAccesoTrabajador_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Dim img As Image = PicActivo.Image
+        PicActivo.Image = Nothing
+        If img IsNot Nothing Then img.Dispose()
     End Sub
 
     Private Sub Temporizador_Tick(sender As Object, e As EventArgs) Handles Temporizador.Tick
