@@ -244,9 +244,9 @@ Public Class FrmAdicionReproceso2
             End If
         End With
         FechaLote = Format(DTPFechaLote.Value, "yyyy-MM-dd")
+        Dim conect As New SqlConnection
         Try
             CmbLote.Items.Clear()
-            Dim conect As New SqlConnection
             conect.ConnectionString = conection
             conect.Open()
             Dim cmd As SqlCommand = New SqlCommand(" select DPP.Formula,DPP.No_Batch,DPP.Id_DetallePresentacionProduccion from Produccion P  inner join Detalle_PresentacionesProduccion DPP on " &
@@ -261,6 +261,7 @@ Public Class FrmAdicionReproceso2
             End While
             conect.Close()
         Catch ex As Exception
+            conect.Close()
         End Try
     End Sub
 
@@ -630,7 +631,7 @@ Public Class FrmAdicionReproceso2
                     ' The implicit conversion follows the current culture. Non-numeric text throws
                     ' here, before anything is written.
                     Dim libras_capturadas As Decimal = txtcantidad.Text
-                    Dim piezas_capturadas As Decimal = txtpzas.Text
+                    Dim piezas_capturadas As Decimal = CInt(txtpzas.Text)
                     ' Both captured quantities must fit within what the selected row still has.
                     ' Example: a row with 120.5 lbs and 10 pieces left accepts 50 lbs and 4 pieces
                     ' and keeps 70.5 and 6. Once pounds reach 0 the row leaves the pending grid,
@@ -681,10 +682,9 @@ Public Class FrmAdicionReproceso2
                         Dim sql_conexionU As New SqlConnection
                         sql_conexionU.ConnectionString = conection
                         sql_conexionU.Open()
-                        ' Writes absolute values computed from the grid values read at the start
-                        ' of this click, not a subtraction done in SQL.
-                        Dim sql_comandoU As SqlCommand = New SqlCommand("UPDATE Detalle_TraspasosPTReproceso2 SET PiezasFaltantes  = " & VAR_KG_NUEVO_pz & "," &
-                                                                        " LibrasFaltantes  = " & VAR_KG_NUEVO & " where Id_DetalleTraspaso = " & Id_reproceso2 & "", sql_conexionU)
+                        ' Subtracts the captured amounts in SQL from the values stored now.
+                        Dim sql_comandoU As SqlCommand = New SqlCommand("UPDATE Detalle_TraspasosPTReproceso2 SET PiezasFaltantes  = PiezasFaltantes - " & piezas_capturadas & "," &
+                                                                        " LibrasFaltantes  = LibrasFaltantes - " & libras_capturadas & " where Id_DetalleTraspaso = " & Id_reproceso2 & "", sql_conexionU)
                         sql_comandoU.ExecuteNonQuery()
                         sql_conexionU.Close()
 
@@ -714,7 +714,7 @@ Public Class FrmAdicionReproceso2
                 ' typed by the user, since checking ChkDesecho enables the box.
                 If txtcantidad.Text <> "" And txtpzas.Text <> "" And Txtmotivo.Text <> "" Then
                     Dim libras_capturadas As Decimal = txtcantidad.Text
-                    Dim piezas_capturadas As Decimal = txtpzas.Text
+                    Dim piezas_capturadas As Decimal = CInt(txtpzas.Text)
                     If libras_capturadas <= kg_Nuevo And piezas_capturadas <= pzas Then
                         VAR_KG_NUEVO = kg_Nuevo - libras_capturadas
                         VAR_KG_NUEVO_pz = pzas - piezas_capturadas
@@ -751,8 +751,8 @@ Public Class FrmAdicionReproceso2
                         Dim sql_conexionU As New SqlConnection
                         sql_conexionU.ConnectionString = conection
                         sql_conexionU.Open()
-                        Dim sql_comandoU As SqlCommand = New SqlCommand("UPDATE Detalle_TraspasosPTReproceso2 SET PiezasFaltantes  = " & VAR_KG_NUEVO_pz & "," &
-                                                                        " LibrasFaltantes  = " & VAR_KG_NUEVO & " where Id_DetalleTraspaso = " & Id_reproceso2 & "", sql_conexionU)
+                        Dim sql_comandoU As SqlCommand = New SqlCommand("UPDATE Detalle_TraspasosPTReproceso2 SET PiezasFaltantes  = PiezasFaltantes - " & piezas_capturadas & "," &
+                                                                        " LibrasFaltantes  = LibrasFaltantes - " & libras_capturadas & " where Id_DetalleTraspaso = " & Id_reproceso2 & "", sql_conexionU)
                         sql_comandoU.ExecuteNonQuery()
                         sql_conexionU.Close()
 
@@ -998,6 +998,8 @@ Public Class FrmAdicionReproceso2
             End While
             conect.Close()
         Catch ex As Exception
+            LblIdMezcladora.Text = "-"
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 

@@ -651,7 +651,35 @@ Public Class ProductionTests
         Catalogs()
         Dim pe = NewRun()
         Dim mezcladora = AddBatch(pe, "B" & U)
-        ' A reprocess-2 transfer line, saved through FrmTraspasosPT as its pick of a source leaves it.
+        Dim detalle = TransferLine()
+        AssignTransferLine(detalle)
+        Ui.Messages.Clear()
+        Run(pe, "Button5_Click_2")
+        Assert.Contains("Informacion guardada correctamente", Ui.Messages)
+        Assert.Equal(4D, CDec(Ui.Scalar("SELECT Libras FROM Reproceso_AgregadoReproceso2 WHERE Id_DetalleTraspaso = @p0 AND Id_FolioProduccion = @p1", detalle, CInt(pe.LblFolio.Text))))
+        Assert.Equal(mezcladora, Id("SELECT Id_DetallePresentacionProduccion FROM Reproceso_AgregadoReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle))
+        Assert.Equal(2D, CDec(Ui.Scalar("SELECT LibrasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle)))
+    End Sub
+
+    <Fact>
+    Public Sub AdditionOfReprocessTwoTakesFromWhatTheLineHasNow()
+        Catalogs()
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        Dim detalle = TransferLine()
+        Dim libras = CDec(Ui.Scalar("SELECT LibrasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle))
+        Dim piezas = Id("SELECT PiezasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle)
+        ' Another workstation assigns 1 lb and 1 piece of the same line meanwhile.
+        AssignTransferLine(detalle, Sub() Ui.Exec("UPDATE Detalle_TraspasosPTReproceso2 SET LibrasFaltantes = LibrasFaltantes - 1, PiezasFaltantes = PiezasFaltantes - 1 WHERE Id_DetalleTraspaso = @p0", detalle))
+        Run(pe, "Button5_Click_2")
+        Assert.Contains("Informacion guardada correctamente", Ui.Messages)
+        Assert.Equal(libras - 5D, CDec(Ui.Scalar("SELECT LibrasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle)))
+        Assert.Equal(piezas - 3, Id("SELECT PiezasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle))
+    End Sub
+
+    ''' <summary>A reprocess-2 transfer line of the test formula, saved through FrmTraspasosPT as its pick of a
+    ''' source leaves it (10 lb and 5 pieces in stock, 6 taken); returns its Id_DetalleTraspaso.</summary>
+    Private Function TransferLine() As Integer
         Dim lote = (Today.Year Mod 10) & Today.DayOfYear.ToString("000") & U
         GalbeRen.Modulo.referencia = "REPROCESO 2"
         F.FrmListadoTraspasos.Show()
@@ -675,23 +703,23 @@ Public Class ProductionTests
         Finally
             F.FrmListadoTraspasos.Dispose()
         End Try
-        Dim detalle = Id("SELECT Id_DetalleTraspaso FROM Detalle_TraspasosPTReproceso2 WHERE Lote = @p0", lote)
+        Return Id("SELECT Id_DetalleTraspaso FROM Detalle_TraspasosPTReproceso2 WHERE Lote = @p0", lote)
+    End Function
+
+    ''' <summary>The FrmAdicionReproceso2 that the run's Button5 opens next assigns 4 lb and 2 pieces of the
+    ''' transfer line to batch B; meanwhile runs once the line is picked.</summary>
+    Private Sub AssignTransferLine(detalle As Integer, Optional meanwhile As Action = Nothing)
         OnEachDialog(Sub(d)
                          Dim a = DirectCast(d, GalbeRen.FrmAdicionReproceso2)
                          a.Datos_Reprocesos2.CurrentCell = a.Datos_Reprocesos2.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = detalle).Cells(0)
                          Run(a, "Datos_Reprocesos2_Click")
+                         If meanwhile IsNot Nothing Then meanwhile()
                          a.txtcantidad.Text = "4"
                          a.txtpzas.Text = "2"
                          a.CmbLote.SelectedItem = "B" & U
                          a.BtnAgregar.PerformClick()
                          a.Close()
                      End Sub)
-        Ui.Messages.Clear()
-        Run(pe, "Button5_Click_2")
-        Assert.Contains("Informacion guardada correctamente", Ui.Messages)
-        Assert.Equal(4D, CDec(Ui.Scalar("SELECT Libras FROM Reproceso_AgregadoReproceso2 WHERE Id_DetalleTraspaso = @p0 AND Id_FolioProduccion = @p1", detalle, CInt(pe.LblFolio.Text))))
-        Assert.Equal(mezcladora, Id("SELECT Id_DetallePresentacionProduccion FROM Reproceso_AgregadoReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle))
-        Assert.Equal(2D, CDec(Ui.Scalar("SELECT LibrasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle)))
     End Sub
 
     <Fact>
