@@ -216,6 +216,7 @@ Public Class FrmAjusteIngredientesMezcladoras
             ' connection busy until it is closed. This outer connection and its reader stay open
             ' for the whole loop over production runs.
             Dim Hijo As SqlConnection = New SqlConnection
+            Try
             Dim OrderNo As SqlCommand
             Dim Lector As SqlDataReader
             Dim NumeroIngredientesLote_Productos, Cont, Cont2 As Integer
@@ -283,7 +284,7 @@ Public Class FrmAjusteIngredientesMezcladoras
 
                 Fila = Fila + 2
 
-                Dim Hijo_DetallePresentacionesProduccion As SqlConnection = New SqlConnection
+                Using Hijo_DetallePresentacionesProduccion As SqlConnection = New SqlConnection
                 Dim OrderNo_DetallePresentacionesProduccion As SqlCommand
                 Dim Lector_DetallePresentacionesProduccion As SqlDataReader
 
@@ -359,7 +360,7 @@ Public Class FrmAjusteIngredientesMezcladoras
                     Hoja_DetalleIngredientesXMezcladora.Rows(Fila - 1 & ":" & Fila).Copy
                     Hoja_GeneralIngredientesXMezcladora.Rows(Fila - 1 & ":" & Fila).PasteSpecial
 
-                    Dim Hijo_FormulasDetalle As SqlConnection = New SqlConnection
+                    Using Hijo_FormulasDetalle As SqlConnection = New SqlConnection
                     Dim OrderNo_FormulasDetalle As SqlCommand
                     Dim Lector_FormulasDetalle As SqlDataReader
 
@@ -379,7 +380,7 @@ Public Class FrmAjusteIngredientesMezcladoras
                         NombreIngrediente = Lector_FormulasDetalle(6)
                         CodigoInternoIngrediente = Lector_FormulasDetalle(12)
 
-                        Dim Hijo_LotificacionProducto As SqlConnection = New SqlConnection
+                        Using Hijo_LotificacionProducto As SqlConnection = New SqlConnection
                         Dim OrderNo_LotificacionProducto As SqlCommand
                         Dim Lector_LotificacionProducto As SqlDataReader
 
@@ -398,7 +399,7 @@ Public Class FrmAjusteIngredientesMezcladoras
                             ' 1 shades the row below so ingredients split over several lots stand
                             ' out. If the count query returns no row, the value from the previous
                             ' iteration is kept.
-                            Dim Hijo_ContadoLotificacionProducto As SqlConnection = New SqlConnection
+                            Using Hijo_ContadoLotificacionProducto As SqlConnection = New SqlConnection
                             Dim OrderNo_ContadoLotificacionProducto As SqlCommand
                             Dim Lector_ContadoLotificacionProducto As SqlDataReader
 
@@ -414,6 +415,7 @@ Public Class FrmAjusteIngredientesMezcladoras
                                 NumeroIngredientesLote_Productos = Lector_ContadoLotificacionProducto(0)
                             Loop
                             Hijo_ContadoLotificacionProducto.Close()
+                            End Using
 
                             ' Needed pounds are the mixer weight times the formula percentage,
                             ' rounded to 2 decimals with midpoints going away from zero. Example:
@@ -544,8 +546,10 @@ Public Class FrmAjusteIngredientesMezcladoras
                             End If
                         Loop
                         Hijo_LotificacionProducto.Close()
+                        End Using
                     Loop
                     Hijo_FormulasDetalle.Close()
+                    End Using
 
                     ' DefaultView.ToTable returns a new sorted table that replaces the variable,
                     ' with the same columns. DataTable string sorting is case-insensitive by
@@ -635,6 +639,7 @@ Public Class FrmAjusteIngredientesMezcladoras
                     ' range is NumeroFilas + 1 rows tall, matching the array. Values land in B, F,
                     ' G, H, I, J and L, the top-left cells of the merged areas, matching the
                     ' Detalle column layout.
+                    If NumeroFilas >= 0 Then
                     Hoja_GeneralIngredientesXMezcladora.Range("B" & Fila_Inicio_DetalleIngredientesXMezcladora & ":" & "B" & Fila_Inicio_DetalleIngredientesXMezcladora + NumeroFilas).Value = Result
                     Hoja_GeneralIngredientesXMezcladora.Range("F" & Fila_Inicio_DetalleIngredientesXMezcladora & ":" & "F" & Fila_Inicio_DetalleIngredientesXMezcladora + NumeroFilas).Value = Result2
                     Hoja_GeneralIngredientesXMezcladora.Range("G" & Fila_Inicio_DetalleIngredientesXMezcladora & ":" & "G" & Fila_Inicio_DetalleIngredientesXMezcladora + NumeroFilas).Value = Valor_Adicional_Porcentaje
@@ -643,6 +648,7 @@ Public Class FrmAjusteIngredientesMezcladoras
                     Hoja_GeneralIngredientesXMezcladora.Range("I" & Fila_Inicio_DetalleIngredientesXMezcladora & ":" & "I" & Fila_Inicio_DetalleIngredientesXMezcladora + NumeroFilas).Value = Valor_LibrasAjuste
                     Hoja_GeneralIngredientesXMezcladora.Range("J" & Fila_Inicio_DetalleIngredientesXMezcladora & ":" & "J" & Fila_Inicio_DetalleIngredientesXMezcladora + NumeroFilas).Value = Valor_LibrasProceso
                     Hoja_GeneralIngredientesXMezcladora.Range("L" & Fila_Inicio_DetalleIngredientesXMezcladora & ":" & "L" & Fila_Inicio_DetalleIngredientesXMezcladora + NumeroFilas).Value = Valor_KilosProceso
+                    End If
 
                     Hoja_GeneralIngredientesXMezcladora.Range(Hoja_GeneralIngredientesXMezcladora.Cells(Fila_Inicio_DetalleIngredientesXMezcladora, 2), Hoja_GeneralIngredientesXMezcladora.Cells(Fila_Inicio_DetalleIngredientesXMezcladora + NumeroFilas, 13)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
                     Hoja_GeneralIngredientesXMezcladora.Range(Hoja_GeneralIngredientesXMezcladora.Cells(Fila_Inicio_DetalleIngredientesXMezcladora, 2), Hoja_GeneralIngredientesXMezcladora.Cells(Fila_Inicio_DetalleIngredientesXMezcladora + NumeroFilas, 13)).Cells.HorizontalAlignment = Excel.Constants.xlCenter
@@ -655,6 +661,7 @@ Public Class FrmAjusteIngredientesMezcladoras
                     Fila = Fila + 2
                 Loop
                 Hijo_DetallePresentacionesProduccion.Close()
+                End Using
 
                 ' Leaves two blank rows between runs on the Detalle and General sheets.
                 Fila = Fila + 2
@@ -719,9 +726,11 @@ Public Class FrmAjusteIngredientesMezcladoras
                     Cont2 = Cont2 + 1
                 Next
 
+                If NumeroFilas2 >= 0 Then
                 Hoja_TotalIngredientesXFecha.Range("B" & Fila_Inicio_GeneralIngredientesXMezcladora & ":" & "B" & Fila_Inicio_GeneralIngredientesXMezcladora + NumeroFilas2).Value = Result
                 Hoja_TotalIngredientesXFecha.Range("F" & Fila_Inicio_GeneralIngredientesXMezcladora & ":" & "F" & Fila_Inicio_GeneralIngredientesXMezcladora + NumeroFilas2).Value = Result2
                 Hoja_TotalIngredientesXFecha.Range("G" & Fila_Inicio_GeneralIngredientesXMezcladora & ":" & "J" & Fila_Inicio_GeneralIngredientesXMezcladora + NumeroFilas2).Value = Valor_Porcentaje_Ingrediente_Total_Produccion
+                End If
 
                 Hoja_TotalIngredientesXFecha.Range(Hoja_TotalIngredientesXFecha.Cells(Fila_Inicio_GeneralIngredientesXMezcladora - 1, 2), Hoja_TotalIngredientesXFecha.Cells(Fila_Inicio_GeneralIngredientesXMezcladora + NumeroFilas2, 10)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
                 Hoja_TotalIngredientesXFecha.Range(Hoja_TotalIngredientesXFecha.Cells(Fila_Inicio_GeneralIngredientesXMezcladora - 1, 2), Hoja_TotalIngredientesXFecha.Cells(Fila_Inicio_GeneralIngredientesXMezcladora + NumeroFilas2, 10)).Cells.HorizontalAlignment = Excel.Constants.xlCenter
@@ -812,10 +821,12 @@ Public Class FrmAjusteIngredientesMezcladoras
 
             Fila_Inicio_GeneralIngredientesXMezcladora = Fila_Inicio_GeneralIngredientesXMezcladora + 1
 
+            If NumeroFilas3 >= 0 Then
             Hoja_TotalIngredientesXFecha.Range("B" & Fila_Inicio_GeneralIngredientesXMezcladora & ":" & "B" & Fila_Inicio_GeneralIngredientesXMezcladora + NumeroFilas3).Value = Result
             Hoja_TotalIngredientesXFecha.Range("F" & Fila_Inicio_GeneralIngredientesXMezcladora & ":" & "F" & Fila_Inicio_GeneralIngredientesXMezcladora + NumeroFilas3).Value = Result2
 
             Hoja_TotalIngredientesXFecha.Range("G" & Fila_Inicio_GeneralIngredientesXMezcladora & ":" & "J" & Fila_Inicio_GeneralIngredientesXMezcladora + NumeroFilas3).Value = Valor_Porcentaje_Ingrediente_Total_Produccion
+            End If
 
             Hoja_TotalIngredientesXFecha.Range(Hoja_TotalIngredientesXFecha.Cells(Fila_Inicio_GeneralIngredientesXMezcladora - 1, 2), Hoja_TotalIngredientesXFecha.Cells(Fila_Inicio_GeneralIngredientesXMezcladora + NumeroFilas3, 10)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
             Hoja_TotalIngredientesXFecha.Range(Hoja_TotalIngredientesXFecha.Cells(Fila_Inicio_GeneralIngredientesXMezcladora - 1, 2), Hoja_TotalIngredientesXFecha.Cells(Fila_Inicio_GeneralIngredientesXMezcladora + NumeroFilas3, 10)).Cells.HorizontalAlignment = Excel.Constants.xlCenter
@@ -867,6 +878,11 @@ Public Class FrmAjusteIngredientesMezcladoras
 
             App.Cursor = Excel.XlMousePointer.xlDefault 'Volvemos a poner el cursor por defecto
             App.Interactive = True
+            Finally
+                Hijo.Close()
+                App.Cursor = Excel.XlMousePointer.xlDefault
+                App.Interactive = True
+            End Try
         Else
             ' Shown when the start date is after the end date; nothing else happens.
             MsgBox("Rango de Fechas Incorrecto", vbInformation)

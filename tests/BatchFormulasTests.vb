@@ -259,6 +259,23 @@ Public Class BatchFormulasTests
     End Sub
 
     <Fact>
+    Public Sub AjusteIngredientesMezcladoras_SinMezcladorasConservaLosEncabezados()
+        ' A run saved on a day with no mixer batch added to it.
+        Dim dia = New Date(2001, 1, 10)
+        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Estatus_Paletizado, Tipo_Proceso) VALUES (@p0, @p1, 'SIN PROCESAR', 'PRODUCCION')", CInt(Date.Now.ToString("HHmmssf")), dia)
+        Dim aj = F.FrmAjusteIngredientesMezcladoras
+        aj.Show()
+        Ui.Pump()
+        aj.DTPFechaInicio.Value = dia
+        aj.DTPFechaFin.Value = dia
+        Run(aj, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("TOTAL INGREDIENTES")
+        Assert.Contains("Total Libras Necesarias", hoja)
+        Assert.DoesNotContain("#N/A", hoja)
+    End Sub
+
+    <Fact>
     Public Sub ReporteFormulas_ExportaCadaFormulaConSusComponentes()
         Dim prod = "TOMATE " & U
         Dim idp = Producto(prod)
