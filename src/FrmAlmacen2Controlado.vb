@@ -74,6 +74,27 @@ Public Class FrmAlmacen2Controlado
         DTPFechaFin.Value = Today
         Label1.Focus()
     End Sub
+    ''' <summary>
+    ''' Adds MaterialNecesario to the row of NombreMaterial, or adds a new row for it.
+    ''' </summary>
+    Private Sub AgregarMaterial(Tabla As DataTable)
+        Dim bandera As Boolean = False
+        For Each otherRow As DataRow In Tabla.Rows
+            If otherRow("NombreMaterial").ToString = NombreMaterial Then
+                otherRow.SetField(Of Decimal)("CantidadMaterial", otherRow.Field(Of Decimal)("CantidadMaterial") + MaterialNecesario)
+                bandera = True
+                Exit For
+            End If
+        Next
+        If bandera = False Then
+            Dim filita As DataRow = Tabla.NewRow
+            filita("CodigoInternoMaterial") = CodigoInternoMaterial
+            filita("NombreMaterial") = NombreMaterial
+            filita("CantidadMaterial") = MaterialNecesario
+            filita("UnidadMaterial") = UnidadMaterial
+            Tabla.Rows.Add(filita)
+        End If
+    End Sub
     Private Sub FrmAlmacen2Controlado_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Limpiar()
     End Sub
@@ -192,6 +213,7 @@ Public Class FrmAlmacen2Controlado
             Dim cn As New SqlConnection
             cn.ConnectionString = conection
             cn.Open()
+            Try
             ' Outer loop: one row per production presentation of type PRODUCCION in the range,
             ' ordered by Id. Everything below accumulates into the two tables for each of these
             ' rows.
@@ -247,8 +269,7 @@ Public Class FrmAlmacen2Controlado
                         Dim lineaR7 As SqlDataReader = cmd15.ExecuteReader
                         ' Each matching lot row updates IngredienteNecesarioLB, and the next row
                         ' works from that updated value, so several rows compound. A row whose
-                        ' AdicionCantidad is not "SI" still adds whatever SumarAjusteLibras held
-                        ' from an earlier row of this ingredient, or zero for the first.
+                        ' AdicionCantidad is not "SI" adds nothing.
                         While lineaR7.Read = True
                             AdicionCantidad = lineaR7.Item(10)
                             AjusteLbs = lineaR7.Item(11)
@@ -261,9 +282,9 @@ Public Class FrmAlmacen2Controlado
                                 ' LibrasNecesarias equals AjusteLbs, LibrasOriginal is zero and
                                 ' the Decimal division throws.
                                 CalcularLibras = (CDec(IngredienteNecesarioLB) * CDec(AjusteLbs)) / CDec(LibrasOriginal)
-                                SumarAjusteLibras = CDec(CDec(IngredienteNecesarioLB) + CDec(CalcularLibras))
+                                SumarAjusteLibras = CDec(CalcularLibras)
+                                IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                             End If
-                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                         End While
                         cn6.Close()
                     End If
@@ -474,9 +495,9 @@ Public Class FrmAlmacen2Controlado
                                 If AdicionCantidad = "SI" Then
                                     LibrasOriginal = CDec(CDec(LibrasNecesarias) - CDec(AjusteLbs))
                                     CalcularLibras = (CDec(IngredienteNecesarioLB) * CDec(AjusteLbs)) / CDec(LibrasOriginal)
-                                    SumarAjusteLibras = CDec(CDec(IngredienteNecesarioLB) + CDec(CalcularLibras))
+                                    SumarAjusteLibras = CDec(CalcularLibras)
+                                    IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                 End If
-                                IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                             End While
                             cn11.Close()
                         End If
@@ -679,6 +700,7 @@ Public Class FrmAlmacen2Controlado
                         Else
                             MaterialNecesario = CInt(Pzas_Envazadas_R2 * 1)
                         End If
+                        AgregarMaterial(TablaMateriales)
                     End While
                     cn33.Close()
                 End While
@@ -725,12 +747,19 @@ Public Class FrmAlmacen2Controlado
                         Else
                             MaterialNecesario = CInt(Pzas_Envazadas_R2_SM * 1)
                         End If
+                        AgregarMaterial(TablaMateriales)
                     End While
                     cn23.Close()
                 End While
                 cn22.Close()
             End While
             cn.Close()
+            Catch
+                App.Cursor = Excel.XlMousePointer.xlDefault
+                App.Interactive = True
+                cn.Close()
+                Throw
+            End Try
             'ORDENAR ALFABETICAMENTE TABLA DE INGREDIENTES
             TablaIngredientes.DefaultView.Sort = "NombreIngrediente ASC"
             TablaIngredientes = TablaIngredientes.DefaultView.ToTable
@@ -838,9 +867,9 @@ Public Class FrmAlmacen2Controlado
                 sheet.Range(sheet.Cells(FilaExcel + FilasTablaMateriales + 4, 12), sheet.Cells(FilaExcel + FilasTablaMateriales + 4, 13)).Font.ColorIndex = TamanoColumna
                 sheet.Cells(FilaExcel + FilasTablaMateriales + 4, 14) = TotalPiezasReproceso1
 
-                ' In this branch the sign-off row is computed from the materials count, with the
-                ' same offset as the totals row.
-                FilaExcel = FilaExcel + FilasTablaMateriales + 4
+                ' In this branch the sign-off row is computed from the materials count, four rows
+                ' below the totals row.
+                FilaExcel = FilaExcel + FilasTablaMateriales + 8
                 sheet.Cells(FilaExcel, 11) = "Verificó"
                 sheet.Range(sheet.Cells(FilaExcel, 11), sheet.Cells(FilaExcel, 14)).Font.Bold = True
                 sheet.Range(sheet.Cells(FilaExcel - 1, 11), sheet.Cells(FilaExcel - 1, 14)).Borders(Excel.XlBordersIndex.xlEdgeBottom).LineStyle = Excel.XlLineStyle.xlContinuous

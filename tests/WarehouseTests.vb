@@ -558,18 +558,7 @@ Public Class WarehouseTests
     Public Sub Almacen2Controlado_IngredientesYMaterialesDeLaProduccion()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
-        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
-        Dim ing = Producto("ACHIOTE " & U)
-        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F2" & U)
-        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "F2" & U))
-        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 40)", ing, formula)
-        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Tapa " & U, "T" & U)
-        Dim tapa = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Tapa " & U))
-        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Tipo_Proceso) VALUES (@p0, @p1, 'PRODUCCION')", folio, fecha)
-        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, @p1, @p2, 200, @p3)", folio, formula, U, fecha)
-        Dim dpp = CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", U))
-        Ui.Exec("INSERT INTO Detalle_PresentacionesPiezas (Id_PresentacionProduccion, PiezasEnviadas, Presentacion, Fecha) VALUES (@p0, 120, '8 ONZAS', @p1)", dpp, fecha)
-        Ui.Exec("INSERT INTO Lotificacion_Materiales (Id_Producto, Producto, Id_PresentacionPiezas) VALUES (@p0, @p1, (SELECT Id_DetallePresentacionPiezas FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = @p2))", tapa, "Tapa " & U, dpp)
+        ProduccionAlmacen2(fecha)
         Dim r = F.FrmAlmacen2Controlado
         r.Show()
         r.DTPFechaInicio.Value = fecha.AddDays(1)
@@ -585,6 +574,45 @@ Public Class WarehouseTests
         Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "120" & vbTab & "PIEZAS", hoja)
         Assert.Contains("Total Piezas Envasadas" & vbTab & vbTab & "120", hoja)
     End Sub
+    <Fact>
+    Public Sub Almacen2Controlado_AjusteDeLibrasSumaSoloElExcedente()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim ids = ProduccionAlmacen2(fecha)
+        Dim ing = ids(0), formula = ids(1), dpp = ids(2)
+        ' The batch's 80 lb of the ingredient, and FrmLotes' adjustment of it to 100 lb (20 lb more).
+        Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 80, 80, 0, 'INGREDIENTE', @p2, @p3, 'NO', 0, @p4)", U, ing, "ACHIOTE " & U, formula, dpp)
+        Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 100, 0, 100, 'INGREDIENTE', @p2, @p3, 'SI', 20, @p4)", U, ing, "ACHIOTE " & U, formula, dpp)
+        Dim r = F.FrmAlmacen2Controlado
+        r.Show()
+        r.DTPFechaInicio.Value = fecha
+        r.DTPFechaFin.Value = fecha
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("ALMAC")
+        Assert.Contains("C" & U & vbTab & "ACHIOTE " & U & vbTab & vbTab & vbTab & "100" & vbTab & "45.3593", hoja)
+        ' The sign-off goes below the totals row, which keeps its reprocess pieces.
+        Dim totales = hoja.Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("Total Piezas Envasadas"))
+        Assert.DoesNotContain("Verific", totales)
+        Assert.Contains("Total Piezas Reproceso", totales)
+    End Sub
+    ''' <summary>A production run on fecha: a 40 % one-ingredient formula (ACHIOTE), its 200 lb batch with
+    ''' 120 pieces sent, and one cap a piece; returns {ingredient id, formula id, batch id}.</summary>
+    Private Function ProduccionAlmacen2(fecha As Date) As Integer()
+        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
+        Dim ing = Producto("ACHIOTE " & U)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F2" & U)
+        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "F2" & U))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 40)", ing, formula)
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Tapa " & U, "T" & U)
+        Dim tapa = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Tapa " & U))
+        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Tipo_Proceso) VALUES (@p0, @p1, 'PRODUCCION')", folio, fecha)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, @p1, @p2, 200, @p3)", folio, formula, U, fecha)
+        Dim dpp = CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", U))
+        Ui.Exec("INSERT INTO Detalle_PresentacionesPiezas (Id_PresentacionProduccion, PiezasEnviadas, Presentacion, Fecha) VALUES (@p0, 120, '8 ONZAS', @p1)", dpp, fecha)
+        Ui.Exec("INSERT INTO Lotificacion_Materiales (Id_Producto, Producto, Id_PresentacionPiezas) VALUES (@p0, @p1, (SELECT Id_DetallePresentacionPiezas FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = @p2))", tapa, "Tapa " & U, dpp)
+        Return {ing, formula, dpp}
+    End Function
     ''' <summary>A lot in an older year's database (BD_GalbeRen22 or BD_GalbeRen): a 40 % one-ingredient formula,
     ''' its presentation, batch and packing, and one packing material; returns the batch id.</summary>
     Private Function LoteAnterior(db As String, fecha As Date) As Integer
