@@ -72,6 +72,7 @@ Public Class FrmAlmacenes
 
         ' Loads the selected row into the fields. LblFolio then holds the id that Editar and
         ' Eliminar act on.
+        If Datos_Almacenes.CurrentRow Is Nothing OrElse Datos_Almacenes.CurrentRow.IsNewRow Then Exit Sub
         Dim id As Integer = (Datos_Almacenes.Item(0, Datos_Almacenes.CurrentRow.Index).Value.ToString)
         LblFolio.Text = String.Format("{0:000}", id)
         TxtNombreAlmacen.Text = (Datos_Almacenes.Item(1, Datos_Almacenes.CurrentRow.Index).Value.ToString)
@@ -101,6 +102,7 @@ Public Class FrmAlmacenes
         Dim r As New SqlClient.SqlCommand("SELECT count(*) FROM Catalogo_Almacenes where Id_Almacen = @id", conn)
         r.Parameters.AddWithValue("@id", LblFolio.Text)
         Dim found As Integer = CInt(r.ExecuteScalar())
+        conn.Close()
         If found = 0 Then
             MsgBox("No se ha seleccionado registro para eliminar", MsgBoxStyle.OkCancel)
         Else
@@ -131,6 +133,7 @@ Public Class FrmAlmacenes
         Dim r As New SqlClient.SqlCommand("SELECT count(*) FROM Catalogo_Almacenes where Id_Almacen = @id", conn)
         r.Parameters.AddWithValue("@id", LblFolio.Text)
         Dim found As Integer = CInt(r.ExecuteScalar())
+        conn.Close()
         If found = 0 Then
             MsgBox("No se ha seleccionado registro para modificar", MsgBoxStyle.OkCancel)
         Else
