@@ -165,6 +165,8 @@ Public Class FrmBinsProcesados
 
         Dim localConexionStr = New SqlClient.SqlConnection
         localConexionStr.ConnectionString = conection
+        Dim LbsTotVerdePeso As New Decimal
+        Try
         localConexionStr.Open()
 
         ' For bins that came back through a run return, the chamber is taken from a reception row
@@ -188,11 +190,8 @@ Public Class FrmBinsProcesados
 	                where Id_Corrida = @folio", localConexionStr)
         localSqlCmd.Parameters.AddWithValue("@folio", _folio)
 
-        ' Errors from opening or executing the query are raised outside the Try and are not caught
-        ' below.
+        ' Errors from opening or executing the query are caught below.
         Dim localSqlReader As SqlClient.SqlDataReader = localSqlCmd.ExecuteReader()
-        Dim LbsTotVerdePeso As New Decimal
-        Try
 
             While localSqlReader.Read
                 hoja.Cells(g, 2) = localSqlReader(0)
@@ -204,8 +203,8 @@ Public Class FrmBinsProcesados
                 hoja.Range(hoja.Cells(g, 10), hoja.Cells(g, 11)).Merge()
                 hoja.Range(hoja.Cells(g, 2), hoja.Cells(g, 11)).HorizontalAlignment = -4108
 
-                ' A NULL LbsVerdes throws here. The Catch below then stops the loop, leaving the
-                ' rows and total read so far.
+                ' A NULL LbsVerdes throws here. The Catch below then stops the loop and the sheet
+                ' is not sent to print.
                 LbsTotVerdePeso += localSqlReader(2)
 
                 ' Every row of one run carries the same run date, so keeping the last one is
@@ -223,8 +222,15 @@ Public Class FrmBinsProcesados
 
         localConexionStr.Close()
 
+        If DatosBin <> String.Empty Then
+            app.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+            app.Interactive = True
+            MessageBox.Show(DatosBin)
+            Exit Sub
+        End If
+
         'TOTAL DEL PESO
-        hoja.Cells(10, 6) = FechaCorrida
+        If FechaCorrida <> Date.MinValue Then hoja.Cells(10, 6) = FechaCorrida
         hoja.Cells(11, 6) = LbsTotVerdePeso
 
         ' With no bins, g - 1 is the heading row 13, so only the fixed block gets borders.
