@@ -73,9 +73,9 @@ Public Class FrmBuscarConfiguracion
         BuscarRegistros = consultar.ExecuteScalar.ToString
         resultados = BuscarRegistros
 
+        Call formato_configuraciones()
         'Sino hay resultados, no busca
         If resultados <> 0 Then
-            Call formato_configuraciones()
 
             ' The prefix match means an empty box lists every route.
             consultar = New SqlCommand("SELECT * FROM Rec_Rutas WHERE Nombre_Ruta LIKE @Nombre_Ruta + '%'", conexion)
@@ -94,6 +94,7 @@ Public Class FrmBuscarConfiguracion
     Private Sub Datos_Rutas_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles Datos_Rutas.DoubleClick
         ' Column 0 is the hidden CLAVE column holding the route key, and column 1 is the name.
         ' Both are read from the current row, so a row must be selected.
+        If Datos_Rutas.CurrentRow Is Nothing Then Exit Sub
         FrmConfiguracionRutas.TxtNombreRecorrido.Text = CStr(Datos_Rutas.Item(1, Datos_Rutas.CurrentRow.Index).Value)
         codigopresentacion = CStr(Datos_Rutas.Item(0, Datos_Rutas.CurrentRow.Index).Value)
         ' CInt fails unless the stored key is numeric.

@@ -421,4 +421,23 @@ Public Class MenusAccessTests
         Assert.Equal("PORTON " & cod, CStr(rep.Datos_Recorridos.Rows(0).Cells(2).Value))
         rep.Close()
     End Sub
+
+    <Fact>
+    Public Sub Rutas_BuscarSinCoincidenciaVaciaLaLista()
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Rec_Rutas (Nombre_Ruta) VALUES (@p0)", "RUTA " & Unico())
+        Dim r = F.FrmConfiguracionRutas
+        r.Show()
+        Try
+            Ui.InDialog(Of GalbeRen.FrmBuscarConfiguracion)(Sub() r.BtnBuscarRuta.PerformClick(),
+                Sub(b)
+                    b.TxtRuta.Text = "SIN RUTA " & Unico()
+                    Assert.Equal(0, b.Datos_Rutas.Rows.Count)
+                    Raise(b, "Datos_Rutas_DoubleClick")
+                End Sub)
+            Assert.Equal("", r.TxtNombreRecorrido.Text)
+        Finally
+            r.Close()
+        End Try
+    End Sub
 End Class
