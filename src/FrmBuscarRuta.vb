@@ -5,6 +5,7 @@ Public Class FrmBuscarRuta
         Dim conn As New SqlConnection()
         conn.ConnectionString = conection
         conn.Open()
+        Try
         Dim dr As SqlDataReader
         formato_pcontrol()
         Dim cmd As SqlCommand = New SqlCommand("SELECT COUNT(*) FROM Rec_PuntosControl", conn)
@@ -23,7 +24,9 @@ Public Class FrmBuscarRuta
             ' No row looks chosen until the user clicks one.
             Datos_Rutas.ClearSelection()
         End If
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
     End Sub
     Private Sub formato_pcontrol()
         ' Clearing the columns also drops all rows. The column order must match the Rows.Add
@@ -46,6 +49,7 @@ Public Class FrmBuscarRuta
         Dim conn As New SqlConnection()
         conn.ConnectionString = conection
         conn.Open()
+        Try
         Dim dr As SqlDataReader
         Dim cmd As SqlCommand = New SqlCommand("SELECT COUNT(*) FROM Registro", conn)
         Dim result As Integer = CInt((cmd.ExecuteScalar().ToString))
@@ -59,7 +63,9 @@ Public Class FrmBuscarRuta
             End While
             dr.Close()
         End If
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
         consultar_rutas()
         TxtUbicacion.Focus()
     End Sub
@@ -69,6 +75,7 @@ Public Class FrmBuscarRuta
     End Sub
 
     Private Sub BtnCancelar_Click(sender As System.Object, e As System.EventArgs) Handles BtnCancelar.Click
+        PbSeleccionPCntrol = False
         Me.Close()
     End Sub
 
@@ -98,6 +105,7 @@ Public Class FrmBuscarRuta
         Dim conn As New SqlConnection()
         conn.ConnectionString = conection
         conn.Open()
+        Try
         Dim dr As SqlDataReader
         Dim nombre As String = TxtUbicacion.Text
         ' This is a prefix match: typing "NOR" finds names starting with NOR. Empty text matches
@@ -119,7 +127,9 @@ Public Class FrmBuscarRuta
             dr.Close()
             Datos_Rutas.ClearSelection()
         End If
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
     End Sub
 
 

@@ -40,6 +40,17 @@ Public Class MenusAccessTests
         Return CInt(Ui.Scalar("SELECT Id_Trabajador FROM Catalogo_Trabajadores where Nombre = @p0", nombre))
     End Function
 
+    ''' <summary>Adds the control point PORTON cod through FrmCatalogoUbicaciones, as its Guardar does; returns its id.</summary>
+    Private Shared Function NuevoPunto(cod As String) As Integer
+        Using pc As New GalbeRen.FrmCatalogoUbicaciones
+            pc.Show()
+            pc.TxtCodigo.Text = cod
+            pc.TxtNombre.Text = "PORTON " & cod
+            pc.BtnGuardar.PerformClick()
+        End Using
+        Return CInt(Ui.Scalar("SELECT Id_PuntoControl FROM Rec_PuntosControl where Codigo = @p0", cod))
+    End Function
+
     <Fact>
     Public Sub Menu_AbreLasPantallasDeLaParteYMuestraLaBase()
         Ui.Watch()
@@ -366,13 +377,7 @@ Public Class MenusAccessTests
     Public Sub Rutas_GuardaLaRutaLaRecargaYLaReporta()
         Ui.Watch()
         Dim cod = "PC" & Unico(), ruta = "RUTA " & Unico()
-        Using pc As New GalbeRen.FrmCatalogoUbicaciones
-            pc.Show()
-            pc.TxtCodigo.Text = cod
-            pc.TxtNombre.Text = "PORTON " & cod
-            pc.BtnGuardar.PerformClick()
-        End Using
-        Dim idpc = CInt(Ui.Scalar("SELECT Id_PuntoControl FROM Rec_PuntosControl where Codigo = @p0", cod))
+        Dim idpc = NuevoPunto(cod)
         Ui.OnDialog = Sub(d)
                           If TypeOf d Is GalbeRen.FrmBuscarRuta Then
                               Dim b = DirectCast(d, GalbeRen.FrmBuscarRuta)
@@ -436,6 +441,26 @@ Public Class MenusAccessTests
                     Raise(b, "Datos_Rutas_DoubleClick")
                 End Sub)
             Assert.Equal("", r.TxtNombreRecorrido.Text)
+        Finally
+            r.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Rutas_CancelarNoAgregaElPunto()
+        Ui.Watch()
+        Dim cod = "PC" & Unico()
+        Dim idpc = NuevoPunto(cod)
+        Dim r = F.FrmConfiguracionRutas
+        r.Show()
+        Try
+            Ui.InDialog(Of GalbeRen.FrmBuscarRuta)(Sub() r.BtnAgregar.PerformClick(),
+                Sub(b)
+                    Elige(b.Datos_Rutas, 0, CStr(idpc))
+                    Raise(b, "Datos_Rutas_Click")
+                    b.BtnCancelar.PerformClick()
+                End Sub)
+            Assert.Equal(0, r.Detalle_Ruta.Rows.Count)
         Finally
             r.Close()
         End Try
