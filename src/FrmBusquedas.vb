@@ -27,8 +27,8 @@ Public Class FrmBusquedas
         CmbProducto.Items.Clear()
         If TxtLote.Text <> "" And CmbTipo.Text <> "" Then
             If CmbTipo.Text = "Salidas" Then
-                ' Any error from the connection or the query ends in the Catch below without a
-                ' message, leaving the list as filled so far.
+                ' Any error from the connection or the query ends in the Catch below, which shows
+                ' its message, leaving the list as filled so far.
                 Try
                     Dim cnn As New SqlConnection
                     cnn.ConnectionString = conection
@@ -50,10 +50,11 @@ Public Class FrmBusquedas
                     End While
                     cnn.Close()
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
             ElseIf CmbTipo.Text = "Traspasos" Then
                 Try
-                    Dim cnn As New SqlConnection
+                    Using cnn As New SqlConnection
                     cnn.ConnectionString = conection
                     cnn.Open()
                     ' Transfer detail tables are searched by Formula. It fills the same combo, and
@@ -69,11 +70,13 @@ Public Class FrmBusquedas
                         CmbProducto.Items.Add(readerComandos.Item("Formula"))
                     End While
                     cnn.Close()
+                    End Using
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
             ElseIf CmbTipo.Text = "Salidas/Traspasos" Then
                 Try
-                    Dim cnn As New SqlConnection
+                    Using cnn As New SqlConnection
                     cnn.ConnectionString = conection
                     cnn.Open()
                     ' Each select aliases its column as X, so one name covers both Producto and
@@ -97,7 +100,9 @@ Public Class FrmBusquedas
                         CmbProducto.Items.Add(readerComandos.Item("X"))
                     End While
                     cnn.Close()
+                    End Using
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
             End If
         End If
@@ -112,7 +117,7 @@ Public Class FrmBusquedas
         If TxtLote.Text <> "" And CmbTipo.Text <> "" And CmbProducto.Text <> "" Then
             If CmbTipo.Text = "Salidas" Then
                 Try
-                    Dim cnn As New SqlConnection
+                    Using cnn As New SqlConnection
                     cnn.ConnectionString = conection
                     cnn.Open()
                     Dim com As New SqlCommand(" select distinct(Presentacion)  from Detalle_SalidaPTDesecho where Lote like @lote and Producto = @producto " & _
@@ -128,11 +133,13 @@ Public Class FrmBusquedas
                         CmbPresentacion.Items.Add(readerComandos.Item("Presentacion"))
                     End While
                     cnn.Close()
+                    End Using
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
             ElseIf CmbTipo.Text = "Traspasos" Then
                 Try
-                    Dim cnn As New SqlConnection
+                    Using cnn As New SqlConnection
                     cnn.ConnectionString = conection
                     cnn.Open()
                     ' The chosen product text is compared with Formula here, since the transfer
@@ -150,12 +157,14 @@ Public Class FrmBusquedas
                         CmbPresentacion.Items.Add(readerComandos.Item("Presentacion"))
                     End While
                     cnn.Close()
+                    End Using
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
             ElseIf CmbTipo.Text = "Salidas/Traspasos" Then
                 Try
                     Try
-                        Dim cnn As New SqlConnection
+                        Using cnn As New SqlConnection
                         cnn.ConnectionString = conection
                         cnn.Open()
                         Dim com As New SqlCommand(" select distinct(Presentacion) from Detalle_SalidaPTDesecho where Lote like @lote and Producto = @producto " & _
@@ -177,7 +186,9 @@ Public Class FrmBusquedas
                             CmbPresentacion.Items.Add(readerComandos.Item("Presentacion"))
                         End While
                         cnn.Close()
+                        End Using
                     Catch ex As Exception
+                        MsgBox(ex.Message)
                     End Try
                 Catch ex As Exception
                 End Try
@@ -302,7 +313,7 @@ Public Class FrmBusquedas
 
                 FormatoBusqueda()
 
-                Dim cnn As New SqlConnection
+                Using cnn As New SqlConnection
                 cnn.ConnectionString = conection
                 cnn.Open()
                 ' UNION, not UNION ALL, merges the three result sets and drops repeats. Two detail
@@ -322,7 +333,7 @@ Public Class FrmBusquedas
                 "  ON SP.Id_SalidaPTPulpa=DSP.Id_SalidaPTPulpa " + _
                 "   ORDER BY TipoSalida ", cnn)
 
-                Dim readerComandos As SqlDataReader = com.ExecuteReader
+                Using readerComandos As SqlDataReader = com.ExecuteReader
                 While readerComandos.Read
                     ' Values are read by position, so every select list must keep the order fecha,
                     ' product, presentation, lote, pieces, pounds, type. The date is turned into
@@ -342,7 +353,9 @@ Public Class FrmBusquedas
                     ' FormatoBusqueda.
                     DGVBusqueda.Rows.Add(Format(FechaSalida, "dd/MM/yyyy"), Producto, Presentacion, Lote, Piezas, Libras, Tipo)
                 End While
+                End Using
                 cnn.Close()
+                End Using
             ElseIf TxtLote.Text <> "" And CmbProducto.Text = "" And CmbPresentacion.Text = "" Then
 
                 FormatoBusqueda()
@@ -814,6 +827,7 @@ Public Class FrmBusquedas
         ExcelApp.WindowState = XlWindowState.xlMaximized
         ExcelApp.Cursor = XlMousePointer.xlWait
         ExcelApp.Interactive = False
+        Try
 
         Dim libro As Excel.Workbook
         Dim hoja As Excel.Worksheet
@@ -850,7 +864,7 @@ Public Class FrmBusquedas
 
         If CmbTipo.Text = "Salidas" Then 'Consulta a la tabla Salidas
             If TxtLote.Text <> "" And CmbProducto.Text = "" And CmbPresentacion.Text = "" Then
-                Dim cnn As New SqlConnection
+                Using cnn As New SqlConnection
                 cnn.ConnectionString = conection
                 cnn.Open()
                 Dim com As New SqlCommand(" select fecha,Producto,Presentacion,Lote,Piezas,Libras,TipoSalida from SalidaPTDesecho as SD " + _
@@ -867,7 +881,7 @@ Public Class FrmBusquedas
                 " ORDER BY TipoSalida ", cnn)
                 com.Parameters.AddWithValue("@lote", TxtLote.Text & "%")
 
-                Dim readerComandos As SqlDataReader = com.ExecuteReader
+                Using readerComandos As SqlDataReader = com.ExecuteReader
                 While readerComandos.Read
                     FechaSalida = readerComandos(0).ToString
                     Producto = readerComandos(1)
@@ -894,7 +908,9 @@ Public Class FrmBusquedas
                     hoja.Range(hoja.Cells(fila, 2), hoja.Cells(fila, 13)).Borders.LineStyle = XlLineStyle.xlContinuous
                     fila += 1
                 End While
+                End Using
                 cnn.Close()
+                End Using
             ElseIf TxtLote.Text <> "" And CmbProducto.Text <> "" And CmbPresentacion.Text = "" Then
                 Dim cnn As New SqlConnection
                 cnn.ConnectionString = conection
@@ -1313,7 +1329,9 @@ Public Class FrmBusquedas
         'Aplicar formato de página desde codigo
         ExcelApp.SendKeys("^p")
         ExcelApp.SendKeys("{NUMLOCK}")
+        Finally
         ExcelApp.Cursor = XlMousePointer.xlDefault
         ExcelApp.Interactive = True
+        End Try
     End Sub
 End Class
