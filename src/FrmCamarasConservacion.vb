@@ -5,14 +5,14 @@ Public Class FrmCamarasConservacion
     Dim FolioBatch As String = ""
     Private Sub consulta_conservacion()
         'PRIMER CONSULTA PARA VER SI YA SE TIENE UN REGISTROS
-        Dim cn22 As New SqlConnection
+        Using cn22 As New SqlConnection
         cn22.ConnectionString = conection
         cn22.Open()
-        Dim cmd22ID As New SqlCommand("SELECT count(*) FROM Camara_Conservacion where Id_Produccion = @folio", cn22)
+        Dim cmd22ID As New SqlCommand("SELECT count(*) FROM Reproceso where Id_PresentacionProduccion = @folio", cn22)
         cmd22ID.Parameters.AddWithValue("@folio", folio)
         Dim NoReg As Integer = CInt(cmd22ID.ExecuteScalar)
 
-        ' With no conservation record, only the observations are editable. Materials stay disabled
+        ' With no Reproceso record, only the observations are editable. Materials stay disabled
         ' until Guardar creates the header.
         If NoReg = 0 Then
             BtnGuardar.Enabled = True
@@ -22,32 +22,32 @@ Public Class FrmCamarasConservacion
             Call limpiacajas()
         Else
             'SEGUNDA -SI EXISTE UN REGISTRO SE DEBE CARGAR LA INFORMACION 
-            Dim cn22C As New SqlConnection
+            Using cn22C As New SqlConnection
             cn22C.ConnectionString = conection
             cn22C.Open()
-            Dim cmd222 As New SqlCommand("SELECT * FROM Camara_Conservacion where Id_Produccion = @folio", cn22C)
+            Dim cmd222 As New SqlCommand("SELECT * FROM Reproceso where Id_PresentacionProduccion = @folio", cn22C)
             cmd222.Parameters.AddWithValue("@folio", folio)
             Dim dr222 As SqlDataReader = cmd222.ExecuteReader()
             While dr222.Read()
-                ' Fields are read by position, so this depends on the table's column order. If
-                ' several rows match, the last one wins.
+                ' If several rows match, the last one wins.
                 Iconservaion = dr222(0)
-                TxtObservaciones.Text = dr222(3)
+                TxtObservaciones.Text = dr222("Observaciones") & ""
             End While
-            cn22C.Close()
+            End Using
 
-            'TercERA -AHORA SE DEBE CONSULTAR LOS DATOS GUARDADOS PARA TODOS LAS PRESENTACIONES AGREGADAS SE USARA EL ID DE CONSERVACION PARA LA BUSQUEDA
-            Dim cn222 As New SqlConnection
+            'TercERA -AHORA SE DEBE CONSULTAR LOS DATOS GUARDADOS PARA TODOS LAS PRESENTACIONES AGREGADAS SE USARA EL FOLIO PARA LA BUSQUEDA
+            Using cn222 As New SqlConnection
             cn222.ConnectionString = conection
             cn222.Open()
-            Dim cmd6 As New SqlCommand("SELECT * FROM Detalle_CamaraConservacion where Id_Conservacion = " & Iconservaion & "", cn222)
+            Dim cmd6 As New SqlCommand("SELECT * FROM Detalle_Reproceso where Id_PresentacionProduccion = @folio", cn222)
+            cmd6.Parameters.AddWithValue("@folio", folio)
             Dim dr6 As SqlDataReader = cmd6.ExecuteReader()
             While (dr6.Read())
-                ' Columns 4 to 6 of the detail row fill the grid's PRODUCTO, CANTIDAD and LBS
-                ' columns, in that order.
-                DatosReproceso.Rows.Add(dr6(4), dr6(5), dr6(6)) 'seleccionamos los datos
+                ' The Producto, Cantidad and libras columns of the detail row fill the grid's
+                ' PRODUCTO, CANTIDAD and LBS columns, in that order.
+                DatosReproceso.Rows.Add(dr6("Producto"), dr6("Cantidad"), dr6("libras")) 'seleccionamos los datos
             End While
-            cn222.Close()
+            End Using
 
             ' When a record exists, the header is locked so Guardar cannot insert it a second
             ' time.
@@ -56,7 +56,7 @@ Public Class FrmCamarasConservacion
             GroupMATERIALES.Enabled = True
         End If
 
-        cn22.Close()
+        End Using
     End Sub
 
     Sub consulta_folio()
@@ -66,8 +66,8 @@ Public Class FrmCamarasConservacion
         Dim BatchF As String = ""
         Dim NoBatch As Integer = 0
         Dim BatchAux As String = ""
-        ' This is the four-digit year as text; only its fourth character, the last digit, goes
-        ' into the lot.
+        ' This is today's four-digit year as text; the lot takes its year digit from the production
+        ' date below instead.
         Dim anio As String = Date.Today.Year
         Dim HorainicioP As Integer = 0
         ' The production date is taken from the text of the packaging form. Converting text that
@@ -115,10 +115,10 @@ Public Class FrmCamarasConservacion
         cn13.Close()
 
         'ahora para evaluar el caso del año de dos o un digito
-        BatchF = Mid(anio, 4, 1)
+        BatchF = Mid(CStr(Fechaproceso.Year), 4, 1)
 
         'AHORA SI EVALUAMOS EL NUMERO MEDIANTE EL DIA JULIANO
-        DiaJ = DevolverDiaJuliano(Now.Date)
+        DiaJ = DevolverDiaJuliano(Fechaproceso.Date)
         ' The day of year is always three digits: 5 becomes "005" and 45 becomes "045".
         If Len(DiaJ) = 1 Then
             DiaJ = "00" + DiaJ
@@ -229,8 +229,8 @@ Public Class FrmCamarasConservacion
         Dim Consecutivo As Integer = 0
         Dim PiezasAux As Decimal = 0
         Dim LibrasProducto As Decimal = 0
-        ' This rejects a blank material and any quantity left at the literal "0".
-        If ComboMaterial.Text <> "" And TxtCantidadProducto.Text <> "0" And TxtLibrasProducto.Text <> "0" Then
+        ' This rejects a blank material and any quantity left blank or at the literal "0".
+        If ComboMaterial.Text <> "" And TxtCantidadProducto.Text <> "0" And TxtLibrasProducto.Text <> "0" And TxtCantidadProducto.Text <> "" And TxtLibrasProducto.Text <> "" Then
             Dim Idreproceso As Integer = 0
             'PRIMERO DETERMINAMOS EL ID DEL REPROCESO QUE CORRESPONDE A LA TANDA O COCION QUE ESTAMOS TRABAJANDO
             Dim cn13b As New SqlConnection
