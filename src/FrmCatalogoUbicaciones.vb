@@ -150,8 +150,8 @@ Public Class FrmCatalogoUbicaciones
         con2.ConnectionString = Modulo.conection
         con2.Open()
 
-        ' PID_Detalle keeps the Id of the last clicked row. Before any click it is 0, and nothing
-        ' is modified unless a row with that Id exists.
+        ' PID_Detalle keeps the Id of the row clicked since the grid was last loaded. Before any
+        ' click it is 0, and nothing is modified unless a row with that Id exists.
         Dim consulta As New SqlCommand("SELECT COUNT(*) FROM Rec_PuntosControl WHERE Id_PuntoControl = " & PID_Detalle & " ", con)
         Dim count As Integer = consulta.ExecuteScalar.ToString
         If (count <> 0) Then
@@ -234,6 +234,9 @@ Public Class FrmCatalogoUbicaciones
         conection.Open()
 
         formato_pcontrol()
+        selecciondetalle = False
+        PID_Detalle = 0
+        ISelPunto = 0
 
         Dim consult As New SqlClient.SqlCommand("SELECT COUNT(*) FROM Rec_PuntosControl ", conection)
         Dim count As Integer = consult.ExecuteScalar.ToString

@@ -555,6 +555,22 @@ Public Class WarehouseTests
         Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Rec_PuntosControl WHERE Codigo = @p0", "PC" & U)))
     End Sub
     <Fact>
+    Public Sub CatalogoUbicaciones_EliminarTrasGuardarNoBorraLaFilaPulsadaAntes()
+        Ui.Watch()
+        Dim c = F.FrmCatalogoUbicaciones
+        c.Show()
+        c.TxtCodigo.Text = "PA" & U : c.TxtNombre.Text = "BASCULA " & U
+        Run(c, "BtnGuardar_Click")
+        c.Datos_PControl.CurrentCell = c.Datos_PControl.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "PA" & U).Cells(1)
+        Run(c, "Datos_PControl_Click")
+        c.TxtCodigo.Text = "PB" & U : c.TxtNombre.Text = "ANDEN " & U
+        Run(c, "BtnGuardar_Click")
+        ' No row is clicked after the save reloaded the grid.
+        c.TxtCodigo.Text = "PB" & U : c.TxtNombre.Text = "ANDEN " & U
+        Run(c, "BtnEliminar_Click")
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Rec_PuntosControl WHERE Codigo = @p0", "PA" & U)))
+    End Sub
+    <Fact>
     Public Sub Almacen2Controlado_IngredientesYMaterialesDeLaProduccion()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
