@@ -209,6 +209,7 @@ Public Class FrmCatalogo_Trabajadores
             Dim conexion As New SqlClient.SqlConnection
             conexion.ConnectionString = conection
             conexion.Open()
+            Try
 
             ' The name must match exactly, and this check applies only when saving. Editing checks
             ' the code but not the name.
@@ -258,7 +259,9 @@ Public Class FrmCatalogo_Trabajadores
                 MsgBox("Esta intentando duplicar un registro")
             End If
 
-            conexion.Close()
+            Finally
+                conexion.Close()
+            End Try
         Else
             MsgBox("Necesita completar todos los campos para continuar con el registro del trabajador")
         End If
@@ -300,7 +303,7 @@ Public Class FrmCatalogo_Trabajadores
 
         ' limpiar runs after every save, edit and delete. If the default picture cannot be
         ' reached, FromFile throws here after the database change has already been made.
-        PicActivo.Image = Image.FromFile(SrcImgFijo)
+        MostrarImagen(SrcImgFijo)
         SrcImg = SrcImgFijo
 
     End Sub
@@ -436,6 +439,7 @@ Public Class FrmCatalogo_Trabajadores
                         Sql = New SqlClient.SqlCommand(("SELECT * FROM Catalogo_Trabajadores WHERE Codigo = @codigo"), conexion)
                         Sql.Parameters.AddWithValue("@codigo", codigo)
                         Dim Dr3 As SqlClient.SqlDataReader = Sql.ExecuteReader()
+                        Dim Modificado As Boolean = False
 
                         While (Dr3.Read() = True)
 
@@ -494,6 +498,7 @@ Public Class FrmCatalogo_Trabajadores
                                 Sql = New SqlClient.SqlCommand(("UPDATE Catalogo_Trabajadores SET Status = @valor WHERE Id_Trabajador = " + ILTrabajador.ToString & ""), conexion2)
                                 Sql.Parameters.AddWithValue("@valor", status)
                                 Sql.ExecuteNonQuery()
+                                Modificado = True
                             Else
                                 MsgBox("Esta intentado duplicar un registro")
                             End If
@@ -502,11 +507,13 @@ Public Class FrmCatalogo_Trabajadores
                         Dr3.Close()
 
 
-                        ' This runs after the loop whether the update happened or the duplicate
-                        ' message was shown, so the form is cleared either way.
-                        limpiar()
-                        consultar_trabajadores()
-                        BtnGuardar.Enabled = True
+                        ' This runs after the loop only when the update happened, so the form keeps
+                        ' the user's edits when the duplicate message was shown.
+                        If Modificado Then
+                            limpiar()
+                            consultar_trabajadores()
+                            BtnGuardar.Enabled = True
+                        End If
 
                     Else
                         MsgBox("Esta intentando duplicar un registro")
@@ -654,7 +661,7 @@ Public Class FrmCatalogo_Trabajadores
         Dim Sql As New SqlClient.SqlCommand(("SELECT COUNT(*) FROM Catalogo_Trabajadores"), conexion)
         Dim Valor As Integer = Sql.ExecuteScalar()
 
-        If Valor <> 0 Then
+        If Valor <> 0 AndAlso Datos_Trabajadores.CurrentRow IsNot Nothing Then
 
             Dim Dr, Dr3 As SqlClient.SqlDataReader
 
@@ -711,7 +718,7 @@ Public Class FrmCatalogo_Trabajadores
                     If SrcImg <> "" Then
 
                         If My.Computer.FileSystem.FileExists(SrcImg) Then
-                            PicActivo.Image = Image.FromFile(SrcImg)
+                            MostrarImagen(SrcImg)
                         Else
                             ' The previous picture stays on screen, but SrcImg keeps the missing
                             ' path, and a later edit writes that path back.
@@ -721,7 +728,7 @@ Public Class FrmCatalogo_Trabajadores
                     Else
                         ' An empty stored path shows the default picture, while SrcImg stays
                         ' empty.
-                        PicActivo.Image = Image.FromFile(SrcImgFijo)
+                        MostrarImagen(SrcImgFijo)
                     End If
 
 
@@ -892,10 +899,16 @@ Public Class FrmCatalogo_Trabajadores
         If OpenFile.ShowDialog = DialogResult.OK Then
             SrcImg = OpenFile.FileName
 
-            PicActivo.Image = Image.FromFile(SrcImg)
+            MostrarImagen(SrcImg)
 
         End If
 
 
+    End Sub
+
+    Private Sub MostrarImagen(ByVal ruta As String)
+        Dim anterior As Image = PicActivo.Image
+        PicActivo.Image = Image.FromFile(ruta)
+        If anterior IsNot Nothing Then anterior.Dispose()
     End Sub
 End Class

@@ -125,6 +125,20 @@ Public Class MenusAccessTests
         End Using
     End Sub
 
+    ' A search that matches no name leaves the list empty; a click on the empty list changes nothing.
+    <Fact>
+    Public Sub Trabajadores_ClicEnLaListaVaciaDeUnaBusqueda()
+        Ui.Watch()
+        NuevoTrabajador("VACIA " & Unico(), "%V" & Unico())
+        Using t As New GalbeRen.FrmCatalogo_Trabajadores
+            t.Show()
+            t.TxtConsulta.Text = "ZZZ"
+            Assert.Equal(0, t.Datos_Trabajadores.RowCount)
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(t.Datos_Trabajadores, {EventArgs.Empty})
+            Assert.Equal("", t.TxtNombre.Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Trabajadores_RechazaVaciosYDuplicados()
         Ui.Watch()
