@@ -109,14 +109,15 @@ Partial Class FrmCatalogo_Usuarios
         'TxtIdFiscal
         '
         Me.TxtIdFiscal.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.TxtIdFiscal.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TxtIdFiscal.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.TxtIdFiscal.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtIdFiscal.Location = New System.Drawing.Point(18, 222)
         Me.TxtIdFiscal.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
-        Me.TxtIdFiscal.Multiline = True
+        Me.TxtIdFiscal.Multiline = False
         Me.TxtIdFiscal.Name = "TxtIdFiscal"
         Me.TxtIdFiscal.Size = New System.Drawing.Size(138, 26)
         Me.TxtIdFiscal.TabIndex = 370
+        Me.TxtIdFiscal.UseSystemPasswordChar = True
         '
         'Label5
         '
@@ -132,14 +133,15 @@ Partial Class FrmCatalogo_Usuarios
         'TxtRepresentante
         '
         Me.TxtRepresentante.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.TxtRepresentante.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+        Me.TxtRepresentante.CharacterCasing = System.Windows.Forms.CharacterCasing.Normal
         Me.TxtRepresentante.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxtRepresentante.Location = New System.Drawing.Point(20, 276)
         Me.TxtRepresentante.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
-        Me.TxtRepresentante.Multiline = True
+        Me.TxtRepresentante.Multiline = False
         Me.TxtRepresentante.Name = "TxtRepresentante"
         Me.TxtRepresentante.Size = New System.Drawing.Size(336, 26)
         Me.TxtRepresentante.TabIndex = 371
+        Me.TxtRepresentante.UseSystemPasswordChar = True
         '
         'Label13
         '
