@@ -155,13 +155,14 @@ Public Class FrmConsultaBatch
                 codigo1.ConnectionString = Conection
                 codigo1.Open()
                 Dim comando7 As New SqlCommand("SELECT  DE.Codigo_Presentacion   FROM Detalle_Envasado DE inner join Envazado_Lotes EL  on el.Id_Envasado  = de.Id_Envasado  inner join Detalle_PresentacionesProduccion  DPP on DPP.Id_DetallePresentacionProduccion  = EL.Id_PresentacionProduccion  WHERE  DPP.Id_DetallePresentacionProduccion = @referencia", codigo1)
+                Modulo.codigopresentacion = ""
                 comando7.Parameters.AddWithValue("@referencia", CStr(Modulo.referenciaInteger))
                 Dim rdCodigo1 As SqlDataReader
                 rdCodigo1 = comando7.ExecuteReader()
                 While rdCodigo1.Read = True
                     ' Each code is prepended with ", " onto whatever Modulo.codigopresentacion
                     ' already holds. Codes A then B from an empty start give "B, A, ". This branch
-                    ' does not clear it first; the LLENADOMEZCLADORA branch does at its own start.
+                    ' clears it just before this query; the LLENADOMEZCLADORA branch does at its own start.
                     Modulo.codigopresentacion = rdCodigo1("Codigo_Presentacion") & ", " & Modulo.codigopresentacion
                 End While
                 codigo1.Close()
@@ -372,6 +373,7 @@ Public Class FrmConsultaBatch
                 Dim Encabezados As New SqlConnection
                 Encabezados.ConnectionString = Conection
                 Encabezados.Open()
+                Encabezados.Close()
 
                 If seleccionOrganico = "1" Then
                     'Organico 
@@ -522,6 +524,7 @@ Public Class FrmConsultaBatch
                             ' matching transfer rows are summed into "Libras de reproceso 1".
                             Reproceso = Reproceso + rdReproceso1(3)
                         End While
+                        Reproceso1.Close()
                         ' Columns 25 and 26 must hold dates. A NULL cannot convert to DateTime and
                         ' stops the report mid-sheet.
                         Dim Inicio As DateTime = rddetalleproduccion1(25) 'hora de iniciode llenado

@@ -259,6 +259,28 @@ Public Class BatchFormulasTests
     End Sub
 
     <Fact>
+    Public Sub PreparacionDeIngredientes_ImprimeSoloLosCodigosDeSuMezcladora()
+        ' A mixer batch packed under one presentation code.
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Formula, Codigo_Presentacion, Presentacion, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (0, 0, @p0, @p1, '16 ONZAS', @p2, 500, @p3)", "PICO " & U, "P" & U, "B" & U, Today)
+        Dim mezcladora = CInt(Ui.Scalar("SELECT MAX(Id_DetallePresentacionProduccion) FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", "B" & U))
+        Ui.Exec("INSERT INTO Envazado_Lotes (Id_PresentacionProduccion, Presentacion) VALUES (@p0, '16 ONZAS')", mezcladora)
+        Ui.Exec("INSERT INTO Detalle_Envasado (Id_Envasado, Codigo_Presentacion, Pzas_Empacadas) SELECT Id_Envasado, @p1, 10 FROM Envazado_Lotes WHERE Id_PresentacionProduccion = @p0", mezcladora, "E" & U)
+        GalbeRen.Modulo.Reporte = "PREPARACIONINGREDIENTES"
+        GalbeRen.Modulo.referenciaInteger = mezcladora
+        F.FrmConsultaBatch.Show()
+        Ui.Pump()
+        ' The same sheet printed twice in one session.
+        For vez = 1 To 2
+            F.FrmConsultaBatch.TxtLote.Text = mezcladora & "- PICO " & U & "- B" & U
+            Run(F.FrmConsultaBatch, "BtnAceptar_Click")
+            Ui.Pump()
+        Next
+        Dim hoja = Ui.ExcelSheet("PREPARACI")
+        Assert.Contains("E" & U & ", ", hoja)
+        Assert.DoesNotContain("E" & U & ", E" & U, hoja)
+    End Sub
+
+    <Fact>
     Public Sub AjusteIngredientesMezcladoras_SinMezcladorasConservaLosEncabezados()
         ' A run saved on a day with no mixer batch added to it.
         Dim dia = New Date(2001, 1, 10)
