@@ -102,10 +102,10 @@ Public Class FrmConsultaCamarasConservacion
             kgt = txtcantidad.Text
             ' The stock compared here is the grid value from the last load, not a fresh read. For
             ' example, with 120 in stock and 120 added, the check passes and the lot is left at 0.
-            If kgt <= existencias Then
-                ' For example, 120 in stock minus 50 added gives 70 written back to LibrasT.
+            If kgt > 0 AndAlso kgt <= existencias Then
+                ' For example, 120 in stock minus 50 added leaves 70 in LibrasT.
                 existencias2 = existencias - kgt
-                Dim inscncon As New SqlClient.SqlConnection
+                Using inscncon As New SqlClient.SqlConnection
                 inscncon.ConnectionString = conection
                 inscncon.Open()
                 Dim inscom1 As New SqlClient.SqlCommand("INSERT INTO Batch_Pulpa (Id_Conservacion, Id_Batch, Codigo_Presentacion, Libras, Id_Produccion) VALUES (@conservacion, @lote, @codigo, @libras, @produccion)", inscncon)
@@ -116,6 +116,7 @@ Public Class FrmConsultaCamarasConservacion
                 inscom1.Parameters.AddWithValue("@produccion", idproduccion)
                 Dim insdtcon As Integer = inscom1.ExecuteNonQuery()
                 inscncon.Close()
+                End Using
 
                 ' Reload before summing so the total includes the row just inserted.
                 consulta_reprocesoAGREGADO()
@@ -130,8 +131,8 @@ Public Class FrmConsultaCamarasConservacion
                 Dim incscon As New SqlClient.SqlConnection
                 incscon.ConnectionString = conection
                 incscon.Open()
-                Dim incom As New SqlClient.SqlCommand("UPDATE Camara_COnservacion SET LibrasT  = @libras where Id_Conservacion = @conservacion", incscon)
-                incom.Parameters.AddWithValue("@libras", existencias2)
+                Dim incom As New SqlClient.SqlCommand("UPDATE Camara_COnservacion SET LibrasT  = LibrasT - @libras where Id_Conservacion = @conservacion", incscon)
+                incom.Parameters.AddWithValue("@libras", kgt)
                 incom.Parameters.AddWithValue("@conservacion", conservacion)
                 Dim indt As Integer = incom.ExecuteNonQuery()
                 incscon.Close()
