@@ -39,6 +39,7 @@ Public Class FrmConsultaCorridasLote
         Dim cn As New SqlConnection
         cn.ConnectionString = conection
         cn.Open()
+        Try
         Dim cm As New SqlCommand("SELECT * FROM Corrida_Lote WHERE Fecha_Corrida BETWEEN @FechaInicio AND @FechaFin", cn)
         ' Both dates are passed at midnight, and BETWEEN includes both ends.
         cm.Parameters.AddWithValue("@FechaInicio", FechaInicio.Date)
@@ -61,9 +62,11 @@ Public Class FrmConsultaCorridasLote
             LibrasTotalCorrida = dr.Item(11)
             ' Values must stay in the same order as the 14 columns built in formato_Corridas. The
             ' run number is padded to four digits, so 7 becomes "0007".
-            Me.DatosRecibaAvo.Rows.Add(New Object() {Format(fecha, "dd/MM/yyyy"), String.Format("{0:0000}", Icorrida), AREA, KgsProcesados, DMaduro, DDesecho, Dbasura, DTupo, DVerde, Dmuestra, deshidrata, PorcentRend, LibrasTotalCorrida, dr.Item(14)})
+            Me.DatosRecibaAvo.Rows.Add(New Object() {Format(fecha, "dd/MM/yyyy"), String.Format("{0:0000}", Icorrida), AREA, KgsProcesados, DMaduro, DDesecho, Dbasura, DTupo, DVerde, Dmuestra, deshidrata, PorcentRend, LibrasTotalCorrida, KgsTotalCorrida})
         End While
+        Finally
         cn.Close()
+        End Try
     End Sub
 
     Private Sub formato_Corridas()

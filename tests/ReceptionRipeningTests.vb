@@ -444,6 +444,36 @@ Public Class ReceptionRipeningTests
         Assert.Contains(r.LblLote.Text & "-1", Sheets())
     End Sub
 
+    <Fact>
+    Public Sub RunPickerShowsTheRunsKilogramsUnderKgsTotCorrida()
+        Dim r = NewReception()
+        Dim d = RipenedRun(r)
+        Dim folio = CInt(d.LblFolio.Text)
+        ' The lot's waste is booked and saved, which stores the run's totals in kg and lb.
+        OnDialogOf(Of GalbeRen.FrmDescuentosDestupado)(Sub(x)
+                                                            x.CmbTDesecho.SelectedIndex = 0
+                                                            x.TxtCantDesecho.Text = "2"
+                                                            Run(x, "BtmAgregarLote_Click")
+                                                            Run(x, "BtnAceptar_Click")
+                                                        End Sub)
+        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
+        Run(d, "DatosLotes_DoubleClick")
+        Rethrow()
+        Dim kgs = CDec(Ui.Scalar("SELECT KgsTotalCorrida FROM Corrida_Lote WHERE Folio_Corrida = @p0", folio))
+        Assert.NotEqual(kgs, CDec(Ui.Scalar("SELECT LibrasTotalFverdeU FROM Corrida_Lote WHERE Folio_Corrida = @p0", folio)))
+        Dim shown As Object = Nothing
+        GalbeRen.Modulo.Reporte = "FRUTAMADURAUTILIZADA"
+        OnDialogOf(Of GalbeRen.FrmConsultaCorridasLote)(Sub(c)
+                                                             Dim g = c.DatosRecibaAvo
+                                                             Assert.Equal("KGS TOT CORRIDA", g.Columns(13).HeaderText)
+                                                             shown = g.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = folio).Cells(13).Value
+                                                         End Sub)
+        F.FrmReporteDestupado.Show()
+        F.FrmReporteDestupado.BtnConsMaterial.PerformClick()
+        Rethrow()
+        Assert.Equal(kgs, CDec(shown))
+    End Sub
+
     <Theory>
     <InlineData("RECEPCIONYLAVADOFRUTA")>
     <InlineData("TICKETPESADA")>
