@@ -33,11 +33,11 @@ Public Class FrmConsultaLotesRecibidos
         formato_Reciba_avo()
         Dim cnR As New SqlConnection
         cnR.ConnectionString = conection
-        cnR.Open()
         ' The mask text is converted using the current culture. Incomplete or invalid dates throw
         ' here, before any query runs.
         Dim IN1 As Date = MaskFInicio.Text
         Dim FN1 As Date = MaskFfin.Text
+        cnR.Open()
 
 
 
@@ -160,6 +160,7 @@ Public Class FrmConsultaLotesRecibidos
     ''' </summary>
     Private Sub Aceptar()
         Dim proveedor As String = ""
+        If DatosRecibaAvo.CurrentRow Is Nothing Then Exit Sub
         If referencia = "PAPELETAS" Then  '(2)
             fecha = DatosRecibaAvo.Item(0, DatosRecibaAvo.CurrentRow.Index).Value
             folio = DatosRecibaAvo.Item(1, DatosRecibaAvo.CurrentRow.Index).Value

@@ -492,6 +492,24 @@ Public Class ReceptionRipeningTests
         Assert.Contains("PROV " & U, Sheets())
     End Sub
 
+    <Fact>
+    Public Sub LotPickerAceptarOnARangeWithoutLotsKeepsThePickerOpen()
+        GalbeRen.Modulo.Reporte = "RECEPCIONYLAVADOFRUTA"
+        Dim rep = F.FrmReporteRecepcionYlavadoFruta
+        rep.Show()
+        Dim abierto = False
+        OnDialogOf(Of GalbeRen.FrmConsultaLotesRecibidos)(Sub(c)
+                                                               c.MaskFInicio.Text = "01/01/2001"
+                                                               c.MaskFfin.Text = "02/01/2001"
+                                                               c.consulta_RecibaAvo()
+                                                               c.BtnAceptar.PerformClick()
+                                                               abierto = c.Visible AndAlso c.DatosRecibaAvo.RowCount = 0
+                                                           End Sub)
+        rep.BtnConsMaterial.PerformClick()
+        Rethrow()
+        Assert.True(abierto)
+    End Sub
+
     ''' <summary>Picks the reception id in the FrmConsultaLotesRecibidos dialog the next click opens.</summary>
     Private Sub PickLot(id As Integer)
         OnDialogOf(Of GalbeRen.FrmConsultaLotesRecibidos)(Sub(c)
