@@ -12,7 +12,11 @@ Public Class FrmConsultaProduccionDiaria
         Dim Factura As String = ""
 
         ' The masked text is converted using the current culture's date order; an incomplete or
-        ' invalid entry throws here, before any query runs. Load fills both boxes as dd/MM/yyyy.
+        ' invalid entry is reported and stops here, before any query runs. Load fills both boxes as dd/MM/yyyy.
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         Dim Finicio As Date = MaskFInicio.Text
         Dim fecha_cadena As String = ""
 
@@ -26,6 +30,7 @@ Public Class FrmConsultaProduccionDiaria
         conex_lot = New SqlConnection()
         conex_lot.ConnectionString = conection
         conex_lot.Open()
+        Try
         ' BETWEEN includes both the start and the end date.
         Dim comand_lot As SqlCommand = New SqlCommand("SELECT * FROM Produccion WHERE Fecha_Produccion BETWEEN @inicio AND @fin", conex_lot)
         comand_lot.Parameters.AddWithValue("@inicio", Format(Finicio, "yyyy/MM/dd"))
@@ -41,7 +46,9 @@ Public Class FrmConsultaProduccionDiaria
 
         Loop
 
-        conex_lot.Close()
+        Finally
+            conex_lot.Close()
+        End Try
 
     End Sub
     Private Sub FrmConsultaProduccionDiaria_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -98,6 +105,10 @@ Public Class FrmConsultaProduccionDiaria
         ReporteLlenadoMezcladoras.ComboBox1.Text = ""
         ReporteLlenadoMezcladoras.ComboBox1.Items.Clear()
         ReporteLlenadoMezcladoras.ComboBox1.SelectedIndex = -1
+
+        If Datos_Lotes.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
 
         If (Reporte = "PRODUCTOENVASADO") Then
             FrmReporteProductoEnvasado.TxtLote.Text = ""

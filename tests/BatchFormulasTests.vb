@@ -298,6 +298,29 @@ Public Class BatchFormulasTests
     End Sub
 
     <Fact>
+    Public Sub Reportes_DiaDeProduccionAvisaFechaMalaYNoAceptaSinFilas()
+        ' The mixer report's day picker: Enter on an impossible end date is reported, and Aceptar on a range
+        ' with no production leaves the picker open with nothing picked.
+        GalbeRen.Modulo.Reporte = "LLENADOMEZCLADORA"
+        Dim rl = F.ReporteLlenadoMezcladoras
+        rl.Show()
+        Ui.Pump()
+        Dim enter = Sub(m As MaskedTextBox) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {New KeyEventArgs(Keys.Enter)})
+        Ui.InDialog(Of GalbeRen.FrmConsultaProduccionDiaria)(AddressOf rl.BtnConsMaterial.PerformClick,
+                                                             Sub(d)
+                                                                 d.MaskFfin.Text = "31/02/2024"
+                                                                 enter(d.MaskFfin)
+                                                                 Assert.Contains("Fecha no válida", Ui.Messages)
+                                                                 d.MaskFInicio.Text = "01/01/1991" : d.MaskFfin.Text = "02/01/1991"
+                                                                 enter(d.MaskFfin)
+                                                                 Assert.Equal(0, d.Datos_Lotes.RowCount)
+                                                                 d.BtnAceptar.PerformClick()
+                                                                 Assert.True(d.Visible)
+                                                             End Sub)
+        Assert.Equal("", rl.TxtLote.Text)
+    End Sub
+
+    <Fact>
     Public Sub ReporteFormulas_ExportaCadaFormulaConSusComponentes()
         Dim prod = "TOMATE " & U
         Dim idp = Producto(prod)
