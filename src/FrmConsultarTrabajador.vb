@@ -29,6 +29,7 @@ Public Class FrmConsultarTrabajador
         ' commands on that connection, and each row runs its own department lookup.
         Dim Conexion2 As New SqlConnection
         Conexion2.ConnectionString = conection
+        Try
         Conexion2.Open()
 
         Dim comando As SqlCommand = New SqlCommand("SELECT COUNT(*) FROM Catalogo_Trabajadores ", Conexion)
@@ -59,8 +60,10 @@ Public Class FrmConsultarTrabajador
             rs.Close()
             Datos_Trabajadores.ClearSelection()
         End If
+        Finally
         Conexion.Close()
         Conexion2.Close()
+        End Try
     End Sub
     Private Sub FrmConsultarTrabajador_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         TxtConsulta.Focus()
