@@ -23,7 +23,7 @@ Public Class FrmConsultasProduccion
         formato_desecho()
         If RBtnProducto.Checked = True Then
             'CUANDO BUSQUEDA POR PRODUCTO
-            Dim Con70 As New SqlConnection
+            Using Con70 As New SqlConnection
             Con70.ConnectionString = conection
             Con70.Open()
             Dim Cmd70 As New SqlCommand("SELECT * FROM DesechoProduccion where Fecha_Salida between @inicio and @fin and Producto = @producto", Con70)
@@ -40,8 +40,9 @@ Public Class FrmConsultasProduccion
                 Datos_Grid.Rows.Add(Lee70(0), Format(Lee70.Item(1), "dd-MM-yyyy"), Lee70(3), Lee70(4), Lee70(5), Lee70(6), Lee70(7)) ' enero 2023
             End While
             Con70.Close()
+            End Using
         Else
-            Dim Con69 As New SqlConnection
+            Using Con69 As New SqlConnection
             Con69.ConnectionString = conection
             Con69.Open()
             Dim Cmd69 As New SqlCommand("SELECT * FROM DesechoProduccion where Fecha_Salida between @inicio and @fin", Con69)
@@ -52,6 +53,7 @@ Public Class FrmConsultasProduccion
                 Datos_Grid.Rows.Add(Lee69(0), Format(Lee69.Item(1), "dd-MM-yyyy"), Lee69(3), Lee69(4), Lee69(5), Lee69(6), Lee69(7)) ' enero 2023
             End While
             Con69.Close()
+            End Using
         End If
         ' Set after the rows are loaded so the sizing fits the data. In this mode the fixed widths
         ' from formato_desecho no longer apply.
@@ -74,7 +76,7 @@ Public Class FrmConsultasProduccion
         formato_desecho()
         If RBtnProducto.Checked = True Then
             'CUANDO BUSQUEDA POR PRODUCTO
-            Dim Con70 As New SqlConnection
+            Using Con70 As New SqlConnection
             Con70.ConnectionString = conection
             Con70.Open()
             Dim Cmd70 As New SqlCommand("SELECT * FROM MermaProduccion where Fecha_Salida between @inicio and @fin and Producto = @producto", Con70)
@@ -86,8 +88,9 @@ Public Class FrmConsultasProduccion
                 Datos_Grid.Rows.Add(Lee70(0), Format(Lee70.Item(1), "dd-MM-yyyy"), Lee70(3), Lee70(4), Lee70(5), Lee70(6), Lee70(7)) ' enero 2023
             End While
             Con70.Close()
+            End Using
         Else
-            Dim Con69 As New SqlConnection
+            Using Con69 As New SqlConnection
             Con69.ConnectionString = conection
             Con69.Open()
             Dim Cmd69 As New SqlCommand("SELECT * FROM MermaProduccion where Fecha_Salida between @inicio and @fin", Con69)
@@ -98,6 +101,7 @@ Public Class FrmConsultasProduccion
                 Datos_Grid.Rows.Add(Lee69(0), Format(Lee69.Item(1), "dd-MM-yyyy"), Lee69(3), Lee69(4), Lee69(5), Lee69(6), Lee69(7)) ' enero 2023
             End While
             Con69.Close()
+            End Using
         End If
         Datos_Grid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
     End Sub
@@ -120,7 +124,7 @@ Public Class FrmConsultasProduccion
         formato_desecho()
         If RBtnProducto.Checked = True Then
             'CUANDO BUSQUEDA POR PRODUCTO
-            Dim Con70 As New SqlConnection
+            Using Con70 As New SqlConnection
             Con70.ConnectionString = conection
             Con70.Open()
             Dim Cmd70 As New SqlCommand("SELECT * FROM TraspasosImD where Fecha_Salida between @inicio and @fin and Producto = @producto", Con70)
@@ -132,8 +136,9 @@ Public Class FrmConsultasProduccion
                 Datos_Grid.Rows.Add(Lee70(0), Format(Lee70.Item(1), "dd-MM-yyyy"), Lee70(3), Lee70(4), Lee70(5), Lee70(6), Lee70(7)) ' enero 2023
             End While
             Con70.Close()
+            End Using
         Else
-            Dim Con69 As New SqlConnection
+            Using Con69 As New SqlConnection
             Con69.ConnectionString = conection
             Con69.Open()
             Dim Cmd69 As New SqlCommand("SELECT * FROM TraspasosImD where Fecha_Salida between @inicio and @fin", Con69)
@@ -144,6 +149,7 @@ Public Class FrmConsultasProduccion
                 Datos_Grid.Rows.Add(Lee69(0), Format(Lee69.Item(1), "dd-MM-yyyy"), Lee69(3), Lee69(4), Lee69(5), Lee69(6), Lee69(7)) ' enero 2023
             End While
             Con69.Close()
+            End Using
         End If
         Datos_Grid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
     End Sub
@@ -250,7 +256,7 @@ Public Class FrmConsultasProduccion
                 no_Existente = Datos_Grid.Item(4, Datos_Grid.CurrentRow.Index).Value
                 id_Existencia = Datos_Grid.Item(6, Datos_Grid.CurrentRow.Index).Value
 
-                Dim con66 As New SqlConnection
+                Using con66 As New SqlConnection
                 con66.ConnectionString = conection
                 con66.Open()
                 Dim cmd66 As New SqlCommand("SELECT * FROM Catalogo_Productos where Nombre_Producto = @producto", con66)
@@ -262,8 +268,9 @@ Public Class FrmConsultasProduccion
                     IProducto = dt66(0)
                 End While
                 con66.Close()
+                End Using
 
-                Dim con100 As New SqlConnection
+                Using con100 As New SqlConnection
                 con100.ConnectionString = conection
                 con100.Open()
                 Dim cmd100 As New SqlCommand("SELECT * FROM Existencias where Id_Existencia = @id", con100)
@@ -273,6 +280,7 @@ Public Class FrmConsultasProduccion
                     existencia = dt100(3)
                 End While
                 con100.Close()
+                End Using
 
                 ' The record's pounds (grid column 5, LIBRAS) are added back onto the current
                 ' stock. If no Existencias row matches id_Existencia, existencia stays 0 and the
@@ -285,7 +293,7 @@ Public Class FrmConsultasProduccion
                 kilos = Format(existencia * 0.4536, "#.00")
 
                 'AQUI ES  CUANDO QUITO TOTAL O UN PARCIAL.
-                Dim con101 As New SqlConnection
+                Using con101 As New SqlConnection
                 con101.ConnectionString = conection
                 con101.Open()
                 Dim cmd101 As New SqlCommand("UPDATE Existencias SET Existencia = @existencia, existenciaKGS = @kilos where Id_Existencia = @id", con101)
@@ -294,39 +302,43 @@ Public Class FrmConsultasProduccion
                 cmd101.Parameters.AddWithValue("@id", id_Existencia)
                 cmd101.ExecuteNonQuery()
                 con101.Close()
+                End Using
 
                 ' Only the table named by referencia loses the row. All three tables are keyed by
                 ' an Id_DesechoProduccion column.
                 If referencia = "DESECHOPRODUCCION" Then
                     ' AQUI ESTOY QUITANDO PRODUCTO
-                    Dim con82 As New SqlConnection
+                    Using con82 As New SqlConnection
                     con82.ConnectionString = conection
                     con82.Open()
                     Dim cmd82 As New SqlCommand("DELETE FROM DesechoProduccion where Id_DesechoProduccion = @id", con82)
                     cmd82.Parameters.AddWithValue("@id", ID)
                     cmd82.ExecuteNonQuery()
                     con82.Close()
+                    End Using
                 ElseIf referencia = "MERMAPRODUCCION" Then
 
                     'AQUI ESTOY QUITANDO PRODUCTO
-                    Dim con107 As New SqlConnection
+                    Using con107 As New SqlConnection
                     con107.ConnectionString = conection
                     con107.Open()
                     Dim cmd107 As New SqlCommand("DELETE FROM MermaProduccion where Id_DesechoProduccion = @id", con107)
                     cmd107.Parameters.AddWithValue("@id", ID)
                     cmd107.ExecuteNonQuery()
                     con107.Close()
+                    End Using
 
                 ElseIf referencia = "TraspasosImD" Then
 
                     ' AQUI ESTOY QUITANDO
-                    Dim con108 As New SqlConnection
+                    Using con108 As New SqlConnection
                     con108.ConnectionString = conection
                     con108.Open()
                     Dim cmd108 As New SqlCommand("DELETE FROM TraspasosImD where Id_DesechoProduccion = @id", con108)
                     cmd108.Parameters.AddWithValue("@id", ID)
                     cmd108.ExecuteNonQuery()
                     con108.Close()
+                    End Using
                 End If
                 ' Only the grid row is removed; the list is not queried again, so other rows keep
                 ' the values they were loaded with.
