@@ -43,7 +43,7 @@ Partial Public Class FrmDescuentosDestupado
         TxtDesechoKG.Text = cantDesecho
         ' Kilograms to pounds by dividing by 0.4536, so 10 kg shows as 22.0459 lb. actualiza_pesos
         ' multiplies by 2.2046 instead, giving 22.046 for the same 10 kg.
-        TxtDesecho.Text = Format(Convert.ToDouble(cantDesecho) / 0.4536, ".####")
+        TxtDesecho.Text = Format(Convert.ToDouble(cantDesecho) / 0.4536, "0.####")
         TxtBasuraKG.Text = cantBasura
         TxtBasura.Text = Format(Convert.ToDouble(cantBasura) / 0.4536, "0.####")
         TxtMuestraKG.Text = cantCalidad
@@ -82,7 +82,7 @@ Partial Public Class FrmDescuentosDestupado
         Loop
         conMaster.Close()
         TxtVerdeKG.Text = cantverde
-        TxtVerde.Text = Format(Convert.ToDouble(cantverde) / 0.4536, "#.###")
+        TxtVerde.Text = Format(Convert.ToDouble(cantverde) / 0.4536, "0.####")
         TxtDevFMProduccionKG.Text = cantfmproduccion
         TxtDevFMProduccion.Text = Format(Convert.ToDouble(cantfmproduccion) / 0.4536, "0.####")
         TxtDevFMPlaneacionKG.Text = cantfmplaneacion
@@ -136,15 +136,15 @@ Partial Public Class FrmDescuentosDestupado
         Do While drr.Read()
         fuente = drr(2)
 
-        ' Characters 10 to 12 of column 2 hold the folio type, and character 13 holds its number.
-        ' If character 13 is "2", the new folio ends in "-DPL3".
+        ' Characters 10 to 12 of column 2 hold the folio type, and the characters from 13 on hold
+        ' its number. If they read "2", the new folio ends in "-DPL3".
         letra = Mid(fuente, 10, 3)
 
             If letra = "DPL" Then
 
                 ' ultimos caracteres del folio
                 ' entrando al ultimo digito
-                i = Mid(fuente, 13, 1)
+                i = Mid(fuente, 13)
                 i = i + 1
 
                 foliomaduro = lote & "-DPL" & i

@@ -554,6 +554,25 @@ Public Class ReceptionRipeningTests
     End Sub
 
     <Fact>
+    Public Sub PlanningReturnBinAfterTheTenthTakesTheEleventhNumber()
+        Dim r = NewReception()
+        Dim d = RipenedRun(r)
+        Dim id = CInt(r.LblFolio.Text)
+        ' The lot's tenth planning return bin, as FrmDescuentosDestupado writes one.
+        Ui.Exec("INSERT INTO Detalle_RecibaBinsProceso (Id_Reciba, Id_BinProceso, Kgs_Bin, Camara, Id_DevolucionCorrida) VALUES (@p0, @p1, 22.046, 'NA', @p2)", id, r.LblLote.Text & "-DPL10", CInt(d.LblFolio.Text))
+        OnDialogOf(Of GalbeRen.FrmDescuentosDestupado)(Sub(x)
+                                                            x.CmbTDevolucion.SelectedIndex = 2
+                                                            x.Txtcantidaddev.Text = "10"
+                                                            Run(x, "Button2_Click")
+                                                            Run(x, "BtnAceptar_Click")
+                                                        End Sub)
+        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
+        Run(d, "DatosLotes_DoubleClick")
+        Rethrow()
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0 AND Id_BinProceso = @p1", id, r.LblLote.Text & "-DPL11")))
+    End Sub
+
+    <Fact>
     Public Sub WashingLogExportAndWasteAnnexAreBuilt()
         Dim r = NewReception()
         Dim d = RipenedRun(r)
