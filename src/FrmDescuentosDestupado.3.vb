@@ -52,7 +52,7 @@ Partial Public Class FrmDescuentosDestupado
 
             conexion.Open()
 
-
+            Try
             Dim comando As SqlCommand = New SqlCommand("UPDATE Detalle_CorridaLote SET  LbsDesecho = @LbsDesecho, LbsBasura = @LbsBasura" _
                                                        + ", LbsFVerde = @LbsFVerde, LbsFMaduraDev = @LbsFMaduraDev, LbsFMaduraDevPlan = @LbsFMaduraDevPlan, LbsMuestra = @LbsMuestra" _
                                                        + ", LbsTotalFVerdeU = @LbsTotalFVerdeU, LbsTotalLote = @LbsTotalLote" + _
@@ -71,7 +71,9 @@ Partial Public Class FrmDescuentosDestupado
             comando.Parameters.AddWithValue("@Folio_Corrida", Folio)
             comando.ExecuteNonQuery()
 
-            conexion.Close()
+            Finally
+                conexion.Close()
+            End Try
 
             .consulta_corridalotes()
 
@@ -190,8 +192,8 @@ Partial Public Class FrmDescuentosDestupado
                 Dim cmd As SqlCommand = New SqlCommand("UPDATE Produccion SET   FrutaMaduraKg = @FrutaMaduraKg" _
                                                     + ", FrutaMaduraLB = @FrutaMaduraLB" +
                                                     " where Id_Reciba = @Id_Reciba", conexion5)
-                cmd.Parameters.AddWithValue("@FrutaMaduraKg", TotalAnterior)
-                cmd.Parameters.AddWithValue("@FrutaMaduraLB", Kgs)
+                cmd.Parameters.AddWithValue("@FrutaMaduraKg", Kgs)
+                cmd.Parameters.AddWithValue("@FrutaMaduraLB", TotalAnterior)
                 cmd.Parameters.AddWithValue("@Id_Reciba", Ireciba)
                 cmd.ExecuteNonQuery()
 
