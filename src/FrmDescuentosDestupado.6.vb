@@ -19,8 +19,8 @@ Partial Public Class FrmDescuentosDestupado
         Dim LbsMadCorline As Decimal
         Dim LbsKgsCorline As Decimal
 
-        ' Nothing happens when the list is empty. Once a row exists, every step after the
-        ' confirmation block runs, whether the user answered Yes or No.
+        ' Nothing happens when the list is empty. Once a row exists, the steps after the
+        ' confirmation block run only when the user answered Yes.
         If Datos_Desechos.Rows.Count > 0 Then
             Dim form As GalbeRen.FormDestupado = FormDestupado
             Dim fechaProcess As Date = form.FechaProceso.Value
@@ -67,6 +67,8 @@ Partial Public Class FrmDescuentosDestupado
                 CMdS.ExecuteNonQuery()
                 CnS.Close()
 
+            Else
+                Exit Sub
             End If
             '    Consultamos el estatus de la reciba para sber cuanto produjo
             FormDestupado.consulta_EstatusReciba()
@@ -203,8 +205,8 @@ Partial Public Class FrmDescuentosDestupado
                 Dim CmdP As SqlCommand
 
                 CmdP = New SqlCommand("UPDATE Produccion SET   FrutaMaduraKg = @FrutaMaduraKg, FrutaMaduraLB = @FrutaMaduraLB where Id_Reciba =@IdReciba", Cnx)
-                CmdP.Parameters.AddWithValue("@FrutaMaduraKg", BtsTotal)
-                CmdP.Parameters.AddWithValue("@FrutaMaduraLB", KgsTotal)
+                CmdP.Parameters.AddWithValue("@FrutaMaduraKg", KgsTotal)
+                CmdP.Parameters.AddWithValue("@FrutaMaduraLB", BtsTotal)
                 CmdP.Parameters.AddWithValue("@IdReciba", Ireciba)
                 CmdP.ExecuteNonQuery()
                 Cnx.Close()

@@ -382,22 +382,65 @@ Public Class ReceptionRipeningTests
         Return d
     End Function
 
+    ''' <summary>Opens FrmDescuentosDestupado on the run's lot, as a double-click on its row does, and hands it to act.</summary>
+    Private Sub Descuentos(d As GalbeRen.FormDestupado, act As Action(Of GalbeRen.FrmDescuentosDestupado))
+        OnDialogOf(act)
+        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
+        Run(d, "DatosLotes_DoubleClick")
+        Rethrow()
+    End Sub
+
+    ''' <summary>Books 2 of the first waste type on the run's lot in FrmDescuentosDestupado and saves it.</summary>
+    Private Sub BookWaste(d As GalbeRen.FormDestupado)
+        Descuentos(d, Sub(x)
+                          x.CmbTDesecho.SelectedIndex = 0
+                          x.TxtCantDesecho.Text = "2"
+                          Run(x, "BtmAgregarLote_Click")
+                          Run(x, "BtnAceptar_Click")
+                      End Sub)
+    End Sub
+
+    ''' <summary>Returns 10 of the run's lot as a bin of the given type (CmbTDevolucion's index) in
+    ''' FrmDescuentosDestupado and saves it.</summary>
+    Private Sub ReturnBin(d As GalbeRen.FormDestupado, tipo As Integer)
+        Descuentos(d, Sub(x)
+                          x.CmbTDevolucion.SelectedIndex = tipo
+                          x.Txtcantidaddev.Text = "10"
+                          Run(x, "Button2_Click")
+                          Run(x, "BtnAceptar_Click")
+                      End Sub)
+    End Sub
+
     <Fact>
     Public Sub WasteOfALotIsBookedInFrmDescuentosDestupado()
         Dim r = NewReception()
         Dim d = RipenedRun(r)
-        OnDialogOf(Of GalbeRen.FrmDescuentosDestupado)(Sub(x)
-                                                            x.CmbTDesecho.SelectedIndex = 0
-                                                            x.TxtCantDesecho.Text = "2"
-                                                            Run(x, "BtmAgregarLote_Click")
-                                                            Run(x, "BtnAceptar_Click")
-                                                        End Sub)
-        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
-        Run(d, "DatosLotes_DoubleClick")
-        Rethrow()
+        BookWaste(d)
         Dim idDetalle = CInt(Ui.Scalar("SELECT Id_DetalleCorridaLote FROM Detalle_CorridaLote WHERE Folio_Corrida = @p0", CInt(d.LblFolio.Text)))
         Assert.Equal(2D, CDec(Ui.Scalar("SELECT Cantidad FROM DesechoDestupado WHERE Id_DetalleCorridaLote = @p0", idDetalle)))
         Assert.True(CDec(Ui.Scalar("SELECT LbsDesecho + LbsBasura + LbsMuestra + LbsDesechoTupo FROM Detalle_CorridaLote WHERE Id_DetalleCorridaLote = @p0", idDetalle)) > 0)
+    End Sub
+
+    <Fact>
+    Public Sub RemovingAWasteRowAnsweredNoChangesNothing()
+        Dim r = NewReception()
+        Dim d = RipenedRun(r)
+        Dim shown As List(Of String) = Nothing
+        Descuentos(d, Sub(x)
+                          x.CmbTDesecho.SelectedIndex = 0
+                          x.TxtCantDesecho.Text = "2"
+                          Run(x, "BtmAgregarLote_Click")
+                          Ui.Messages.Clear()
+                          Ui.Answer = DialogResult.No
+                          x.Datos_Desechos.CurrentCell = x.Datos_Desechos.Item(1, 0)
+                          x.BtnQuitarLote.PerformClick()
+                          Ui.Answer = DialogResult.Yes
+                          shown = Ui.Messages.ToList()
+                      End Sub)
+        ' Only the question: no "saved" message after the No.
+        Assert.Single(shown)
+        Dim idDetalle = CInt(Ui.Scalar("SELECT Id_DetalleCorridaLote FROM Detalle_CorridaLote WHERE Folio_Corrida = @p0", CInt(d.LblFolio.Text)))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM DesechoDestupado WHERE Id_DetalleCorridaLote = @p0", idDetalle)))
     End Sub
 
     <Fact>
@@ -450,15 +493,7 @@ Public Class ReceptionRipeningTests
         Dim d = RipenedRun(r)
         Dim folio = CInt(d.LblFolio.Text)
         ' The lot's waste is booked and saved, which stores the run's totals in kg and lb.
-        OnDialogOf(Of GalbeRen.FrmDescuentosDestupado)(Sub(x)
-                                                            x.CmbTDesecho.SelectedIndex = 0
-                                                            x.TxtCantDesecho.Text = "2"
-                                                            Run(x, "BtmAgregarLote_Click")
-                                                            Run(x, "BtnAceptar_Click")
-                                                        End Sub)
-        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
-        Run(d, "DatosLotes_DoubleClick")
-        Rethrow()
+        BookWaste(d)
         Dim kgs = CDec(Ui.Scalar("SELECT KgsTotalCorrida FROM Corrida_Lote WHERE Folio_Corrida = @p0", folio))
         Assert.NotEqual(kgs, CDec(Ui.Scalar("SELECT LibrasTotalFverdeU FROM Corrida_Lote WHERE Folio_Corrida = @p0", folio)))
         Dim shown As Object = Nothing
@@ -530,15 +565,7 @@ Public Class ReceptionRipeningTests
         Dim r = NewReception()
         Dim d = RipenedRun(r)
         Dim id = CInt(r.LblFolio.Text)
-        OnDialogOf(Of GalbeRen.FrmDescuentosDestupado)(Sub(x)
-                                                            x.CmbTDevolucion.SelectedIndex = 0
-                                                            x.Txtcantidaddev.Text = "10"
-                                                            Run(x, "Button2_Click")
-                                                            Run(x, "BtnAceptar_Click")
-                                                        End Sub)
-        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
-        Run(d, "DatosLotes_DoubleClick")
-        Rethrow()
+        ReturnBin(d, 0)
         Dim bin = CStr(Ui.Scalar("SELECT Id_BinProceso FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0 AND Camara = 'NA'", id))
         Assert.StartsWith(r.LblLote.Text & "-DV", bin)
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM DevolucionDestupado WHERE Lote = @p0 AND Bin = @p1", r.LblLote.Text, bin)))
@@ -560,15 +587,7 @@ Public Class ReceptionRipeningTests
         Dim id = CInt(r.LblFolio.Text)
         ' The lot's tenth planning return bin, as FrmDescuentosDestupado writes one.
         Ui.Exec("INSERT INTO Detalle_RecibaBinsProceso (Id_Reciba, Id_BinProceso, Kgs_Bin, Camara, Id_DevolucionCorrida) VALUES (@p0, @p1, 22.046, 'NA', @p2)", id, r.LblLote.Text & "-DPL10", CInt(d.LblFolio.Text))
-        OnDialogOf(Of GalbeRen.FrmDescuentosDestupado)(Sub(x)
-                                                            x.CmbTDevolucion.SelectedIndex = 2
-                                                            x.Txtcantidaddev.Text = "10"
-                                                            Run(x, "Button2_Click")
-                                                            Run(x, "BtnAceptar_Click")
-                                                        End Sub)
-        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
-        Run(d, "DatosLotes_DoubleClick")
-        Rethrow()
+        ReturnBin(d, 2)
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0 AND Id_BinProceso = @p1", id, r.LblLote.Text & "-DPL11")))
     End Sub
 
