@@ -33,6 +33,7 @@ Public Class FrmDetalleSolicitudfruta
         dr2 = cm2.ExecuteReader
 
         While dr2.Read()
+            NombreEstado = ""
             Try
                 ' SELECT * is read by position, so column 5 must stay the state id.
                 IdEstado = CInt(dr2.Item(5))
@@ -46,8 +47,8 @@ Public Class FrmDetalleSolicitudfruta
                 cm = New SqlCommand("select * from Catalogo_Estados where Id_Estado = '" & IdEstado & "' ", cn)
                 dr = cm.ExecuteReader()
                 While dr.Read()
-                    ' If this lookup fails or finds nothing, NombreEstado keeps the previous row's
-                    ' name and the row is still added with it.
+                    ' If this lookup fails or finds nothing, NombreEstado stays empty and the row
+                    ' is still added with it.
                     NombreEstado = CStr(dr.Item(1))
                 End While
                 cn.Close()
@@ -191,6 +192,7 @@ Public Class FrmDetalleSolicitudfruta
                         End If
                     End If
                 End Using
+                cn.Close()
                 consulta_detalle()
                 ' Keeps the parent projection list in step with the lines just changed.
                 FrmSolicitudFruta.consultar_proyeccion()
@@ -257,6 +259,7 @@ Public Class FrmDetalleSolicitudfruta
                             End If
                         End If
                     End Using
+                    cn.Close()
                     consulta_detalle()
                     FrmSolicitudFruta.consultar_proyeccion()
                 Catch ex As Exception
