@@ -131,7 +131,8 @@ Public Class FrmDisposicionProducto
         ' The four sources are appended in a fixed order: SalidaPTDesecho, SalidaPT,
         ' SalidaPTReproceso, then SalidaPTPulpa. Registro carries on from one to the next, so
         ' their rows form one continuous table.
-        Dim SalidaSanidadDES As New SqlConnection
+        Try
+        Using SalidaSanidadDES As New SqlConnection
         Dim SalidaSanidadDES_Existe As Integer
         SalidaSanidadDES.ConnectionString = conection
         SalidaSanidadDES.Open()
@@ -152,7 +153,7 @@ Public Class FrmDisposicionProducto
                 ' A new connection per header row is needed because the outer reader is still open
                 ' on SalidaSanidadDES, and a SqlConnection without MARS allows only one open
                 ' reader at a time.
-                Dim Detalle_SalidaPTDesecho As New SqlConnection
+                Using Detalle_SalidaPTDesecho As New SqlConnection
                 Detalle_SalidaPTDesecho.ConnectionString = conection
                 Detalle_SalidaPTDesecho.Open()
 
@@ -195,12 +196,12 @@ Public Class FrmDisposicionProducto
                 End While
                 ' Closes the per-header connection before the outer reader moves on, so only one
                 ' detail connection is open at a time.
-                Detalle_SalidaPTDesecho.Close()
+                End Using
             End While
         End If
-        SalidaSanidadDES.Close()
+        End Using
 
-        Dim SalidaSanidadVenta As New SqlConnection
+        Using SalidaSanidadVenta As New SqlConnection
         Dim SalidaSanidadVenta_Existe As Integer
         SalidaSanidadVenta.ConnectionString = conection
         SalidaSanidadVenta.Open()
@@ -214,7 +215,7 @@ Public Class FrmDisposicionProducto
             While SalidaSanidadVenta_Reader.Read
                 Id_SalidaPT = SalidaSanidadVenta_Reader.Item(0)
 
-                Dim Detalle_SalidaPTDesecho As New SqlConnection
+                Using Detalle_SalidaPTDesecho As New SqlConnection
                 Detalle_SalidaPTDesecho.ConnectionString = conection
                 Detalle_SalidaPTDesecho.Open()
 
@@ -244,12 +245,12 @@ Public Class FrmDisposicionProducto
                     xlHoja.Range(xlHoja.Cells(Registro, 8), xlHoja.Cells(Registro, 11)).Merge()
                     Registro = Registro + 1
                 End While
-                Detalle_SalidaPTDesecho.Close()
+                End Using
             End While
         End If
-        SalidaSanidadVenta.Close()
+        End Using
 
-        Dim SalidaSanidadREP As New SqlConnection
+        Using SalidaSanidadREP As New SqlConnection
         Dim SalidaSanidadREP_Existe As Integer
         SalidaSanidadREP.ConnectionString = conection
         SalidaSanidadREP.Open()
@@ -263,7 +264,7 @@ Public Class FrmDisposicionProducto
             While SalidaSanidadREP_Reader.Read
                 Id_SalidaPTReproceso = SalidaSanidadREP_Reader.Item(0)
 
-                Dim Detalle_SalidaPTReproceso As New SqlConnection
+                Using Detalle_SalidaPTReproceso As New SqlConnection
                 Detalle_SalidaPTReproceso.ConnectionString = conection
                 Detalle_SalidaPTReproceso.Open()
 
@@ -294,12 +295,12 @@ Public Class FrmDisposicionProducto
                     xlHoja.Range(xlHoja.Cells(Registro, 8), xlHoja.Cells(Registro, 11)).Merge()
                     Registro = Registro + 1
                 End While
-                Detalle_SalidaPTReproceso.Close()
+                End Using
             End While
         End If
-        SalidaSanidadREP.Close()
+        End Using
 
-        Dim SalidaSanidadPULPA As New SqlConnection
+        Using SalidaSanidadPULPA As New SqlConnection
         Dim SalidaSanidadPULPA_Existe As Integer
         SalidaSanidadPULPA.ConnectionString = conection
         SalidaSanidadPULPA.Open()
@@ -313,7 +314,7 @@ Public Class FrmDisposicionProducto
             While SalidaSanidadPULPA_Reader.Read
                 Id_SalidaPTPulpa = SalidaSanidadPULPA_Reader.Item(0)
 
-                Dim Detalle_SalidaPULPA As New SqlConnection
+                Using Detalle_SalidaPULPA As New SqlConnection
                 Detalle_SalidaPULPA.ConnectionString = conection
                 Detalle_SalidaPULPA.Open()
 
@@ -343,15 +344,15 @@ Public Class FrmDisposicionProducto
                     xlHoja.Range(xlHoja.Cells(Registro, 8), xlHoja.Cells(Registro, 11)).Merge()
                     Registro = Registro + 1
                 End While
-                Detalle_SalidaPULPA_reader.Close()
+                End Using
             End While
         End If
-        SalidaSanidadPULPA.Close()
+        End Using
 
         ' Registro is one past the last written row, so step back to make the ranges below end on
-        ' the last data row. With no rows for the date it becomes 12, and each range from row 13
-        ' to 12 spans rows 12 and 13.
-        Registro = Registro - 1
+        ' the last data row. With no rows for the date it stays at 13, so the ranges cover one
+        ' blank data row and never reach the header.
+        Registro = Math.Max(Registro - 1, 13)
 
         xlHoja.Range(xlHoja.Cells(13, 2), xlHoja.Cells(Registro, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
         ' Column 6 becomes a single cell covering all data rows and is struck through with a
@@ -437,8 +438,12 @@ Public Class FrmDisposicionProducto
         xlApp.Interactive = True
         xlApp.SendKeys("^p")
         xlApp.SendKeys("{NUMLOCK}")
-        xlApp.Cursor = Excel.XlMousePointer.xlDefault
-        xlApp.Interactive = True
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        Finally
+            xlApp.Cursor = Excel.XlMousePointer.xlDefault
+            xlApp.Interactive = True
+        End Try
 
     End Sub
 
