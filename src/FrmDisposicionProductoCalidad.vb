@@ -117,7 +117,11 @@ Public Class FrmDisposicionProductoCalidad
         Dim Incremento As Integer = 0
         Dim Error_Conexion As String = String.Empty
         Using conn As New SqlConnection(conection)
-            conn.Open()
+            Try
+                conn.Open()
+            Catch ex As Exception
+                Error_Conexion = "Error: " & ex.Message
+            End Try
             If conn.State = ConnectionState.Open Then
                 Using comm As New SqlCommand("sp_GetDisposicionProductoCalidad", conn)
                     comm.CommandType = CommandType.StoredProcedure
@@ -128,7 +132,7 @@ Public Class FrmDisposicionProductoCalidad
                     comm.Parameters.AddWithValue("@dateStart", DTPFechaInicial.Value.Date)
                     comm.Parameters.AddWithValue("@dateEnd", DTPFechaFinal.Value.Date)
                     ' Any exception while reading ends the loop. Rows already written stay on the
-                    ' sheet, and the closing block below still runs on whatever contador holds.
+                    ' sheet, but the error is shown and the sheet is not sent to print.
                     Try
                         Dim reader As SqlDataReader = comm.ExecuteReader()
                         While reader.Read()
@@ -248,6 +252,12 @@ Public Class FrmDisposicionProductoCalidad
             End If
         End Using
 
+        If Error_Conexion <> String.Empty Then
+            xlobj.Cursor = Excel.XlMousePointer.xlDefault
+            xlobj.Interactive = True
+            MsgBox(Error_Conexion)
+            Return
+        End If
 
         ' This runs only when the last page is partly filled. If no rows came back, no table body
         ' or footer is drawn. If the row count is an exact multiple of MaxRow, the loop has
