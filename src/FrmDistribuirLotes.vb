@@ -99,14 +99,14 @@ Public Class FrmDistribuirLotes
             ' iddetallecompra receives the portion's Id_Capa. The label prints this value in the
             ' "Etiqueta" row and again as the barcode.
             iddetallecompra = dr8(0)
-            itemproducto = dr8(1)
-            descripcion = dr8(2)
-            lote = dr8(3)
+            If Not IsDBNull(dr8(1)) Then itemproducto = dr8(1)
+            descripcion = dr8(2).ToString()
+            lote = dr8(3).ToString()
             cantidad = dr8(4)
-            unidadmedida = dr8(5)
-            ubicacion = dr8(6)
-            fechaentrenda = dr8(7)
-            fechacad = dr8(8)
+            unidadmedida = dr8(5).ToString()
+            ubicacion = dr8(6).ToString()
+            If Not IsDBNull(dr8(7)) Then fechaentrenda = dr8(7)
+            If Not IsDBNull(dr8(8)) Then fechacad = dr8(8)
         End While
         con.Close()
         With Hoja_trabajo.Cells(x, 2)
@@ -206,7 +206,7 @@ Public Class FrmDistribuirLotes
             .Color = colorCelda
         End With
         Hoja_trabajo.Range(Hoja_trabajo.Cells(x, 2), Hoja_trabajo.Cells(x, 4)).Merge()
-        Hoja_trabajo.Cells(x, 5) = Format(fechaentrenda, "dd-MM-yyyy")
+        Hoja_trabajo.Cells(x, 5) = If(fechaentrenda = Nothing, "", Format(fechaentrenda, "dd-MM-yyyy"))
         Hoja_trabajo.Range(Hoja_trabajo.Cells(x, 5), Hoja_trabajo.Cells(x, 13)).Merge()
         Hoja_trabajo.Range(Hoja_trabajo.Cells(x, 5), Hoja_trabajo.Cells(x, 13)).Font.Size = 12
         Hoja_trabajo.Range(Hoja_trabajo.Cells(x, 2), Hoja_trabajo.Cells(x, 13)).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
@@ -217,7 +217,7 @@ Public Class FrmDistribuirLotes
             .Color = colorCelda
         End With
         Hoja_trabajo.Range(Hoja_trabajo.Cells(x, 2), Hoja_trabajo.Cells(x, 4)).Merge()
-        Hoja_trabajo.Cells(x, 5) = Format(fechacad, "dd-MM-yyyy")
+        Hoja_trabajo.Cells(x, 5) = If(fechacad = Nothing, "", Format(fechacad, "dd-MM-yyyy"))
         Hoja_trabajo.Range(Hoja_trabajo.Cells(x, 5), Hoja_trabajo.Cells(x, 13)).Merge()
         Hoja_trabajo.Range(Hoja_trabajo.Cells(x, 5), Hoja_trabajo.Cells(x, 13)).Font.Size = 12
         Hoja_trabajo.Range(Hoja_trabajo.Cells(x, 2), Hoja_trabajo.Cells(x, 13)).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
@@ -364,9 +364,9 @@ Public Class FrmDistribuirLotes
                 cmd7.Parameters.AddWithValue("@idexistencia", referenciaInteger)
                 cmd7.Parameters.AddWithValue("@cantidad", cantidad)
                 cmd7.ExecuteNonQuery()
-                ' The ID column of the new grid row takes the highest Id_capa in the whole table,
-                ' read right after this insert.
-                Dim cmd8 As New SqlCommand("SELECT max(id_capa) FROM Capa_producto", con)
+                ' The ID column of the new grid row takes the identity generated on this
+                ' connection, read right after this insert.
+                Dim cmd8 As New SqlCommand("SELECT @@IDENTITY", con)
                 Dim dr9 As SqlDataReader
                 dr9 = cmd8.ExecuteReader()
                 While dr9.Read()
@@ -385,6 +385,7 @@ Public Class FrmDistribuirLotes
             cmd10 = New SqlCommand("UPDATE Existencia_CapasProducto SET EstatusDistribuir = " & CInt(1) & " where id_capa = @idcapa", con1)
             cmd10.Parameters.AddWithValue("@idcapa", referenciaInteger)
             cmd10.ExecuteNonQuery()
+            con1.Close()
         End If
     End Sub
 
@@ -522,8 +523,8 @@ Public Class FrmDistribuirLotes
                     Dim cmd3 As New SqlCommand("UPDATE  Existencia_capasproducto set estatusdistribuir = " & CInt(0) & " where Id_capa=@idcapa", con2)
                     cmd3.Parameters.AddWithValue("@idcapa", referenciaInteger)
                     cmd3.ExecuteNonQuery()
-                    con2.Close()
                 End If
+                con2.Close()
             End If
         End If
     End Sub

@@ -495,16 +495,7 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO Compras (Fecha, Folio) VALUES (@p0, 1)", New Date(2024, 3, 5))
         Ui.Exec("INSERT INTO Detalle_Compra (Id_Compra, Codigo_producto, Producto, Id_UnidadMedida, Lote, Ubicacion, Fecha_Caducidad) VALUES ((SELECT MAX(Id_Compra) FROM Compras), @p0, @p1, 1002, @p2, 'RACK 3', @p3)", "C" & U, "ACEITE " & U, "L" & U, New Date(2025, 3, 5))
         Ui.Exec("INSERT INTO Existencia_CapasProducto (Producto, Lote, Existencia, EstatusDistribuir, Id_DetalleCompra) VALUES (@p0, @p1, 60, 0, (SELECT Id_DetalleCompra FROM Detalle_Compra WHERE Lote = @p1))", "ACEITE " & U, "L" & U)
-        Dim d = F.FrmDistribuirLotes
-        d.Show()
-        d.TxtProducto.Text = "ACEITE " & U : d.TxtLote.Text = "L" & U : d.TxtTotal.Text = "60"
-        GalbeRen.Modulo.referenciaInteger = CInt(Ui.Scalar("SELECT Id_Capa FROM Existencia_CapasProducto WHERE Lote = @p0", "L" & U))
-        d.TxtCantidad.Text = "2"
-        Run(d, "BtnAgregar_Click")
-        Dim capa = CStr(d.Datos_CapturaEntrada(0, 1).Value)
-        Dim imprimir = d.Datos_CapturaEntrada.Columns("IMPRIMIR").Index
-        d.Datos_CapturaEntrada.CurrentCell = d.Datos_CapturaEntrada(imprimir, 1)
-        Run(d, "Datos_CapturaEntrada_CellClick", New DataGridViewCellEventArgs(imprimir, 1))
+        Dim capa = ImprimePapeleta("ACEITE " & U, 1)
         Assert.Contains("¿Deseas reimprimir papeleta?", Ui.Messages)
         Ui.Pump()
         Dim hoja = Ui.ExcelSheet("IDENTIFICA")
@@ -512,6 +503,35 @@ Public Class WarehouseTests
             Assert.Contains(vbTab & valor & vbTab, hoja & vbTab)
         Next
     End Sub
+    <Fact>
+    Public Sub DistribuirLotes_ImprimeLaPapeletaDeUnProductoFueraDelCatalogo()
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Compras (Fecha, Folio) VALUES (@p0, 1)", New Date(2024, 3, 5))
+        ' A purchase line whose commercial code matches no catalog product (FrmListadoComprasExtraer keeps it).
+        Ui.Exec("INSERT INTO Detalle_Compra (Id_Compra, Codigo_producto, Producto, Id_UnidadMedida, Lote, Ubicacion, Fecha_Caducidad) VALUES ((SELECT MAX(Id_Compra) FROM Compras), @p0, @p1, 1002, @p2, 'RACK 4', @p3)", "X" & U, "VINAGRE " & U, "L" & U, New Date(2025, 3, 5))
+        Ui.Exec("INSERT INTO Existencia_CapasProducto (Id_Producto, Producto, Lote, Existencia, EstatusDistribuir, Id_DetalleCompra) VALUES (0, @p0, @p1, 60, 0, (SELECT Id_DetalleCompra FROM Detalle_Compra WHERE Lote = @p1))", "VINAGRE " & U, "L" & U)
+        Dim capa = ImprimePapeleta("VINAGRE " & U, 0)
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("IDENTIFICA")
+        For Each valor In {capa, "L" & U, "RACK 4", "05-03-2025", "*" & capa & "*"}
+            Assert.Contains(vbTab & valor & vbTab, hoja & vbTab)
+        Next
+    End Sub
+    ''' <summary>Divides producto's lot (60 in stock) into 2 layers in FrmDistribuirLotes, filled as FrmBuscar's
+    ''' "DISTRIBUIR" pick leaves it, and clicks IMPRIMIR on row fila; returns that row's layer.</summary>
+    Private Function ImprimePapeleta(producto As String, fila As Integer) As String
+        Dim d = F.FrmDistribuirLotes
+        d.Show()
+        d.TxtProducto.Text = producto : d.TxtLote.Text = "L" & U : d.TxtTotal.Text = "60"
+        GalbeRen.Modulo.referenciaInteger = CInt(Ui.Scalar("SELECT Id_Capa FROM Existencia_CapasProducto WHERE Lote = @p0", "L" & U))
+        d.TxtCantidad.Text = "2"
+        Run(d, "BtnAgregar_Click")
+        Dim capa = CStr(d.Datos_CapturaEntrada(0, fila).Value)
+        Dim imprimir = d.Datos_CapturaEntrada.Columns("IMPRIMIR").Index
+        d.Datos_CapturaEntrada.CurrentCell = d.Datos_CapturaEntrada(imprimir, fila)
+        Run(d, "Datos_CapturaEntrada_CellClick", New DataGridViewCellEventArgs(imprimir, fila))
+        Return capa
+    End Function
     <Fact>
     Public Sub InventarioActual_UnRenglonPorLoteConSuExistencia()
         Ui.Watch()
