@@ -47,9 +47,10 @@ Public Class FrmIngredientesAdicion
             Dim cmd1 = New SqlCommand("select * from Catalogo_Productos where Nombre_Producto LIKE '%Bolsa%' AND Calidad_Producto = 'M. ENVASADO' AND Estatus_Producto  = 'ACTIVO'", conexionn1)
             Dim dr1 As SqlDataReader = cmd1.ExecuteReader()
             While dr1.Read = True
+                flagbolsas = 1
                 ' Sets flagbolsas to 1 when this bag name is not in the list yet and back to 0
                 ' when it is, so a bag is only added once. With an empty list the loop never runs,
-                ' flagbolsas stays 0 and no bag is added.
+                ' flagbolsas stays 1 and the bag is added.
                 For o = 0 To ComboBox1.Items.Count - 1 Step 1
                     Dim material As String
                     material = Convert.ToString(ComboBox1.Items.Item(o))
@@ -175,9 +176,9 @@ Public Class FrmIngredientesAdicion
                 insert.Parameters.AddWithValue("@Lote", LotEnvasado)
                 insert.Parameters.AddWithValue("@Id_Producto", IdproductoPP)
                 insert.Parameters.AddWithValue("@Producto", ComboBox1.Text)
-                ' Cantidad_Necesaria is rounded to a whole number by CInt while Cantidad_Faltante
-                ' keeps the decimals. For example, 12.5 is stored as 12 and 12.5.
-                insert.Parameters.AddWithValue("@Cantidad_Necesaria", CInt(TxtLbs.Text))
+                ' Cantidad_Necesaria and Cantidad_Faltante both keep the decimals. For example,
+                ' 12.5 is stored as 12.5 and 12.5.
+                insert.Parameters.AddWithValue("@Cantidad_Necesaria", CDec(TxtLbs.Text))
                 insert.Parameters.AddWithValue("@Cantidad_Faltante", CDec(TxtLbs.Text))
                 insert.Parameters.AddWithValue("@Id_PresentacionPiezas", IdDetallePresentacion)
                 insert.ExecuteNonQuery()
@@ -224,8 +225,8 @@ Public Class FrmIngredientesAdicion
 
                 TxtLbs.Text = dr.Item(0) * CInt(FrmProduccionEnvasado.Lblpiezasmateriales.Text)
             End While
-            conexion.Close()
         End If
+        conexion.Close()
 
     End Sub
 End Class

@@ -239,6 +239,32 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
+    Public Sub ExtraMaterialForATwoOuncePresentation()
+        Catalogs()
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Presentacion) VALUES ('2 OZ', 24, 100, 2, 5, @p0, @p1, '2 ONZAS')", IdFormula, "Q" & U)
+        Dim film = "Film 2 OZ " & U
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto) VALUES (@p0, 'M. ENVASADO', 1, 'ACTIVO')", film)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        pe.CmbPresentacionPzas.SelectedItem = "2 ONZAS"
+        pe.TxtNPiezasenvasado.Text = "100"
+        Run(pe, "Btnaddpiezas_Click")
+        pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "2 ONZAS").Cells(1)
+        Run(pe, "Resumen_Piezas_Click")
+        OnEachDialog(Sub(d)
+                         Dim ad = DirectCast(d, GalbeRen.FrmIngredientesAdicion)
+                         ' 100 pieces of 2 oz take 100 x 0.93 / 18 of film.
+                         ad.ComboBox1.SelectedItem = film
+                         ad.BtnAgregar.PerformClick()
+                         If ad.Visible Then ad.Close()
+                     End Sub)
+        Run(pe, "Button9_Click")
+        Assert.Equal(5.1667D, CDec(Ui.Scalar("SELECT Cantidad_Necesaria FROM Lotificacion_Materiales WHERE Lote = @p0 AND Producto = @p1", "B" & U, film)))
+        Assert.Equal(5.1667D, CDec(Ui.Scalar("SELECT Cantidad_Faltante FROM Lotificacion_Materiales WHERE Lote = @p0 AND Producto = @p1", "B" & U, film)))
+    End Sub
+
+    <Fact>
     Public Sub AdditionTimesAreSavedOnTheBatch()
         Catalogs()
         Dim pe = NewRun()
