@@ -475,6 +475,13 @@ Public Class FrmKardex
 
                 While LectorPro.Read
 
+                    TotalCantidadE = 0
+                    CantidadEKGS = 0
+                    TotalCantidadS = 0
+                    CantidadKDES = 0
+                    TotalCantidad = 0
+                    TotalKGS = 0
+
                     IProducto = LectorPro(0)
                     Producto = LectorPro(1)
 
@@ -508,10 +515,9 @@ Public Class FrmKardex
                         sqlcon.ConnectionString = conection
                         sqlcon.Open()
 
-                        ' This branch does not filter on estatus, so rows in every state are
-                        ' listed and totalled. Rows come out in Id_Movimiento order rather than by
-                        ' date.
-                        Dim command As New SqlCommand("SELECT * FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and almacen = @almacen order by Id_Movimiento", sqlcon)
+                        ' Only active rows are listed and totalled. Rows come out in Id_Movimiento
+                        ' order rather than by date.
+                        Dim command As New SqlCommand("SELECT * FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and almacen = @almacen and estatus = 'ACTIVO' order by Id_Movimiento", sqlcon)
                         command.Parameters.AddWithValue("@almacen", cmbalmacen.Text)
                         Dim Lector As SqlDataReader = command.ExecuteReader
 
@@ -539,22 +545,22 @@ Public Class FrmKardex
                             hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 7), (hojaReporte.Cells(NumeroHoja, 8))).Merge()
                             'caso q sea una entrada todo lo que se aya comprado (numeros)
                             If operacion = "ENTRADA" Then
-                                hojaReporte.Cells(NumeroHoja, 9) = Format(Cantidad, "0.####")
-                                hojaReporte.Cells(NumeroHoja, 10) = Format(CantidadKilo, "0.###")
+                                hojaReporte.Cells(NumeroHoja, 11) = Format(Cantidad, "0.####")
+                                hojaReporte.Cells(NumeroHoja, 12) = Format(CantidadKilo, "0.###")
                                 hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 5), (hojaReporte.Cells(NumeroHoja, 6))).Font.Color = RGB(0, 0, 255)
                                 hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 5), (hojaReporte.Cells(NumeroHoja, 6))).Font.Color = RGB(0, 0, 255)
 
                             Else
 
 
-                                hojaReporte.Cells(NumeroHoja, 11) = Format(Cantidad, "0.####")
-                                hojaReporte.Cells(NumeroHoja, 12) = Format(CantidadKilo, "0.###")
+                                hojaReporte.Cells(NumeroHoja, 13) = Format(Cantidad, "0.####")
+                                hojaReporte.Cells(NumeroHoja, 14) = Format(CantidadKilo, "0.###")
                                 hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 5), (hojaReporte.Cells(NumeroHoja, 6))).Font.Color = RGB(255, 0, 0)
 
                             End If
 
-                            hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 1), (hojaReporte.Cells(NumeroHoja, 12))).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
-                            hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 1), (hojaReporte.Cells(NumeroHoja, 12))).WrapText = True
+                            hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 1), (hojaReporte.Cells(NumeroHoja, 14))).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
+                            hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 1), (hojaReporte.Cells(NumeroHoja, 14))).WrapText = True
 
                             NumeroHoja = NumeroHoja + 1
 
@@ -565,12 +571,12 @@ Public Class FrmKardex
                         sqlcona.ConnectionString = conection
                         sqlcona.Open()
 
-                        Dim commanda As New SqlCommand("SELECT count(*) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and Operacion = 'ENTRADA' and almacen = @almacen", sqlcona)
+                        Dim commanda As New SqlCommand("SELECT count(*) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and Operacion = 'ENTRADA' and almacen = @almacen and estatus = 'ACTIVO'", sqlcona)
                         commanda.Parameters.AddWithValue("@almacen", cmbalmacen.Text)
                         Dim Numero As Integer = commanda.ExecuteScalar
 
                         If Numero <> 0 Then
-                            commanda = New SqlCommand("SELECT sum(cantidad), sum(cantidadlbs) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and Operacion = 'ENTRADA' and almacen = @almacen", sqlcona)
+                            commanda = New SqlCommand("SELECT sum(cantidad), sum(cantidadlbs) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and Operacion = 'ENTRADA' and almacen = @almacen and estatus = 'ACTIVO'", sqlcona)
                             commanda.Parameters.AddWithValue("@almacen", cmbalmacen.Text)
                             Dim lectorE As SqlDataReader = commanda.ExecuteReader
 
@@ -589,12 +595,12 @@ Public Class FrmKardex
                         sqlconS.ConnectionString = conection
                         sqlconS.Open()
 
-                        Dim commandS As New SqlCommand("SELECT count(*) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and Operacion <> 'ENTRADA' and almacen = @almacen", sqlconS)
+                        Dim commandS As New SqlCommand("SELECT count(*) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and Operacion <> 'ENTRADA' and almacen = @almacen and estatus = 'ACTIVO'", sqlconS)
                         commandS.Parameters.AddWithValue("@almacen", cmbalmacen.Text)
                         Dim NumeroS As Integer = commandS.ExecuteScalar
 
                         If NumeroS <> 0 Then
-                            commandS = New SqlCommand("SELECT sum(cantidad), sum(cantidadlbs) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and Operacion <> 'ENTRADA' and almacen = @almacen", sqlconS)
+                            commandS = New SqlCommand("SELECT sum(cantidad), sum(cantidadlbs) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and Operacion <> 'ENTRADA' and almacen = @almacen and estatus = 'ACTIVO'", sqlconS)
                             commandS.Parameters.AddWithValue("@almacen", cmbalmacen.Text)
                             Dim lectorS As SqlDataReader = commandS.ExecuteReader
 
@@ -611,12 +617,12 @@ Public Class FrmKardex
                         sqlconExist.ConnectionString = conection
                         sqlconExist.Open()
 
-                        Dim commandExist As New SqlCommand("SELECT count(*) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and almacen = @almacen", sqlconExist)
+                        Dim commandExist As New SqlCommand("SELECT count(*) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and almacen = @almacen and estatus = 'ACTIVO'", sqlconExist)
                         commandExist.Parameters.AddWithValue("@almacen", cmbalmacen.Text)
                         Dim NumeroA As Integer = commandExist.ExecuteScalar
 
                         If NumeroA <> 0 Then
-                            commandExist = New SqlCommand("SELECT sum(cantidad), sum(cantidadlbs) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and almacen = @almacen", sqlconExist)
+                            commandExist = New SqlCommand("SELECT sum(cantidad), sum(cantidadlbs) FROM Movimientos_Inventario  where  Fecha_Movimiento BETWEEN '" & Format(FI, "yyyy-MM-dd") & "' and '" & Format(FF, "yyyy-MM-dd") & "' and Id_Producto  = " & IProducto & " and almacen = @almacen and estatus = 'ACTIVO'", sqlconExist)
                             commandExist.Parameters.AddWithValue("@almacen", cmbalmacen.Text)
                             Dim lectorA As SqlDataReader = commandExist.ExecuteReader
 
@@ -633,10 +639,10 @@ Public Class FrmKardex
                         hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 7), (hojaReporte.Cells(NumeroHoja, 8))).Merge()
 
 
-                        hojaReporte.Cells(NumeroHoja, 9) = Format(TotalCantidadE, "0.####")
-                        hojaReporte.Cells(NumeroHoja, 10) = Format(CantidadEKGS, "0.###")
-                        hojaReporte.Cells(NumeroHoja, 11) = Format(TotalCantidadS, "0.####")
-                        hojaReporte.Cells(NumeroHoja, 12) = Format(CantidadKDES, "0.###")
+                        hojaReporte.Cells(NumeroHoja, 11) = Format(TotalCantidadE, "0.####")
+                        hojaReporte.Cells(NumeroHoja, 12) = Format(CantidadEKGS, "0.###")
+                        hojaReporte.Cells(NumeroHoja, 13) = Format(TotalCantidadS, "0.####")
+                        hojaReporte.Cells(NumeroHoja, 14) = Format(CantidadKDES, "0.###")
 
                         hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 12))).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                         hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 12))).WrapText = True
@@ -645,20 +651,20 @@ Public Class FrmKardex
 
                         hojaReporte.Cells(NumeroHoja, 6) = "EXISTENCIA TOTAL"
                         hojaReporte.Cells(NumeroHoja, 6).Interior.ColorIndex = 43
-                        hojaReporte.Cells(NumeroHoja, 9).Interior.ColorIndex = 33
-                        hojaReporte.Cells(NumeroHoja, 10).Interior.ColorIndex = 33
+                        hojaReporte.Cells(NumeroHoja, 13).Interior.ColorIndex = 33
+                        hojaReporte.Cells(NumeroHoja, 14).Interior.ColorIndex = 33
                         hojaReporte.Cells(NumeroHoja, 11).Interior.ColorIndex = 33
                         hojaReporte.Cells(NumeroHoja, 12).Interior.ColorIndex = 33
                         hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 8))).Merge()
 
-                        hojaReporte.Cells(NumeroHoja, 11) = Format(TotalCantidad, "0.####")
-                        hojaReporte.Cells(NumeroHoja, 12) = Format(TotalKGS, "0.###")
+                        hojaReporte.Cells(NumeroHoja, 13) = Format(TotalCantidad, "0.####")
+                        hojaReporte.Cells(NumeroHoja, 14) = Format(TotalKGS, "0.###")
 
-                        hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 12))).Font.Bold = True
-                        hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 12))).Font.Italic = True
+                        hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 14))).Font.Bold = True
+                        hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 14))).Font.Italic = True
 
-                        hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 12))).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
-                        hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 12))).WrapText = True
+                        hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 14))).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
+                        hojaReporte.Range(hojaReporte.Cells(NumeroHoja, 6), (hojaReporte.Cells(NumeroHoja, 14))).WrapText = True
 
                         NumeroHoja = NumeroHoja + 2
                     End If

@@ -421,20 +421,42 @@ Public Class WarehouseTests
         Dim ayer = Today.AddDays(-1)
         Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'ENTRADA DE ALMACEN', '7', @p1, @p2, 10, 10, 22.046, 22.046, 'ENTRADA DIRECTA', 'L1', 'ACTIVO', 'INGREDIENTES')", ayer, id, prod)
         Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'SALIDA POR MERMA', '8', @p1, @p2, -4, 6, -8.8184, 13.2276, 'SALIDA DIRECTA', 'L1', 'ACTIVO', 'INGREDIENTES')", Today, id, prod)
+        Dim hoja = Kardex(prod, ayer)
+        Assert.Contains("ENTRADA DE ALMACEN", hoja)
+        Assert.Contains("SALIDA POR MERMA", hoja)
+        Assert.Contains(vbTab & "6" & vbTab & "13.228", hoja.Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("EXISTENCIA TOTAL")))
+    End Sub
+    <Fact>
+    Public Sub Kardex_DeUnProductoDejaFueraLoCanceladoYPoneLasSalidasEnSalidas()
+        Ui.Watch()
+        Dim prod = "TOMILLO " & U
+        Dim id = Producto(prod)
+        Dim ayer = Today.AddDays(-1)
+        Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'ENTRADA', '7', @p1, @p2, 10, 10, 22.046, 22.046, 'ENTRADA DIRECTA', 'L1', 'ACTIVO', 'INGREDIENTES')", ayer, id, prod)
+        Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'SALIDA POR MERMA', '8', @p1, @p2, -4, 6, -8.8184, 13.2276, 'SALIDA DIRECTA', 'L1', 'ACTIVO', 'INGREDIENTES')", Today, id, prod)
+        ' A mixer's exit that FrmLotes cancelled.
+        Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'SALIDAPRODUCCION', '9', @p1, @p2, -3, 0, -6.6138, 0, 'SALIDAXMEXCLADORA', 'L1', 'CANCELADO', 'INGREDIENTES')", Today, id, prod)
+        Dim hoja = Kardex(prod, ayer).Split({vbLf}, StringSplitOptions.None).SkipWhile(Function(l) Not l.Contains(prod)).ToList()
+        ' Entries under ENTRADAS (K, L), exits under SALIDAS (M, N), as the headings say.
+        Assert.Equal({"ENTRADA", "10", "22.046"}, {hoja(1).Split(vbTab)(4), hoja(1).Split(vbTab)(10), hoja(1).Split(vbTab)(11)})
+        Assert.Equal({"SALIDA POR MERMA", "-4", "-8.818"}, {hoja(2).Split(vbTab)(4), hoja(2).Split(vbTab)(12), hoja(2).Split(vbTab)(13)})
+        Assert.Equal({"10", "22.046", "-4", "-8.818"}, hoja(3).Split(vbTab).Skip(10).Take(4).ToArray())
+        Assert.Equal({"EXISTENCIA TOTAL", "6", "13.228"}, {hoja(4).Split(vbTab)(5), hoja(4).Split(vbTab)(12), hoja(4).Split(vbTab)(13)})
+    End Sub
+    ''' <summary>The kardex of one INGREDIENTES product from desde to today, as FrmKardex's Aceptar exports it;
+    ''' returns its sheet.</summary>
+    Private Function Kardex(prod As String, desde As Date) As String
         Dim k = F.FrmKardex
         k.Show()
-        k.FechaInicio.Value = ayer
+        k.FechaInicio.Value = desde
         k.FechaFin.Value = Today
         k.Opcion2.Checked = True
         k.cmbalmacen.Text = "INGREDIENTES"
         k.TxtProducto.Text = prod
         Run(k, "BtnAceptar_Click")
         Ui.Pump()
-        Dim hoja = Ui.ExcelSheet("REPORTE")
-        Assert.Contains("ENTRADA DE ALMACEN", hoja)
-        Assert.Contains("SALIDA POR MERMA", hoja)
-        Assert.Contains(vbTab & "6" & vbTab & "13.228", hoja.Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("EXISTENCIA TOTAL")))
-    End Sub
+        Return Ui.ExcelSheet("REPORTE")
+    End Function
     <Fact>
     Public Sub InventarioGeneral_BuscaUnProductoYListaSusLotes()
         Ui.Watch()
