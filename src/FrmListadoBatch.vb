@@ -18,6 +18,7 @@ Public Class FrmListadoBatch
 
         Dim conectstring As New SqlConnection
         conectstring.ConnectionString = conection
+        Try
         conectstring.Open()
         Dim consql As New SqlClient.SqlCommand("SELECT * FROM Lotificacion WHERE Estatus = " & 1 & " and Fecha_Lotificacion BETWEEN @FechaInicio AND @FechaFin", conectstring)
         consql.Parameters.AddWithValue("@FechaInicio", MaskFInicio.Text)
@@ -25,14 +26,17 @@ Public Class FrmListadoBatch
         Dim conread As SqlDataReader
         conread = consql.ExecuteReader
 
-        ' formula and nombre_pre are not reset per batch, so a batch with no catalog match shows
-        ' the previous batch's values. With several matches, the last one wins.
+        ' formula and nombre_pre are reset per batch, so a batch with no catalog match shows
+        ' them empty. With several matches, the last one wins.
         While conread.Read
+            formula = ""
+            nombre_pre = ""
             id_formula = conread.Item(2)
             codigopresentacion = conread.Item(8)
 
             Dim conectstringFi As New SqlClient.SqlConnection
             conectstringFi.ConnectionString = conection
+            Try
             conectstringFi.Open()
             Dim consqlFPI As New SqlClient.SqlCommand("SELECT * FROM Catalogo_Formulas WHERE Id_Formula = " & id_formula & "", conectstringFi)
             Dim conreadFPI As SqlDataReader
@@ -40,9 +44,12 @@ Public Class FrmListadoBatch
             While conreadFPI.Read
                 formula = conreadFPI.Item(1).ToString
             End While
-            conectstringFi.Close()
+            Finally
+                conectstringFi.Close()
+            End Try
             Dim conectstringPre As New SqlClient.SqlConnection
             conectstringPre.ConnectionString = conection
+            Try
             conectstringPre.Open()
             Dim consqlPres As New SqlClient.SqlCommand("SELECT * FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @CodigoPresentacion", conectstringPre)
             consqlPres.Parameters.AddWithValue("@CodigoPresentacion", codigopresentacion)
@@ -51,12 +58,16 @@ Public Class FrmListadoBatch
             While conreadPres.Read
                 nombre_pre = conreadPres.Item(1)
             End While
-            conectstringPre.Close()
+            Finally
+                conectstringPre.Close()
+            End Try
             ' Cell order must match the columns from formato_lotes. Entry and expiry dates show as
             ' dd/MM/yy.
             Datos_Lotes.Rows.Add(conread.Item(1), conread.Item(8), nombre_pre, formula, conread.Item(4), Format(conread.Item(3), "dd/MM/yy"), Format(conread.Item(5), "dd/MM/yy"))
         End While
-        conectstring.Close()
+        Finally
+            conectstring.Close()
+        End Try
 
     End Sub
 

@@ -81,6 +81,33 @@ Public Class MenuEntriesTests
     End Sub
 
     <Fact>
+    Public Sub TrazabilidadPorBatch_ListaCadaLoteConSuPresentacion()
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 16, 1002, 1, @p1)", "BOLSA " & U, "P" & U)
+        ' Two batches of today; the second one's presentation is no longer in the catalog.
+        Dim lote = (Today.Year Mod 10) & Today.DayOfYear.ToString("000")
+        Ui.Exec("INSERT INTO Lotificacion (Id_Batch, Id_Paquete, Fecha_Lotificacion, Cantidad_Batch, Fecha_Caducidad, Estatus, Id_Presentacion) VALUES (@p0, 1, @p1, 400, @p1, 1, @p2)", lote & "01", Today, "P" & U)
+        Ui.Exec("INSERT INTO Lotificacion (Id_Batch, Id_Paquete, Fecha_Lotificacion, Cantidad_Batch, Fecha_Caducidad, Estatus, Id_Presentacion) VALUES (@p0, 1, @p1, 300, @p1, 1, @p2)", lote & "02", Today, "Q" & U)
+        F.FrmListadoBatch = Nothing
+        Dim presentacion As String = Nothing
+        Menu(F.FrmMenu2.PorBatchToolStripMenuItem,
+             Sub(d)
+                 If TypeOf d Is GalbeRen.FrmListadoBatch Then
+                     Dim lb = CType(d, GalbeRen.FrmListadoBatch)
+                     presentacion = CStr(lb.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "Q" & U).Cells(2).Value)
+                     lb.Close()
+                     Return
+                 End If
+                 Dim tz = CType(d, GalbeRen.FrmReporteTrazabilidad)
+                 tz.BeginInvoke(New Action(Sub()
+                                               tz.RLote.Checked = True
+                                               tz.BtnLote.PerformClick()
+                                               tz.Close()
+                                           End Sub))
+             End Sub)
+        Assert.Equal("", presentacion)
+    End Sub
+
+    <Fact>
     Public Sub ExistenciasPT_ListaElReprocesoConLibras()
         Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasRestantes, Fecha, Piezas_Faltantes) VALUES (0, @p0, 'P1', 30, 'PT', 3, 0, 'GUACAMOLE', 30, @p1, 3)", "R" & U, Today)
         Dim hoja = "", cerrada = False
