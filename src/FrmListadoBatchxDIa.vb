@@ -185,6 +185,7 @@ Public Class FrmListadoBatchxDIa
                 Dim sqlcnn As New SqlConnection
                 sqlcnn.ConnectionString = conection
                 sqlcnn.Open()
+                Try
                 Dim cmd As New SqlCommand("SELECT * FROM Detalle_PresentacionesProduccion where Id_Produccion = @IdProduccion", sqlcnn)
                 cmd.Parameters.AddWithValue("@IdProduccion", Idprod)
                 Dim dr As SqlDataReader
@@ -202,7 +203,9 @@ Public Class FrmListadoBatchxDIa
                     Dim TFM As String = ""
 
                     ' Any value other than 0 or 1 leaves the fruit type blank.
-                    If dr("Tipo_Fruta_Mezcladoras") = 0 Then
+                    If IsDBNull(dr("Tipo_Fruta_Mezcladoras")) Then
+
+                    ElseIf dr("Tipo_Fruta_Mezcladoras") = 0 Then
                         TFM = "CONVENCIONAL"
                     ElseIf dr("Tipo_Fruta_Mezcladoras") = 1 Then
                         TFM = "ORGÁNICO"
@@ -212,7 +215,9 @@ Public Class FrmListadoBatchxDIa
                     ' string fills position 14.
                     .DatosPresentaciones.Rows.Add(dr(0), dr(3), dr(2), dr(6), dr(7), dr(21), dr(20), dr(8), dr(10), dr(9), dr(11), dr(16), dr(17), dr("NoMezcladora"), "", Format(DyHR, "HH:mm"), Format(DyHRF, "HH:mm"), dr(27), Format(DyHR_MIN, "HH:mm"), Format(DyHR_MINF, "HH:mm"), dr(24), dr(28), TFM)
                 End While
-                sqlcnn.Close()
+                Finally
+                    sqlcnn.Close()
+                End Try
 
                 ' This runs only after every presentation row has been added.
                 .consulta_Estatus_Mezcladora()
