@@ -117,7 +117,7 @@ Public Class FrmListadoComprasExtraer
                 Dim fecha As Date
                 ' The date comes back from the grid as text in dd-MM-yyyy form and is converted to
                 ' Date here.
-                fecha = Resumen.Item(1, registro.Index).Value
+                fecha = Date.ParseExact(Convert.ToString(Resumen.Item(1, registro.Index).Value), "dd-MM-yyyy", Globalization.CultureInfo.InvariantCulture)
                 Dim serie As String
                 serie = Resumen.Item(3, registro.Index).Value
                 Dim folio As String
@@ -185,9 +185,11 @@ Public Class FrmListadoComprasExtraer
                     Dim consulta_id As New SqlConnection
                     consulta_id.ConnectionString = conection
                     consulta_id.Open()
-                    ' Takes the highest id_compra as the header just inserted. This holds only
-                    ' while nothing else inserts into Compras between the two statements.
-                    Dim cmd_compra As New SqlCommand("SELECT max(id_compra) from compras ", consulta_id)
+                    ' Takes the highest id_compra among the headers with this Serie and Folio as
+                    ' the header just inserted.
+                    Dim cmd_compra As New SqlCommand("SELECT max(id_compra) from compras where Serie = @serie and Folio = @folio", consulta_id)
+                    cmd_compra.Parameters.AddWithValue("@serie", Convert.ToString(serie))
+                    cmd_compra.Parameters.AddWithValue("@folio", Convert.ToString(folio))
                     Dim rd_compra As SqlDataReader = cmd_compra.ExecuteReader()
                     While (rd_compra.Read())
                         id_compra = rd_compra(0)
