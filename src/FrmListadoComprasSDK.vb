@@ -5,11 +5,13 @@ Imports System.Data.SqlClient
 Public Class FrmListadoComprasSDK
     Private Sub consulta_documentoscompra()
         formato_grid()
-        ' The text is converted to a Date, which fails if the mask is incomplete.
-        Dim FechaI As Date = MaskFInicio.Text
-        Dim FechaF As Date = MaskFfin.Text
+        ' The text is converted to a Date; if the mask is incomplete or invalid the list stays empty.
+        Dim FechaI As Date
+        Dim FechaF As Date
+        If Not Date.TryParse(MaskFInicio.Text, FechaI) OrElse Not Date.TryParse(MaskFfin.Text, FechaF) Then Exit Sub
 
         Dim mycon As New SqlConnection
+        Try
         mycon.ConnectionString = conection
         mycon.Open()
         Dim myCmd As New SqlCommand("select * FROM Compras where FECHA between @FechaI and @FechaF", mycon)
@@ -21,7 +23,9 @@ Public Class FrmListadoComprasSDK
             ' column 5 is skipped.
             DatosCombo.Rows.Add(myDR(0), Format(myDR(1), "dd-MM-yyyy"), myDR(2), myDR(3), myDR(4), myDR(6), myDR(7))
         End While
-        mycon.Close()
+        Finally
+            mycon.Close()
+        End Try
     End Sub
 
     Private Sub formato_grid()
@@ -113,6 +117,7 @@ Public Class FrmListadoComprasSDK
             FrmDetalleCompra.TxtProveedor.Text = DatosCombo(5, DatosCombo.CurrentRow.Index).Value
 
             Dim mycon2 As New SqlConnection
+            Try
             mycon2.ConnectionString = conection
             mycon2.Open()
             Dim myCmd10 As New SqlCommand("select dc.*, UM.unidad_medida FROM Detalle_Compra DC inner join Catalogo_unidadmedida UM on DC.Id_unidadmedida = UM.Id_unidadmedida where Id_compra = @Id_compra", mycon2)
@@ -131,7 +136,9 @@ Public Class FrmListadoComprasSDK
                 FrmDetalleCompra.Label9.Text = myDR10(8) + FrmDetalleCompra.Label9.Text
                 FrmDetalleCompra.Label11.Text = myDR10(9) + FrmDetalleCompra.Label11.Text
             End While
-            mycon2.Close()
+            Finally
+                mycon2.Close()
+            End Try
             FrmDetalleCompra.ShowDialog()
         End If
     End Sub

@@ -515,6 +515,15 @@ Public Class PurchasingLabTests
     End Sub
 
     <Fact>
+    Public Sub Compras_EnterConLaFechaBorradaVaciaLaLista()
+        Dim sdk = F.FrmListadoComprasSDK
+        sdk.Show()
+        sdk.MaskFInicio.Text = ""
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(sdk.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+        Assert.Equal(0, sdk.DatosCombo.RowCount)
+    End Sub
+
+    <Fact>
     Public Sub Compras_DetalleMuestraLosTotalesDeSuDocumento()
         Dim uno = Documento(100, 50)
         Dim dos = Documento(10)
