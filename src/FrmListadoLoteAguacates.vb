@@ -25,13 +25,13 @@ Public Class FrmListadoLoteAguacates
         Dim fin As Date = CDate(MaskFfin.Text)
 
         formato_lotesAguacate()
-        Dim conn As New SqlConnection
+        Using conn As New SqlConnection
         conn.ConnectionString = conection
         conn.Open()
         Dim cmd As New SqlCommand("SELECT * FROM Reciba WHERE Fecha_Reciba_REC BETWEEN @inicio AND @fin", conn)
         ' BETWEEN includes both ends, so lots received on the first and the last day both appear.
-        cmd.Parameters.AddWithValue("@inicio", Format(CDate(inicio), "yyyy/MM/dd"))
-        cmd.Parameters.AddWithValue("@fin", Format(CDate(fin), "yyyy/MM/dd"))
+        cmd.Parameters.AddWithValue("@inicio", inicio.Date)
+        cmd.Parameters.AddWithValue("@fin", fin.Date)
         Dim mostrar As SqlDataReader = cmd.ExecuteReader
         While mostrar.Read
             ' Fields are read by position from SELECT *, so this depends on the column order of
@@ -46,7 +46,8 @@ Public Class FrmListadoLoteAguacates
 
             ' The outer reader still holds conn open, so the supplier lookup needs its own
             ' connection for each row.
-            Dim conn2 As New SqlConnection
+            SProveedor = ""
+            Using conn2 As New SqlConnection
             conn2.ConnectionString = conection
             conn2.Open()
             Dim cmd2 As New SqlCommand("SELECT * FROM Catalogo_Proveedores  WHERE Id_Proveedor = @proveedor", conn2)
@@ -56,6 +57,7 @@ Public Class FrmListadoLoteAguacates
                 SProveedor = mostrar2(1).ToString
             End While
             conn2.Close()
+            End Using
 
             ' Pads the receipt number to four digits: 7 becomes "0007".
             folio = (String.Format("{0:0000}", Ireciba))
@@ -63,6 +65,7 @@ Public Class FrmListadoLoteAguacates
             DatosRecibaAvo.Rows.Add(Format(CDate(fecha), "dd/MM/yyyy"), folio, lote, SProveedor, desecho, Tproceso)
         End While
         conn.Close()
+        End Using
     End Sub
 
     Private Sub formato_lotesAguacate()
