@@ -17,7 +17,7 @@ Public Class FrmListadoLotes
         formato_lotes()
         'Activos
         If RIncompletos.Checked = True Then
-            Dim conn As New SqlConnection
+            Using conn As New SqlConnection
             conn.ConnectionString = conection
             conn.Open()
             ' BETWEEN includes both ends. The dates are sent as yyyy/MM/dd text and the server
@@ -34,7 +34,7 @@ Public Class FrmListadoLotes
                 codigopresentacion = dr(8)
                 ' The lookups use separate connections because the open reader dr keeps conn busy
                 ' until the outer loop ends.
-                Dim conn2 As New SqlConnection
+                Using conn2 As New SqlConnection
                 conn2.ConnectionString = conection
                 conn2.Open()
                 Dim comm2 As New SqlCommand("SELECT * FROM Catalogo_Formulas WHERE Id_Formula = @id_formula", conn2)
@@ -43,8 +43,8 @@ Public Class FrmListadoLotes
                 While dr2.Read
                     formula = dr2(1).ToString
                 End While
-                conn2.Close()
-                Dim conn3 As New SqlConnection
+                End Using
+                Using conn3 As New SqlConnection
                 conn3.ConnectionString = conection
                 conn3.Open()
                 Dim comm3 As New SqlCommand("SELECT * FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @codigo_presentacion", conn3)
@@ -53,15 +53,15 @@ Public Class FrmListadoLotes
                 While dr3.Read
                     presentacion = dr3(1)
                 End While
-                conn3.Close()
+                End Using
                 ' The cell order must match the columns built in formato_lotes. The double-click
                 ' handler reads the lot from cell 0, the presentation code from cell 1 and the
                 ' presentation from cell 2.
                 Datos_Lotes.Rows.Add(dr(1), dr(8), presentacion, formula, dr(4), Format(dr(3), "dd/MM/yy"), Format(dr(5), "dd/MM/yy"))
             End While
-            conn.Close()
+            End Using
         ElseIf RCompletos.Checked = True Then
-            Dim conn As New SqlConnection
+            Using conn As New SqlConnection
             conn.ConnectionString = conection
             conn.Open()
             ' This matches the branch above except for Estatus = 1.
@@ -72,7 +72,7 @@ Public Class FrmListadoLotes
             While dr.Read
                 id_formula = dr(2)
                 codigopresentacion = dr(8)
-                Dim conn2 As New SqlConnection
+                Using conn2 As New SqlConnection
                 conn2.ConnectionString = conection
                 conn2.Open()
                 Dim comm2 As New SqlCommand("SELECT * FROM Catalogo_Formulas WHERE Id_Formula = @id_formula", conn2)
@@ -81,8 +81,8 @@ Public Class FrmListadoLotes
                 While dr2.Read
                     formula = dr2(1).ToString
                 End While
-                conn2.Close()
-                Dim conn3 As New SqlConnection
+                End Using
+                Using conn3 As New SqlConnection
                 conn3.ConnectionString = conection
                 conn3.Open()
                 Dim comm3 As New SqlCommand("SELECT * FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @codigo_presentacion", conn3)
@@ -91,10 +91,10 @@ Public Class FrmListadoLotes
                 While dr3.Read
                     presentacion = dr3(1)
                 End While
-                conn3.Close()
+                End Using
                 Datos_Lotes.Rows.Add(dr(1), dr(8), presentacion, formula, dr(4), Format(dr(3), "dd/MM/yy"), Format(dr(5), "dd/MM/yy"))
             End While
-            conn.Close()
+            End Using
         End If
     End Sub
 
@@ -158,6 +158,7 @@ Public Class FrmListadoLotes
             ' The batch is loaded only when the FrmBatch grid is empty. If rows remain from an
             ' earlier batch, this whole block is skipped.
             If (.Datos_Combo.RowCount < 1) Then
+                If Datos_Lotes.CurrentRow Is Nothing Then Exit Sub
                 .Show()
                 '//Datos de la tabla maestra de lotificacion
                 .LblFolio.Text = String.Format("{0:000}", Datos_Lotes.Item(0, Datos_Lotes.CurrentRow.Index).Value)
@@ -267,8 +268,9 @@ Public Class FrmListadoLotes
             conn7.Open()
             Dim comm7 As New SqlCommand("SELECT * FROM Reproceso_Batch WHERE Id_Batch = @id_batch and Codigo_Presentacion = @codigo_presentacion", conn7)
             comm7.Parameters.AddWithValue("@id_batch", .LblFolio.Text)
-            comm7.Parameters.AddWithValue("@codigo_presentacion", codigopresentacion)
+            comm7.Parameters.AddWithValue("@codigo_presentacion", .TxtCodigo.Text)
             Dim dr7 As SqlDataReader = comm7.ExecuteReader()
+            .Datos_Reproceso.Rows.Clear()
             While dr7.Read
                 .Datos_Reproceso.Rows.Add(dr7(3), dr7(4), dr7(5))
             End While

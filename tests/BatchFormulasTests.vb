@@ -203,6 +203,51 @@ Public Class BatchFormulasTests
         Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Lotificacion WHERE Id_Presentacion = @p0", "P" & U)))
     End Sub
 
+    ' The lot list's double-click: with no lot listed it opens nothing; on a lot whose batch is loaded it shows that
+    ' batch's reprocess history once, for the batch's own presentation, also after the list was read again.
+    <Fact>
+    Public Sub ListadoLotes_DobleClicSinLotesYElHistorialDeReprocesoUnaVez()
+        Dim idp = Producto("NARANJA " & U)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, FechaEmision, FechaActualizacion, LbsMezcladora, EstatusLiberacion) VALUES (@p0, 1002, @p1, @p2, @p2, 300, 1)", "BATCH " & U, "B" & U, Today)
+        Dim idf = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Codigo_Interno = @p0", "B" & U))
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 16, 1002, @p1, @p2), (@p3, 16, 1002, @p1, @p4)", "BOLSA " & U, idf, "P" & U, "CAJA " & U, "O" & U)
+        ' Two batches of today as FrmBatch saves them; the other presentation's is listed last.
+        Dim lote = (Today.Year Mod 10) & Today.DayOfYear.ToString("000") & "01"
+        Ui.Exec("INSERT INTO Lotificacion (Id_Batch, Id_Paquete, Fecha_Lotificacion, Cantidad_Batch, Fecha_Caducidad, Estatus, Estatus_Pedido, Id_Presentacion, Hora_Inicio, Hora_Fin, Id_LotificacionProceso) VALUES (@p0, @p1, @p2, 400, @p2, 0, 0, @p3, '08:00:00', '09:00:00', 0), (@p0, @p1, @p2, 400, @p2, 0, 0, @p4, '08:00:00', '09:00:00', 0)", lote, idf, Today, "P" & U, "O" & U)
+        Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Id_Presentacion) VALUES (@p0, @p1, 100, 0, 100, @p2)", lote, idp, "P" & U)
+        Dim reproceso = Sub(folio As String) Ui.Exec("INSERT INTO Reproceso_Batch (Id_Reproceso, Id_Batch, Codigo_Presentacion, Id_BatchReprocesado, Codigo_PresentacionReprocesado, Libras, Id_PresentacionProduccion, Piezas) VALUES (1, @p0, @p1, @p2, @p1, 12, 0, 0)", lote, "P" & U, folio)
+        reproceso("900001")
+
+        Dim ll = F.FrmListadoLotes
+        ll.Show()
+        Ui.Pump()
+        Dim g = ll.Datos_Lotes
+        Dim dobleClic = Sub() GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {EventArgs.Empty})
+        ll.MaskFInicio.Text = "01/01/2000" : ll.MaskFfin.Text = "02/01/2000"
+        ll.consulta_lotes()
+        Assert.Equal(0, g.RowCount)
+        dobleClic()
+        Assert.False(F.FrmBatch.Visible)
+
+        ll.MaskFInicio.Text = Format(Today, "dd/MM/yyyy") : ll.MaskFfin.Text = Format(Today, "dd/MM/yyyy")
+        ll.consulta_lotes()
+        Dim elige = Sub() g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "P" & U).Cells(0)
+        Dim historial = Function() F.FrmBatch.Datos_Reproceso.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray()
+        elige()
+        dobleClic()
+        Assert.Equal("P" & U, F.FrmBatch.TxtCodigo.Text)
+        Assert.Equal(1, F.FrmBatch.Datos_Combo.RowCount)
+        Assert.Equal({"900001"}, historial())
+        elige()
+        dobleClic()
+        Assert.Equal({"900001"}, historial())
+        reproceso("900002")
+        ll.consulta_lotes()
+        elige()
+        dobleClic()
+        Assert.Equal({"900001", "900002"}, historial())
+    End Sub
+
     <Fact>
     Public Sub Batch_ElLoteDelBuscadorLlenaElSiguientePardeLaFila()
         Dim prod = "PAPA " & U
