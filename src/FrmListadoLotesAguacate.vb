@@ -29,11 +29,11 @@ Public Class FrmListadoLotesAguacate
     ' appending to it.
     formato_Reciba_avo()
     Dim cn As New SqlClient.SqlConnection
-    cn.ConnectionString = conection
-    cn.Open()
     ' An incomplete or invalid masked date makes CDate throw, and nothing here catches it.
     Dim FInicio As Date = CDate(MaskFInicio.Text)
     Dim FFin As Date = CDate(MaskFfin.Text)
+    cn.ConnectionString = conection
+    cn.Open()
     ' Only runs with Estatus 0 are listed.
     Dim cm As New SqlClient.SqlCommand("SELECT * FROM Corrida_Lote WHERE Fecha_Corrida BETWEEN @FInicio AND @FFin and Estatus = " & 0 & "", cn)
     ' BETWEEN includes both ends. Both dates are passed at midnight, with no time part.
