@@ -6,10 +6,14 @@ Public Class FrmListadoLotesPaletizado
         Dim PrecioDevuelto As String = ""
         Dim total As Integer = 0
         Dim estado As String = ""
-        ' The text converts to Date under the current culture; an incomplete mask throws here.
-        Dim inicio As Date = MaskFInicio.Text
+        ' The text converts to Date under the current culture; an incomplete mask is reported and stops the query.
+        Dim inicio As Date
         Dim lote As String = ""
-        Dim final As Date = MaskFfin.Text
+        Dim final As Date
+        If Not Date.TryParse(MaskFInicio.Text, inicio) OrElse Not Date.TryParse(MaskFfin.Text, final) Then
+            MsgBox("Fecha no valida")
+            Exit Sub
+        End If
 
         ' Rebuilding the columns also drops earlier rows, so each query starts with an empty grid.
         formato_lotes()
@@ -18,6 +22,7 @@ Public Class FrmListadoLotesPaletizado
         cnn = New SqlConnection()
         cnn.ConnectionString = conection
         cnn.Open()
+        Try
 
         Dim cmb As SqlCommand
         cmb = New SqlCommand("SELECT * FROM Palletizado WHERE Fecha_Lote BETWEEN @inicio AND @final", cnn)
@@ -32,8 +37,11 @@ Public Class FrmListadoLotesPaletizado
             ' formato_lotes; field 11 fills LIBRAS LOTE.
             Datos_Lotes.Rows.Add(Format(reader(1), "dd/MM/yy"), reader(2), reader(3), reader(11), reader(4), reader(5))
         End While
+        reader.Close()
 
-        cnn.Close()
+        Finally
+            cnn.Close()
+        End Try
 
     End Sub
 
