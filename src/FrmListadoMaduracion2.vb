@@ -52,6 +52,7 @@ Public Class FrmListadoMaduracion2
         Dim Conexion As New SqlConnection
         Conexion.ConnectionString = conection
         Conexion.Open()
+        Try
 
         Dim consulta3 As New SqlCommand("SELECT * FROM Corrida_Lote WHERE Fecha_Corrida BETWEEN @FechaInicio AND @FechaFin", Conexion)
         ' Dates go to SQL as yyyy/MM/dd text. BETWEEN includes both the start and end day.
@@ -89,7 +90,7 @@ Public Class FrmListadoMaduracion2
 
             ' Cell order must match formato_Corridas. The last cell, position 14, lands under "KGS
             ' TOT CORRIDA".
-            DatosRecibaAvo.Rows.Add(Format(fecha, "dd/MM/yyyy"), Format("{0:0000}", CStr(Icorrida)), Tipoproceso, KgsProcesados, DMaduro, DDesecho, Dbasura, Dtupo, DVerde, DMaduroDev, DMaduroDevPlan, Dmuestra, deshidrata, PorcentRend, LibrasTotalCorrida, registro3.Item(14))
+            DatosRecibaAvo.Rows.Add(Format(fecha, "dd/MM/yyyy"), String.Format("{0:0000}", Icorrida), Tipoproceso, KgsProcesados, DMaduro, DDesecho, Dbasura, Dtupo, DVerde, DMaduroDev, DMaduroDevPlan, Dmuestra, deshidrata, PorcentRend, LibrasTotalCorrida, registro3.Item(14))
 
             ' ContadorAccesos equals the index of the row just added. This holds only because the
             ' grid was emptied first and AllowUserToAddRows is off.
@@ -101,7 +102,9 @@ Public Class FrmListadoMaduracion2
 
         End While
 
-        Conexion.Close()
+        Finally
+            Conexion.Close()
+        End Try
 
     End Sub
 
