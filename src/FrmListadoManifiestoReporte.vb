@@ -16,6 +16,7 @@ Public Class FrmListadoManifiestoReporte
         Dim conx As New SqlClient.SqlConnection
         conx.ConnectionString = conection
         conx.Open()
+        Try
         Dim cmd As New SqlClient.SqlCommand("SELECT * FROM Pedidos " & _
         "WHERE Fecha_Entrega BETWEEN @finicio AND @ffin order by Id_Pedido", conx)
         cmd.Parameters.AddWithValue("@finicio", Format(finicio, "yyyy/MM/dd"))
@@ -47,7 +48,9 @@ Public Class FrmListadoManifiestoReporte
                                     nombreCliente, _
                                     Format(lector(3), "dd/MM/yyyy"))
         Loop
-        conx.Close()
+        Finally
+            conx.Close()
+        End Try
     End Sub
     Private Sub formato_pedido()
         ' Clearing the columns also drops all rows, so a repeated query replaces the list instead
@@ -211,10 +214,12 @@ Public Class FrmListadoManifiestoReporte
             End If
             FrmReporteManifiesto.TxtLote.Text = DireccionMasLargo
         ElseIf Reporte = "MANIFIESTOCARGA" Then
+            If Datos_Manifiesto.CurrentRow Is Nothing Then Return
             Fecha = Datos_Manifiesto(1, Datos_Manifiesto.CurrentRow.Index).Value
             folio = Datos_Manifiesto(0, Datos_Manifiesto.CurrentRow.Index).Value
             FrmReporteManifiesto.TxtLote.Text = folio & " - " & Fecha
         Else
+            If Datos_Manifiesto.CurrentRow Is Nothing Then Return
             Fecha = Datos_Manifiesto(1, Datos_Manifiesto.CurrentRow.Index).Value
             folio = Datos_Manifiesto(0, Datos_Manifiesto.CurrentRow.Index).Value
             FrmReporteManifiesto.TxtLote.Text = folio & " - " & Fecha

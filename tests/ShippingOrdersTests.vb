@@ -409,6 +409,29 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    <Theory>
+    <InlineData("MANIFIESTOCARGA")>
+    <InlineData("INGREDIENTESMATERIALES")>
+    Public Sub ReporteManifiesto_AceptarSinManifiestosEnElPeriodoNoEligeNada(reporte As String)
+        Ui.Watch()
+        GalbeRen.Modulo.Reporte = reporte
+        Dim r = F.FrmReporteManifiesto
+        r.Show()
+        Try
+            Ui.InDialog(Of GalbeRen.FrmListadoManifiestoReporte)(AddressOf r.BtnConsMaterial.PerformClick,
+                Sub(l)
+                    l.MaskFInicio.Text = "01/01/1990"
+                    l.MaskFfin.Text = "31/01/1990"
+                    GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(l.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+                    Assert.Equal(0, l.Datos_Manifiesto.RowCount)
+                    l.BtnAceptar.PerformClick()
+                End Sub)
+            Assert.Equal("", r.TxtLote.Text)
+        Finally
+            r.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DisposicionProductoCalidad_ExportaLasSalidasDeDesechoDelPeriodo()
         Ui.Watch()
