@@ -82,7 +82,7 @@ Public Class FrmListadoOrdenesMantenimiento
             ' scratch.
             Call FormatoDGVListadoOrdenes()
 
-            Dim Cn As New SqlConnection
+            Using Cn As New SqlConnection
             Dim Cm As SqlCommand
             Dim Dr As SqlDataReader
             Cn.ConnectionString = conection
@@ -101,6 +101,7 @@ Public Class FrmListadoOrdenesMantenimiento
                 Cm.Parameters.AddWithValue("@FechaFin", DTPFechaFin.Value.Date)
 
                 Dr = Cm.ExecuteReader
+                Using Dr
                 While Dr.Read
                     ' Positions refer to the columns of "select *" over both joined tables.
                     ' Adding, dropping or reordering a column in either table shifts these
@@ -108,17 +109,20 @@ Public Class FrmListadoOrdenesMantenimiento
                     DGVListadoOrdenes.Rows.Add(Dr(0), Dr(1), Format(Dr(2), "dd-MM-yyyy"), Dr(4).ToString, Dr(27).ToString, Dr(25).ToString, Dr(8).ToString)
                 End While
                 Dr.Close()
+                End Using
 
                 DGVListadoOrdenes.ClearSelection()
 
             End If
             Cn.Close()
+            End Using
 
         End With
 
     End Sub
 
     Private Sub DGVListadoOrdenes_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVListadoOrdenes.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Marcador = 1
 
         If e.RowIndex >= 0 Then
