@@ -17,6 +17,7 @@ Public Class FrmListadoPIngredientes
         Dim ConsultaMaestro As SqlCommand
         Dim LecturadeDatos As SqlDataReader
         conexionDB.ConnectionString = conection
+        Try
         conexionDB.Open()
         ' Only fresh-ingredient deliveries with Estatus 0 are listed, and BETWEEN includes both
         ' end dates.
@@ -34,7 +35,9 @@ Public Class FrmListadoPIngredientes
             DatosCombo.Rows.Add(Format(fecha, "dd/MM/yyyy"), i, Hproveedor, lote)
 
         Loop
-        conexionDB.Close()
+        Finally
+            conexionDB.Close()
+        End Try
     End Sub
 
     Private Sub formato_Entradas()
@@ -111,6 +114,8 @@ Public Class FrmListadoPIngredientes
                             Do While ConsultaLeer.Read
                                 producto = ConsultaLeer(1)
                             Loop
+                            ConsultaLeer.Close()
+                            conexionProductos.Close()
                             ' The value order must match Datos_Combo's column order: Detalle_Entradas gives lot 5,
                             ' lb 8, remaining 15, returned 11, waste 12, shrink 13, yield 16 and total 14. The
                             ' five "0" entries fill the columns that are entered later on the preparation screen.
