@@ -552,8 +552,8 @@ Public Class FrmListadoPedidos
                 ' sorts by client so each client's rows arrive together, which the header logic
                 ' below depends on.
                 AgregarFolios(sqlcomand, pedidosConcatenados)
-                Dim reader As SqlDataReader = sqlcomand.ExecuteReader()
                 sqlcomand.CommandTimeout = 500
+                Dim reader As SqlDataReader = sqlcomand.ExecuteReader()
 
                 Dim Displayfilas As New DataTable
 
@@ -790,10 +790,16 @@ Public Class FrmListadoPedidos
             Catch ex As SqlException
                 ' Handle SQL-specific errors
                 Dim errorMessage As String = $"SQL Error: {ex.Message}"
+                MessageBox.Show(errorMessage)
 
                 ' Handle general errors
             Catch ex As Exception
                 Dim errorMessage As String = $"Error: {ex.Message}"
+                MessageBox.Show(errorMessage)
+            Finally
+                conectInsert.Close()
+                mExcel.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+                mExcel.Interactive = True
             End Try
         End With
 
