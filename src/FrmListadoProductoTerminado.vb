@@ -1,6 +1,7 @@
 Imports System.Data
 Imports System.Data.Sql
 Imports System.Data.SqlClient
+Imports System.Globalization
 Imports Microsoft.Office.Interop
 
 ''' <summary>
@@ -16,11 +17,14 @@ Public Class FrmListadoProductoTerminado
         Dim IPresentacion As String = ""
         Dim Piezas As Integer = 0
         Dim Libras As String = ""
-        ' The masked text is converted to Date implicitly. An incomplete or invalid date in either
-        ' box makes this conversion throw before any query runs.
-        Dim FechaI As Date = MaskFInicio.Text
+        ' The masked text is read as dd/MM/yyyy. An incomplete or invalid date in either
+        ' box leaves the list as it is and no query runs.
+        Dim FechaI As Date
         Dim FechaF As String = ""
-        Dim Ffinal As Date = MaskFfin.Text
+        Dim Ffinal As Date
+        If Not Date.TryParseExact(MaskFInicio.Text, "dd/MM/yyyy", CultureInfo.CurrentCulture, DateTimeStyles.None, FechaI) OrElse Not Date.TryParseExact(MaskFfin.Text, "dd/MM/yyyy", CultureInfo.CurrentCulture, DateTimeStyles.None, Ffinal) Then
+            Exit Sub
+        End If
         Dim Fecha As Date
 
         ' The columns must be rebuilt before rows are added. Rows.Add takes values by position and
@@ -287,6 +291,7 @@ Public Class FrmListadoProductoTerminado
         ' Keyboard and mouse input to Excel stays blocked until the end of this method restores
         ' it.
         objexcel.Interactive = False 'bloquear el teclado 
+        Try
         Dim libroexcel As Excel.Workbook
         libroexcel = objexcel.Workbooks.Add
         Dim hojaexcel As Excel.Worksheet
@@ -451,7 +456,7 @@ Public Class FrmListadoProductoTerminado
         Columnas = New DataColumn()
         Columnas.DataType = System.Type.GetType("System.Decimal")
 
-        Dim conn As New SqlConnection
+        Using conn As New SqlConnection
         conn.ConnectionString = conection
         conn.Open()
         ' folio comes from column 1 of the selected grid row.
@@ -514,7 +519,7 @@ Public Class FrmListadoProductoTerminado
             JaladasP = reader(10)
             Desecho = reader(6)
             Muestrasp = reader(7)
-            Dim conn2 As New SqlConnection
+            Using conn2 As New SqlConnection
             conn2.ConnectionString = conection
             conn2.Open()
             Dim sqlCommand2 As New SqlCommand("SELECT * from Catalogo_Presentaciones where Codigo_Presentacion = @Codigo", conn2)
@@ -528,9 +533,10 @@ Public Class FrmListadoProductoTerminado
                 FP = reader2.Item(8)
                 UPiezas = reader2.Item(2)
             End While
-            conn2.Close()
+            End Using
 
-            Dim conn3 As New SqlConnection
+            UnidadMedida = ""
+            Using conn3 As New SqlConnection
             conn3.ConnectionString = conection
             conn3.Open()
             Dim sqlCommand3 As New SqlCommand("SELECT * from Catalogo_UnidadMedida where Id_UnidadMedida = " & TipoClasificacion & "", conn3)
@@ -538,7 +544,7 @@ Public Class FrmListadoProductoTerminado
             While reader3.Read
                 UnidadMedida = reader3.Item(1)
             End While
-            conn3.Close()
+            End Using
 
             ' Packed pounds come from the per-piece weight times the packed pieces. Ounces are
             ' divided by 16, so 8 oz times 120 pieces gives 0.5 * 120 = 60.00. The leftover in
@@ -549,6 +555,8 @@ Public Class FrmListadoProductoTerminado
                 Equivalencia = Format(PresF * PDeshidratado, "#.00")
             ElseIf UnidadMedida = "ONZAS" Then
                 Equivalencia = Format((PresF / 16) * PDeshidratado, "#.00")
+            Else
+                Equivalencia = 0
             End If
             'SOBRANTE DE PALLET EN PIEZAS
             Sobrantesp = PHorneado - Presurizado - Reproceso - Desecho - PDeshidratado
@@ -600,7 +608,7 @@ Public Class FrmListadoProductoTerminado
             PEmpacado = 0
             PSobrante = 0
 
-            Dim conn20 As New SqlConnection
+            Using conn20 As New SqlConnection
             conn20.ConnectionString = conection
             conn20.Open()
             Dim sqlCommand20 As New SqlCommand("SELECT * FROM Detalle_Presentaciones where Id_Presentacion = " & IdPresentacion & "", conn20)
@@ -610,7 +618,7 @@ Public Class FrmListadoProductoTerminado
                 PresF = reader20.Item(4)
                 UMuestras = reader20.Item(5)
 
-                Dim conn30 As New SqlConnection
+                Using conn30 As New SqlConnection
                 conn30.ConnectionString = conection
                 conn30.Open()
                 Dim sqlCommand30 As New SqlCommand("SELECT * FROM Catalogo_Productos where Id_Producto = " & IProducto & "", conn30)
@@ -618,7 +626,7 @@ Public Class FrmListadoProductoTerminado
                 While reader30.Read
                     Producto = reader30.Item(1)
                 End While
-                conn30.Close()
+                End Using
 
                 If UMuestras = "PALLET" Then
 
@@ -690,7 +698,7 @@ Public Class FrmListadoProductoTerminado
             '******************************************************************************************************************************************
             '******************************************************************************************************************************************
 
-            conn20.Close()
+            End Using
             ' Returns to FilaP so the formula ingredients sit beside the materials of the same lot
             ' rather than below them.
             pos = FilaP
@@ -712,7 +720,7 @@ Public Class FrmListadoProductoTerminado
             PEmpacado = 0
             PSobrante = 0
 
-            Dim conn40 As New SqlConnection
+            Using conn40 As New SqlConnection
             conn40.ConnectionString = conection
             conn40.Open()
             Dim sqlCommand40 As New SqlCommand("SELECT * FROM Detalle_Formulas where Id_Formula = " & FP & "", conn40)
@@ -721,7 +729,7 @@ Public Class FrmListadoProductoTerminado
                 IProducto = reader40.Item(1)
                 PorcentajeFormula = reader40.Item(3)
 
-                Dim conn50 As New SqlConnection
+                Using conn50 As New SqlConnection
                 conn50.ConnectionString = conection
                 conn50.Open()
                 Dim sqlCommand50 As New SqlCommand("SELECT * FROM Catalogo_Productos where Id_Producto = " & IProducto & "", conn50)
@@ -729,7 +737,7 @@ Public Class FrmListadoProductoTerminado
                 While reader50.Read
                     Producto = reader50.Item(1)
                 End While
-                conn50.Close()
+                End Using
 
 
                 ' Each formula ingredient gets its percentage of every pound figure of the lot. At
@@ -786,10 +794,10 @@ Public Class FrmListadoProductoTerminado
 
                 pos = pos + 1
             End While
-            conn40.Close()
+            End Using
             pos = pos + 1
         End While
-        conn.Close()
+        End Using
 
 
         ' The summary tables always start at row 14, in columns V to AE. The pound totals come
@@ -843,8 +851,10 @@ Public Class FrmListadoProductoTerminado
         Next
         objexcel.WindowState = Excel.XlWindowState.xlMinimized 'ventana minimizada
         objexcel.WindowState = Excel.XlWindowState.xlMaximized 'ventana maximizada
+        Finally
         objexcel.Cursor = Excel.XlMousePointer.xlDefault
         objexcel.Interactive = True 'Desbloquear el teclado 
+        End Try
     End Sub
 
 

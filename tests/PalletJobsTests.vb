@@ -247,6 +247,22 @@ Public Class PalletJobsTests
             r.Close()
         End Try
     End Sub
+    ' Enter in the end-date box with the date half typed leaves the listing as it is.
+    <Fact>
+    Public Sub ReportePTPorDia_FechaIncompletaNoCierraLaLista()
+        Ui.Watch()
+        Modulo.referencia = "REPORTEPTPORDIA"
+        Dim r = F.FrmListadoProductoTerminado
+        r.Show()
+        Try
+            Dim filas = r.Datos_Lotes.RowCount
+            r.MaskFfin.Text = "15"
+            Raise(r.MaskFfin, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal(filas, r.Datos_Lotes.RowCount)
+        Finally
+            r.Close()
+        End Try
+    End Sub
     ' Slip: reprocess stock of type REPROCESO 2, entered in FrmPalletsLote, is listed by the REPROCESO 2
     ' transfer's search, also when its lot is typed.
     <Fact>
