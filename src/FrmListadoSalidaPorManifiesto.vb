@@ -9,14 +9,15 @@ Public Class FrmListadoSalidaPorManifiesto
         Dim marcadeldia As String = System.DateTime.Now.ToLongDateString()
         ' Both masks must hold a complete date readable in the current culture. The Load handler
         ' fills them as dd/MM/yyyy.
-        Dim fechaInicio As Date = MaskFInicio.Text
-        Dim fechaFin As Date = MaskFfin.Text
+        Dim fechaInicio As Date
+        Dim fechaFin As Date
+        If Not Date.TryParse(MaskFInicio.Text, fechaInicio) OrElse Not Date.TryParse(MaskFfin.Text, fechaFin) Then Exit Sub
 
 
         ' Rebuilding the columns also empties the rows, so each reload starts from an empty grid.
         Call formato_manifiesto()
 
-        Dim conexionBase As New SqlConnection
+        Using conexionBase As New SqlConnection
         conexionBase.ConnectionString = conection
         conexionBase.Open()
 
@@ -24,15 +25,16 @@ Public Class FrmListadoSalidaPorManifiesto
         ' Both bounds are sent at midnight, and BETWEEN includes both ends.
         consultalistadoportrasn.Parameters.Add("@FechaInicio", SqlDbType.DateTime).Value = fechaInicio.Date
         consultalistadoportrasn.Parameters.Add("@FechaFin", SqlDbType.DateTime).Value = fechaFin.Date
-        Dim registro As SqlDataReader
-        registro = consultalistadoportrasn.ExecuteReader()
+        Using registro As SqlDataReader = consultalistadoportrasn.ExecuteReader()
         While registro.Read
             ' Reader ordinals follow the table's column order through SELECT *. Field 5 goes to
             ' the CLIENTE column and fields 3 and 4 follow it, so a change to the table's column
             ' order shifts what each grid column shows.
             Datos_Manifiesto.Rows.Add(registro(1), Format(registro(2), "dd/MM/yyyy"), registro(5), registro(3), registro(4))
         End While
+        End Using
         conexionBase.Close()
+        End Using
 
     End Sub
 
@@ -101,19 +103,20 @@ Public Class FrmListadoSalidaPorManifiesto
                 .TxtNPallets.Text = Datos_Manifiesto.Item(4, Datos_Manifiesto.CurrentRow.Index).Value
                 'CONSULTAS DE DETALLE
 
-                Dim conexion_bse As New SqlConnection
+                Using conexion_bse As New SqlConnection
                 conexion_bse.ConnectionString = conection
                 conexion_bse.Open()
 
                 ' Detail lines are keyed by the invoice number in column 0 of the selected row.
                 Dim consultar_detalle As New SqlCommand("SELECT * FROM Detalle_SalidaPorManifiesto where No_Factura = @No_Factura", conexion_bse)
                 consultar_detalle.Parameters.AddWithValue("@No_Factura", No_Factura)
-                Dim registro As SqlDataReader
-                registro = consultar_detalle.ExecuteReader()
+                Using registro As SqlDataReader = consultar_detalle.ExecuteReader()
                 While registro.Read
                     .DatosPresentaciones.Rows.Add(registro(2), registro(3), registro(4), registro(5), registro(6), registro(7))
                 End While
+                End Using
                 conexion_bse.Close()
+                End Using
 
                 ' An existing manifest opens with its header locked and its body editable.
                 ' BtnNuevo_Click sets the opposite.

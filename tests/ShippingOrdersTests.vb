@@ -518,6 +518,20 @@ Public Class ShippingOrdersTests
                     End Sub)
         lista.Close()
     End Sub
+
+    <Fact>
+    Public Sub SalidaPorManifiesto_EnterConLaFechaBorradaNoTruena()
+        Ui.Watch()
+        Dim lista = F.FrmListadoSalidaPorManifiesto
+        lista.Show()
+        Try
+            lista.MaskFfin.Text = ""
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(5, lista.Datos_Manifiesto.ColumnCount)
+        Finally
+            lista.Close()
+        End Try
+    End Sub
     <Fact>
     Public Sub Pedidos_AgregaYQuitaLineaConTotales()
         Ui.Watch(DialogResult.OK)
