@@ -24,10 +24,11 @@ Public Class FrmListadoSalidas
         Dim Fecha_ini As Date
         Dim fecha_fin As Date
 
-        ' CDate reads the masked text with the current culture, so an incomplete date such as "  /
-        ' /" throws before any query runs.
-        Fecha_ini = CDate(MaskFInicio.Text)
-        fecha_fin = CDate(MaskFfin.Text)
+        ' Date.TryParse reads the masked text with the current culture, so an incomplete date such
+        ' as "  / /" leaves the list empty and no query runs.
+        If Not Date.TryParse(MaskFInicio.Text, Fecha_ini) OrElse Not Date.TryParse(MaskFfin.Text, fecha_fin) Then
+            Exit Sub
+        End If
         Dim contabla As New SqlConnection
         contabla.ConnectionString = conection
         contabla.Open()

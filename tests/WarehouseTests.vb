@@ -60,6 +60,16 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
+    Public Sub SalidaDeAlmacen_EnterConLaFechaBorradaVaciaLaLista()
+        Ui.Watch()
+        Dim lista = F.FrmListadoSalidas
+        lista.Show()
+        lista.MaskFInicio.Text = ""
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+        Assert.Equal(0, lista.DatosCombo.RowCount)
+    End Sub
+
+    <Fact>
     Public Sub SalidaDirecta_GuardaLineaYLaListaLaReabre()
         Ui.Watch()
         Dim prod = "PULPA " & U
