@@ -15,7 +15,7 @@ Public Class FrmListadoSalidas2
         ' be a complete day/month/year date.
         Dim Fecha2 As Date = MaskFfin.Text
         ' CREAR UNA CONEXION A LA BASE DE DATOS
-        Dim cnn As New SqlClient.SqlConnection
+        Using cnn As New SqlClient.SqlConnection
         cnn.ConnectionString = conection
         ' ABRIR CONEXION
         cnn.Open()
@@ -39,6 +39,7 @@ Public Class FrmListadoSalidas2
         End While
         ' CERRAR CONEXION
         cnn.Close()
+        End Using
     End Sub
 
 
@@ -93,6 +94,7 @@ Public Class FrmListadoSalidas2
     ' ACCIONES PARA EDITAR UNA SALIDA EXISTENTE
     Private Sub DatosCombo_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DatosCombo.CellDoubleClick
         ' CICLO PARA BUSCAR INFORMACION DE SALIDAS Y SE GUARDA YA SEA PARA ACTUALIZAR
+        If e.RowIndex < 0 Then Exit Sub
         If EstaAbierto(FrmCapturaSalida2) = False Then
             Seleccion = "EDITAR"
             Dim ID As Integer = 0
@@ -111,13 +113,13 @@ Public Class FrmListadoSalidas2
                 If Fila.Datos_CapturaSalida.RowCount < 1 Then
                     ' CONTADOR PARA LLENAR EL DATAGRID DE LA FORMA CON LA INFORMACION DE SALIDAS
                     ' CONSTR CON VALORES DE DETALLE COMBOS
-                    Fila.FechaSalida.Text = DatosCombo.Item(0, DatosCombo.CurrentRow.Index).Value
+                    Fila.FechaSalida.Text = DatosCombo.Item(0, e.RowIndex).Value
                     ' The number is padded to three digits, e.g. 7 becomes "007", and CInt turns
                     ' it back into 7 for the query parameter.
-                    Fila.LblFolio.Text = String.Format("{0:000}", DatosCombo.Item(1, DatosCombo.CurrentRow.Index).Value)
-                    Fila.CmbTSalida.Text = DatosCombo.Item(2, DatosCombo.CurrentRow.Index).Value
-                    Fila.cmbalmacen.Text = DatosCombo.Item(3, DatosCombo.CurrentRow.Index).Value
-                    Dim cnn1 As New SqlClient.SqlConnection
+                    Fila.LblFolio.Text = String.Format("{0:000}", DatosCombo.Item(1, e.RowIndex).Value)
+                    Fila.CmbTSalida.Text = DatosCombo.Item(2, e.RowIndex).Value
+                    Fila.cmbalmacen.Text = DatosCombo.Item(3, e.RowIndex).Value
+                    Using cnn1 As New SqlClient.SqlConnection
                     cnn1.ConnectionString = conection
                     cnn1.Open()
                     ' VALIDAR FOLIO DEL CAMPO DE FOLIO DE SALIDA
@@ -134,7 +136,7 @@ Public Class FrmListadoSalidas2
                         lote = reader1(5)
                         ' A separate connection is opened because reader1 is still open on cnn1,
                         ' and that connection cannot run a second command meanwhile.
-                        Dim cnnProd As New SqlClient.SqlConnection
+                        Using cnnProd As New SqlClient.SqlConnection
                         cnnProd.ConnectionString = conection
                         cnnProd.Open()
                         ' SQL QUE BUSCAR ELEMENTOS DE LA TABLA DE PRODUCTOS BASE ESTO CON CONDICION DE EL ID EN UNA TABLA DE DETALLE
@@ -147,11 +149,13 @@ Public Class FrmListadoSalidas2
                         End While
                         'CIERRA CONEXION
                         cnnProd.Close()
+                        End Using
                         ' VARIABLES PARA INSERTAR INFORMACION A GRID DE DETALLE
                         Fila.Datos_CapturaSalida.Rows.Add(descrip, lote, cantidad, desecho)
                     End While
                     ' se cierra la conexion
                     cnn1.Close()
+                    End Using
                     ' In edit mode Save is off and the concept and warehouse stay locked to the
                     ' loaded issue. Only line changes are allowed.
                     Fila.BtnGuardar.Enabled = False
@@ -196,7 +200,7 @@ Public Class FrmListadoSalidas2
     ' EVENTO PARA SALIR DE LA FORMA
     ' Editar opens the selected exit, as a double-click on its row does.
     Private Sub BtnEditar_Click(sender As Object, e As EventArgs) Handles BtnEditar.Click
-        DatosCombo_CellDoubleClick(sender, Nothing)
+        DatosCombo_CellDoubleClick(sender, New DataGridViewCellEventArgs(0, If(DatosCombo.CurrentRow Is Nothing, -1, DatosCombo.CurrentRow.Index)))
     End Sub
     Private Sub BtnSalir_Click(sender As Object, e As EventArgs) Handles BtnSalir.Click
         Me.Close()

@@ -104,6 +104,30 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
+    Public Sub SalidaDirecta_EditarEnLaListaVaciaNoAbreNadaYEnUnaFilaLaAbre()
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Salidas_DOS (Folio, Fecha, Concepto, Almacen) VALUES (99001, '1990-01-15', @p0, 'PT')", "SALIDA " & U)
+        Dim lista = F.FrmListadoSalidas2
+        lista.Show()
+        lista.MaskFInicio.Text = "01/01/1990"
+        lista.MaskFfin.Text = "14/01/1990"
+        Run(lista, "MaskFfin_KeyDown", New KeyEventArgs(Keys.Enter))
+        Dim abiertas = 0
+        Ui.OnDialog = Sub(d)
+                          abiertas += 1
+                          d.Close()
+                      End Sub
+        lista.BtnEditar.PerformClick()
+        Assert.Equal(0, abiertas)
+
+        lista.MaskFfin.Text = "31/01/1990"
+        Run(lista, "MaskFfin_KeyDown", New KeyEventArgs(Keys.Enter))
+        lista.DatosCombo.CurrentCell = lista.DatosCombo(0, 0)
+        Dim abierta = F.FrmCapturaSalida2
+        Ui.InDialog(abierta, AddressOf lista.BtnEditar.PerformClick, Sub() Assert.Equal(99001, CInt(abierta.LblFolio.Text)))
+    End Sub
+
+    <Fact>
     Public Sub EntradaDeIngredientes_GuardaLineaYLaListaLaReabre()
         Ui.Watch()
         Dim prod = "AZUCAR " & U
