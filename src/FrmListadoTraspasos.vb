@@ -51,6 +51,7 @@ Public Class FrmListadoTraspasos
             Dim conexion As New SqlClient.SqlConnection
             conexion.ConnectionString = conection
 
+            Try
             conexion.Open()
             ' The dates are rewritten as yyyy/MM/dd text for the query. BETWEEN includes both the
             ' start and the end day.
@@ -68,7 +69,9 @@ Public Class FrmListadoTraspasos
                 observaciones = lector.Item(4)
                 Datos_Salidas.Rows.Add(lector.Item(0), Format(fecha, "dd/MM/yyyy"), folio, caja, observaciones)
             End While
-            conexion.Close()
+            Finally
+                conexion.Close()
+            End Try
         ElseIf referencia = "PULPA" Or referencia = "PULPA ENV. A CAMARAS" Then
 
 
@@ -253,6 +256,7 @@ Public Class FrmListadoTraspasos
 
                     Dim conexioncb As New SqlClient.SqlConnection
                     conexioncb.ConnectionString = conection
+                    Try
                     conexioncb.Open()
                     Dim consultacb As New SqlClient.SqlCommand("SELECT * FROM Detalle_TraspasosPT where Id_Traspaso = " & folio & "", conexioncb)
                     Dim lectorcb As SqlClient.SqlDataReader
@@ -273,7 +277,9 @@ Public Class FrmListadoTraspasos
                         datosfrmTra.Datos_CapturaSalida.Rows.Add(id_salidas, codigopresentacion, Presentacion, lote, Kilogramos,
                                                                     Cantidad, lectorcb.Item(11), lectorcb.Item(0))
                     End While
-                    conexioncb.Close()
+                    Finally
+                        conexioncb.Close()
+                    End Try
                 ElseIf referencia = "PULPA" Or referencia = "PULPA ENV. A CAMARAS" Then
 
                     Dim conexioncb As New SqlClient.SqlConnection
