@@ -135,8 +135,8 @@ Public Class FrmLotes
 
     ''' <summary>
     ''' In CAPTURASALIDA mode a double-click hands the selected lot back to FrmCapturaSalida and
-    ''' closes this form. In BATCH mode it does nothing. Columns 2 and 3 are read by position, and
-    ''' what they hold depends on which branch of consulta_lotes filled the grid.
+    ''' closes this form. In BATCH mode it does nothing. Columns 3 and 5 are read by position, and
+    ''' both branches of consulta_lotes place the lot and the stock there.
     ''' </summary>
     Private Sub Datos_Lotes_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Lotes.CellDoubleClick
 
@@ -144,8 +144,8 @@ Public Class FrmLotes
 
             With FrmCapturaSalida
 
-                .TxtLote.Text = Datos_Lotes.Item(2, Datos_Lotes.CurrentRow.Index).Value
-                .TxtExistencia.Text = Datos_Lotes.Item(3, Datos_Lotes.CurrentRow.Index).Value
+                .TxtLote.Text = Datos_Lotes.Item(3, Datos_Lotes.CurrentRow.Index).Value
+                .TxtExistencia.Text = Datos_Lotes.Item(5, Datos_Lotes.CurrentRow.Index).Value
 
                 ' Zero or negative stock disables quantity entry and both buttons on the capture
                 ' form, so nothing can be recorded against an empty lot.
@@ -292,16 +292,29 @@ Public Class FrmLotes
 
                 fechaLote = registro.Item(4)
 
-                ' Six values fill only the first six columns. In this branch the lot lands in
-                ' column 2, the sack in column 3, the quantity in column 4 and Item(9) in column
-                ' 5. Handlers that read column 5 therefore get Item(9) for avocado lots.
-                Datos_Lotes.Rows.Add(registro.Item(0), Format(fechaLote, "dd/MM/yyyy"), Lote, Saco, cantLbs, registro.Item(9))
+                Dim IdDetalleAguacate As Integer = 0
+                Dim conxA As New SqlClient.SqlConnection
+                Dim cmxA As SqlClient.SqlCommand
+                Dim registroA As SqlClient.SqlDataReader
+                conxA.ConnectionString = conection
+                conxA.Open()
+                cmxA = New SqlClient.SqlCommand("SELECT Id_detalleentrada FROM detalle_Entradas where id_existencia = " & registro.Item(0) & "", conxA)
+                registroA = cmxA.ExecuteReader
+                While registroA.Read
+                    IdDetalleAguacate = registroA.Item(0)
+                End While
+                conxA.Close()
+
+                ' Seven values fill the first seven columns in the same order as the other
+                ' listing: entry detail id in column 2, lot in 3, sack in 4, quantity in 5 and
+                ' warehouse in 6.
+                Datos_Lotes.Rows.Add(registro.Item(0), Format(fechaLote, "dd/MM/yyyy"), IdDetalleAguacate, Lote, Saco, cantLbs, registro.Item(9))
 
             End While
 
             con.Close()
             For Each Row As DataGridViewRow In Datos_Lotes.Rows
-                TotalDisponible += Datos_Lotes.Item(3, Row.Index).Value
+                TotalDisponible += Datos_Lotes.Item(5, Row.Index).Value
 
             Next Row
 
@@ -420,7 +433,7 @@ Public Class FrmLotes
                             While registrox4.Read
                                 IdDetalleEntrada = registrox4.Item(0)
 
-                                IdDocumento = registrox4.Item(2)
+                                IdDocumento = registrox4.Item(1)
                             End While
 
                             conx4.Close()
@@ -433,7 +446,7 @@ Public Class FrmLotes
 
                     conx2.Close()
 
-                    Datos_Lotes.Rows.Add(registrox18.Item(0), Format(fechaLote, "dd/MM/yyyy"), IdDetalleEntrada, lote_existente, Saco, cantLbs, almacen, IdDocumento)
+                    Datos_Lotes.Rows.Add(registrox18.Item(0), Format(fechaLote, "dd/MM/yyyy"), IdDetalleEntrada, lote_existente, Saco, cantLbs, registrox18.Item(9), IdDocumento)
                 End If
 
             End While
@@ -589,7 +602,7 @@ Public Class FrmLotes
         Dim Salida As Integer = 0
 
         ' Only lots traced to an entry detail, meaning column 2 is nonzero, can be distributed.
-        If TxtCantLibras.Text > 0 And TxtCantLibras.Text <> "" And CDec(Datos_Lotes.Item(2, Datos_Lotes.CurrentRow.Index).Value) <> 0 Then
+        If TxtCantLibras.Text <> "" AndAlso TxtCantLibras.Text > 0 AndAlso CDec(Datos_Lotes.Item(2, Datos_Lotes.CurrentRow.Index).Value) <> 0 Then
             ' An amount above what is still needed writes nothing and shows no message, and the
             ' form still closes below.
             If CDec(TxtCantLibras.Text) <= CDec(LblNecesarias.Text) Then
@@ -827,18 +840,16 @@ Public Class FrmLotes
                         conxMov.Open()
                         ' Referencia holds the presentation row id, and both Existencia columns
                         ' are written as 0.
-                        cmxMov = New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen, Subalmacen, NoSaco) VALUES ('" & Format(Fecha, "yyyy/MM/dd") & "','SALIDAPRODUCCION'," & saldaxexcl & "," & idproducto & ",@producto," & kls_Invent & ", " & 0 & ", " & lbs_Invent & ", " & 0 & ", 'SALIDAXMEXCLADORA', @lote ,'ACTIVO',@almacen, @subalmacen, @saco)", conxMov)
+                        cmxMov = New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen, Subalmacen, NoSaco) VALUES ('" & Format(Fecha, "yyyy/MM/dd") & "','SALIDAPRODUCCION'," & saldaxexcl & "," & idproducto & ",@producto," & kls_Invent & ", " & 0 & ", " & lbs_Invent & ", " & 0 & ", 'SALIDAXMEXCLADORA', @lote ,'ACTIVO',@almacen, @subalmacen, @saco) SELECT SCOPE_IDENTITY()", conxMov)
                         cmxMov.Parameters.AddWithValue("@producto", If(producto, ""))
                         cmxMov.Parameters.AddWithValue("@lote", If(lote, ""))
                         cmxMov.Parameters.AddWithValue("@almacen", If(almacen_min, ""))
                         cmxMov.Parameters.AddWithValue("@subalmacen", If(subalmacen_min, ""))
                         cmxMov.Parameters.AddWithValue("@saco", If(Saco, ""))
-                        cmxMov.ExecuteNonQuery()
 
                         Dim regsMV As SqlClient.SqlDataReader
-                        ' The movement id linked below is taken as the highest id in the table
-                        ' right after the insert.
-                        cmxMov = New SqlClient.SqlCommand("SELECT Max(Id_Movimiento) FROM Movimientos_Inventario", conxMov)
+                        ' The movement id linked below is the identity generated by this same
+                        ' insert.
                         regsMV = cmxMov.ExecuteReader
                         While regsMV.Read
                             idmovimiento = regsMV.Item(0)
@@ -930,15 +941,13 @@ Public Class FrmLotes
                         ' For materials, Referencia holds the Existencias id and Tipo_Operacion
                         ' holds the presentation code. Both quantity columns receive the negative
                         ' pound value, and no sack or sub-warehouse is stored.
-                        cmxMov = New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen ) VALUES ('" & Format(Fecha, "yyyy/MM/dd") & "','SALIDAPRODUCCION'," & idexistencia & "," & idproducto & ",@producto," & lbs_Invent & ", " & 0 & ", " & lbs_Invent & ", " & 0 & ", @presentacion, @lote,'ACTIVO',@almacen)", conxMov)
+                        cmxMov = New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen ) VALUES ('" & Format(Fecha, "yyyy/MM/dd") & "','SALIDAPRODUCCION'," & idexistencia & "," & idproducto & ",@producto," & lbs_Invent & ", " & 0 & ", " & lbs_Invent & ", " & 0 & ", @presentacion, @lote,'ACTIVO',@almacen) SELECT SCOPE_IDENTITY()", conxMov)
                         cmxMov.Parameters.AddWithValue("@producto", If(producto, ""))
                         cmxMov.Parameters.AddWithValue("@presentacion", If(codigopresentacion, ""))
                         cmxMov.Parameters.AddWithValue("@lote", If(lote, ""))
                         cmxMov.Parameters.AddWithValue("@almacen", If(almacen_min, ""))
-                        cmxMov.ExecuteNonQuery()
 
                         Dim regsMV As SqlClient.SqlDataReader
-                        cmxMov = New SqlClient.SqlCommand("SELECT Max(Id_Movimiento) FROM Movimientos_Inventario", conxMov)
                         regsMV = cmxMov.ExecuteReader
                         While regsMV.Read
                             idmovimiento = regsMV.Item(0)
@@ -1049,7 +1058,7 @@ Public Class FrmLotes
 
             ' The amount may equal the whole stock. Example: a lot of 80 lb with 30 lb of
             ' shrinkage leaves 50 lb.
-            If LblsProceso >= resultado_Libras_Transpasadas Then
+            If resultado_Libras_Transpasadas >= 0 And LblsProceso >= resultado_Libras_Transpasadas Then
 
                 LblsProcesados = CDec(LblsProceso - resultado_Libras_Transpasadas)
 
@@ -1928,7 +1937,7 @@ Public Class FrmLotes
             MsgBox("error")
         Else
             ' Example: a lot of 40 lb with 15 lb discarded leaves 25 lb and 11.34 kg.
-            If LblsProceso >= resultado_Libras_Transpasadas Then
+            If resultado_Libras_Transpasadas >= 0 And LblsProceso >= resultado_Libras_Transpasadas Then
 
                 LblsProcesados = CDec(LblsProceso - resultado_Libras_Transpasadas)
 
@@ -2046,7 +2055,7 @@ Public Class FrmLotes
             MsgBox("error")
         Else
 
-            If LblsProceso >= resultado_Libras_Transpasadas And Concepto_op = "PRODUCCIÓN" Then
+            If resultado_Libras_Transpasadas >= 0 And LblsProceso >= resultado_Libras_Transpasadas And Concepto_op = "PRODUCCIÓN" Then
 
                 LblsProcesados = CDec(LblsProceso - resultado_Libras_Transpasadas)
 
@@ -2086,6 +2095,7 @@ Public Class FrmLotes
                 comando2.Parameters.AddWithValue("@lote", If(batch, ""))
                 comando2.Parameters.AddWithValue("@saco", If(Saco, ""))
                 Dim resultadoComando As Integer = comando2.ExecuteScalar()
+                cm2C.Close()
 
                 If resultadoComando = 0 Then
 
@@ -2186,6 +2196,8 @@ Public Class FrmLotes
 
                         MsgBox("Proceso realizado con exito", MsgBoxStyle.Information)
 
+                    Else
+                        conxProduc.Close()
                     End If
                 End If
 
@@ -2265,7 +2277,7 @@ Public Class FrmLotes
             MsgBox("error")
         Else
 
-            If LblsProceso >= resultado_Libras_Transpasadas Then
+            If resultado_Libras_Transpasadas >= 0 And LblsProceso >= resultado_Libras_Transpasadas Then
 
                 LblsProcesados = CDec(LblsProceso - resultado_Libras_Transpasadas)
 
@@ -2375,7 +2387,7 @@ Public Class FrmLotes
             MsgBox("error")
         Else
 
-            If LblsProceso >= resultado_Libras_Transpasadas And Concepto_op = "PRODUCCIÓN" Then
+            If resultado_Libras_Transpasadas >= 0 And LblsProceso >= resultado_Libras_Transpasadas And Concepto_op = "PRODUCCIÓN" Then
 
                 LblsProcesados = CDec(LblsProceso - resultado_Libras_Transpasadas)
 
@@ -2413,6 +2425,7 @@ Public Class FrmLotes
                 comando2.Parameters.AddWithValue("@lote", If(batch, ""))
                 comando2.Parameters.AddWithValue("@saco", If(Saco, ""))
                 Dim resultadoComando As Integer = comando2.ExecuteScalar()
+                cm2C.Close()
 
                 If resultadoComando = 0 Then
 
@@ -2498,6 +2511,8 @@ Public Class FrmLotes
 
                         MsgBox("Proceso realizado con exito", MsgBoxStyle.Information)
 
+                    Else
+                        conxProduc.Close()
                     End If
                 End If
 

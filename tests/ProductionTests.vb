@@ -455,6 +455,23 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
+    Public Sub DistributeWithAnEmptyAmountWritesNothing()
+        Catalogs()
+        Dim existencia = Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        pe.DatosIngredientes.CurrentCell = pe.DatosIngredientes(0, 0)
+        ' What the click throws would end the program; InDialog throws it here.
+        Ui.InDialog(Of GalbeRen.FrmLotes)(Sub() Run(pe, "DatosIngredientes_CellDoubleClick1", New DataGridViewCellEventArgs(0, 0)),
+                                          Sub(l)
+                                              l.TxtCantLibras.Text = ""
+                                              l.BtnDistribuir.PerformClick()
+                                          End Sub)
+        Assert.Equal(100D, Stock(existencia))
+    End Sub
+
+    <Fact>
     Public Sub AdjustRaisesTheRequiredPoundsWithAnExtraRow()
         Catalogs()
         Dim pe = NewRun()
@@ -501,6 +518,20 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
+    Public Sub ShrinkageAndTransferRefuseANegativeAmount()
+        Catalogs()
+        Dim existencia = Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Lots(pe, Sub(l) l.BtnMermaProduccion.PerformClick(), respuestas:={"-10"})
+        Lots(pe, Sub(l) l.BtnRendiemineto.PerformClick(), respuestas:={"-10"})
+        Assert.Equal(100D, Stock(existencia))
+        Assert.Equal(0, Id("SELECT count(*) FROM MermaProduccion WHERE IExistencia = @p0", existencia))
+        Assert.Equal(0, Id("SELECT count(*) FROM TraspasosImD WHERE IExistencia = @p0", existencia))
+    End Sub
+
+    <Fact>
     Public Sub TransfersToIDAndLaboratoryCreateTheirLots()
         Catalogs()
         Dim existencia = Lot(IdIngrediente, 100)
@@ -514,6 +545,26 @@ Public Class ProductionTests
         Assert.Equal(4D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Lote = @p0 AND Almacen = 'LABORATORIO'", "L" & U)))
         Assert.Equal(10D, CDec(Ui.Scalar("SELECT Libras FROM TraspasosImD WHERE IExistencia = @p0", existencia)))
         Assert.Equal(4D, CDec(Ui.Scalar("SELECT Libras FROM TraspasosLAB WHERE IExistencia = @p0", existencia)))
+    End Sub
+
+    <Fact>
+    Public Sub AnIDLotShowsItsWarehouseAndTheConceptOfItsSourceEntry()
+        Catalogs()
+        Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Lots(pe, Sub(l) l.BtnRendiemineto.PerformClick(), respuestas:={"10"})
+        ' An I+D run lists the I+D lots.
+        pe.RadioButtonID.Checked = True
+        Dim almacen As Object = Nothing, documento As Object = Nothing
+        Lots(pe, Sub(l)
+                     Dim fila = l.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "L" & U)
+                     almacen = fila.Cells(6).Value
+                     documento = fila.Cells(7).Value
+                 End Sub)
+        Assert.Equal("I+D", almacen)
+        Assert.Equal("E" & U, documento)
     End Sub
 
     <Fact>
