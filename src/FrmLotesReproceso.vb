@@ -577,13 +577,15 @@ Public Class FrmLotesReproceso
             miconexion4.ConnectionString = conection
             Dim sql4 As String
             miconexion4.Open()
-            sql4 = "DELETE FROM  Reproceso_Batch WHERE Id_PresentacionProduccion = @IdPresentacion and Id_BatchReprocesado = @IdBatchReprocesado and Codigo_presentacionReprocesado = @CodigoReprocesado and Id_Reproceso = @IdReproceso"
+            sql4 = "DELETE TOP (1) FROM  Reproceso_Batch WHERE Id_PresentacionProduccion = @IdPresentacion and Id_BatchReprocesado = @IdBatchReprocesado and Codigo_presentacionReprocesado = @CodigoReprocesado and Id_Reproceso = @IdReproceso and Libras = @Libras and Piezas = @Piezas"
 
             Dim cmd4 As New SqlCommand(sql4, miconexion4)
             cmd4.Parameters.AddWithValue("@IdPresentacion", CInt(LblID.Text))
             cmd4.Parameters.AddWithValue("@IdBatchReprocesado", CODIGOREPRO)
             cmd4.Parameters.AddWithValue("@CodigoReprocesado", CODIGOBATCH)
             cmd4.Parameters.AddWithValue("@IdReproceso", IDBATCHREPROCESO)
+            cmd4.Parameters.AddWithValue("@Libras", LBSREPROCESOLOTE)
+            cmd4.Parameters.AddWithValue("@Piezas", PZASREPROCESOLOTE)
             cmd4.ExecuteNonQuery()
             miconexion4.Close()
 
