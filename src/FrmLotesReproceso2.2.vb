@@ -326,8 +326,8 @@ Partial Public Class FrmLotesReproceso2
     ''' <summary>
     ''' Fills the formula list with formulas that still have pounds left. referencia picks the
     ''' source tables, and any other value leaves the list untouched. When ChkHabilitar is checked,
-    ''' only the picked date is listed. Errors are swallowed, leaving the list empty or partly
-    ''' filled.
+    ''' only the picked date is listed. Errors are shown to the user, and the list may be left
+    ''' empty or partly filled.
     ''' </summary>
     Private Sub LLenarComboFormula()
         Dim Fecha As String = ""
@@ -362,6 +362,7 @@ Partial Public Class FrmLotesReproceso2
                     End While
                     conexion.Close()
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
             Else
                 Try
@@ -385,6 +386,7 @@ Partial Public Class FrmLotesReproceso2
                     End While
                     conexion.Close()
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
             End If
         ElseIf referencia = "REPROCESO2" Then
@@ -409,6 +411,7 @@ Partial Public Class FrmLotesReproceso2
                     End While
                     conexion.Close()
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
             Else
 
@@ -428,6 +431,7 @@ Partial Public Class FrmLotesReproceso2
                         End While
                         conexion.Close()
                     Catch ex As Exception
+                        MsgBox(ex.Message)
                     End Try
                 End If
             End If
@@ -446,8 +450,7 @@ Partial Public Class FrmLotesReproceso2
     End Sub
 
     ''' <summary>
-    ''' Toggling the checkbox only enables or disables the picker. The list keeps its contents until
-    ''' the next date change.
+    ''' Toggling the checkbox enables or disables the picker and refills the list.
     ''' </summary>
     Private Sub ChkHabilitar_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChkHabilitar.CheckedChanged
         If ChkHabilitar.Checked = True Then
@@ -455,6 +458,7 @@ Partial Public Class FrmLotesReproceso2
         Else
             DTPFechaBusquedaFiltros.Enabled = False
         End If
+        LLenarComboFormula()
     End Sub
 
 End Class
