@@ -206,7 +206,7 @@ Partial Public Class FrmDescuentosDestupado
 
                 ' ultimos caracteres del folio
                 ' entrando al ultimo digito
-                i = Mid(fuente, 13, 1)
+                i = Mid(fuente, 13)
                 i = i + 1
 
                 foliomaduro = lote & "-DPR" & i
@@ -269,7 +269,7 @@ Partial Public Class FrmDescuentosDestupado
 
                 ' ultimos caracteres del folio
                 ' entrando al ultimo digito
-                i = Mid(fuente, 12, 1)
+                i = Mid(fuente, 12)
                 i = i + 1
 
                 folioverde = lote & "-DV" & i
