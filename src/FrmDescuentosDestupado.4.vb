@@ -273,7 +273,7 @@ Partial Public Class FrmDescuentosDestupado
                     Dim con4x As New SqlConnection 'actualiza la  Produccion
                     con4x.ConnectionString = conection
                     con4x.Open()
-                    Dim cmd4x As New SqlCommand("UPDATE Produccion SET   FrutaMaduraKg = " & totallibrascorrida & ", FrutaMaduraLB = " & kgs & " where Id_Reciba =" & Ireciba & "", con4x)
+                    Dim cmd4x As New SqlCommand("UPDATE Produccion SET   FrutaMaduraKg = " & kgs & ", FrutaMaduraLB = " & totallibrascorrida & " where Id_Reciba =" & Ireciba & "", con4x)
                     cmd4x.ExecuteNonQuery()
                     con4x.Close()
                 End If
