@@ -176,8 +176,8 @@ Partial Public Class FrmDescuentosDestupado
                     ConexSQL5.Open()
 
                     Dim ComandoSQL5 As SqlClient.SqlCommand = New SqlClient.SqlCommand("UPDATE Produccion SET   FrutaMaduraKg = @FrutaMaduraKg, FrutaMaduraLB = @FrutaMaduraLB where Id_Reciba = @IdReciba", ConexSQL5)
-                    ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraKg", Lbs_Total)
-                    ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraLB", kgs)
+                    ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraKg", kgs)
+                    ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraLB", Lbs_Total)
                     ComandoSQL5.Parameters.AddWithValue("@IdReciba", Ireciba)
                     ComandoSQL5.ExecuteNonQuery()
                     ConexSQL5.Close()
@@ -374,8 +374,8 @@ Partial Public Class FrmDescuentosDestupado
                         ConexSQL5.ConnectionString = conection
                         ConexSQL5.Open()
                         Dim ComandoSQL5 As SqlClient.SqlCommand = New SqlClient.SqlCommand("UPDATE Produccion SET   FrutaMaduraKg = @FrutaMaduraKg, FrutaMaduraLB = @FrutaMaduraLB where Id_Reciba = @IdReciba", ConexSQL5)
-                        ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraKg", Lbs_Total)
-                        ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraLB", kgs1)
+                        ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraKg", kgs1)
+                        ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraLB", Lbs_Total)
                         ComandoSQL5.Parameters.AddWithValue("@IdReciba", Ireciba)
                         ComandoSQL5.ExecuteNonQuery()
                         ConexSQL5.Close()
