@@ -264,11 +264,12 @@ Partial Public Class FrmDescuentosDestupado
                         COmandSQL.Parameters.AddWithValue("@IdReciba", Ireciba)
                         COmandSQL.ExecuteNonQuery()
                         ConexSQL.Close()
+                    Else
+                        Exit Sub
                     End If
 
 
-                    ' This step runs whether or not the user confirmed the deletion. A No answer
-                    ' still rewrites the lot and run totals and still shows the saved message.
+                    ' This step runs only when the user confirmed the deletion.
                     FormDestupado.consulta_EstatusReciba()
                     actualiza_pesos()
 
