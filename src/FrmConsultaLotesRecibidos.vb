@@ -29,12 +29,16 @@ Public Class FrmConsultaLotesRecibidos
     Public Sub consulta_RecibaAvo()
         Dim Proveedor As String = ""
         Dim Idrecibas As Integer = 0
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         ' Clearing the columns also removes the rows, so each query starts from an empty grid.
         formato_Reciba_avo()
         Dim cnR As New SqlConnection
         cnR.ConnectionString = conection
-        ' The mask text is converted using the current culture. Incomplete or invalid dates throw
-        ' here, before any query runs.
+        ' The mask text is converted using the current culture. Incomplete or invalid dates are
+        ' reported above, before any query runs.
         Dim IN1 As Date = MaskFInicio.Text
         Dim FN1 As Date = MaskFfin.Text
         cnR.Open()
