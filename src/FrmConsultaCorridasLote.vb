@@ -28,8 +28,12 @@ Public Class FrmConsultaCorridasLote
         Dim encontrado As String = ""
         Dim contador As Integer = 0
 
-        ' CDate reads the masked text using the current culture. A date left incomplete throws
-        ' here, before the grid is touched.
+        ' CDate reads the masked text using the current culture. A date left incomplete is
+        ' reported here, before the grid is touched.
+        If Not IsDate(Me.MaskFInicio.Text) OrElse Not IsDate(Me.MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         Dim FechaInicio As DateTime = CDate(Me.MaskFInicio.Text)
         Dim FechaFin As DateTime = CDate(Me.MaskFfin.Text)
 
