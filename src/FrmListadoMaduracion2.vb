@@ -39,8 +39,12 @@ Public Class FrmListadoMaduracion2
         Dim Comisionista As Integer = 0
         Dim soloprocesado As Integer = 0
 
-        ' Both masks must hold a complete date. Converting partly filled mask text throws, and the
-        ' day/month order follows the current culture.
+        ' Both masks must hold a complete date; partly filled mask text is reported. The day/month
+        ' order follows the current culture.
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         Dim fechaI As Date = MaskFInicio.Text
         Dim fechaf As Date = MaskFfin.Text
         Dim Tipoproceso As String = ""
