@@ -330,7 +330,7 @@ Partial Public Class FrmLotesReproceso2
 
                 ' This implicit conversion throws on non-numeric text.
                 LibrasBandeja = txtcantidad.Text
-                PiezasBandeja = txtpzas.Text
+                PiezasBandeja = CInt(txtpzas.Text)
 
 
                 'Calculo de las piezas restantes
@@ -452,12 +452,11 @@ Partial Public Class FrmLotesReproceso2
                     Actualizar.ExecuteNonQuery()
 
                     If Txtmotivo.Text = "REPROCESO 2" Then
-                        ' The remaining pounds and pieces are written as absolute values computed
-                        ' from the grid row as it was loaded. They are not decremented in SQL, so
-                        ' the grid must reflect current stock.
+                        ' The added pounds and pieces are subtracted in SQL from the values
+                        ' stored now.
                         Actualizar = New SqlClient.SqlCommand("UPDATE Reproceso " & _
-                                                              "SET Piezas_Faltantes  = " & PiezasRestantes & ", " & _
-                                                              "LibrasRestantes  = " & LibrasRestantes & _
+                                                              "SET Piezas_Faltantes  = Piezas_Faltantes - " & PiezasBandeja & ", " & _
+                                                              "LibrasRestantes  = LibrasRestantes - " & LibrasBandeja & _
                                                               " where Id_Reproceso = " & IdReproceso & "", cn)
                         Actualizar.ExecuteNonQuery()
                         cn.Close()
@@ -467,8 +466,8 @@ Partial Public Class FrmLotesReproceso2
                         consulta_reproceso2()
                     ElseIf Txtmotivo.Text = "PULPA ENV. A CAMARAS" Or Txtmotivo.Text = "PULPA" Then
                         Actualizar = New SqlClient.SqlCommand("UPDATE Detalle_TraspasosPTPulpa " & _
-                                                              "SET PiezasFaltantes  = " & PiezasRestantes & ", " & _
-                                                              "LibrasFaltantes  = " & LibrasRestantes & _
+                                                              "SET PiezasFaltantes  = PiezasFaltantes - " & PiezasBandeja & ", " & _
+                                                              "LibrasFaltantes  = LibrasFaltantes - " & LibrasBandeja & _
                                                               " where Id_DetalleTraspasoPulpa = " & IdReproceso & "", cn)
                         Actualizar.ExecuteNonQuery()
                         cn.Close()
@@ -476,8 +475,8 @@ Partial Public Class FrmLotesReproceso2
                         consulta_reproceso()
                     ElseIf Txtmotivo.Text = "REPROCESO ENV. A CAMARAS" Then
                         Actualizar = New SqlClient.SqlCommand("UPDATE Detalle_TraspasosPT " & _
-                                                              "SET PiezasFaltantes  = " & PiezasRestantes & ", " & _
-                                                              "LibrasFaltantes  = " & LibrasRestantes & _
+                                                              "SET PiezasFaltantes  = PiezasFaltantes - " & PiezasBandeja & ", " & _
+                                                              "LibrasFaltantes  = LibrasFaltantes - " & LibrasBandeja & _
                                                               " where Id_Detalletraspaso = " & IdReproceso & "", cn)
                         Actualizar.ExecuteNonQuery()
                         cn.Close()
@@ -485,8 +484,8 @@ Partial Public Class FrmLotesReproceso2
                         consulta_reproceso()
                     ElseIf Txtmotivo.Text = "PZAS SOBRANTES" Then
                         Actualizar = New SqlClient.SqlCommand("UPDATE Detalle_TraspasosSobrantesPT " & _
-                                                              "SET PiezasFaltantes  = " & PiezasRestantes & ", " & _
-                                                              "LibrasFaltantes  = " & LibrasRestantes & _
+                                                              "SET PiezasFaltantes  = PiezasFaltantes - " & PiezasBandeja & ", " & _
+                                                              "LibrasFaltantes  = LibrasFaltantes - " & LibrasBandeja & _
                                                               " where Id_DetalleTraspasoSobrantes = " & IdReproceso & "", cn)
                         Actualizar.ExecuteNonQuery()
                         cn.Close()

@@ -694,6 +694,19 @@ Public Class ProductionTests
         Run(pe, "btnenvrepro2_Click")
     End Sub
 
+    ''' <summary>The FrmLotesReproceso2 that the run's BtnReproceso2 opens next picks the reprocess and hands
+    ''' itself to agrega, then closes.</summary>
+    Private Sub TakeReprocessTwo(reproceso As Integer, agrega As Action(Of GalbeRen.FrmLotesReproceso2))
+        OnEachDialog(Sub(d)
+                         Dim r = DirectCast(d, GalbeRen.FrmLotesReproceso2)
+                         Dim fila = r.Datos_Reproceso.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = reproceso)
+                         r.Datos_Reproceso.CurrentCell = fila.Cells(0)
+                         Run(r, "Datos_Reproceso_Click")
+                         agrega(r)
+                         r.Close()
+                     End Sub)
+    End Sub
+
     <Fact>
     Public Sub ReprocessTwoIsAddedToAnotherBatchWithinWhatIsLeft()
         Catalogs()
@@ -704,23 +717,39 @@ Public Class ProductionTests
         Dim reproceso = Id("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "B" & U)
         Dim otra = AddBatch(pe, "C" & U)
         SelectBatch(pe)
-        OnEachDialog(Sub(d)
-                         Dim r = DirectCast(d, GalbeRen.FrmLotesReproceso2)
-                         Dim fila = r.Datos_Reproceso.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = reproceso)
-                         r.Datos_Reproceso.CurrentCell = fila.Cells(0)
-                         Run(r, "Datos_Reproceso_Click")
-                         r.txtcantidad.Text = "5"
-                         r.BtnAgregar.PerformClick()
-                         r.txtcantidad.Text = "1.5"
-                         r.txtpzas.Text = "1"
-                         r.BtnAgregar.PerformClick()
-                         r.Close()
-                     End Sub)
+        TakeReprocessTwo(reproceso, Sub(r)
+                                        r.txtcantidad.Text = "5"
+                                        r.BtnAgregar.PerformClick()
+                                        r.txtcantidad.Text = "1.5"
+                                        r.txtpzas.Text = "1"
+                                        r.BtnAgregar.PerformClick()
+                                    End Sub)
         Run(pe, "BtnReproceso2_Click")
         Assert.Contains("La cantidad es mayor a la existencias, favor de verificar", Ui.Messages)
         Assert.Equal(1.5D, CDec(Ui.Scalar("SELECT Libras FROM Reproceso_Agregado WHERE Id_Reproceso = @p0 AND Id_PresentacionProduccion = @p1", reproceso, otra)))
         Assert.Equal(0.5D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
         Assert.Equal(1.5D, CDec(Ui.Scalar("SELECT ReprocesoUtilizadoLB FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", otra)))
+    End Sub
+
+    <Fact>
+    Public Sub ReprocessTwoIsTakenFromWhatIsLeftNow()
+        Catalogs()
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        SendReprocessTwo(pe, "2")
+        Dim reproceso = Id("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "B" & U)
+        AddBatch(pe, "C" & U)
+        SelectBatch(pe)
+        TakeReprocessTwo(reproceso, Sub(r)
+                                        ' Another workstation adds 0.5 lb of the same reprocess to its batch meanwhile.
+                                        Ui.Exec("UPDATE Reproceso SET LibrasRestantes = LibrasRestantes - 0.5 WHERE Id_Reproceso = @p0", reproceso)
+                                        r.txtcantidad.Text = "1"
+                                        r.txtpzas.Text = "1"
+                                        r.BtnAgregar.PerformClick()
+                                    End Sub)
+        Run(pe, "BtnReproceso2_Click")
+        Assert.Equal(0.5D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
     End Sub
 
     <Fact>
