@@ -184,8 +184,7 @@ Public Class FrmAdicionReproceso2
     End Sub
 
     Private Sub DTPFechaBusquedaFiltros_ValueChanged(sender As Object, e As EventArgs) Handles DTPFechaBusquedaFiltros.ValueChanged
-        ' Toggling ChkHabilitar does not call this. The formula list reflects the checkbox state
-        ' at the last date change or reset.
+        ' Toggling ChkHabilitar refills the list as well.
         LLenarComboFormula()
     End Sub
 
@@ -948,6 +947,7 @@ Public Class FrmAdicionReproceso2
         Else
             DTPFechaBusquedaFiltros.Enabled = False
         End If
+        LLenarComboFormula()
     End Sub
 
     ''' <summary>
