@@ -27,6 +27,8 @@ Public Class FrmListadoLotes
             comm.Parameters.AddWithValue("@fecha_fin", Format(f2, "yyyy/MM/dd"))
             Dim dr As SqlDataReader = comm.ExecuteReader()
             While dr.Read
+                formula = ""
+                presentacion = ""
                 codigo_producto = dr(1)
                 id_formula = dr(2)
                 ' codigopresentacion is not local. Every row read overwrites it, and the
@@ -70,6 +72,8 @@ Public Class FrmListadoLotes
             comm.Parameters.AddWithValue("@fecha_fin", Format(f2, "yyyy/MM/dd"))
             Dim dr As SqlDataReader = comm.ExecuteReader()
             While dr.Read
+                formula = ""
+                presentacion = ""
                 id_formula = dr(2)
                 codigopresentacion = dr(8)
                 Using conn2 As New SqlConnection
