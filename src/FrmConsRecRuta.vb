@@ -81,6 +81,7 @@ Public Class FrmConsRecRuta
     End Sub
 
     Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
+        PbSeleccionSelRuta = False
         Me.Close()
     End Sub
 
