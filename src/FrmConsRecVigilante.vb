@@ -92,6 +92,7 @@ Public Class FrmConsRecVigilante
     End Sub
 
     Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
+        PbSeleccionSelVig = False
         Me.Close()
     End Sub
 
