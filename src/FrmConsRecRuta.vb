@@ -130,11 +130,10 @@ Public Class FrmConsRecRuta
         CmdDt = New SqlCommand("SELECT COUNT(*) FROM Rec_Rutas WHERE Nombre_Ruta LIKE @Cta + '%'", cnDt)
         CmdDt.Parameters.AddWithValue("@Cta", Cta)
         NumRegistros = CInt(CmdDt.ExecuteScalar().ToString)
-        ' When no route matches, the grid is not reset, so it keeps showing the previous results.
+        ' Clearing the columns also drops every row, so the grid is rebuilt from scratch on each
+        ' text change, and stays empty when no route matches.
+        formato_pcontrol()
         If NumRegistros Then
-            ' Clearing the columns also drops every row, so the grid is rebuilt from scratch on
-            ' each text change.
-            formato_pcontrol()
             CmdDt = New SqlCommand("SELECT * FROM Rec_Rutas WHERE Nombre_Ruta LIKE @Cta + '%'", cnDt)
             CmdDt.Parameters.AddWithValue("@Cta", Cta)
             Dt = CmdDt.ExecuteReader()
