@@ -420,8 +420,8 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                                     CN_DETALLEPPRODUCCION.Close()
                                                 End If
 
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         CN_AJUSTEINGREDIENTES.Close()
                                     End If
@@ -932,8 +932,8 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                                     CN_DETALLEPPRODUCCION.Close()
                                                 End If
 
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         CN_AJUSTEINGREDIENTES.Close()
                                     End If
@@ -1121,8 +1121,8 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                                     End While
                                                     CN_DETALLEPPRODUCCION.Close()
                                                 End If
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         CN_AJUSTEINGREDIENTES.Close()
                                     End If
@@ -1413,9 +1413,9 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                                     CN_DETALLEPPRODUCCION.Close()
                                                 End If
 
-                                            End If
 
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
+                                                IngredienteNecesarioLB = SumarAjusteLibras
+                                            End If
                                         End While
                                         CN_AJUSTEINGREDIENTES.Close()
                                     End If
@@ -1617,8 +1617,8 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                                     End While
                                                     CN_DETALLEPPRODUCCION.Close()
                                                 End If
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         CN_AJUSTEINGREDIENTES.Close()
                                     End If
@@ -1959,8 +1959,8 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                                     End While
                                                     CN_DETALLEPPRODUCCION.Close()
                                                 End If
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         CN_AJUSTEINGREDIENTES.Close()
                                     End If
@@ -2300,8 +2300,8 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                                     End While
                                                     CN_DETALLEPPRODUCCION.Close()
                                                 End If
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         CN_AJUSTEINGREDIENTES.Close()
                                     End If
@@ -2635,8 +2635,8 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                                     End While
                                                     CN_DETALLEPPRODUCCION.Close()
                                                 End If
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         CN_AJUSTEINGREDIENTES.Close()
                                     End If

@@ -263,19 +263,46 @@ Public Class WarehouseTests
     Public Sub ReporteReprocesos_PeliculaDe2OnzasPorPieza()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        LoteEnReproceso(fecha)
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Film " & U, "M" & U)
+        Dim film = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Film " & U))
+        Ui.Exec("INSERT INTO Detalle_Presentaciones (Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor, Tipo_Material) VALUES ((SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0), @p1, @p2, 1, 'PIEZA', 'M. Envasado')", "P" & U, film, "Film " & U)
+        Dim hoja = ReporteReproceso1(fecha)
+        ' 40 % of 50 lb; the presentation's film for "2 ONZAS" is 180 pieces * 0.93 / 18.
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
+        Assert.Contains("M" & U & vbTab & "Film " & U & vbTab & vbTab & vbTab & vbTab & "9.3" & vbTab & "PIEZAS", hoja)
+    End Sub
+    <Fact>
+    Public Sub ReporteReprocesos_AjusteDeLibrasSumaSoloElExcedente()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim ids = LoteEnReproceso(fecha)
+        Dim ing = ids(0), formula = ids(1), dpp = ids(2)
+        ' The batch's ingredient line and FrmLotes' adjustment of it from 80 to 100 lb.
+        Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 80, 80, 0, 'INGREDIENTE', @p2, @p3, 'NO', 0, @p4)", U, ing, "AJO " & U, formula, dpp)
+        Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 100, 0, 100, 'INGREDIENTE', @p2, @p3, 'SI', 20, @p4)", U, ing, "AJO " & U, formula, dpp)
+        ' 40 % of 50 lb is 20 lb, a quarter more with the batch's adjustment.
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "25" & vbTab & "11.3398", ReporteReproceso1(fecha))
+    End Sub
+    ''' <summary>Batch U of fecha, of a 40 % one-ingredient formula (AJO) packed as the 2 oz presentation "P" &amp; U, sent
+    ''' to reprocess on a PT transfer of fecha (180 pieces, 50 lb); returns {ingredient id, formula id, batch id}.</summary>
+    Private Function LoteEnReproceso(fecha As Date) As Integer()
         Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
         Dim ing = Producto("AJO " & U)
         Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F" & U)
         Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "F" & U))
         Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 40)", ing, formula)
         Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Estatus) VALUES (@p0, 2, 5, @p1, @p0, 1)", "P" & U, formula)
-        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Film " & U, "M" & U)
-        Dim film = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Film " & U))
-        Ui.Exec("INSERT INTO Detalle_Presentaciones (Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor, Tipo_Material) VALUES ((SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0), @p1, @p2, 1, 'PIEZA', 'M. Envasado')", "P" & U, film, "Film " & U)
         Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, @p0, @p1, @p2)", formula, U, fecha)
-        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso) VALUES ((SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0), @p0, 'PT')", U)
+        Dim dpp = CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", U))
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso) VALUES (@p0, @p1, 'PT')", dpp, U)
         Ui.Exec("INSERT INTO TraspasosPT (Folio, Fecha) VALUES (@p0, @p1)", folio, fecha)
         Ui.Exec("INSERT INTO Detalle_TraspasosPT (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_Reproceso) VALUES (@p0, @p1, @p2, 180, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p2))", folio, "P" & U, U)
+        Return {ing, formula, dpp}
+    End Function
+    ''' <summary>FrmMaterialIngredienteReproceso's REPROCESO 1 Y PULPA report of fecha from this year's database;
+    ''' returns its sheet.</summary>
+    Private Function ReporteReproceso1(fecha As Date) As String
         Dim r = F.FrmMaterialIngredienteReproceso
         r.Show()
         r.DTPFechaInicio.Value = fecha
@@ -284,11 +311,8 @@ Public Class WarehouseTests
         r.Rb2023.Checked = True
         Run(r, "BtnAceptar_Click")
         Ui.Pump()
-        Dim hoja = Ui.ExcelSheet("REPROCESO 1")
-        ' 40 % of 50 lb; the presentation's film for "2 ONZAS" is 180 pieces * 0.93 / 18.
-        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
-        Assert.Contains("M" & U & vbTab & "Film " & U & vbTab & vbTab & vbTab & vbTab & "9.3" & vbTab & "PIEZAS", hoja)
-    End Sub
+        Return Ui.ExcelSheet("REPROCESO 1")
+    End Function
     <Fact>
     Public Sub Almacenes_GuardaYModifica()
         Ui.Watch(DialogResult.OK)
