@@ -310,9 +310,9 @@ Partial Public Class FrmMaterialIngredienteSalida
                                                     ' the next adjustment row can open a new one.
                                                     connectionObtener.Close()
                                                 End If
+                                                'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         ' Closed only after every adjustment row has been applied
                                         ' to this ingredient.
@@ -605,9 +605,9 @@ Partial Public Class FrmMaterialIngredienteSalida
                                                     End While
                                                     connectionObtener.Close()
                                                 End If
+                                                'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         connectionAjustes.Close()
                                     End If
@@ -1416,9 +1416,9 @@ Partial Public Class FrmMaterialIngredienteSalida
                                                     End While
                                                     connectionObtener.Close()
                                                 End If
+                                                'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         connectionAjustes.Close()
                                     End If
@@ -1806,9 +1806,9 @@ Partial Public Class FrmMaterialIngredienteSalida
                                                     End While
                                                     connectionObtener.Close()
                                                 End If
+                                                'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         connectionAjustes.Close()
                                     End If
@@ -2191,9 +2191,9 @@ Partial Public Class FrmMaterialIngredienteSalida
                                                     End While
                                                     connectionObtener.Close()
                                                 End If
+                                                'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         connectionAjustes.Close()
                                     End If
@@ -2567,9 +2567,9 @@ Partial Public Class FrmMaterialIngredienteSalida
                                                     End While
                                                     connectionObtener.Close()
                                                 End If
+                                                'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
+                                                IngredienteNecesarioLB = SumarAjusteLibras
                                             End If
-                                            'SE SUMAN LAS LIBRAS DEL EXCEDENTE DEL AJUSTE
-                                            IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                         End While
                                         connectionAjustes.Close()
                                     End If
