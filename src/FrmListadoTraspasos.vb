@@ -28,6 +28,8 @@ Public Class FrmListadoTraspasos
         caja = ""
         Dim folio As Integer
         folio = 0
+        ' An incomplete or impossible date leaves the list as it is.
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then Exit Sub
         'Limpiamos el datagrid
 
         formato_Salidas()
@@ -40,8 +42,7 @@ Public Class FrmListadoTraspasos
         'Campturamos las fechas
         fechaini = MaskFInicio.Text
         ' Both dates convert from the mask text using the current culture, so the text must read
-        ' as dd/MM/yyyy, as the load step fills it. An incomplete or impossible date throws here,
-        ' before any query runs.
+        ' as dd/MM/yyyy, as the load step fills it.
         fechafin = MaskFfin.Text
 
         'Creamos la conexion con la base de datos

@@ -465,6 +465,23 @@ Public Class PalletsTests
         End Try
     End Sub
 
+    ' Guard: Enter in the listing's end-date box with the date half typed leaves the list as it is.
+    <Fact>
+    Public Sub ListadoTraspasos_FechaIncompletaNoCierraLaLista()
+        Modulo.referencia = "REPROCESO"
+        Ui.Watch()
+        Dim listado As New FrmListadoTraspasos()
+        listado.Show()
+        Try
+            Dim filas = listado.Datos_Salidas.RowCount
+            listado.MaskFfin.Text = "15"
+            listado.MaskFfin.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(listado.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(filas, listado.Datos_Salidas.RowCount)
+        Finally
+            listado.Dispose()
+        End Try
+    End Sub
+
     ' Guard: a transfer header is not saved without its type.
     <Fact>
     Public Sub TraspasosPT_GuardarSinTipo_FaltaInformacion()
