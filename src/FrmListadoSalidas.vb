@@ -107,6 +107,7 @@ Public Class FrmListadoSalidas
     End Sub
 
     Private Sub DatosCombo_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DatosCombo.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         ' A movement is loaded only when the capture form is not already open, so an open capture
         ' is not overwritten.
         If EstaAbierto(FrmCapturaSalida) = False Then
@@ -198,7 +199,7 @@ Public Class FrmListadoSalidas
 
     ' Editar opens the selected exit, as a double-click on its row does.
     Private Sub BtnEditar_Click(sender As Object, e As EventArgs) Handles BtnEditar.Click
-        DatosCombo_CellDoubleClick(sender, Nothing)
+        DatosCombo_CellDoubleClick(sender, New DataGridViewCellEventArgs(0, If(DatosCombo.CurrentRow Is Nothing, -1, DatosCombo.CurrentRow.Index)))
     End Sub
     Private Sub BtnSalir_Click(sender As Object, e As EventArgs) Handles BtnSalir.Click
         Me.Close()
