@@ -81,6 +81,7 @@ Public Class FrmListadoSalidaPorManifiesto
     End Sub
 
     Private Sub Datos_Manifiesto_DoubleClick(sender As Object, e As EventArgs) Handles Datos_Manifiesto.DoubleClick, BtnEditar.Click
+        If Datos_Manifiesto.CurrentRow Is Nothing Then Exit Sub
         Seleccion = "EDITAR"
 
         Dim columnanumero As Integer = 0
