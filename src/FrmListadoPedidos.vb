@@ -18,10 +18,11 @@ Public Class FrmListadoPedidos
     Public Sub consulta_Pedidos()
         formato_Pedidos()
 
-        ' Both fields must hold a complete date the current culture can parse, or the conversion
-        ' throws before any query runs. BETWEEN includes both ends of the range.
-        Dim FInicio As Date = CType(Me.MaskFInicio.Text, Date)
-        Dim Ffin As Date = CType(Me.MaskFfin.Text, Date)
+        ' Both fields must hold a complete date the current culture can parse, or the list stays
+        ' empty and no query runs. BETWEEN includes both ends of the range.
+        Dim FInicio As Date
+        Dim Ffin As Date
+        If Not Date.TryParse(Me.MaskFInicio.Text, FInicio) OrElse Not Date.TryParse(Me.MaskFfin.Text, Ffin) Then Exit Sub
         Dim Cliente As Integer = 0
         Dim NomCliente As String = ""
 
@@ -242,9 +243,9 @@ Public Class FrmListadoPedidos
         Dim tpiezas As Integer = 0
         With FrmPedidos
             ' An order is only loaded while FrmPedidos has no detail rows, so opening a second
-            ' order while one is loaded does nothing. A current grid row is required; with an
-            ' empty grid, CurrentRow is Nothing.
-            If .Datos_Combo.RowCount < 1 Then
+            ' order while one is loaded does nothing. With an empty grid there is no current row
+            ' and nothing opens.
+            If .Datos_Combo.RowCount < 1 AndAlso Datos_Entradas.CurrentRow IsNot Nothing Then
                 'valida que la primer columna sea visible o activa y no cargue nada, para mantenerla solo en modo lectura "visible"
                 Dim rowVisibility As Boolean = CType(Datos_Entradas(0, Datos_Entradas.CurrentRow.Index).Value, Boolean)
                 'si la primer columna esta activa, no abre la edición del registro
