@@ -10,10 +10,11 @@ Public Class FrmListadoSalidas2
         ' LLAMAR A METODO FORMATO
         formato_Salidas()
         ' SE ALMACENA LAS FECHAS INICIAL Y FINAL PARA DETERMINAR DEL INTERVALO DE TIEMPO A BUSCAR
-        Dim Fecha1 As Date = MaskFInicio.Text
-        ' Both dates come from the mask text, converted with the current culture, so the text must
-        ' be a complete day/month/year date.
-        Dim Fecha2 As Date = MaskFfin.Text
+        Dim Fecha1 As Date
+        ' Both dates come from the mask text, converted with the current culture; unless both are
+        ' complete day/month/year dates the list stays empty.
+        Dim Fecha2 As Date
+        If Not Date.TryParse(MaskFInicio.Text, Fecha1) OrElse Not Date.TryParse(MaskFfin.Text, Fecha2) Then Exit Sub
         ' CREAR UNA CONEXION A LA BASE DE DATOS
         Using cnn As New SqlClient.SqlConnection
         cnn.ConnectionString = conection
