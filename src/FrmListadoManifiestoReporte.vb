@@ -8,10 +8,11 @@ Imports System.Data.SqlClient
 Public Class FrmListadoManifiestoReporte
     Private headerChk As New CheckBox
     Public Sub consulta_Pedido()
-        ' The masked text is converted using the current culture. An incomplete date throws here,
-        ' before the grid is rebuilt.
-        Dim finicio As Date = MaskFInicio.Text
-        Dim ffin As Date = MaskFfin.Text
+        ' The masked text is converted using the current culture. With an incomplete date the
+        ' grid is left as it was.
+        Dim finicio As Date
+        Dim ffin As Date
+        If Not Date.TryParse(MaskFInicio.Text, finicio) OrElse Not Date.TryParse(MaskFfin.Text, ffin) Then Exit Sub
         formato_pedido()
         Dim conx As New SqlClient.SqlConnection
         conx.ConnectionString = conection
@@ -76,8 +77,9 @@ Public Class FrmListadoManifiestoReporte
         Label2.Location = New System.Drawing.Point((Panel4.Size.Width / 2) - (Label2.Size.Width / 2), Label2.Location.Y)
     End Sub
     Public Sub consulta_Manifiesto()
-        Dim finicio As Date = MaskFInicio.Text
-        Dim ffin As Date = MaskFfin.Text
+        Dim finicio As Date
+        Dim ffin As Date
+        If Not Date.TryParse(MaskFInicio.Text, finicio) OrElse Not Date.TryParse(MaskFfin.Text, ffin) Then Exit Sub
         formato_manifiesto()
         Dim conx As New SqlClient.SqlConnection
         conx.ConnectionString = conection
