@@ -6,9 +6,8 @@ Public Class FrmListadoComprasExtraer
         formato_grid()
         Dim con As Integer = 0
         Dim FechaINI As Date
-        FechaINI = MaskFInicio.Text
         Dim FechaFIN As Date
-        FechaFIN = MaskFfin.Text
+        If Not Date.TryParse(MaskFInicio.Text, FechaINI) OrElse Not Date.TryParse(MaskFfin.Text, FechaFIN) Then Exit Sub
         Dim consulta As New SqlConnection
         consulta.ConnectionString = conectionCOMERCIAL
         Dim cmd As New SqlCommand("select d.CIDDOCUMENTO, d.cfecha, CNOMBRECONCEPTO, d.CSERIEDOCUMENTO, d.cfolio,  d.crazonsocial,D.cneto  from admdocumentos D  inner join admConceptos C on D.CIDCONCEPTODOCUMENTO = c.CIDCONCEPTODOCUMENTO  where d.CIDDOCUMENTODE = " & 19 & " and cnombreconcepto <> 'MATERIA PRIMA' AND CFECHA between '" & Format(FechaINI, "yyyy-MM-dd") & "' and '" & Format(FechaFIN, "yyyy-MM-dd") & "'", consulta)
