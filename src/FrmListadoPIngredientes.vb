@@ -9,10 +9,11 @@ Public Class FrmListadoPIngredientes
         Dim Hproveedor As String = ""
         Dim i As Integer = 0
         formato_Entradas()
-        ' The mask text is converted with the current culture. Incomplete or invalid text throws
-        ' here, before any query runs.
-        Dim fechaI As Date = MaskFInicio.Text
-        Dim fechaF As Date = MaskFfin.Text
+        ' The mask text is converted with the current culture. Incomplete or invalid text leaves
+        ' the list empty, and no query runs.
+        Dim fechaI As Date
+        Dim fechaF As Date
+        If Not Date.TryParse(MaskFInicio.Text, fechaI) OrElse Not Date.TryParse(MaskFfin.Text, fechaF) Then Exit Sub
         Dim conexionDB As SqlConnection = New SqlConnection
         Dim ConsultaMaestro As SqlCommand
         Dim LecturadeDatos As SqlDataReader
