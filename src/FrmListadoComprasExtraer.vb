@@ -262,9 +262,9 @@ Public Class FrmListadoComprasExtraer
                         consultaIddetalleCompras.ConnectionString = conection
                         consultaIddetalleCompras.Open()
                         Dim id_DetalleCompras As Integer = 0
-                        ' The highest id_detallecompra is taken as the line just inserted. It ties
-                        ' the stock layer below to that line.
-                        Dim cmd_maximoIdDetalle As New SqlCommand("SELECT Max(id_detallecompra) from Detalle_Compra", consultaIddetalleCompras)
+                        ' The highest id_detallecompra of this purchase is taken as the line just
+                        ' inserted. It ties the stock layer below to that line.
+                        Dim cmd_maximoIdDetalle As New SqlCommand("SELECT Max(id_detallecompra) from Detalle_Compra where Id_Compra = " & id_compra, consultaIddetalleCompras)
                         Dim rd_maximoIdDetalle As SqlDataReader = cmd_maximoIdDetalle.ExecuteReader()
                         While (rd_maximoIdDetalle.Read())
                             id_DetalleCompras = rd_maximoIdDetalle(0)
