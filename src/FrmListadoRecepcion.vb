@@ -34,6 +34,10 @@ Public Class FrmListadoRecepcion
         Dim cont As Integer = 0
         Dim Sproceso As String = ""
         Dim Kproceso As Integer = 0
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         ' Must run first so the grid starts with no rows and cont below matches the index of each
         ' row as it is added.
         formato_Reciba_avo()
@@ -42,7 +46,7 @@ Public Class FrmListadoRecepcion
         conectar.Open()
 
         ' The mask text is converted with the current culture; text that does not convert to a
-        ' date throws here and no query runs.
+        ' date is reported above and no query runs.
         Dim fecha_inical As Date = MaskFInicio.Text
         Dim fecha_final As Date = MaskFfin.Text
 

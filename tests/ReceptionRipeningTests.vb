@@ -235,6 +235,16 @@ Public Class ReceptionRipeningTests
         Assert.Equal("OBS " & U, CStr(Ui.Scalar("SELECT Observaciones FROM Reciba WHERE Id_Reciba = @p0", id)))
     End Sub
 
+    ' An impossible end date and Enter in the listing is reported, not thrown out of the key handler.
+    <Fact>
+    Public Sub ListingReportsAnImpossibleEndDateOnEnter()
+        Dim l = F.FrmListadoRecepcion
+        l.Show()
+        l.MaskFfin.Text = "31/02/2026"
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(l.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+        Assert.Contains("Fecha no válida", Ui.Messages)
+    End Sub
+
     <Fact>
     Public Sub NuevoFromTheListingOpensAnUnsavedReceptionWithItsBodyLocked()
         F.FrmListadoRecepcion.Show()
