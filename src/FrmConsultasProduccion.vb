@@ -8,7 +8,7 @@ Public Class FrmConsultasProduccion
     Sub consulta_desecho()
         Dim f_Inicio As Date
         Dim f_Fin As Date
-        ' Converting the mask text to Date raises an error if the mask is not fully filled. The
+        ' The mask text must be a complete date; the Enter handler reports one that is not. The
         ' text is read in the current culture, and Load fills it in dd/MM/yyyy form.
         f_Inicio = MaskFInicio.Text
         f_Fin = MaskFfin.Text
@@ -214,6 +214,10 @@ Public Class FrmConsultasProduccion
         ' Enter in the end date reruns whichever query referencia selects, using the current radio
         ' button choice.
         If e.KeyCode = Keys.Enter Then
+            If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+                MsgBox("Fecha no válida")
+                Exit Sub
+            End If
             If referencia = "DESECHOPRODUCCION" Then
                 consulta_desecho()
             ElseIf referencia = "MERMAPRODUCCION" Then
