@@ -12,7 +12,11 @@ Public Class FrmListadoBatchxDIa
 
 
         ' Turning the masked text into a Date uses the current culture. An incomplete or invalid
-        ' date throws here, before the grid is touched.
+        ' date is reported, before the grid is touched.
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         fechaInicioX = MaskFInicio.Text
         dfechafinX = MaskFfin.Text
         Dim fechal As String = ""
