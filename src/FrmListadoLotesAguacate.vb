@@ -29,7 +29,11 @@ Public Class FrmListadoLotesAguacate
     ' appending to it.
     formato_Reciba_avo()
     Dim cn As New SqlClient.SqlConnection
-    ' An incomplete or invalid masked date makes CDate throw, and nothing here catches it.
+    ' An incomplete or invalid masked date is reported before CDate reads it.
+    If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+      MsgBox("Fecha no válida")
+      Exit Sub
+    End If
     Dim FInicio As Date = CDate(MaskFInicio.Text)
     Dim FFin As Date = CDate(MaskFfin.Text)
     cn.ConnectionString = conection
