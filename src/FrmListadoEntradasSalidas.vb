@@ -25,8 +25,12 @@ Public Class FrmListadoEntradasSalidas
         Dim Faux As String = ""
         Dim Folio As Integer = 0
 
-        ' The masked text is converted with the current culture; a blank or incomplete mask fails
-        ' the conversion and the query never runs.
+        ' The masked text is converted with the current culture; a blank or incomplete mask is
+        ' reported and the query never runs.
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         Dim FechaIni As Date = MaskFInicio.Text
         Dim FechaFin As Date = (MaskFfin.Text)
 
