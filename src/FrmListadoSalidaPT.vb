@@ -26,7 +26,11 @@ Public Class FrmListadoSalidaPT
         formato_Salidas()
         ' CDate reads the masked text with the current culture, so the dd/MM/yyyy text set in Load
         ' is parsed as intended only where the culture puts the day first. A partly filled mask
-        ' makes CDate throw.
+        ' is reported before CDate reads it.
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         Dim f1 As Date = CDate(MaskFInicio.Text)
         Dim f2 As Date = CDate(MaskFfin.Text)
         ' BusquedaProducto picks the header table. Any other value leaves the grid with headers
