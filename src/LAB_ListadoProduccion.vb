@@ -4,9 +4,13 @@ Public Class LAB_ListadoProduccion
     Sub consulta_lotes()
 
         'DECLARACIONES
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         Dim FechaInicial As Date = MaskFInicio.Text
         ' Both dates are converted from the masked text using the current culture. Text that does
-        ' not fill the mask throws here, before any query runs.
+        ' not fill the mask is reported above, before any query runs.
         Dim FechaFinal As Date = MaskFfin.Text
         Dim fecha As String = ""
         Dim JulianoComparativa As Date
