@@ -31,7 +31,11 @@ Public Class FrmReporteConsumoInternoIngredientes
         Dim cont As Integer
 
         ' Both masks must hold a complete date. CDate reads them with the current culture, and a
-        ' partly filled mask makes it throw before Excel is started.
+        ' partly filled mask is reported before Excel is started.
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         If CDate(MaskFInicio.Text) > CDate(MaskFfin.Text) Then
             MessageBox.Show("La fecha de inicio no puede ser mayor a la fecha final.", "Filtro incorrecto.", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return
