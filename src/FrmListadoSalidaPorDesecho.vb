@@ -5,8 +5,9 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class FrmListadoSalidaPorDesecho
     Public Sub consulta_Manifiesto()
-        Dim fechaInicio As Date = MaskFInicio.Text
-        Dim fechaFin As Date = MaskFfin.Text
+        Dim fechaInicio As Date
+        Dim fechaFin As Date
+        If Not Date.TryParse(MaskFInicio.Text, fechaInicio) OrElse Not Date.TryParse(MaskFfin.Text, fechaFin) Then Exit Sub
         Call formato_manifiesto()
 
         Dim conexionBase As New SqlConnection
