@@ -27,7 +27,8 @@ Public Class FrmListadoTraspasosProduccion
         Dim fechafin As Date
 
         ' The masked text converts to Date with the current culture, so an incomplete or invalid
-        ' date throws here before any query runs.
+        ' date leaves the list empty and no query runs.
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then Exit Sub
         fechainicio = MaskFInicio.Text
         fechafin = MaskFfin.Text
 
