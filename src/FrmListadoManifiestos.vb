@@ -14,10 +14,14 @@ Public Class FrmListadoManifiestos
     Dim cargando As Boolean = False
 
     Public Sub consulta_Manifiesto()
+        If Not IsDate(MaskFInicio.Text) OrElse Not IsDate(MaskFfin.Text) Then
+            MsgBox("Fecha no válida")
+            Exit Sub
+        End If
         cargando = True
         ' Both boxes are parsed with the current culture, so the dd/MM/yyyy text written in Load
-        ' reads back correctly only under a day-first culture. An incomplete date throws here,
-        ' before the grid is cleared.
+        ' reads back correctly only under a day-first culture. An incomplete date is reported
+        ' above, before the grid is cleared.
         Dim FechaInicio As Date = MaskFInicio.Text
         Dim fechaFin As Date = MaskFfin.Text
         Dim pallets As Integer = 0, Cajas As Integer = 0

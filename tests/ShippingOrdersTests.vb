@@ -18,6 +18,12 @@ Public Class ShippingOrdersTests
         f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).Invoke(f, {f, If(args, EventArgs.Empty)})
     End Sub
 
+    ''' <summary>Types texto into a listing's end date and presses Enter there, as a user's key does.</summary>
+    Private Shared Sub EnterEnFechaFin(fin As MaskedTextBox, texto As String)
+        fin.Text = texto
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fin, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
     ''' <summary>A stock record of waste PT, as packing leaves it ('10 LIBRAS' pieces).</summary>
     Private Shared Function StockDesecho(lote As String, piezas As Integer) As Integer
         Ui.Exec("INSERT INTO Piezas_Desecho(Lote, Presentacion, Piezas, Libras, LibrasRestantes, Fecha, Piezas_Restantes, Producto) VALUES (@p0, '10 LIBRAS', @p1, @p2, @p2, '2026-01-01', @p1, 'F-PRUEBA')", lote, piezas, piezas * 10)
@@ -370,6 +376,20 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ' An incomplete end date and Enter in the manifest list is reported, not thrown out of the key handler.
+    <Fact>
+    Public Sub Manifiestos_FechaIncompletaYEnterSeAvisa()
+        Ui.Watch()
+        Dim lista = F.FrmListadoManifiestos
+        lista.Show()
+        Try
+            EnterEnFechaFin(lista.MaskFfin, "15")
+            Assert.Contains("Fecha no válida", Ui.Messages)
+        Finally
+            lista.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Manifiestos_AgregaPalletImprimeListaDeEmpaqueYQuitaPallet()
         Ui.Watch(DialogResult.OK)
@@ -421,8 +441,7 @@ Public Class ShippingOrdersTests
             Ui.InDialog(Of GalbeRen.FrmListadoManifiestoReporte)(AddressOf r.BtnConsMaterial.PerformClick,
                 Sub(l)
                     l.MaskFInicio.Text = "01/01/1990"
-                    l.MaskFfin.Text = "31/01/1990"
-                    GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(l.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+                    EnterEnFechaFin(l.MaskFfin, "31/01/1990")
                     Assert.Equal(0, l.Datos_Manifiesto.RowCount)
                     l.BtnAceptar.PerformClick()
                 End Sub)
@@ -525,8 +544,7 @@ Public Class ShippingOrdersTests
         Dim lista = F.FrmListadoSalidaPorManifiesto
         lista.Show()
         Try
-            lista.MaskFfin.Text = ""
-            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+            EnterEnFechaFin(lista.MaskFfin, "")
             Assert.Equal(5, lista.Datos_Manifiesto.ColumnCount)
         Finally
             lista.Close()
