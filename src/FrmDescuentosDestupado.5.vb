@@ -176,8 +176,8 @@ Partial Public Class FrmDescuentosDestupado
                     ConexSQL5.Open()
 
                     Dim ComandoSQL5 As SqlClient.SqlCommand = New SqlClient.SqlCommand("UPDATE Produccion SET   FrutaMaduraKg = @FrutaMaduraKg, FrutaMaduraLB = @FrutaMaduraLB where Id_Reciba = @IdReciba", ConexSQL5)
-                    ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraKg", Lbs_Total)
-                    ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraLB", kgs)
+                    ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraKg", kgs)
+                    ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraLB", Lbs_Total)
                     ComandoSQL5.Parameters.AddWithValue("@IdReciba", Ireciba)
                     ComandoSQL5.ExecuteNonQuery()
                     ConexSQL5.Close()
@@ -264,11 +264,12 @@ Partial Public Class FrmDescuentosDestupado
                         COmandSQL.Parameters.AddWithValue("@IdReciba", Ireciba)
                         COmandSQL.ExecuteNonQuery()
                         ConexSQL.Close()
+                    Else
+                        Exit Sub
                     End If
 
 
-                    ' This step runs whether or not the user confirmed the deletion. A No answer
-                    ' still rewrites the lot and run totals and still shows the saved message.
+                    ' This step runs only when the user confirmed the deletion.
                     FormDestupado.consulta_EstatusReciba()
                     actualiza_pesos()
 
@@ -374,8 +375,8 @@ Partial Public Class FrmDescuentosDestupado
                         ConexSQL5.ConnectionString = conection
                         ConexSQL5.Open()
                         Dim ComandoSQL5 As SqlClient.SqlCommand = New SqlClient.SqlCommand("UPDATE Produccion SET   FrutaMaduraKg = @FrutaMaduraKg, FrutaMaduraLB = @FrutaMaduraLB where Id_Reciba = @IdReciba", ConexSQL5)
-                        ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraKg", Lbs_Total)
-                        ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraLB", kgs1)
+                        ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraKg", kgs1)
+                        ComandoSQL5.Parameters.AddWithValue("@FrutaMaduraLB", Lbs_Total)
                         ComandoSQL5.Parameters.AddWithValue("@IdReciba", Ireciba)
                         ComandoSQL5.ExecuteNonQuery()
                         ConexSQL5.Close()

@@ -6,9 +6,8 @@ Public Class FrmListadoComprasExtraer
         formato_grid()
         Dim con As Integer = 0
         Dim FechaINI As Date
-        FechaINI = MaskFInicio.Text
         Dim FechaFIN As Date
-        FechaFIN = MaskFfin.Text
+        If Not Date.TryParse(MaskFInicio.Text, FechaINI) OrElse Not Date.TryParse(MaskFfin.Text, FechaFIN) Then Exit Sub
         Dim consulta As New SqlConnection
         consulta.ConnectionString = conectionCOMERCIAL
         Dim cmd As New SqlCommand("select d.CIDDOCUMENTO, d.cfecha, CNOMBRECONCEPTO, d.CSERIEDOCUMENTO, d.cfolio,  d.crazonsocial,D.cneto  from admdocumentos D  inner join admConceptos C on D.CIDCONCEPTODOCUMENTO = c.CIDCONCEPTODOCUMENTO  where d.CIDDOCUMENTODE = " & 19 & " and cnombreconcepto <> 'MATERIA PRIMA' AND CFECHA between '" & Format(FechaINI, "yyyy-MM-dd") & "' and '" & Format(FechaFIN, "yyyy-MM-dd") & "'", consulta)
@@ -117,7 +116,7 @@ Public Class FrmListadoComprasExtraer
                 Dim fecha As Date
                 ' The date comes back from the grid as text in dd-MM-yyyy form and is converted to
                 ' Date here.
-                fecha = Resumen.Item(1, registro.Index).Value
+                fecha = Date.ParseExact(Convert.ToString(Resumen.Item(1, registro.Index).Value), "dd-MM-yyyy", Globalization.CultureInfo.InvariantCulture)
                 Dim serie As String
                 serie = Resumen.Item(3, registro.Index).Value
                 Dim folio As String
@@ -185,9 +184,11 @@ Public Class FrmListadoComprasExtraer
                     Dim consulta_id As New SqlConnection
                     consulta_id.ConnectionString = conection
                     consulta_id.Open()
-                    ' Takes the highest id_compra as the header just inserted. This holds only
-                    ' while nothing else inserts into Compras between the two statements.
-                    Dim cmd_compra As New SqlCommand("SELECT max(id_compra) from compras ", consulta_id)
+                    ' Takes the highest id_compra among the headers with this Serie and Folio as
+                    ' the header just inserted.
+                    Dim cmd_compra As New SqlCommand("SELECT max(id_compra) from compras where Serie = @serie and Folio = @folio", consulta_id)
+                    cmd_compra.Parameters.AddWithValue("@serie", Convert.ToString(serie))
+                    cmd_compra.Parameters.AddWithValue("@folio", Convert.ToString(folio))
                     Dim rd_compra As SqlDataReader = cmd_compra.ExecuteReader()
                     While (rd_compra.Read())
                         id_compra = rd_compra(0)
@@ -261,9 +262,9 @@ Public Class FrmListadoComprasExtraer
                         consultaIddetalleCompras.ConnectionString = conection
                         consultaIddetalleCompras.Open()
                         Dim id_DetalleCompras As Integer = 0
-                        ' The highest id_detallecompra is taken as the line just inserted. It ties
-                        ' the stock layer below to that line.
-                        Dim cmd_maximoIdDetalle As New SqlCommand("SELECT Max(id_detallecompra) from Detalle_Compra", consultaIddetalleCompras)
+                        ' The highest id_detallecompra of this purchase is taken as the line just
+                        ' inserted. It ties the stock layer below to that line.
+                        Dim cmd_maximoIdDetalle As New SqlCommand("SELECT Max(id_detallecompra) from Detalle_Compra where Id_Compra = " & id_compra, consultaIddetalleCompras)
                         Dim rd_maximoIdDetalle As SqlDataReader = cmd_maximoIdDetalle.ExecuteReader()
                         While (rd_maximoIdDetalle.Read())
                             id_DetalleCompras = rd_maximoIdDetalle(0)

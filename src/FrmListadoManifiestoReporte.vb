@@ -8,14 +8,16 @@ Imports System.Data.SqlClient
 Public Class FrmListadoManifiestoReporte
     Private headerChk As New CheckBox
     Public Sub consulta_Pedido()
-        ' The masked text is converted using the current culture. An incomplete date throws here,
-        ' before the grid is rebuilt.
-        Dim finicio As Date = MaskFInicio.Text
-        Dim ffin As Date = MaskFfin.Text
+        ' The masked text is converted using the current culture. With an incomplete date the
+        ' grid is left as it was.
+        Dim finicio As Date
+        Dim ffin As Date
+        If Not Date.TryParse(MaskFInicio.Text, finicio) OrElse Not Date.TryParse(MaskFfin.Text, ffin) Then Exit Sub
         formato_pedido()
         Dim conx As New SqlClient.SqlConnection
         conx.ConnectionString = conection
         conx.Open()
+        Try
         Dim cmd As New SqlClient.SqlCommand("SELECT * FROM Pedidos " & _
         "WHERE Fecha_Entrega BETWEEN @finicio AND @ffin order by Id_Pedido", conx)
         cmd.Parameters.AddWithValue("@finicio", Format(finicio, "yyyy/MM/dd"))
@@ -47,7 +49,9 @@ Public Class FrmListadoManifiestoReporte
                                     nombreCliente, _
                                     Format(lector(3), "dd/MM/yyyy"))
         Loop
-        conx.Close()
+        Finally
+            conx.Close()
+        End Try
     End Sub
     Private Sub formato_pedido()
         ' Clearing the columns also drops all rows, so a repeated query replaces the list instead
@@ -73,8 +77,9 @@ Public Class FrmListadoManifiestoReporte
         Label2.Location = New System.Drawing.Point((Panel4.Size.Width / 2) - (Label2.Size.Width / 2), Label2.Location.Y)
     End Sub
     Public Sub consulta_Manifiesto()
-        Dim finicio As Date = MaskFInicio.Text
-        Dim ffin As Date = MaskFfin.Text
+        Dim finicio As Date
+        Dim ffin As Date
+        If Not Date.TryParse(MaskFInicio.Text, finicio) OrElse Not Date.TryParse(MaskFfin.Text, ffin) Then Exit Sub
         formato_manifiesto()
         Dim conx As New SqlClient.SqlConnection
         conx.ConnectionString = conection
@@ -211,10 +216,12 @@ Public Class FrmListadoManifiestoReporte
             End If
             FrmReporteManifiesto.TxtLote.Text = DireccionMasLargo
         ElseIf Reporte = "MANIFIESTOCARGA" Then
+            If Datos_Manifiesto.CurrentRow Is Nothing Then Return
             Fecha = Datos_Manifiesto(1, Datos_Manifiesto.CurrentRow.Index).Value
             folio = Datos_Manifiesto(0, Datos_Manifiesto.CurrentRow.Index).Value
             FrmReporteManifiesto.TxtLote.Text = folio & " - " & Fecha
         Else
+            If Datos_Manifiesto.CurrentRow Is Nothing Then Return
             Fecha = Datos_Manifiesto(1, Datos_Manifiesto.CurrentRow.Index).Value
             folio = Datos_Manifiesto(0, Datos_Manifiesto.CurrentRow.Index).Value
             FrmReporteManifiesto.TxtLote.Text = folio & " - " & Fecha

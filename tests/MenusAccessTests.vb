@@ -40,6 +40,17 @@ Public Class MenusAccessTests
         Return CInt(Ui.Scalar("SELECT Id_Trabajador FROM Catalogo_Trabajadores where Nombre = @p0", nombre))
     End Function
 
+    ''' <summary>Adds the control point PORTON cod through FrmCatalogoUbicaciones, as its Guardar does; returns its id.</summary>
+    Private Shared Function NuevoPunto(cod As String) As Integer
+        Using pc As New GalbeRen.FrmCatalogoUbicaciones
+            pc.Show()
+            pc.TxtCodigo.Text = cod
+            pc.TxtNombre.Text = "PORTON " & cod
+            pc.BtnGuardar.PerformClick()
+        End Using
+        Return CInt(Ui.Scalar("SELECT Id_PuntoControl FROM Rec_PuntosControl where Codigo = @p0", cod))
+    End Function
+
     <Fact>
     Public Sub Menu_AbreLasPantallasDeLaParteYMuestraLaBase()
         Ui.Watch()
@@ -111,6 +122,20 @@ Public Class MenusAccessTests
             t.BtnEliminar.PerformClick()
             Assert.Contains("El registro ha sido eliminado", Ui.Messages)
             Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Trabajadores where Id_Trabajador = @p0", id)))
+        End Using
+    End Sub
+
+    ' A search that matches no name leaves the list empty; a click on the empty list changes nothing.
+    <Fact>
+    Public Sub Trabajadores_ClicEnLaListaVaciaDeUnaBusqueda()
+        Ui.Watch()
+        NuevoTrabajador("VACIA " & Unico(), "%V" & Unico())
+        Using t As New GalbeRen.FrmCatalogo_Trabajadores
+            t.Show()
+            t.TxtConsulta.Text = "ZZZ"
+            Assert.Equal(0, t.Datos_Trabajadores.RowCount)
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(t.Datos_Trabajadores, {EventArgs.Empty})
+            Assert.Equal("", t.TxtNombre.Text)
         End Using
     End Sub
 
@@ -248,9 +273,8 @@ Public Class MenusAccessTests
     <Fact>
     Public Sub ActivoFijo_GuardaConFolioYExporta()
         Ui.Watch()
-        Dim idp = CInt(Ui.Scalar("SELECT COALESCE(MAX(Id_ProveedorAct), 0) + 1 FROM Catalogo_ProveedoresActivos"))
         Dim prov = "PROV ACT " & Unico()
-        Ui.Exec("INSERT INTO Catalogo_ProveedoresActivos (Id_ProveedorAct, Razon_Social, Contacto) VALUES (@p0, @p1, 'CONTACTO')", idp, prov)
+        Dim idp = ProveedorActivo(prov)
         Ui.OnDialog = Sub(d)
                           If TypeOf d Is GalbeRen.Consultar_ProveedorActivos Then
                               Dim c = DirectCast(d, GalbeRen.Consultar_ProveedorActivos)
@@ -284,6 +308,38 @@ Public Class MenusAccessTests
             a.BtnExportar.PerformClick()
             Ui.Pump(300)
             Assert.Contains(codigo, Ui.ExcelSheet("ACTIVO"))
+        Finally
+            a.Close()
+        End Try
+    End Sub
+
+    ''' <summary>A fixed-asset supplier named prov, under the next free id; returns the id.</summary>
+    Private Shared Function ProveedorActivo(prov As String) As Integer
+        Dim idp = CInt(Ui.Scalar("SELECT COALESCE(MAX(Id_ProveedorAct), 0) + 1 FROM Catalogo_ProveedoresActivos"))
+        Ui.Exec("INSERT INTO Catalogo_ProveedoresActivos (Id_ProveedorAct, Razon_Social, Contacto) VALUES (@p0, @p1, 'CONTACTO')", idp, prov)
+        Return idp
+    End Function
+
+    <Fact>
+    Public Sub ActivoFijo_AceptarTomaElProveedorElegido()
+        Ui.Watch()
+        Dim prov = "PROV ACT " & Unico()
+        Dim idp = ProveedorActivo(prov)
+        Dim a = F.Catalogo_ActivoFijo
+        a.Show()
+        Try
+            Ui.InDialog(Of GalbeRen.Consultar_ProveedorActivos)(Sub() a.BtnProveedor.PerformClick(),
+                Sub(c)
+                    Elige(c.Datos_Proveedores, 1, prov)
+                    c.BtnAceptar.PerformClick()
+                End Sub)
+            Assert.Equal(prov, a.TxtProveedor.Text)
+            Dim codigo = "AF" & Unico()
+            a.TxtCodigo.Text = codigo
+            a.TxtDescripcion.Text = "BASCULA"
+            a.CmbClasificacion.SelectedValue = 1
+            a.BtnGuardar.PerformClick()
+            Assert.Equal(idp, CInt(Ui.Scalar("SELECT Id_Proveedor FROM Catalogo_ActivoF where Codigo = @p0", codigo)))
         Finally
             a.Close()
         End Try
@@ -335,13 +391,7 @@ Public Class MenusAccessTests
     Public Sub Rutas_GuardaLaRutaLaRecargaYLaReporta()
         Ui.Watch()
         Dim cod = "PC" & Unico(), ruta = "RUTA " & Unico()
-        Using pc As New GalbeRen.FrmCatalogoUbicaciones
-            pc.Show()
-            pc.TxtCodigo.Text = cod
-            pc.TxtNombre.Text = "PORTON " & cod
-            pc.BtnGuardar.PerformClick()
-        End Using
-        Dim idpc = CInt(Ui.Scalar("SELECT Id_PuntoControl FROM Rec_PuntosControl where Codigo = @p0", cod))
+        Dim idpc = NuevoPunto(cod)
         Ui.OnDialog = Sub(d)
                           If TypeOf d Is GalbeRen.FrmBuscarRuta Then
                               Dim b = DirectCast(d, GalbeRen.FrmBuscarRuta)
@@ -389,5 +439,44 @@ Public Class MenusAccessTests
         Assert.Equal(ruta, rep.TxtRuta.Text)
         Assert.Equal("PORTON " & cod, CStr(rep.Datos_Recorridos.Rows(0).Cells(2).Value))
         rep.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Rutas_BuscarSinCoincidenciaVaciaLaLista()
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Rec_Rutas (Nombre_Ruta) VALUES (@p0)", "RUTA " & Unico())
+        Dim r = F.FrmConfiguracionRutas
+        r.Show()
+        Try
+            Ui.InDialog(Of GalbeRen.FrmBuscarConfiguracion)(Sub() r.BtnBuscarRuta.PerformClick(),
+                Sub(b)
+                    b.TxtRuta.Text = "SIN RUTA " & Unico()
+                    Assert.Equal(0, b.Datos_Rutas.Rows.Count)
+                    Raise(b, "Datos_Rutas_DoubleClick")
+                End Sub)
+            Assert.Equal("", r.TxtNombreRecorrido.Text)
+        Finally
+            r.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Rutas_CancelarNoAgregaElPunto()
+        Ui.Watch()
+        Dim cod = "PC" & Unico()
+        Dim idpc = NuevoPunto(cod)
+        Dim r = F.FrmConfiguracionRutas
+        r.Show()
+        Try
+            Ui.InDialog(Of GalbeRen.FrmBuscarRuta)(Sub() r.BtnAgregar.PerformClick(),
+                Sub(b)
+                    Elige(b.Datos_Rutas, 0, CStr(idpc))
+                    Raise(b, "Datos_Rutas_Click")
+                    b.BtnCancelar.PerformClick()
+                End Sub)
+            Assert.Equal(0, r.Detalle_Ruta.Rows.Count)
+        Finally
+            r.Close()
+        End Try
     End Sub
 End Class

@@ -239,6 +239,32 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
+    Public Sub ExtraMaterialForATwoOuncePresentation()
+        Catalogs()
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Presentacion) VALUES ('2 OZ', 24, 100, 2, 5, @p0, @p1, '2 ONZAS')", IdFormula, "Q" & U)
+        Dim film = "Film 2 OZ " & U
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto) VALUES (@p0, 'M. ENVASADO', 1, 'ACTIVO')", film)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        pe.CmbPresentacionPzas.SelectedItem = "2 ONZAS"
+        pe.TxtNPiezasenvasado.Text = "100"
+        Run(pe, "Btnaddpiezas_Click")
+        pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "2 ONZAS").Cells(1)
+        Run(pe, "Resumen_Piezas_Click")
+        OnEachDialog(Sub(d)
+                         Dim ad = DirectCast(d, GalbeRen.FrmIngredientesAdicion)
+                         ' 100 pieces of 2 oz take 100 x 0.93 / 18 of film.
+                         ad.ComboBox1.SelectedItem = film
+                         ad.BtnAgregar.PerformClick()
+                         If ad.Visible Then ad.Close()
+                     End Sub)
+        Run(pe, "Button9_Click")
+        Assert.Equal(5.1667D, CDec(Ui.Scalar("SELECT Cantidad_Necesaria FROM Lotificacion_Materiales WHERE Lote = @p0 AND Producto = @p1", "B" & U, film)))
+        Assert.Equal(5.1667D, CDec(Ui.Scalar("SELECT Cantidad_Faltante FROM Lotificacion_Materiales WHERE Lote = @p0 AND Producto = @p1", "B" & U, film)))
+    End Sub
+
+    <Fact>
     Public Sub AdditionTimesAreSavedOnTheBatch()
         Catalogs()
         Dim pe = NewRun()
@@ -429,6 +455,23 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
+    Public Sub DistributeWithAnEmptyAmountWritesNothing()
+        Catalogs()
+        Dim existencia = Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        pe.DatosIngredientes.CurrentCell = pe.DatosIngredientes(0, 0)
+        ' What the click throws would end the program; InDialog throws it here.
+        Ui.InDialog(Of GalbeRen.FrmLotes)(Sub() Run(pe, "DatosIngredientes_CellDoubleClick1", New DataGridViewCellEventArgs(0, 0)),
+                                          Sub(l)
+                                              l.TxtCantLibras.Text = ""
+                                              l.BtnDistribuir.PerformClick()
+                                          End Sub)
+        Assert.Equal(100D, Stock(existencia))
+    End Sub
+
+    <Fact>
     Public Sub AdjustRaisesTheRequiredPoundsWithAnExtraRow()
         Catalogs()
         Dim pe = NewRun()
@@ -475,6 +518,20 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
+    Public Sub ShrinkageAndTransferRefuseANegativeAmount()
+        Catalogs()
+        Dim existencia = Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Lots(pe, Sub(l) l.BtnMermaProduccion.PerformClick(), respuestas:={"-10"})
+        Lots(pe, Sub(l) l.BtnRendiemineto.PerformClick(), respuestas:={"-10"})
+        Assert.Equal(100D, Stock(existencia))
+        Assert.Equal(0, Id("SELECT count(*) FROM MermaProduccion WHERE IExistencia = @p0", existencia))
+        Assert.Equal(0, Id("SELECT count(*) FROM TraspasosImD WHERE IExistencia = @p0", existencia))
+    End Sub
+
+    <Fact>
     Public Sub TransfersToIDAndLaboratoryCreateTheirLots()
         Catalogs()
         Dim existencia = Lot(IdIngrediente, 100)
@@ -488,6 +545,26 @@ Public Class ProductionTests
         Assert.Equal(4D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Lote = @p0 AND Almacen = 'LABORATORIO'", "L" & U)))
         Assert.Equal(10D, CDec(Ui.Scalar("SELECT Libras FROM TraspasosImD WHERE IExistencia = @p0", existencia)))
         Assert.Equal(4D, CDec(Ui.Scalar("SELECT Libras FROM TraspasosLAB WHERE IExistencia = @p0", existencia)))
+    End Sub
+
+    <Fact>
+    Public Sub AnIDLotShowsItsWarehouseAndTheConceptOfItsSourceEntry()
+        Catalogs()
+        Lot(IdIngrediente, 100)
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        Lots(pe, Sub(l) l.BtnRendiemineto.PerformClick(), respuestas:={"10"})
+        ' An I+D run lists the I+D lots.
+        pe.RadioButtonID.Checked = True
+        Dim almacen As Object = Nothing, documento As Object = Nothing
+        Lots(pe, Sub(l)
+                     Dim fila = l.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(3).Value) = "L" & U)
+                     almacen = fila.Cells(6).Value
+                     documento = fila.Cells(7).Value
+                 End Sub)
+        Assert.Equal("I+D", almacen)
+        Assert.Equal("E" & U, documento)
     End Sub
 
     <Fact>
@@ -617,6 +694,19 @@ Public Class ProductionTests
         Run(pe, "btnenvrepro2_Click")
     End Sub
 
+    ''' <summary>The FrmLotesReproceso2 that the run's BtnReproceso2 opens next picks the reprocess and hands
+    ''' itself to agrega, then closes.</summary>
+    Private Sub TakeReprocessTwo(reproceso As Integer, agrega As Action(Of GalbeRen.FrmLotesReproceso2))
+        OnEachDialog(Sub(d)
+                         Dim r = DirectCast(d, GalbeRen.FrmLotesReproceso2)
+                         Dim fila = r.Datos_Reproceso.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = reproceso)
+                         r.Datos_Reproceso.CurrentCell = fila.Cells(0)
+                         Run(r, "Datos_Reproceso_Click")
+                         agrega(r)
+                         r.Close()
+                     End Sub)
+    End Sub
+
     <Fact>
     Public Sub ReprocessTwoIsAddedToAnotherBatchWithinWhatIsLeft()
         Catalogs()
@@ -627,18 +717,13 @@ Public Class ProductionTests
         Dim reproceso = Id("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "B" & U)
         Dim otra = AddBatch(pe, "C" & U)
         SelectBatch(pe)
-        OnEachDialog(Sub(d)
-                         Dim r = DirectCast(d, GalbeRen.FrmLotesReproceso2)
-                         Dim fila = r.Datos_Reproceso.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = reproceso)
-                         r.Datos_Reproceso.CurrentCell = fila.Cells(0)
-                         Run(r, "Datos_Reproceso_Click")
-                         r.txtcantidad.Text = "5"
-                         r.BtnAgregar.PerformClick()
-                         r.txtcantidad.Text = "1.5"
-                         r.txtpzas.Text = "1"
-                         r.BtnAgregar.PerformClick()
-                         r.Close()
-                     End Sub)
+        TakeReprocessTwo(reproceso, Sub(r)
+                                        r.txtcantidad.Text = "5"
+                                        r.BtnAgregar.PerformClick()
+                                        r.txtcantidad.Text = "1.5"
+                                        r.txtpzas.Text = "1"
+                                        r.BtnAgregar.PerformClick()
+                                    End Sub)
         Run(pe, "BtnReproceso2_Click")
         Assert.Contains("La cantidad es mayor a la existencias, favor de verificar", Ui.Messages)
         Assert.Equal(1.5D, CDec(Ui.Scalar("SELECT Libras FROM Reproceso_Agregado WHERE Id_Reproceso = @p0 AND Id_PresentacionProduccion = @p1", reproceso, otra)))
@@ -647,11 +732,60 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
+    Public Sub ReprocessTwoIsTakenFromWhatIsLeftNow()
+        Catalogs()
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        SendReprocessTwo(pe, "2")
+        Dim reproceso = Id("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "B" & U)
+        AddBatch(pe, "C" & U)
+        SelectBatch(pe)
+        TakeReprocessTwo(reproceso, Sub(r)
+                                        ' Another workstation adds 0.5 lb of the same reprocess to its batch meanwhile.
+                                        Ui.Exec("UPDATE Reproceso SET LibrasRestantes = LibrasRestantes - 0.5 WHERE Id_Reproceso = @p0", reproceso)
+                                        r.txtcantidad.Text = "1"
+                                        r.txtpzas.Text = "1"
+                                        r.BtnAgregar.PerformClick()
+                                    End Sub)
+        Run(pe, "BtnReproceso2_Click")
+        Assert.Equal(0.5D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
+    End Sub
+
+    <Fact>
     Public Sub AdditionOfReprocessTwoAssignsATransferLineToABatchLot()
         Catalogs()
         Dim pe = NewRun()
         Dim mezcladora = AddBatch(pe, "B" & U)
-        ' A reprocess-2 transfer line, saved through FrmTraspasosPT as its pick of a source leaves it.
+        Dim detalle = TransferLine()
+        AssignTransferLine(detalle)
+        Ui.Messages.Clear()
+        Run(pe, "Button5_Click_2")
+        Assert.Contains("Informacion guardada correctamente", Ui.Messages)
+        Assert.Equal(4D, CDec(Ui.Scalar("SELECT Libras FROM Reproceso_AgregadoReproceso2 WHERE Id_DetalleTraspaso = @p0 AND Id_FolioProduccion = @p1", detalle, CInt(pe.LblFolio.Text))))
+        Assert.Equal(mezcladora, Id("SELECT Id_DetallePresentacionProduccion FROM Reproceso_AgregadoReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle))
+        Assert.Equal(2D, CDec(Ui.Scalar("SELECT LibrasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle)))
+    End Sub
+
+    <Fact>
+    Public Sub AdditionOfReprocessTwoTakesFromWhatTheLineHasNow()
+        Catalogs()
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        Dim detalle = TransferLine()
+        Dim libras = CDec(Ui.Scalar("SELECT LibrasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle))
+        Dim piezas = Id("SELECT PiezasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle)
+        ' Another workstation assigns 1 lb and 1 piece of the same line meanwhile.
+        AssignTransferLine(detalle, Sub() Ui.Exec("UPDATE Detalle_TraspasosPTReproceso2 SET LibrasFaltantes = LibrasFaltantes - 1, PiezasFaltantes = PiezasFaltantes - 1 WHERE Id_DetalleTraspaso = @p0", detalle))
+        Run(pe, "Button5_Click_2")
+        Assert.Contains("Informacion guardada correctamente", Ui.Messages)
+        Assert.Equal(libras - 5D, CDec(Ui.Scalar("SELECT LibrasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle)))
+        Assert.Equal(piezas - 3, Id("SELECT PiezasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle))
+    End Sub
+
+    ''' <summary>A reprocess-2 transfer line of the test formula, saved through FrmTraspasosPT as its pick of a
+    ''' source leaves it (10 lb and 5 pieces in stock, 6 taken); returns its Id_DetalleTraspaso.</summary>
+    Private Function TransferLine() As Integer
         Dim lote = (Today.Year Mod 10) & Today.DayOfYear.ToString("000") & U
         GalbeRen.Modulo.referencia = "REPROCESO 2"
         F.FrmListadoTraspasos.Show()
@@ -675,23 +809,23 @@ Public Class ProductionTests
         Finally
             F.FrmListadoTraspasos.Dispose()
         End Try
-        Dim detalle = Id("SELECT Id_DetalleTraspaso FROM Detalle_TraspasosPTReproceso2 WHERE Lote = @p0", lote)
+        Return Id("SELECT Id_DetalleTraspaso FROM Detalle_TraspasosPTReproceso2 WHERE Lote = @p0", lote)
+    End Function
+
+    ''' <summary>The FrmAdicionReproceso2 that the run's Button5 opens next assigns 4 lb and 2 pieces of the
+    ''' transfer line to batch B; meanwhile runs once the line is picked.</summary>
+    Private Sub AssignTransferLine(detalle As Integer, Optional meanwhile As Action = Nothing)
         OnEachDialog(Sub(d)
                          Dim a = DirectCast(d, GalbeRen.FrmAdicionReproceso2)
                          a.Datos_Reprocesos2.CurrentCell = a.Datos_Reprocesos2.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = detalle).Cells(0)
                          Run(a, "Datos_Reprocesos2_Click")
+                         If meanwhile IsNot Nothing Then meanwhile()
                          a.txtcantidad.Text = "4"
                          a.txtpzas.Text = "2"
                          a.CmbLote.SelectedItem = "B" & U
                          a.BtnAgregar.PerformClick()
                          a.Close()
                      End Sub)
-        Ui.Messages.Clear()
-        Run(pe, "Button5_Click_2")
-        Assert.Contains("Informacion guardada correctamente", Ui.Messages)
-        Assert.Equal(4D, CDec(Ui.Scalar("SELECT Libras FROM Reproceso_AgregadoReproceso2 WHERE Id_DetalleTraspaso = @p0 AND Id_FolioProduccion = @p1", detalle, CInt(pe.LblFolio.Text))))
-        Assert.Equal(mezcladora, Id("SELECT Id_DetallePresentacionProduccion FROM Reproceso_AgregadoReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle))
-        Assert.Equal(2D, CDec(Ui.Scalar("SELECT LibrasFaltantes FROM Detalle_TraspasosPTReproceso2 WHERE Id_DetalleTraspaso = @p0", detalle)))
     End Sub
 
     <Fact>

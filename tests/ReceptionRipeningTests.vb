@@ -115,6 +115,17 @@ Public Class ReceptionRipeningTests
         r.BtnAgregar.PerformClick()
     End Sub
 
+    ''' <summary>A reception with one bin of kg, closed, and its default instance dropped so that the next one
+    ''' opens afresh; returns its id.</summary>
+    Private Function ClosedReception(kg As String) As Integer
+        Dim r = NewReception()
+        AddBin(r, kg)
+        Dim id = CInt(r.LblFolio.Text)
+        r.Close()
+        F.FrmReciba2 = Nothing
+        Return id
+    End Function
+
     <Fact>
     Public Sub GuardarSavesTheReceptionHeaderWithANewLotAndOpensTheBody()
         Dim r = NewReception(False)
@@ -207,11 +218,7 @@ Public Class ReceptionRipeningTests
 
     <Fact>
     Public Sub ListingOpensAReceptionForEditingAndEditarUpdatesItsHeader()
-        Dim r = NewReception()
-        AddBin(r, "50")
-        Dim id = CInt(r.LblFolio.Text)
-        r.Close()
-        F.FrmReciba2 = Nothing
+        Dim id = ClosedReception("50")
         Dim l = F.FrmListadoRecepcion
         l.consulta_RecibaAvo()
         l.DatosRecibaAvo.CurrentCell = l.DatosRecibaAvo.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = id).Cells(1)
@@ -226,6 +233,16 @@ Public Class ReceptionRipeningTests
         e.BtnEditar.PerformClick()
         Assert.Contains("Informacion Actualizada", Ui.Messages)
         Assert.Equal("OBS " & U, CStr(Ui.Scalar("SELECT Observaciones FROM Reciba WHERE Id_Reciba = @p0", id)))
+    End Sub
+
+    ' An impossible end date and Enter in the listing is reported, not thrown out of the key handler.
+    <Fact>
+    Public Sub ListingReportsAnImpossibleEndDateOnEnter()
+        Dim l = F.FrmListadoRecepcion
+        l.Show()
+        l.MaskFfin.Text = "31/02/2026"
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(l.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+        Assert.Contains("Fecha no válida", Ui.Messages)
     End Sub
 
     <Fact>
@@ -318,6 +335,28 @@ Public Class ReceptionRipeningTests
     End Sub
 
     <Fact>
+    Public Sub RegresarWithAnotherLotSelectedLeavesTheBinsLotAsItWas()
+        Dim id2 = ClosedReception("30")
+        Dim r = NewReception()
+        Dim id = CInt(r.LblFolio.Text)
+        Dim d = RipenedRun(r)
+        Dim folio = CInt(d.LblFolio.Text)
+        ' The second reception's lot joins the run.
+        OnDialogOf(Of GalbeRen.FrmBuscar)(Sub(b) Pick(CStr(id2), 0))
+        d.BtnBuscarLote.PerformClick()
+        Rethrow()
+        d.BtmAgregarLote.PerformClick()
+        Assert.Equal(2, d.DatosLotes.RowCount)
+        Dim antes = CDec(Ui.Scalar("SELECT LbsMaduros FROM Detalle_CorridaLote WHERE Id_Lote = @p0 AND Folio_Corrida = @p1", id, folio))
+        ' The first lot's ripened bin is current while the second lot's row is selected.
+        d.Datos_Maduracion.CurrentCell = d.Datos_Maduracion.Item(0, 0)
+        d.DatosLotes.CurrentCell = d.DatosLotes.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = id2).Cells(1)
+        d.BtnRegresarBin.PerformClick()
+        Assert.Equal(antes, CDec(Ui.Scalar("SELECT LbsMaduros FROM Detalle_CorridaLote WHERE Id_Lote = @p0 AND Folio_Corrida = @p1", id, folio)))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_BinCorrida WHERE Bin = @p0 AND Id_Corrida = @p1", r.LblLote.Text & "-1", folio)))
+    End Sub
+
+    <Fact>
     Public Sub RipeningWithoutABinIsRefused()
         F.FrmListadoMaduracion2.Show()
         F.FormDestupado.Show()
@@ -353,22 +392,65 @@ Public Class ReceptionRipeningTests
         Return d
     End Function
 
+    ''' <summary>Opens FrmDescuentosDestupado on the run's lot, as a double-click on its row does, and hands it to act.</summary>
+    Private Sub Descuentos(d As GalbeRen.FormDestupado, act As Action(Of GalbeRen.FrmDescuentosDestupado))
+        OnDialogOf(act)
+        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
+        Run(d, "DatosLotes_DoubleClick")
+        Rethrow()
+    End Sub
+
+    ''' <summary>Books 2 of the first waste type on the run's lot in FrmDescuentosDestupado and saves it.</summary>
+    Private Sub BookWaste(d As GalbeRen.FormDestupado)
+        Descuentos(d, Sub(x)
+                          x.CmbTDesecho.SelectedIndex = 0
+                          x.TxtCantDesecho.Text = "2"
+                          Run(x, "BtmAgregarLote_Click")
+                          Run(x, "BtnAceptar_Click")
+                      End Sub)
+    End Sub
+
+    ''' <summary>Returns 10 of the run's lot as a bin of the given type (CmbTDevolucion's index) in
+    ''' FrmDescuentosDestupado and saves it.</summary>
+    Private Sub ReturnBin(d As GalbeRen.FormDestupado, tipo As Integer)
+        Descuentos(d, Sub(x)
+                          x.CmbTDevolucion.SelectedIndex = tipo
+                          x.Txtcantidaddev.Text = "10"
+                          Run(x, "Button2_Click")
+                          Run(x, "BtnAceptar_Click")
+                      End Sub)
+    End Sub
+
     <Fact>
     Public Sub WasteOfALotIsBookedInFrmDescuentosDestupado()
         Dim r = NewReception()
         Dim d = RipenedRun(r)
-        OnDialogOf(Of GalbeRen.FrmDescuentosDestupado)(Sub(x)
-                                                            x.CmbTDesecho.SelectedIndex = 0
-                                                            x.TxtCantDesecho.Text = "2"
-                                                            Run(x, "BtmAgregarLote_Click")
-                                                            Run(x, "BtnAceptar_Click")
-                                                        End Sub)
-        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
-        Run(d, "DatosLotes_DoubleClick")
-        Rethrow()
+        BookWaste(d)
         Dim idDetalle = CInt(Ui.Scalar("SELECT Id_DetalleCorridaLote FROM Detalle_CorridaLote WHERE Folio_Corrida = @p0", CInt(d.LblFolio.Text)))
         Assert.Equal(2D, CDec(Ui.Scalar("SELECT Cantidad FROM DesechoDestupado WHERE Id_DetalleCorridaLote = @p0", idDetalle)))
         Assert.True(CDec(Ui.Scalar("SELECT LbsDesecho + LbsBasura + LbsMuestra + LbsDesechoTupo FROM Detalle_CorridaLote WHERE Id_DetalleCorridaLote = @p0", idDetalle)) > 0)
+    End Sub
+
+    <Fact>
+    Public Sub RemovingAWasteRowAnsweredNoChangesNothing()
+        Dim r = NewReception()
+        Dim d = RipenedRun(r)
+        Dim shown As List(Of String) = Nothing
+        Descuentos(d, Sub(x)
+                          x.CmbTDesecho.SelectedIndex = 0
+                          x.TxtCantDesecho.Text = "2"
+                          Run(x, "BtmAgregarLote_Click")
+                          Ui.Messages.Clear()
+                          Ui.Answer = DialogResult.No
+                          x.Datos_Desechos.CurrentCell = x.Datos_Desechos.Item(1, 0)
+                          x.BtnQuitarLote.PerformClick()
+                          Ui.Answer = DialogResult.Yes
+                          shown = Ui.Messages.ToList()
+                      End Sub)
+        ' Only the question: no "saved" message after the No.
+        Assert.Single(shown)
+        Dim idDetalle = CInt(Ui.Scalar("SELECT Id_DetalleCorridaLote FROM Detalle_CorridaLote WHERE Folio_Corrida = @p0", CInt(d.LblFolio.Text)))
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM DesechoDestupado WHERE Id_DetalleCorridaLote = @p0", idDetalle)))
     End Sub
 
     <Fact>
@@ -415,6 +497,28 @@ Public Class ReceptionRipeningTests
         Assert.Contains(r.LblLote.Text & "-1", Sheets())
     End Sub
 
+    <Fact>
+    Public Sub RunPickerShowsTheRunsKilogramsUnderKgsTotCorrida()
+        Dim r = NewReception()
+        Dim d = RipenedRun(r)
+        Dim folio = CInt(d.LblFolio.Text)
+        ' The lot's waste is booked and saved, which stores the run's totals in kg and lb.
+        BookWaste(d)
+        Dim kgs = CDec(Ui.Scalar("SELECT KgsTotalCorrida FROM Corrida_Lote WHERE Folio_Corrida = @p0", folio))
+        Assert.NotEqual(kgs, CDec(Ui.Scalar("SELECT LibrasTotalFverdeU FROM Corrida_Lote WHERE Folio_Corrida = @p0", folio)))
+        Dim shown As Object = Nothing
+        GalbeRen.Modulo.Reporte = "FRUTAMADURAUTILIZADA"
+        OnDialogOf(Of GalbeRen.FrmConsultaCorridasLote)(Sub(c)
+                                                             Dim g = c.DatosRecibaAvo
+                                                             Assert.Equal("KGS TOT CORRIDA", g.Columns(13).HeaderText)
+                                                             shown = g.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = folio).Cells(13).Value
+                                                         End Sub)
+        F.FrmReporteDestupado.Show()
+        F.FrmReporteDestupado.BtnConsMaterial.PerformClick()
+        Rethrow()
+        Assert.Equal(kgs, CDec(shown))
+    End Sub
+
     <Theory>
     <InlineData("RECEPCIONYLAVADOFRUTA")>
     <InlineData("TICKETPESADA")>
@@ -431,6 +535,24 @@ Public Class ReceptionRipeningTests
         Assert.StartsWith(r.LblLote.Text, rep.TxtLote.Text)
         rep.BtnAceptar.PerformClick()
         Assert.Contains("PROV " & U, Sheets())
+    End Sub
+
+    <Fact>
+    Public Sub LotPickerAceptarOnARangeWithoutLotsKeepsThePickerOpen()
+        GalbeRen.Modulo.Reporte = "RECEPCIONYLAVADOFRUTA"
+        Dim rep = F.FrmReporteRecepcionYlavadoFruta
+        rep.Show()
+        Dim abierto = False
+        OnDialogOf(Of GalbeRen.FrmConsultaLotesRecibidos)(Sub(c)
+                                                               c.MaskFInicio.Text = "01/01/2001"
+                                                               c.MaskFfin.Text = "02/01/2001"
+                                                               c.consulta_RecibaAvo()
+                                                               c.BtnAceptar.PerformClick()
+                                                               abierto = c.Visible AndAlso c.DatosRecibaAvo.RowCount = 0
+                                                           End Sub)
+        rep.BtnConsMaterial.PerformClick()
+        Rethrow()
+        Assert.True(abierto)
     End Sub
 
     ''' <summary>Picks the reception id in the FrmConsultaLotesRecibidos dialog the next click opens.</summary>
@@ -453,15 +575,7 @@ Public Class ReceptionRipeningTests
         Dim r = NewReception()
         Dim d = RipenedRun(r)
         Dim id = CInt(r.LblFolio.Text)
-        OnDialogOf(Of GalbeRen.FrmDescuentosDestupado)(Sub(x)
-                                                            x.CmbTDevolucion.SelectedIndex = 0
-                                                            x.Txtcantidaddev.Text = "10"
-                                                            Run(x, "Button2_Click")
-                                                            Run(x, "BtnAceptar_Click")
-                                                        End Sub)
-        d.DatosLotes.CurrentCell = d.DatosLotes.Item(1, 0)
-        Run(d, "DatosLotes_DoubleClick")
-        Rethrow()
+        ReturnBin(d, 0)
         Dim bin = CStr(Ui.Scalar("SELECT Id_BinProceso FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0 AND Camara = 'NA'", id))
         Assert.StartsWith(r.LblLote.Text & "-DV", bin)
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM DevolucionDestupado WHERE Lote = @p0 AND Bin = @p1", r.LblLote.Text, bin)))
@@ -474,6 +588,17 @@ Public Class ReceptionRipeningTests
         p.BtnAceptar.PerformClick()
         p.Close()
         Assert.Contains(bin, Sheets())
+    End Sub
+
+    <Fact>
+    Public Sub PlanningReturnBinAfterTheTenthTakesTheEleventhNumber()
+        Dim r = NewReception()
+        Dim d = RipenedRun(r)
+        Dim id = CInt(r.LblFolio.Text)
+        ' The lot's tenth planning return bin, as FrmDescuentosDestupado writes one.
+        Ui.Exec("INSERT INTO Detalle_RecibaBinsProceso (Id_Reciba, Id_BinProceso, Kgs_Bin, Camara, Id_DevolucionCorrida) VALUES (@p0, @p1, 22.046, 'NA', @p2)", id, r.LblLote.Text & "-DPL10", CInt(d.LblFolio.Text))
+        ReturnBin(d, 2)
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0 AND Id_BinProceso = @p1", id, r.LblLote.Text & "-DPL11")))
     End Sub
 
     <Fact>

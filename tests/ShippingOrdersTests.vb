@@ -18,6 +18,12 @@ Public Class ShippingOrdersTests
         f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).Invoke(f, {f, If(args, EventArgs.Empty)})
     End Sub
 
+    ''' <summary>Types texto into a listing's end date and presses Enter there, as a user's key does.</summary>
+    Private Shared Sub EnterEnFechaFin(fin As MaskedTextBox, texto As String)
+        fin.Text = texto
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fin, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
     ''' <summary>A stock record of waste PT, as packing leaves it ('10 LIBRAS' pieces).</summary>
     Private Shared Function StockDesecho(lote As String, piezas As Integer) As Integer
         Ui.Exec("INSERT INTO Piezas_Desecho(Lote, Presentacion, Piezas, Libras, LibrasRestantes, Fecha, Piezas_Restantes, Producto) VALUES (@p0, '10 LIBRAS', @p1, @p2, @p2, '2026-01-01', @p1, 'F-PRUEBA')", lote, piezas, piezas * 10)
@@ -370,6 +376,20 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ' An incomplete end date and Enter in the manifest list is reported, not thrown out of the key handler.
+    <Fact>
+    Public Sub Manifiestos_FechaIncompletaYEnterSeAvisa()
+        Ui.Watch()
+        Dim lista = F.FrmListadoManifiestos
+        lista.Show()
+        Try
+            EnterEnFechaFin(lista.MaskFfin, "15")
+            Assert.Contains("Fecha no válida", Ui.Messages)
+        Finally
+            lista.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Manifiestos_AgregaPalletImprimeListaDeEmpaqueYQuitaPallet()
         Ui.Watch(DialogResult.OK)
@@ -406,6 +426,28 @@ Public Class ShippingOrdersTests
         Finally
             r.Close()
             F.FrmListadoManifiestos.Close()
+        End Try
+    End Sub
+
+    <Theory>
+    <InlineData("MANIFIESTOCARGA")>
+    <InlineData("INGREDIENTESMATERIALES")>
+    Public Sub ReporteManifiesto_AceptarSinManifiestosEnElPeriodoNoEligeNada(reporte As String)
+        Ui.Watch()
+        GalbeRen.Modulo.Reporte = reporte
+        Dim r = F.FrmReporteManifiesto
+        r.Show()
+        Try
+            Ui.InDialog(Of GalbeRen.FrmListadoManifiestoReporte)(AddressOf r.BtnConsMaterial.PerformClick,
+                Sub(l)
+                    l.MaskFInicio.Text = "01/01/1990"
+                    EnterEnFechaFin(l.MaskFfin, "31/01/1990")
+                    Assert.Equal(0, l.Datos_Manifiesto.RowCount)
+                    l.BtnAceptar.PerformClick()
+                End Sub)
+            Assert.Equal("", r.TxtLote.Text)
+        Finally
+            r.Close()
         End Try
     End Sub
 
@@ -494,6 +536,19 @@ Public Class ShippingOrdersTests
                         Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_SalidaPorManifiesto where No_Factura = @p0", u)))
                     End Sub)
         lista.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SalidaPorManifiesto_EnterConLaFechaBorradaNoTruena()
+        Ui.Watch()
+        Dim lista = F.FrmListadoSalidaPorManifiesto
+        lista.Show()
+        Try
+            EnterEnFechaFin(lista.MaskFfin, "")
+            Assert.Equal(5, lista.Datos_Manifiesto.ColumnCount)
+        Finally
+            lista.Close()
+        End Try
     End Sub
     <Fact>
     Public Sub Pedidos_AgregaYQuitaLineaConTotales()

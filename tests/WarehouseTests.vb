@@ -60,6 +60,16 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
+    Public Sub SalidaDeAlmacen_EnterConLaFechaBorradaVaciaLaLista()
+        Ui.Watch()
+        Dim lista = F.FrmListadoSalidas
+        lista.Show()
+        lista.MaskFInicio.Text = ""
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+        Assert.Equal(0, lista.DatosCombo.RowCount)
+    End Sub
+
+    <Fact>
     Public Sub SalidaDirecta_GuardaLineaYLaListaLaReabre()
         Ui.Watch()
         Dim prod = "PULPA " & U
@@ -91,6 +101,30 @@ Public Class WarehouseTests
                         Assert.Equal(folio, CInt(abierta.LblFolio.Text))
                         Assert.Equal(prod, abierta.Datos_CapturaSalida(0, 0).Value)
                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SalidaDirecta_EditarEnLaListaVaciaNoAbreNadaYEnUnaFilaLaAbre()
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Salidas_DOS (Folio, Fecha, Concepto, Almacen) VALUES (99001, '1990-01-15', @p0, 'PT')", "SALIDA " & U)
+        Dim lista = F.FrmListadoSalidas2
+        lista.Show()
+        lista.MaskFInicio.Text = "01/01/1990"
+        lista.MaskFfin.Text = "14/01/1990"
+        Run(lista, "MaskFfin_KeyDown", New KeyEventArgs(Keys.Enter))
+        Dim abiertas = 0
+        Ui.OnDialog = Sub(d)
+                          abiertas += 1
+                          d.Close()
+                      End Sub
+        lista.BtnEditar.PerformClick()
+        Assert.Equal(0, abiertas)
+
+        lista.MaskFfin.Text = "31/01/1990"
+        Run(lista, "MaskFfin_KeyDown", New KeyEventArgs(Keys.Enter))
+        lista.DatosCombo.CurrentCell = lista.DatosCombo(0, 0)
+        Dim abierta = F.FrmCapturaSalida2
+        Ui.InDialog(abierta, AddressOf lista.BtnEditar.PerformClick, Sub() Assert.Equal(99001, CInt(abierta.LblFolio.Text)))
     End Sub
 
     <Fact>
@@ -229,19 +263,46 @@ Public Class WarehouseTests
     Public Sub ReporteReprocesos_PeliculaDe2OnzasPorPieza()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        LoteEnReproceso(fecha)
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Film " & U, "M" & U)
+        Dim film = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Film " & U))
+        Ui.Exec("INSERT INTO Detalle_Presentaciones (Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor, Tipo_Material) VALUES ((SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0), @p1, @p2, 1, 'PIEZA', 'M. Envasado')", "P" & U, film, "Film " & U)
+        Dim hoja = ReporteReproceso1(fecha)
+        ' 40 % of 50 lb; the presentation's film for "2 ONZAS" is 180 pieces * 0.93 / 18.
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
+        Assert.Contains("M" & U & vbTab & "Film " & U & vbTab & vbTab & vbTab & vbTab & "9.3" & vbTab & "PIEZAS", hoja)
+    End Sub
+    <Fact>
+    Public Sub ReporteReprocesos_AjusteDeLibrasSumaSoloElExcedente()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim ids = LoteEnReproceso(fecha)
+        Dim ing = ids(0), formula = ids(1), dpp = ids(2)
+        ' The batch's ingredient line and FrmLotes' adjustment of it from 80 to 100 lb.
+        Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 80, 80, 0, 'INGREDIENTE', @p2, @p3, 'NO', 0, @p4)", U, ing, "AJO " & U, formula, dpp)
+        Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 100, 0, 100, 'INGREDIENTE', @p2, @p3, 'SI', 20, @p4)", U, ing, "AJO " & U, formula, dpp)
+        ' 40 % of 50 lb is 20 lb, a quarter more with the batch's adjustment.
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "25" & vbTab & "11.3398", ReporteReproceso1(fecha))
+    End Sub
+    ''' <summary>Batch U of fecha, of a 40 % one-ingredient formula (AJO) packed as the 2 oz presentation "P" &amp; U, sent
+    ''' to reprocess on a PT transfer of fecha (180 pieces, 50 lb); returns {ingredient id, formula id, batch id}.</summary>
+    Private Function LoteEnReproceso(fecha As Date) As Integer()
         Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
         Dim ing = Producto("AJO " & U)
         Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F" & U)
         Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "F" & U))
         Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 40)", ing, formula)
         Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Estatus) VALUES (@p0, 2, 5, @p1, @p0, 1)", "P" & U, formula)
-        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Film " & U, "M" & U)
-        Dim film = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Film " & U))
-        Ui.Exec("INSERT INTO Detalle_Presentaciones (Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor, Tipo_Material) VALUES ((SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0), @p1, @p2, 1, 'PIEZA', 'M. Envasado')", "P" & U, film, "Film " & U)
         Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, @p0, @p1, @p2)", formula, U, fecha)
-        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso) VALUES ((SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0), @p0, 'PT')", U)
+        Dim dpp = CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", U))
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso) VALUES (@p0, @p1, 'PT')", dpp, U)
         Ui.Exec("INSERT INTO TraspasosPT (Folio, Fecha) VALUES (@p0, @p1)", folio, fecha)
         Ui.Exec("INSERT INTO Detalle_TraspasosPT (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_Reproceso) VALUES (@p0, @p1, @p2, 180, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p2))", folio, "P" & U, U)
+        Return {ing, formula, dpp}
+    End Function
+    ''' <summary>FrmMaterialIngredienteReproceso's REPROCESO 1 Y PULPA report of fecha from this year's database;
+    ''' returns its sheet.</summary>
+    Private Function ReporteReproceso1(fecha As Date) As String
         Dim r = F.FrmMaterialIngredienteReproceso
         r.Show()
         r.DTPFechaInicio.Value = fecha
@@ -250,11 +311,8 @@ Public Class WarehouseTests
         r.Rb2023.Checked = True
         Run(r, "BtnAceptar_Click")
         Ui.Pump()
-        Dim hoja = Ui.ExcelSheet("REPROCESO 1")
-        ' 40 % of 50 lb; the presentation's film for "2 ONZAS" is 180 pieces * 0.93 / 18.
-        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
-        Assert.Contains("M" & U & vbTab & "Film " & U & vbTab & vbTab & vbTab & vbTab & "9.3" & vbTab & "PIEZAS", hoja)
-    End Sub
+        Return Ui.ExcelSheet("REPROCESO 1")
+    End Function
     <Fact>
     Public Sub Almacenes_GuardaYModifica()
         Ui.Watch(DialogResult.OK)
@@ -421,20 +479,42 @@ Public Class WarehouseTests
         Dim ayer = Today.AddDays(-1)
         Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'ENTRADA DE ALMACEN', '7', @p1, @p2, 10, 10, 22.046, 22.046, 'ENTRADA DIRECTA', 'L1', 'ACTIVO', 'INGREDIENTES')", ayer, id, prod)
         Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'SALIDA POR MERMA', '8', @p1, @p2, -4, 6, -8.8184, 13.2276, 'SALIDA DIRECTA', 'L1', 'ACTIVO', 'INGREDIENTES')", Today, id, prod)
+        Dim hoja = Kardex(prod, ayer)
+        Assert.Contains("ENTRADA DE ALMACEN", hoja)
+        Assert.Contains("SALIDA POR MERMA", hoja)
+        Assert.Contains(vbTab & "6" & vbTab & "13.228", hoja.Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("EXISTENCIA TOTAL")))
+    End Sub
+    <Fact>
+    Public Sub Kardex_DeUnProductoDejaFueraLoCanceladoYPoneLasSalidasEnSalidas()
+        Ui.Watch()
+        Dim prod = "TOMILLO " & U
+        Dim id = Producto(prod)
+        Dim ayer = Today.AddDays(-1)
+        Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'ENTRADA', '7', @p1, @p2, 10, 10, 22.046, 22.046, 'ENTRADA DIRECTA', 'L1', 'ACTIVO', 'INGREDIENTES')", ayer, id, prod)
+        Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'SALIDA POR MERMA', '8', @p1, @p2, -4, 6, -8.8184, 13.2276, 'SALIDA DIRECTA', 'L1', 'ACTIVO', 'INGREDIENTES')", Today, id, prod)
+        ' A mixer's exit that FrmLotes cancelled.
+        Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'SALIDAPRODUCCION', '9', @p1, @p2, -3, 0, -6.6138, 0, 'SALIDAXMEXCLADORA', 'L1', 'CANCELADO', 'INGREDIENTES')", Today, id, prod)
+        Dim hoja = Kardex(prod, ayer).Split({vbLf}, StringSplitOptions.None).SkipWhile(Function(l) Not l.Contains(prod)).ToList()
+        ' Entries under ENTRADAS (K, L), exits under SALIDAS (M, N), as the headings say.
+        Assert.Equal({"ENTRADA", "10", "22.046"}, {hoja(1).Split(vbTab)(4), hoja(1).Split(vbTab)(10), hoja(1).Split(vbTab)(11)})
+        Assert.Equal({"SALIDA POR MERMA", "-4", "-8.818"}, {hoja(2).Split(vbTab)(4), hoja(2).Split(vbTab)(12), hoja(2).Split(vbTab)(13)})
+        Assert.Equal({"10", "22.046", "-4", "-8.818"}, hoja(3).Split(vbTab).Skip(10).Take(4).ToArray())
+        Assert.Equal({"EXISTENCIA TOTAL", "6", "13.228"}, {hoja(4).Split(vbTab)(5), hoja(4).Split(vbTab)(12), hoja(4).Split(vbTab)(13)})
+    End Sub
+    ''' <summary>The kardex of one INGREDIENTES product from desde to today, as FrmKardex's Aceptar exports it;
+    ''' returns its sheet.</summary>
+    Private Function Kardex(prod As String, desde As Date) As String
         Dim k = F.FrmKardex
         k.Show()
-        k.FechaInicio.Value = ayer
+        k.FechaInicio.Value = desde
         k.FechaFin.Value = Today
         k.Opcion2.Checked = True
         k.cmbalmacen.Text = "INGREDIENTES"
         k.TxtProducto.Text = prod
         Run(k, "BtnAceptar_Click")
         Ui.Pump()
-        Dim hoja = Ui.ExcelSheet("REPORTE")
-        Assert.Contains("ENTRADA DE ALMACEN", hoja)
-        Assert.Contains("SALIDA POR MERMA", hoja)
-        Assert.Contains(vbTab & "6" & vbTab & "13.228", hoja.Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("EXISTENCIA TOTAL")))
-    End Sub
+        Return Ui.ExcelSheet("REPORTE")
+    End Function
     <Fact>
     Public Sub InventarioGeneral_BuscaUnProductoYListaSusLotes()
         Ui.Watch()
@@ -495,16 +575,7 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO Compras (Fecha, Folio) VALUES (@p0, 1)", New Date(2024, 3, 5))
         Ui.Exec("INSERT INTO Detalle_Compra (Id_Compra, Codigo_producto, Producto, Id_UnidadMedida, Lote, Ubicacion, Fecha_Caducidad) VALUES ((SELECT MAX(Id_Compra) FROM Compras), @p0, @p1, 1002, @p2, 'RACK 3', @p3)", "C" & U, "ACEITE " & U, "L" & U, New Date(2025, 3, 5))
         Ui.Exec("INSERT INTO Existencia_CapasProducto (Producto, Lote, Existencia, EstatusDistribuir, Id_DetalleCompra) VALUES (@p0, @p1, 60, 0, (SELECT Id_DetalleCompra FROM Detalle_Compra WHERE Lote = @p1))", "ACEITE " & U, "L" & U)
-        Dim d = F.FrmDistribuirLotes
-        d.Show()
-        d.TxtProducto.Text = "ACEITE " & U : d.TxtLote.Text = "L" & U : d.TxtTotal.Text = "60"
-        GalbeRen.Modulo.referenciaInteger = CInt(Ui.Scalar("SELECT Id_Capa FROM Existencia_CapasProducto WHERE Lote = @p0", "L" & U))
-        d.TxtCantidad.Text = "2"
-        Run(d, "BtnAgregar_Click")
-        Dim capa = CStr(d.Datos_CapturaEntrada(0, 1).Value)
-        Dim imprimir = d.Datos_CapturaEntrada.Columns("IMPRIMIR").Index
-        d.Datos_CapturaEntrada.CurrentCell = d.Datos_CapturaEntrada(imprimir, 1)
-        Run(d, "Datos_CapturaEntrada_CellClick", New DataGridViewCellEventArgs(imprimir, 1))
+        Dim capa = ImprimePapeleta("ACEITE " & U, 1)
         Assert.Contains("¿Deseas reimprimir papeleta?", Ui.Messages)
         Ui.Pump()
         Dim hoja = Ui.ExcelSheet("IDENTIFICA")
@@ -512,6 +583,35 @@ Public Class WarehouseTests
             Assert.Contains(vbTab & valor & vbTab, hoja & vbTab)
         Next
     End Sub
+    <Fact>
+    Public Sub DistribuirLotes_ImprimeLaPapeletaDeUnProductoFueraDelCatalogo()
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Compras (Fecha, Folio) VALUES (@p0, 1)", New Date(2024, 3, 5))
+        ' A purchase line whose commercial code matches no catalog product (FrmListadoComprasExtraer keeps it).
+        Ui.Exec("INSERT INTO Detalle_Compra (Id_Compra, Codigo_producto, Producto, Id_UnidadMedida, Lote, Ubicacion, Fecha_Caducidad) VALUES ((SELECT MAX(Id_Compra) FROM Compras), @p0, @p1, 1002, @p2, 'RACK 4', @p3)", "X" & U, "VINAGRE " & U, "L" & U, New Date(2025, 3, 5))
+        Ui.Exec("INSERT INTO Existencia_CapasProducto (Id_Producto, Producto, Lote, Existencia, EstatusDistribuir, Id_DetalleCompra) VALUES (0, @p0, @p1, 60, 0, (SELECT Id_DetalleCompra FROM Detalle_Compra WHERE Lote = @p1))", "VINAGRE " & U, "L" & U)
+        Dim capa = ImprimePapeleta("VINAGRE " & U, 0)
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("IDENTIFICA")
+        For Each valor In {capa, "L" & U, "RACK 4", "05-03-2025", "*" & capa & "*"}
+            Assert.Contains(vbTab & valor & vbTab, hoja & vbTab)
+        Next
+    End Sub
+    ''' <summary>Divides producto's lot (60 in stock) into 2 layers in FrmDistribuirLotes, filled as FrmBuscar's
+    ''' "DISTRIBUIR" pick leaves it, and clicks IMPRIMIR on row fila; returns that row's layer.</summary>
+    Private Function ImprimePapeleta(producto As String, fila As Integer) As String
+        Dim d = F.FrmDistribuirLotes
+        d.Show()
+        d.TxtProducto.Text = producto : d.TxtLote.Text = "L" & U : d.TxtTotal.Text = "60"
+        GalbeRen.Modulo.referenciaInteger = CInt(Ui.Scalar("SELECT Id_Capa FROM Existencia_CapasProducto WHERE Lote = @p0", "L" & U))
+        d.TxtCantidad.Text = "2"
+        Run(d, "BtnAgregar_Click")
+        Dim capa = CStr(d.Datos_CapturaEntrada(0, fila).Value)
+        Dim imprimir = d.Datos_CapturaEntrada.Columns("IMPRIMIR").Index
+        d.Datos_CapturaEntrada.CurrentCell = d.Datos_CapturaEntrada(imprimir, fila)
+        Run(d, "Datos_CapturaEntrada_CellClick", New DataGridViewCellEventArgs(imprimir, fila))
+        Return capa
+    End Function
     <Fact>
     Public Sub InventarioActual_UnRenglonPorLoteConSuExistencia()
         Ui.Watch()
@@ -555,21 +655,26 @@ Public Class WarehouseTests
         Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Rec_PuntosControl WHERE Codigo = @p0", "PC" & U)))
     End Sub
     <Fact>
+    Public Sub CatalogoUbicaciones_EliminarTrasGuardarNoBorraLaFilaPulsadaAntes()
+        Ui.Watch()
+        Dim c = F.FrmCatalogoUbicaciones
+        c.Show()
+        c.TxtCodigo.Text = "PA" & U : c.TxtNombre.Text = "BASCULA " & U
+        Run(c, "BtnGuardar_Click")
+        c.Datos_PControl.CurrentCell = c.Datos_PControl.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "PA" & U).Cells(1)
+        Run(c, "Datos_PControl_Click")
+        c.TxtCodigo.Text = "PB" & U : c.TxtNombre.Text = "ANDEN " & U
+        Run(c, "BtnGuardar_Click")
+        ' No row is clicked after the save reloaded the grid.
+        c.TxtCodigo.Text = "PB" & U : c.TxtNombre.Text = "ANDEN " & U
+        Run(c, "BtnEliminar_Click")
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Rec_PuntosControl WHERE Codigo = @p0", "PA" & U)))
+    End Sub
+    <Fact>
     Public Sub Almacen2Controlado_IngredientesYMaterialesDeLaProduccion()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
-        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
-        Dim ing = Producto("ACHIOTE " & U)
-        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F2" & U)
-        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "F2" & U))
-        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 40)", ing, formula)
-        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Tapa " & U, "T" & U)
-        Dim tapa = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Tapa " & U))
-        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Tipo_Proceso) VALUES (@p0, @p1, 'PRODUCCION')", folio, fecha)
-        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, @p1, @p2, 200, @p3)", folio, formula, U, fecha)
-        Dim dpp = CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", U))
-        Ui.Exec("INSERT INTO Detalle_PresentacionesPiezas (Id_PresentacionProduccion, PiezasEnviadas, Presentacion, Fecha) VALUES (@p0, 120, '8 ONZAS', @p1)", dpp, fecha)
-        Ui.Exec("INSERT INTO Lotificacion_Materiales (Id_Producto, Producto, Id_PresentacionPiezas) VALUES (@p0, @p1, (SELECT Id_DetallePresentacionPiezas FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = @p2))", tapa, "Tapa " & U, dpp)
+        ProduccionAlmacen2(fecha)
         Dim r = F.FrmAlmacen2Controlado
         r.Show()
         r.DTPFechaInicio.Value = fecha.AddDays(1)
@@ -585,6 +690,45 @@ Public Class WarehouseTests
         Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "120" & vbTab & "PIEZAS", hoja)
         Assert.Contains("Total Piezas Envasadas" & vbTab & vbTab & "120", hoja)
     End Sub
+    <Fact>
+    Public Sub Almacen2Controlado_AjusteDeLibrasSumaSoloElExcedente()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim ids = ProduccionAlmacen2(fecha)
+        Dim ing = ids(0), formula = ids(1), dpp = ids(2)
+        ' The batch's 80 lb of the ingredient, and FrmLotes' adjustment of it to 100 lb (20 lb more).
+        Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 80, 80, 0, 'INGREDIENTE', @p2, @p3, 'NO', 0, @p4)", U, ing, "ACHIOTE " & U, formula, dpp)
+        Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 100, 0, 100, 'INGREDIENTE', @p2, @p3, 'SI', 20, @p4)", U, ing, "ACHIOTE " & U, formula, dpp)
+        Dim r = F.FrmAlmacen2Controlado
+        r.Show()
+        r.DTPFechaInicio.Value = fecha
+        r.DTPFechaFin.Value = fecha
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("ALMAC")
+        Assert.Contains("C" & U & vbTab & "ACHIOTE " & U & vbTab & vbTab & vbTab & "100" & vbTab & "45.3593", hoja)
+        ' The sign-off goes below the totals row, which keeps its reprocess pieces.
+        Dim totales = hoja.Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains("Total Piezas Envasadas"))
+        Assert.DoesNotContain("Verific", totales)
+        Assert.Contains("Total Piezas Reproceso", totales)
+    End Sub
+    ''' <summary>A production run on fecha: a 40 % one-ingredient formula (ACHIOTE), its 200 lb batch with
+    ''' 120 pieces sent, and one cap a piece; returns {ingredient id, formula id, batch id}.</summary>
+    Private Function ProduccionAlmacen2(fecha As Date) As Integer()
+        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
+        Dim ing = Producto("ACHIOTE " & U)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "F2" & U)
+        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "F2" & U))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 40)", ing, formula)
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Tapa " & U, "T" & U)
+        Dim tapa = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Tapa " & U))
+        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Tipo_Proceso) VALUES (@p0, @p1, 'PRODUCCION')", folio, fecha)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, @p1, @p2, 200, @p3)", folio, formula, U, fecha)
+        Dim dpp = CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", U))
+        Ui.Exec("INSERT INTO Detalle_PresentacionesPiezas (Id_PresentacionProduccion, PiezasEnviadas, Presentacion, Fecha) VALUES (@p0, 120, '8 ONZAS', @p1)", dpp, fecha)
+        Ui.Exec("INSERT INTO Lotificacion_Materiales (Id_Producto, Producto, Id_PresentacionPiezas) VALUES (@p0, @p1, (SELECT Id_DetallePresentacionPiezas FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = @p2))", tapa, "Tapa " & U, dpp)
+        Return {ing, formula, dpp}
+    End Function
     ''' <summary>A lot in an older year's database (BD_GalbeRen22 or BD_GalbeRen): a 40 % one-ingredient formula,
     ''' its presentation, batch and packing, and one packing material; returns the batch id.</summary>
     Private Function LoteAnterior(db As String, fecha As Date) As Integer
