@@ -46,7 +46,7 @@ Partial Public Class FrmLotesReproceso2
                 ' filled, and those spaces become part of the match text. The eight conditions
                 ' cover every filled/empty mix, so exactly one branch runs.
                 If CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     ' Each search opens its own connection with the conection string and closes it
@@ -99,8 +99,9 @@ Partial Public Class FrmLotesReproceso2
                     ' Closing the connection also ends the open reader, so this must stay after
                     ' the loop has read the last row.
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -134,8 +135,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -171,8 +173,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -204,8 +207,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -238,8 +242,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -270,8 +275,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -304,8 +310,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -339,6 +346,7 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
 
                 End If
 
@@ -351,7 +359,7 @@ Partial Public Class FrmLotesReproceso2
 
                 If CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text = "" Then
 
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -383,9 +391,10 @@ Partial Public Class FrmLotesReproceso2
                     ' Same close-after-loop rule as above: the reader must be fully read before
                     ' this line.
                     conx.Close()
+                    End Using
 
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -415,8 +424,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -447,8 +457,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -479,8 +490,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -510,8 +522,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -541,8 +554,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -572,8 +586,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -607,6 +622,7 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 End If
             End If
         ElseIf referencia = "REPROCESO2" Then
@@ -620,7 +636,7 @@ Partial Public Class FrmLotesReproceso2
                 ' The filled/empty tests work the same way as in REPROCESO1: only "" counts as
                 ' empty.
                 If CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -657,8 +673,9 @@ Partial Public Class FrmLotesReproceso2
                     End While
                     ' Closing the connection ends the reader, so this stays after the loop.
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -681,8 +698,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -706,8 +724,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -730,8 +749,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -756,8 +776,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -781,8 +802,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -807,8 +829,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -834,6 +857,7 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 End If
             ElseIf ChkHabilitar.Checked = False Then
 
@@ -842,7 +866,7 @@ Partial Public Class FrmLotesReproceso2
                 formato_reproceso()
 
                 If CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -863,8 +887,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -884,8 +909,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -907,8 +933,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -929,8 +956,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text = "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -952,8 +980,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text = "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -975,8 +1004,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text = "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -1000,8 +1030,9 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 ElseIf CmbFormulaFiltros.Text <> "" And TxtLibrasFiltros.Text <> "" And txtLoteFiltros.Text <> "" Then
-                    Dim conx As New SqlConnection
+                    Using conx As New SqlConnection
                     conx.ConnectionString = conection
 
                     conx.Open()
@@ -1025,6 +1056,7 @@ Partial Public Class FrmLotesReproceso2
 
                     End While
                     conx.Close()
+                    End Using
                 End If
 
             End If
