@@ -491,6 +491,8 @@ Partial Public Class FrmLotesReproceso2
                         cn.Close()
 
                         consulta_reproceso()
+                    Else
+                        cn.Close()
                     End If
 
                     ' The inputs are cleared only after a successful save. When the amounts exceed
