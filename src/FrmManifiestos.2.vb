@@ -227,7 +227,7 @@ Partial Public Class FrmManifiestos
 
             If Cantidad = 0 Then
 
-                Dim conE As New SqlConnection
+                Using conE As New SqlConnection
                 Dim CmdId As SqlCommand
                 Dim IdPedido As String
 
@@ -255,6 +255,7 @@ Partial Public Class FrmManifiestos
                 Pedido = CStr(cmdPedido.ExecuteScalar)
                 conE.Close()
                 Detalle_Manifiesto.Rows.Add("", IPallet, TAG, TxtMarca.Text, TxtTemperaturaP.Text, TxtPesoTarima.Text, Pedido)
+                End Using
 
                 ' Relies on LblNumPallets already holding numeric text, since the label text is
                 ' converted to a number before adding one.
@@ -313,6 +314,7 @@ Partial Public Class FrmManifiestos
         CmbPais.Enabled = False
         TxtObservaciones.Enabled = False
         TxtPlacasContenedor.Enabled = False
+        TxtNoCandado.Enabled = False
     End Sub
 
     Private Sub desbloquear_encabezado()
@@ -339,6 +341,7 @@ Partial Public Class FrmManifiestos
         TxtCapacidadCajas.Enabled = True
         CmbPais.Enabled = True
         TxtObservaciones.Enabled = True
+        TxtPlacasContenedor.Enabled = True
         TxtNoCandado.Enabled = True
     End Sub
 
