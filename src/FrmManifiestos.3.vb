@@ -23,8 +23,12 @@ Partial Public Class FrmManifiestos
             consulta1.Parameters.AddWithValue("@Chofer", CmbChofer.Text)
             ' COUNT returns 0 when no driver has exactly this name. The comparison follows the
             ' database collation.
-            Dim existeChofer As Integer = consulta1.ExecuteScalar()
-            CnsValidaSiExisteChofer.Close()
+            Dim existeChofer As Integer
+            Try
+                existeChofer = consulta1.ExecuteScalar()
+            Finally
+                CnsValidaSiExisteChofer.Close()
+            End Try
             'Si no existe igual a cero, procede a dar de alta al nuevo chofer en el catalogo de choferes registrados.
             If existeChofer = 0 Then
                 'Dar de alta insert
@@ -37,8 +41,11 @@ Partial Public Class FrmManifiestos
                 Dim guardachofer As New SqlCommand("INSERT INTO Catalogo_Choferes VALUES(@Chofer,0,@Transportista,(select top 1 id_Transportista from Catalogo_Transportistas where Empresa = @Transportista order by id_Transportista asc ))", conGuardarChofer)
                 guardachofer.Parameters.AddWithValue("@Chofer", CmbChofer.Text)
                 guardachofer.Parameters.AddWithValue("@Transportista", TxtTransportista.Text)
-                guardachofer.ExecuteNonQuery()
-                conGuardarChofer.Close()
+                Try
+                    guardachofer.ExecuteNonQuery()
+                Finally
+                    conGuardarChofer.Close()
+                End Try
             End If
             '-----------------------------------------------------------------------------------------------------
             Dim ObtieneFolio_existente As New SqlConnection
@@ -48,8 +55,12 @@ Partial Public Class FrmManifiestos
             ' already saved, and the save is refused.
             Dim ConsultaFolio As New SqlCommand("SELECT count(*) FROM Manifiestos where Id_Manifiesto = @Folio", ObtieneFolio_existente)
             ConsultaFolio.Parameters.AddWithValue("@Folio", LblFolio.Text)
-            Dim ExisteFolio As Integer = ConsultaFolio.ExecuteScalar()
-            ObtieneFolio_existente.Close()
+            Dim ExisteFolio As Integer
+            Try
+                ExisteFolio = ConsultaFolio.ExecuteScalar()
+            Finally
+                ObtieneFolio_existente.Close()
+            End Try
             '-----------------------------------------------------------------------------------------------------
 
 
@@ -61,6 +72,7 @@ Partial Public Class FrmManifiestos
                 existecliente.Open()
                 Dim consultacliente As New SqlCommand("SELECT * FROM Catalogo_Clientes where Nombre_Cliente = @Cliente", existecliente)
                 consultacliente.Parameters.AddWithValue("@Cliente", TxtCliente.Text)
+                Try
                 Dim existec As SqlDataReader = consultacliente.ExecuteReader()
                 While existec.Read
                     ' Reads the first column of each matching row. If several clients share the
@@ -68,51 +80,63 @@ Partial Public Class FrmManifiestos
                     ' as 0.
                     ID_Cliente = existec(0)
                 End While
-                existecliente.Close()
+                Finally
+                    existecliente.Close()
+                End Try
 
                 Dim existecliente2 As New SqlConnection
                 existecliente2.ConnectionString = conection
                 existecliente2.Open()
                 Dim consultacliente2 As New SqlCommand("SELECT * FROM Catalogo_Choferes where Nombre_Chofer = @Chofer", existecliente2)
                 consultacliente2.Parameters.AddWithValue("@Chofer", CmbChofer.Text)
+                Try
                 Dim existec2 As SqlDataReader = consultacliente2.ExecuteReader()
                 While existec2.Read
                     ' This runs after the driver insert above, so a newly registered driver is
                     ' found here. If names repeat, the last row read wins.
                     ID_Chofer = existec2(0)
                 End While
-                existecliente2.Close()
+                Finally
+                    existecliente2.Close()
+                End Try
 
                 Dim existeCamion As New SqlConnection
                 existeCamion.ConnectionString = conection
                 existeCamion.Open()
                 Dim consultaCamion As New SqlCommand("SELECT * FROM Catalogo_Transporte where No_Tractor = @NoTractor", existeCamion)
                 consultaCamion.Parameters.AddWithValue("@NoTractor", CmbNoEconomico.Text)
+                Try
                 Dim existeA As SqlDataReader = consultaCamion.ExecuteReader()
                 While existeA.Read
                     ' If no truck has this No_Tractor, ID_Camion stays 0.
                     ID_Camion = existeA(0)
                 End While
-                existeCamion.Close()
+                Finally
+                    existeCamion.Close()
+                End Try
 
                 Dim existeTransportista As New SqlConnection
                 existeTransportista.ConnectionString = conection
                 existeTransportista.Open()
                 Dim consultaTransportista As New SqlCommand("SELECT * FROM Catalogo_Transportistas where Empresa = @Transportista", existeTransportista)
                 consultaTransportista.Parameters.AddWithValue("@Transportista", TxtTransportista.Text)
+                Try
                 Dim existeT As SqlDataReader = consultaTransportista.ExecuteReader()
                 While existeT.Read
                     ' If no carrier has this name, ID_Transportista stays 0, while the carrier
                     ' text is still saved in Transportista.
                     ID_Transportista = existeT(0)
                 End While
-                existeTransportista.Close()
+                Finally
+                    existeTransportista.Close()
+                End Try
 
                 Dim FechaEmbarque As Date = DTFechaEmb.Value
                 '----------------------------------------------------------------------------------------------------------------------
                 Dim cmd As New SqlConnection
                 cmd.ConnectionString = Modulo.conection
                 cmd.Open()
+                Try
 
                 '--------------------------------------------------------------------
                 'Guardar Manifiesto
@@ -150,8 +174,9 @@ Partial Public Class FrmManifiestos
                 registrarManifiesto.Parameters.AddWithValue("@PlacasTractor", TxtPlacasTractor.Text)
                 registrarManifiesto.Parameters.AddWithValue("@NoCandado", TxtNoCandado.Text)
                 registrarManifiesto.ExecuteNonQuery()
-
-                cmd.Close()
+                Finally
+                    cmd.Close()
+                End Try
                 '---------------------------------------------------------------------
                 MsgBox("Registros Satisfactorio")
 
