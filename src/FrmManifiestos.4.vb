@@ -70,7 +70,8 @@ Partial Public Class FrmManifiestos
         Excel.WindowState = Microsoft.Office.Interop.Excel.XlWindowState.xlMaximized
         Excel.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlWait
         ' Input is blocked and the wait cursor shown while the sheet is built. Both are restored
-        ' only at the end, so an exception in between leaves Excel in that state.
+        ' at the end, or when reading the manifest data fails; an exception elsewhere leaves
+        ' Excel in that state.
         Excel.Interactive = False
 
         libro = Excel.Workbooks.Add
@@ -95,6 +96,7 @@ Partial Public Class FrmManifiestos
         'INFORMACION DEL MANIFIESTO
         Dim conn0 As New SqlConnection
         conn0.ConnectionString = Modulo.conection
+        Try
         conn0.Open()
         ' Fields are read by position from SELECT *, so adding or reordering columns in
         ' Manifiestos shifts every value below. A DBNull in any of these columns fails the
@@ -126,7 +128,13 @@ Partial Public Class FrmManifiestos
             Candado = Reader0.Item(30)
 
         End While
-        conn0.Close()
+        Catch
+            Excel.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+            Excel.Interactive = True
+            Throw
+        Finally
+            conn0.Close()
+        End Try
         ' Closing also ends Reader0. The connection is reopened so the order query can run on it,
         ' because no command can run while a reader is still open on the same connection.
         conn0.Open()
@@ -718,14 +726,13 @@ Partial Public Class FrmManifiestos
                         hoja.Cells.Item(fila, 8) = CajasNormales
                         hoja.Cells.Item(fila, 9) = PiezasCajas
 
-                        ' Only 0 and 1 combined boxes are handled. One combined box marks SI, sets
-                        ' a 30-point row height for the multi-line Lotes text and counts one more
-                        ' row for the page check. Two or more match neither branch, so column 13
-                        ' stays blank.
+                        ' With no combined box the row marks NO. One or more combined boxes mark
+                        ' SI, set a 30-point row height for the multi-line Lotes text and count one
+                        ' more row for the page check.
                         If CajasCombinadas = 0 Then
                             hoja.Cells.Item(fila, 13) = "NO"
                             hoja.Range(hoja.Cells(fila, 14), hoja.Cells(fila, 15)).Borders(Microsoft.Office.Interop.Excel.XlBordersIndex.xlDiagonalUp).LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
-                        ElseIf CajasCombinadas = 1 Then
+                        Else
                             hoja.Cells.Item(fila, 13) = "SI"
 
 
@@ -800,6 +807,7 @@ Partial Public Class FrmManifiestos
 
                         BultosPiezasNumeros = PiezasSueltas + BultosPiezasNumeros
                         fila = fila + 1
+                        h3 = h3 + 1
 
                     End While
 
@@ -816,7 +824,7 @@ Partial Public Class FrmManifiestos
                     connL.Open()
 
                     ' Each MIX box prints one row per piece line, with product, unit and weight
-                    ' joined from the catalogs. Its No_Caja goes into a cell in column G merged
+                    ' joined from the catalogs. Its No_Caja goes into a cell in column H merged
                     ' over those rows and is added to the pallet's box totals. Weight follows the
                     ' same LIBRAS and ONZAS rule as above.
                     cmdL = New SqlCommand("select * from Cajas_Pallet where Id_Pallet = " & IPallet & " and Codigo_Presentacion = 'MIX'", connL)
@@ -875,11 +883,11 @@ Partial Public Class FrmManifiestos
 
                         connmix.Close()
 
-                        hoja.Range("G" & ColumnaMix & ":G" & fila - 1).Merge()
-                        hoja.Range("G" & ColumnaMix & ":G" & fila - 1).Value = Reader3L.Item("No_Caja")
-                        hoja.Range("G" & ColumnaMix & ":G" & fila - 1).VerticalAlignment = Microsoft.Office.Interop.Excel.XlVAlign.xlVAlignCenter
-                        hoja.Range("M" & ColumnaMix & ":N" & fila - 1).Merge()
-                        hoja.Range("M" & ColumnaMix & ":N" & fila - 1).Borders(Microsoft.Office.Interop.Excel.XlBordersIndex.xlDiagonalUp).LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
+                        hoja.Range("H" & ColumnaMix & ":H" & fila - 1).Merge()
+                        hoja.Range("H" & ColumnaMix & ":H" & fila - 1).Value = Reader3L.Item("No_Caja")
+                        hoja.Range("H" & ColumnaMix & ":H" & fila - 1).VerticalAlignment = Microsoft.Office.Interop.Excel.XlVAlign.xlVAlignCenter
+                        hoja.Range("N" & ColumnaMix & ":O" & fila - 1).Merge()
+                        hoja.Range("N" & ColumnaMix & ":O" & fila - 1).Borders(Microsoft.Office.Interop.Excel.XlBordersIndex.xlDiagonalUp).LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
 
 
                         BultosPIezas = BultosPIezas + Reader3L.Item("No_Caja")
