@@ -53,8 +53,8 @@ Partial Public Class FrmMantenimientoCorrectivo
 
         ' Any failure is swallowed. The combo then keeps only the names read before the error,
         ' possibly none.
+        Dim con As New SqlConnection 'Declarar conexion
         Try
-            Dim con As New SqlConnection 'Declarar conexion
             con.ConnectionString = conection 'Direccion de conexion
             con.Open()
             Dim cmd As New SqlCommand("select * from Catalogo_Departamentos", con)
@@ -67,6 +67,8 @@ Partial Public Class FrmMantenimientoCorrectivo
             con.Close()
         Catch ex As Exception
 
+        Finally
+            con.Close()
         End Try
         ' No department is preselected, so saving requires the user to pick one.
         Me.CmbDepartamento.SelectedIndex = -1
@@ -89,6 +91,8 @@ Partial Public Class FrmMantenimientoCorrectivo
         While reader.Read = True
             Me.TxtFolio.Text = reader.Item(0) + 1
         End While
+        reader.Close()
+        con.Close()
 
     End Sub
 
@@ -152,6 +156,7 @@ Partial Public Class FrmMantenimientoCorrectivo
                 End While
 
                 ReaderIdDept.Close()
+                C_IdDepartamento.Close()
                 'Obtener fecha entrega
                 If Me.ChkHabilitarEntrega.Checked = True Then
                     ' Dates are sent as yyyy-MM-dd text. An unchecked box sends an empty string,
@@ -217,6 +222,7 @@ Partial Public Class FrmMantenimientoCorrectivo
                 Cmd_InsertarMantenimiento.Parameters.AddWithValue("@Observaciones", Me.TxtObservaciones.Text)
                 Cmd_InsertarMantenimiento.Parameters.AddWithValue("@Estatus", Me.CmbEstatus.Text)
                 Cmd_InsertarMantenimiento.ExecuteNonQuery()
+                C_InsertarMantenimiento.Close()
 
                 MsgBox("Orden de mantenimiento guardada", MsgBoxStyle.Information)
                 Dim Cns_IdMantenimiento As New SqlConnection 'Declarar conexion
@@ -232,6 +238,7 @@ Partial Public Class FrmMantenimientoCorrectivo
                     Me.TxtIDMantenimiento.Text = Reader_IdMantenimiento.Item(0)
                 End While
                 Reader_IdMantenimiento.Close()
+                Cns_IdMantenimiento.Close()
 
                 Dim Cns_Folio_Mantenimiento As New SqlConnection 'Declarar conexion
                 Cns_Folio_Mantenimiento.ConnectionString = conection 'Direccion de conexion
@@ -241,6 +248,7 @@ Partial Public Class FrmMantenimientoCorrectivo
                 Dim Cmd_Folio_Mantenimiento As New SqlCommand(" update Folios set Folio_MantenimientoCorrectivo = @Folio ", Cns_Folio_Mantenimiento)
                 Cmd_Folio_Mantenimiento.Parameters.AddWithValue("@Folio", TxtFolio.Text)
                 Cmd_Folio_Mantenimiento.ExecuteNonQuery()
+                Cns_Folio_Mantenimiento.Close()
 
                 ' This must run after TxtIDMantenimiento gets the new id, so the form switches to
                 ' saved mode: header locked, and edit, delete and export enabled.
@@ -278,6 +286,7 @@ Partial Public Class FrmMantenimientoCorrectivo
                 End While
 
                 ReaderIdDept.Close()
+                C_IdDepartamento.Close()
 
                 'Obtener fecha entrega
                 If Me.ChkHabilitarEntrega.Checked = True Then
@@ -340,6 +349,7 @@ Partial Public Class FrmMantenimientoCorrectivo
                 ' of the update, so it never changes after the first save.
                 Cmd_InsertarMantenimiento.Parameters.AddWithValue("@IdMantenimiento", Me.TxtIDMantenimiento.Text)
                 Cmd_InsertarMantenimiento.ExecuteNonQuery()
+                C_InsertarMantenimiento.Close()
 
                 MsgBox("Orden de mantenimiento modificada", MsgBoxStyle.Information)
 
@@ -367,6 +377,7 @@ Partial Public Class FrmMantenimientoCorrectivo
                 ' matches. Nothing converts to 0 for an Integer, so a missing order skips the
                 ' delete.
                 ReaderExistePedido = CmdExistePedido.ExecuteScalar
+                CnsExistePedido.Close()
                 ' A row whose first column holds 0 is also treated as missing.
                 If ReaderExistePedido <> 0 Then
 
@@ -376,6 +387,7 @@ Partial Public Class FrmMantenimientoCorrectivo
                     Dim Cmd_Pedido As New SqlCommand(" delete from Mantenimiento_Correctivo where Id_Mantenimiento_Correctivo = @IdMantenimiento ", Cns_Pedido)
                     Cmd_Pedido.Parameters.AddWithValue("@IdMantenimiento", Me.TxtIDMantenimiento.Text)
                     Cmd_Pedido.ExecuteNonQuery()
+                    Cns_Pedido.Close()
 
                     MsgBox("Pedido eliminado", MsgBoxStyle.Information)
 
