@@ -45,6 +45,8 @@ Partial Public Class FrmMantenimientoCorrectivo
 
         '****************Mantenimiento correctivo**************
         Dim Conexion As New SqlConnection
+        Dim dr As SqlDataReader = Nothing
+        Try
         Conexion.ConnectionString = conection
         Conexion.Open()
         ' SELECT * is read by position: dr(2) to dr(24) and dr(27) follow the column order of both
@@ -54,7 +56,7 @@ Partial Public Class FrmMantenimientoCorrectivo
         Dim Cmd As New SqlCommand(" select * from Mantenimiento_Correctivo MC   inner join Catalogo_Departamentos CD   on MC.Id_Departamento=CD.Id_Departamento  where MC.Id_Mantenimiento_Correctivo = @Id ", Conexion)
         ' The textbox text goes in as a parameter, so it is never spliced into the SQL string.
         Cmd.Parameters.AddWithValue("@Id", TxtIDMantenimiento.Text)
-        Dim dr As SqlDataReader = Cmd.ExecuteReader
+        dr = Cmd.ExecuteReader
         ' If no record matches the ID, the loop body never runs. The sheet still gets the header,
         ' legend, signature block and footer, but rows 12 to 53 stay blank. If several rows come
         ' back, each one rewrites the same cells, so only the last row shows.
@@ -105,10 +107,10 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(14, 11), hoja.Cells(14, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(14, 11), hoja.Cells(14, 13)).WrapText = True
             ' An empty field gets a diagonal line drawn through its box so the blank reads as
-            ' crossed out on paper. Every field below repeats this pattern. The test reads the raw
-            ' field while the cell was given its ToString text, so both must refer to the same
+            ' crossed out on paper. Every field below repeats this pattern. The test reads the
+            ' field's ToString text, as the cell was given, so both must refer to the same
             ' ordinal.
-            If dr(3) = "" Then
+            If dr(3).ToString = "" Then
                 hoja.Range(hoja.Cells(14, 11), hoja.Cells(14, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -126,7 +128,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(16, 4), hoja.Cells(17, 7)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(16, 4), hoja.Cells(17, 7)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(16, 4), hoja.Cells(17, 7)).WrapText = True
-            If dr(4) = "" Then
+            If dr(4).ToString = "" Then
                 hoja.Range(hoja.Cells(16, 4), hoja.Cells(17, 7)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -143,7 +145,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(16, 11), hoja.Cells(17, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(16, 11), hoja.Cells(17, 13)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(16, 11), hoja.Cells(17, 13)).WrapText = True
-            If dr(27) = "" Then
+            If dr(27).ToString = "" Then
                 hoja.Range(hoja.Cells(16, 11), hoja.Cells(17, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -157,7 +159,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(19, 4), hoja.Cells(19, 13)).Borders.Weight = Excel.XlBorderWeight.xlThick
             hoja.Range(hoja.Cells(19, 4), hoja.Cells(19, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(19, 4), hoja.Cells(19, 13)).WrapText = True
-            If dr(6) = "" Then
+            If dr(6).ToString = "" Then
                 hoja.Range(hoja.Cells(19, 4), hoja.Cells(19, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -171,7 +173,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(21, 4), hoja.Cells(21, 13)).Borders.Weight = Excel.XlBorderWeight.xlThick
             hoja.Range(hoja.Cells(21, 4), hoja.Cells(21, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(21, 4), hoja.Cells(21, 13)).WrapText = True
-            If dr(7) = "" Then
+            If dr(7).ToString = "" Then
                 hoja.Range(hoja.Cells(21, 4), hoja.Cells(21, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -191,7 +193,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(23, 4), hoja.Cells(24, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(23, 4), hoja.Cells(24, 13)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(23, 4), hoja.Cells(24, 13)).WrapText = True
-            If dr(8) = "" Then
+            If dr(8).ToString = "" Then
                 hoja.Range(hoja.Cells(23, 4), hoja.Cells(24, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -203,7 +205,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Cells(26, 10).Borders.Weight = Excel.XlBorderWeight.xlThick
             hoja.Cells(26, 10).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Cells(26, 10).WrapText = True
-            If dr(9) = "" Then
+            If dr(9).ToString = "" Then
                 hoja.Cells(26, 10).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
             hoja.Cells(26, 12) = "Hora fin:"
@@ -212,7 +214,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Cells(26, 13).Borders.Weight = Excel.XlBorderWeight.xlThick
             hoja.Cells(26, 13).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Cells(26, 13).WrapText = True
-            If dr(10) = "" Then
+            If dr(10).ToString = "" Then
                 hoja.Cells(26, 13).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -227,7 +229,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(28, 4), hoja.Cells(29, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(28, 4), hoja.Cells(29, 13)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(28, 4), hoja.Cells(29, 13)).WrapText = True
-            If dr(11) = "" Then
+            If dr(11).ToString = "" Then
                 hoja.Range(hoja.Cells(28, 4), hoja.Cells(29, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
             'Descripción de trabajo realizado
@@ -244,7 +246,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(31, 4), hoja.Cells(32, 4)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(31, 4), hoja.Cells(32, 4)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(31, 4), hoja.Cells(32, 4)).WrapText = True
-            If dr(12) = "" Then
+            If dr(12).ToString = "" Then
                 hoja.Range(hoja.Cells(31, 4), hoja.Cells(32, 4)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -261,7 +263,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(31, 8), hoja.Cells(32, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(31, 8), hoja.Cells(32, 13)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(31, 8), hoja.Cells(32, 13)).WrapText = True
-            If dr(13) = "" Then
+            If dr(13).ToString = "" Then
                 hoja.Range(hoja.Cells(31, 8), hoja.Cells(32, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -277,7 +279,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(34, 8), hoja.Cells(34, 13)).Borders.Weight = Excel.XlBorderWeight.xlThick
             hoja.Range(hoja.Cells(34, 8), hoja.Cells(34, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(34, 8), hoja.Cells(34, 13)).WrapText = True
-            If dr(14) = "" Then
+            If dr(14).ToString = "" Then
                 hoja.Range(hoja.Cells(34, 8), hoja.Cells(34, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -302,7 +304,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(38, 4), hoja.Cells(39, 4)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(38, 4), hoja.Cells(39, 4)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(38, 4), hoja.Cells(39, 4)).WrapText = True
-            If dr(15) = "" Then
+            If dr(15).ToString = "" Then
                 hoja.Range(hoja.Cells(38, 4), hoja.Cells(39, 4)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -317,7 +319,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(38, 7), hoja.Cells(39, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(38, 7), hoja.Cells(39, 13)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(38, 7), hoja.Cells(39, 13)).WrapText = True
-            If dr(16) = "" Then
+            If dr(16).ToString = "" Then
                 hoja.Range(hoja.Cells(38, 7), hoja.Cells(39, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -332,7 +334,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(41, 4), hoja.Cells(42, 4)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(41, 4), hoja.Cells(42, 4)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(41, 4), hoja.Cells(42, 4)).WrapText = True
-            If dr(17) = "" Then
+            If dr(17).ToString = "" Then
                 hoja.Range(hoja.Cells(41, 4), hoja.Cells(42, 4)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -347,7 +349,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(41, 7), hoja.Cells(42, 7)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(41, 7), hoja.Cells(42, 7)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(41, 7), hoja.Cells(42, 7)).WrapText = True
-            If dr(18) = "" Then
+            If dr(18).ToString = "" Then
                 hoja.Range(hoja.Cells(41, 7), hoja.Cells(42, 7)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -362,7 +364,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(41, 11), hoja.Cells(42, 11)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(41, 11), hoja.Cells(42, 11)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(41, 11), hoja.Cells(42, 11)).WrapText = True
-            If dr(19) = "" Then
+            If dr(19).ToString = "" Then
                 hoja.Range(hoja.Cells(41, 11), hoja.Cells(42, 11)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -392,7 +394,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(46, 4), hoja.Cells(47, 4)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(46, 4), hoja.Cells(47, 4)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(46, 4), hoja.Cells(47, 4)).WrapText = True
-            If dr(20) = "" Then
+            If dr(20).ToString = "" Then
                 hoja.Range(hoja.Cells(46, 4), hoja.Cells(47, 4)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -407,7 +409,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(46, 8), hoja.Cells(47, 8)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(46, 8), hoja.Cells(47, 8)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(46, 8), hoja.Cells(47, 8)).WrapText = True
-            If dr(21) = "" Then
+            If dr(21).ToString = "" Then
                 hoja.Range(hoja.Cells(46, 8), hoja.Cells(47, 8)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -422,7 +424,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(46, 12), hoja.Cells(47, 12)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(46, 12), hoja.Cells(47, 12)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(46, 12), hoja.Cells(47, 12)).WrapText = True
-            If dr(22) = "" Then
+            If dr(22).ToString = "" Then
                 hoja.Range(hoja.Cells(46, 12), hoja.Cells(47, 12)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -437,7 +439,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(49, 4), hoja.Cells(50, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(49, 4), hoja.Cells(50, 13)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(49, 4), hoja.Cells(50, 13)).WrapText = True
-            If dr(23) = "" Then
+            If dr(23).ToString = "" Then
                 hoja.Range(hoja.Cells(49, 4), hoja.Cells(50, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -452,7 +454,7 @@ Partial Public Class FrmMantenimientoCorrectivo
             hoja.Range(hoja.Cells(52, 4), hoja.Cells(53, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(52, 4), hoja.Cells(53, 13)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
             hoja.Range(hoja.Cells(52, 4), hoja.Cells(53, 13)).WrapText = True
-            If dr(24) = "" Then
+            If dr(24).ToString = "" Then
                 hoja.Range(hoja.Cells(52, 4), hoja.Cells(53, 13)).Borders(Excel.XlBordersIndex.xlDiagonalDown).LineStyle = Excel.XlLineStyle.xlContinuous
             End If
 
@@ -541,7 +543,11 @@ Partial Public Class FrmMantenimientoCorrectivo
         aplicacionExcel.SendKeys("^p")
         ' Sends a Num Lock keypress, which toggles the keyboard's Num Lock state.
         aplicacionExcel.SendKeys("{NUMLOCK}")
+        Finally
         aplicacionExcel.Cursor = Excel.XlMousePointer.xlDefault
         aplicacionExcel.Interactive = True
+        If dr IsNot Nothing Then dr.Close()
+        Conexion.Close()
+        End Try
     End Sub
 End Class
