@@ -46,7 +46,7 @@ Partial Public Class FrmMantenimientoCorrectivo
 
 
             'RELLENA FORMULARIO A ACTULAIZAR
-            Dim cnx As New SqlConnection 'CREA NUEVA INSTANCIA
+            Using cnx As New SqlConnection 'CREA NUEVA INSTANCIA
             cnx.ConnectionString = conection
             cnx.Open()
 
@@ -70,8 +70,7 @@ Partial Public Class FrmMantenimientoCorrectivo
                 cms.Parameters.AddWithValue("@IdMantenimiento", TxtIDMantenimiento.Text)
 
 
-                Dim drd As SqlDataReader
-                drd = cms.ExecuteReader
+                Using drd As SqlDataReader = cms.ExecuteReader
 
                 ' If no row matches the id, the form keeps whatever it held before. If several
                 ' rows match, the last one read wins.
@@ -137,8 +136,10 @@ Partial Public Class FrmMantenimientoCorrectivo
 
                 ' The reader must be closed before the connection it holds open is closed.
                 drd.Close()
+                End Using
             End If
             cnx.Close()
+            End Using
 
         End If
 
