@@ -241,6 +241,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                 IdFormula = drPR.Item(8)
                                 CantidadMaterial = drPR.Item(5)
                             End While
+                            ConexionLecturaPR.Close()
 
                             Dim ConexionLecturaIng As New SqlConnection()
                             ConexionLecturaIng.ConnectionString = conection
@@ -434,8 +435,9 @@ Partial Public Class FrmMaterialIngredienteSalida
                                     End If
 
                                 End While
-                                ConexionLecturaMal.Close()
+                                ConexionLecturaMalProd.Close()
                             End If
+                            ConexionLecturaMal.Close()
 
 
                         End While
@@ -481,6 +483,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                 IdFormula = drPR.Item(8)
                                 CantidadMaterial = drPR.Item(5)
                             End While
+                            ConexionLecturaPR.Close()
 
 
                             Dim ConexionLecturaIng As New SqlConnection()
@@ -630,8 +633,9 @@ Partial Public Class FrmMaterialIngredienteSalida
                                     End If
 
                                 End While
-                                ConexionLecturaMal.Close()
+                                ConexionLecturaMalProd.Close()
                             End If
+                            ConexionLecturaMal.Close()
 
 
                         End While
@@ -669,6 +673,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                 IdFormula = drPR.Item(8)
                                 CantidadMaterial = drPR.Item(5)
                             End While
+                            ConexionLecturaPR.Close()
 
 
                             Dim ConexionLecturaIng As New SqlConnection()
@@ -1106,6 +1111,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                     CantidadMaterial = drPR.Item(5)
 
                                 End While
+                                ConexionLecturaPR.Close()
                             End If
 
                             Dim ConexionLecturaPRes As New SqlConnection()
@@ -1123,6 +1129,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                 ' kept.
                                 Presentacion = drPRes.Item(5) & " " & drPRes.Item(15)
                             End While
+                            ConexionLecturaPRes.Close()
 
                             Dim ConexionLecturaIng As New SqlConnection()
                             ConexionLecturaIng.ConnectionString = conection2022
@@ -1371,6 +1378,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                     IdFormula = drPR.Item(8)
                                     CantidadMaterial = drPR.Item(5)
                                 End While
+                                ConexionLecturaPR.Close()
                             End If
 
                             Dim ConexionLecturaPRes As New SqlConnection()
@@ -1384,6 +1392,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                 ' depends on.
                                 Presentacion = drPRes.Item(5) & " " & drPRes.Item(15)
                             End While
+                            ConexionLecturaPRes.Close()
 
                             Dim ConexionLecturaIng As New SqlConnection()
                             ConexionLecturaIng.ConnectionString = conection2022
@@ -1874,6 +1883,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                     CantidadMaterial = drPR.Item(5)
 
                                 End While
+                                ConexionLecturaPR.Close()
                             End If
 
                             Dim ConexionLecturaPRes As New SqlConnection()
@@ -1887,6 +1897,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                 ' parts must join to "2 ONZAS" exactly.
                                 Presentacion = drPRes.Item(5) & " " & drPRes.Item(15)
                             End While
+                            ConexionLecturaPRes.Close()
 
 
                             Dim ConexionLecturaIng As New SqlConnection()
@@ -2132,6 +2143,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                                     IdFormula = drPR.Item(8)
                                     CantidadMaterial = drPR.Item(5)
                                 End While
+                                ConexionLecturaPR.Close()
                             End If
 
                             Dim ConexionLecturaPRes As New SqlConnection()
@@ -2143,6 +2155,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                             While drPRes.Read()
                                 Presentacion = drPRes.Item(5) & " " & drPRes.Item(15)
                             End While
+                            ConexionLecturaPRes.Close()
 
                             Dim ConexionLecturaIng As New SqlConnection()
                             ConexionLecturaIng.ConnectionString = conection2021
