@@ -43,7 +43,7 @@ Partial Public Class FrmPalletsLote
                 ' after the dot counts seconds, not tenths. For 08:00:00 to 09:15:30, minutos is
                 ' 75, segundos is 30 and the result is "75.30". It is concatenated unquoted into
                 ' the INSERT, so it reaches SQL as a numeric literal.
-                minutostotales = minutos & "." & segundos
+                minutostotales = minutos & "." & Format(segundos, "00")
                 Dim cn As New SqlConnection
                 cn.ConnectionString = conection
                 cn.Open()
@@ -127,7 +127,7 @@ Partial Public Class FrmPalletsLote
     Private Sub Button9_Click(sender As System.Object, e As System.EventArgs) Handles Button9.Click
         Dim batch As String = ""
         If LblFormula.Text <> "" Then
-            If TxtReprocesoT.Text <> "" And CmbOrigenreproceso.Text <> "" And CmbTReproceso.Text <> "" Then
+            If TxtReprocesoT.Text <> "" And TxtLibrasReprocesoT.Text <> "" And CmbOrigenreproceso.Text <> "" And CmbTReproceso.Text <> "" Then
                 Ienvazado = CInt(LblIDEnvazado.Text)
                 Presentacion = LblPresentacion.Text
                 IFormula = CInt(LblIDMezcladora.Text)
@@ -257,7 +257,7 @@ Partial Public Class FrmPalletsLote
         Dim pesp As Decimal = 0
         Dim fechahoy As Date = DTMuestras.Value
         If LblFormula.Text <> "" And CmbOrigenMuestra.Text <> "" Then
-            If TxtPzasPresurizadas.Text <> "" And CmbOrigenMuestra.Text <> "" Then
+            If TxtPzasMuestra.Text <> "" And CmbOrigenMuestra.Text <> "" Then
                 Ienvazado = CInt(LblIDEnvazado.Text)
                 lote = LblBatch2.Text
                 codigopresentacion = LblFormula.Text
@@ -446,16 +446,17 @@ Partial Public Class FrmPalletsLote
                         piezas = Datos_Reproceso.Item(2, Datos_Reproceso.CurrentRow.Index).Value
                         librass = Datos_Reproceso.Item(3, Datos_Reproceso.CurrentRow.Index).Value
                         lote = LblBatch2.Text
-                        Dim cn As New SqlConnection
+                        Using cn As New SqlConnection
                         cn.ConnectionString = conection
                         cn.Open()
 
                         Dim cmd3 As New SqlCommand("DELETE FROM  Reproceso where Id_Reproceso = " & seleccionado & "", cn)
                         cmd3.ExecuteNonQuery()
                         cn.Close()
+                        End Using
                         consulta_reprocesos()
 
-                        Dim cn2 As New SqlConnection
+                        Using cn2 As New SqlConnection
                         cn2.ConnectionString = conection
                         cn2.Open()
 
@@ -464,6 +465,7 @@ Partial Public Class FrmPalletsLote
                         cmd.Parameters.AddWithValue("@Libras", LblLibrasReproceso.Text)
                         cmd.ExecuteNonQuery()
                         cn2.Close()
+                        End Using
                         consulta_Lotes()
 
                         For Each row As DataGridViewRow In Datos_Lotes.Rows
