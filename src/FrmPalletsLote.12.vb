@@ -526,9 +526,10 @@ Partial Public Class FrmPalletsLote
 
                     Dim codigo As Integer = 0
 
-                    ' This is the largest id_codigoenvasado in the whole table, not filtered by
-                    ' Id_Envasado. It is taken as the id of the row just inserted.
-                    Dim comando2 As New SqlCommand("SELECT max(id_codigoenvasado) FROM Detalle_Envasado", conexion3)
+                    ' This is the largest id_codigoenvasado for this lot and presentation code. It
+                    ' is taken as the id of the row just inserted.
+                    Dim comando2 As New SqlCommand("SELECT max(id_codigoenvasado) FROM Detalle_Envasado where Id_Envasado = " & CStr(Ienvazado) & " and Codigo_Presentacion = @Codigo_Presentacion", conexion3)
+                    comando2.Parameters.AddWithValue("@Codigo_Presentacion", codigopresentacion)
                     Dim reader2 As SqlDataReader = comando2.ExecuteReader()
                     While reader2.Read()
                         codigo = reader2.Item(0)
@@ -542,10 +543,10 @@ Partial Public Class FrmPalletsLote
                     End If
                     consulta_CodigosPresentacion()
 
-                    ' The new code's row is matched on column 1, and the loop stops at the first
+                    ' The new code's row is matched on column 0, and the loop stops at the first
                     ' match.
                     For Each row As DataGridViewRow In Datos_ResumenPresentacion.Rows
-                        If LblCodigo.Text = Datos_ResumenPresentacion.Item(1, row.Index).Value Then
+                        If LblCodigo.Text = CStr(Datos_ResumenPresentacion.Item(0, row.Index).Value) Then
                             Datos_ResumenPresentacion.Rows(row.Index).Selected = True
                             Exit For
                         End If
@@ -554,6 +555,7 @@ Partial Public Class FrmPalletsLote
 
                 Else
 
+                    conexion3.Close()
                     MsgBox("El codigo ya se encuentra en la lista", MsgBoxStyle.Information)
 
                 End If
@@ -660,7 +662,7 @@ Partial Public Class FrmPalletsLote
 
             ' If this box is empty, nothing is saved and no message is shown. Only an empty
             ' LblFormula produces a message.
-            If TxtPzasPresurizadas.Text <> "" Then
+            If TxtPzasSobrantes.Text <> "" Then
                 Ienvazado = CInt(LblIDEnvazado.Text)
                 lote = LblBatch2.Text
 
