@@ -179,9 +179,10 @@ Partial Public Class FrmPalletsLote
                 End While
                 Conexion.Close()
                 ' ToLongTimeString drops the date, so both values fall on the same day. An end
-                ' earlier than the start, as across midnight, gives negative differences.
+                ' earlier than the start is taken as falling on the next day, as across midnight.
                 Dim IniSec As Date = DTSecInicio.Value.ToLongTimeString()
                 Dim FinSec As Date = DTSecFin.Value.ToLongTimeString()
+                If FinSec < IniSec Then FinSec = FinSec.AddDays(1)
                 Dim Horas As Integer = DateDiff(DateInterval.Hour, IniSec, FinSec)
                 Duracion = DateDiff(DateInterval.Minute, IniSec, FinSec)
                 Dim Segundos As Integer = DateDiff(DateInterval.Second, IniSec, FinSec)
@@ -189,12 +190,11 @@ Partial Public Class FrmPalletsLote
                 ' Built as whole minutes, a dot, then the leftover seconds, and spliced into the
                 ' INSERT text as a number. Start 10:00:00 and end 10:12:45 give 12 minutes and 765
                 ' seconds; 765 Mod 60 = 45, so "12.45" means 12 min 45 s, not 12.45 minutes.
-                duracion2 = Duracion & "." & Segundos.ToString
+                duracion2 = Duracion & "." & Segundos.ToString("00")
 
 
                 Dim Conexion3 As New SqlConnection
                 Conexion3.ConnectionString = conection
-                Conexion3.Open()
                 ' INSERT ... SELECT copies the cap, band and label lot numbers from the catalog
                 ' row with the same code. When no catalog row has that code, no row is inserted
                 ' and no error is raised.
@@ -213,8 +213,12 @@ Partial Public Class FrmPalletsLote
                 QUERY3.Parameters.AddWithValue("@fin", Format(FinSec, "HH:mm"))
                 QUERY3.Parameters.AddWithValue("@temperatura", CDec(TxtTempSecundario.Text))
                 QUERY3.Parameters.AddWithValue("@libras", CDec(TxtLbsSecund.Text))
-                QUERY3.ExecuteNonQuery()
-                Conexion3.Close()
+                Conexion3.Open()
+                Try
+                    QUERY3.ExecuteNonQuery()
+                Finally
+                    Conexion3.Close()
+                End Try
                 consulta_EmpaqueSecundario()
 
                 ' Restores the lot selection after the secondary grid is requeried.
@@ -470,7 +474,7 @@ Partial Public Class FrmPalletsLote
         Dim Libras As Decimal
         Dim Fecha As Date = DTMuestras.Value
         If Me.LblFormula.Text <> "" And Me.CmbOrigenMuestra.Text <> "" Then
-            If Me.TxtPzasPresurizadas.Text <> "" And Me.CmbOrigenMuestra.Text <> "" Then
+            If Me.TxtPzasMuestra2.Text <> "" And Me.CmbOrigenMuestra2.Text <> "" Then
 
                 Ienvazado = CInt(Me.LblIDEnvazado.Text)
                 lote = Me.LblBatch2.Text
