@@ -150,6 +150,7 @@ Partial Public Class FrmPalletsLote
             Dim cnn As New SqlConnection
             cnn.ConnectionString = conection
             cnn.Open()
+            Try
             Dim cmd As New SqlCommand("SELECT * FROM Envazado_Lotes where Id_Envasado = @id", cnn)
             cmd.Parameters.AddWithValue("@id", Ienvazado)
             Dim sdr As SqlDataReader = cmd.ExecuteReader
@@ -204,7 +205,9 @@ Partial Public Class FrmPalletsLote
                 EstatusGuardar = sdr(22)
             End While
 
-            cnn.Close()
+            Finally
+                cnn.Close()
+            End Try
             ' This is checked after the loop, so with no matching row it keeps the status from the
             ' previous call.
             If EstatusGuardar = 0 Then
