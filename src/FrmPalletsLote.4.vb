@@ -297,8 +297,8 @@ Partial Public Class FrmPalletsLote
         CMD_LOTE.Parameters.AddWithValue("@Id_envasado", idEnvazado)
         Dim LECTOR_LOTES As SqlDataReader = CMD_LOTE.ExecuteReader
 
-        ' The loop keeps the last matching row. If nothing matches, Ienvazado and lote keep their
-        ' earlier values, and the next query uses that earlier Ienvazado.
+        ' The loop keeps the last matching row. If nothing matches, lote keeps its earlier value.
+        Ienvazado = idEnvazado
         While LECTOR_LOTES.Read
             Ienvazado = CInt(LECTOR_LOTES(0))
             lote = CStr(LECTOR_LOTES(1))
@@ -497,6 +497,7 @@ Partial Public Class FrmPalletsLote
             Dim CONECTAR_Cajas As New SqlConnection
             CONECTAR_Cajas.ConnectionString = conection
             CONECTAR_Cajas.Open()
+            Try
 
             Dim CMD_Cajas As New SqlCommand("select * from Cajas_Pallet  where Id_Pallet = @Id_Pallet", CONECTAR_Cajas)
             CMD_Cajas.Parameters.AddWithValue("@Id_Pallet", Ipallet)
@@ -532,7 +533,9 @@ Partial Public Class FrmPalletsLote
                 ' column, not the combined boxes.
                 Cajas = Cajas + LECTOR_Cajas(1)
             End While
-            CONECTAR_Cajas.Close()
+            Finally
+                CONECTAR_Cajas.Close()
+            End Try
 
             LblCajas.Text = Cajas
 
