@@ -19,7 +19,7 @@ Partial Public Class FrmPalletsLote
         cajas = 0
         Presentacion = ""
 
-        Dim SQL_PALLETS As SqlConnection = New SqlConnection
+        Using SQL_PALLETS As SqlConnection = New SqlConnection
         SQL_PALLETS.ConnectionString = conection
 
         SQL_PALLETS.Open()
@@ -40,7 +40,7 @@ Partial Public Class FrmPalletsLote
             ' IIf evaluates both branches, which is harmless here because reading a null column
             ' returns DBNull rather than throwing.
             NoPalletInterno = IIf(IsDBNull(DATA_PALLETS(9)) = True, "", DATA_PALLETS(9))
-            Dim SQL_CAJAS As SqlConnection = New SqlConnection
+            Using SQL_CAJAS As SqlConnection = New SqlConnection
             SQL_CAJAS.ConnectionString = conection
 
             SQL_CAJAS.Open()
@@ -52,8 +52,9 @@ Partial Public Class FrmPalletsLote
             End While
 
             SQL_CAJAS.Close()
+            End Using
 
-            Dim SQL_PRESENTACION As SqlConnection = New SqlConnection
+            Using SQL_PRESENTACION As SqlConnection = New SqlConnection
             SQL_PRESENTACION.ConnectionString = conection
 
             SQL_PRESENTACION.Open()
@@ -64,8 +65,9 @@ Partial Public Class FrmPalletsLote
             End While
 
             SQL_PRESENTACION.Close()
+            End Using
 
-            Dim SQL As SqlConnection = New SqlConnection
+            Using SQL As SqlConnection = New SqlConnection
             SQL.ConnectionString = conection
 
             SQL.Open()
@@ -79,6 +81,7 @@ Partial Public Class FrmPalletsLote
             End While
 
             SQL.Close()
+            End Using
 
             ' Rows are added as pallet number, formula, date, order and internal pallet number,
             ' which must match the column order of the grid.
@@ -88,6 +91,7 @@ Partial Public Class FrmPalletsLote
         End While
 
         SQL_PALLETS.Close()
+        End Using
         Dim SQL_COUNT_PALLETS As New SqlConnection
         SQL_COUNT_PALLETS.ConnectionString = conection
         SQL_COUNT_PALLETS.Open()
@@ -125,7 +129,7 @@ Partial Public Class FrmPalletsLote
         While DATA_PALLETS.Read
             ID = DATA_PALLETS(0)
             Fecha_Produccion = DATA_PALLETS(1)
-            No_Pallet_Interno = DATA_PALLETS(2)
+            No_Pallet_Interno = DATA_PALLETS(2).ToString()
             Presentacion = DATA_PALLETS(3)
 
             Num_Pedido = DATA_PALLETS(4)
@@ -229,17 +233,18 @@ Partial Public Class FrmPalletsLote
                 SQLINSERTMaterial_Pallet.ConnectionString = conection
                 SQLINSERTMaterial_Pallet.Open()
 
-                COMINSERTMaterial_Pallet = New SqlCommand("INSERT INTO Material_Pallet(Fecha, Id_Pallet) VALUES ('" & Format(Fecha, "yyyy/MM/dd") & "'," & FolioPallet & ")", SQLINSERTMaterial_Pallet)
-                COMINSERTMaterial_Pallet.ExecuteNonQuery()
+                COMINSERTMaterial_Pallet = New SqlCommand("INSERT INTO Material_Pallet(Fecha, Id_Pallet) VALUES ('" & Format(Fecha, "yyyy/MM/dd") & "'," & FolioPallet & ") SELECT SCOPE_IDENTITY()", SQLINSERTMaterial_Pallet)
+                MidInsertado = COMINSERTMaterial_Pallet.ExecuteScalar()
                 SQLINSERTMaterial_Pallet.Close()
 
                 Dim SQLmaterial_Pallet As SqlConnection = New SqlConnection
                 SQLmaterial_Pallet.ConnectionString = conection
                 SQLmaterial_Pallet.Open()
 
-                ' MidInsertado takes the largest Id_MaterialPallet at this moment, and the detail
+                ' MidInsertado holds the Id_MaterialPallet of the row just inserted, and the detail
                 ' row below links to it.
-                Dim Commaterial_Pallet As New SqlCommand("SELECT MAX(Id_MaterialPallet) FROM Material_Pallet", SQLmaterial_Pallet)
+                Dim Commaterial_Pallet As New SqlCommand("SELECT Id_MaterialPallet FROM Material_Pallet WHERE Id_MaterialPallet = @Id_MaterialPallet", SQLmaterial_Pallet)
+                Commaterial_Pallet.Parameters.AddWithValue("@Id_MaterialPallet", MidInsertado)
                 Dim Datomaterial_Pallet As SqlDataReader = Commaterial_Pallet.ExecuteReader
                 While Datomaterial_Pallet.Read
                     MidInsertado = Datomaterial_Pallet.Item(0)
