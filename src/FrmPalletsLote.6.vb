@@ -77,7 +77,7 @@ Partial Public Class FrmPalletsLote
         End While
         conexionMaterial.Close()
 
-        Dim conexionProduct As New SqlConnection
+        Using conexionProduct As New SqlConnection
         conexionProduct.ConnectionString = conection
         conexionProduct.Open()
         Dim leerProduct As SqlCommand = New SqlCommand("SELECT * FROM Catalogo_Presentaciones where Codigo_Presentacion = @Codigo_Presentacion", conexionProduct)
@@ -99,7 +99,7 @@ Partial Public Class FrmPalletsLote
             ICajasxPallet = SqlLeeProduct(3)
             ' A separate connection is needed because the open SqlDataReader keeps conexionProduct
             ' busy. A second command on the same connection fails unless MARS is enabled.
-            Dim ConexionUnidad As New SqlConnection
+            Using ConexionUnidad As New SqlConnection
             ConexionUnidad.ConnectionString = conection
             ConexionUnidad.Open()
             Dim SqlUnidad As New SqlCommand("SELECT * FROM Catalogo_UnidadMedida where Id_UnidadMedida = @Id_UnidadMedida", ConexionUnidad)
@@ -109,6 +109,7 @@ Partial Public Class FrmPalletsLote
                 Sunidad = RowUnidad(1)
             End While
             ConexionUnidad.Close()
+            End Using
 
 
             ' A unit other than LIBRAS or ONZAS leaves CantidadKGPresentacion at its last value in
@@ -135,7 +136,7 @@ Partial Public Class FrmPalletsLote
             TotalGeneradoXpresentacion = Format(TotalGeneradoXpresentacion, "#.00")
 
             'OBTENER EL PRODUCTO DE LA PRESENTACION
-            Dim Conexion As New SqlConnection
+            Using Conexion As New SqlConnection
             Conexion.ConnectionString = conection
             Conexion.Open()
             ' Only packaging rows of type 'M. PALETIZADO' are reversed here.
@@ -148,7 +149,7 @@ Partial Public Class FrmPalletsLote
                 IProducto = R_Product(2)
                 Cantidad = R_Product(4)
                 TProductoInsert = R_Product(5)
-                Dim Conexioningrediente As New SqlConnection
+                Using Conexioningrediente As New SqlConnection
                 Conexioningrediente.ConnectionString = conection
                 Conexioningrediente.Open()
                 Dim Select_ingrediente As New SqlCommand("SELECT * FROM Catalogo_Productos where Id_Producto = @Id_Producto", Conexioningrediente)
@@ -158,6 +159,7 @@ Partial Public Class FrmPalletsLote
                     Producto = R_ingrediente(1)
                 End While
                 Conexioningrediente.Close()
+                End Using
 
                 ' A type not listed below keeps the row's quantity as read.
                 If TProductoInsert = "PALLET" Then
@@ -165,9 +167,9 @@ Partial Public Class FrmPalletsLote
                 ElseIf TProductoInsert = "CAJA" Then
                     Cantidad = Cantidad * CajasDesechoL
                 ElseIf TProductoInsert = "PIEZA" Then
-                    ' CantidadPiezas is never assigned in this method, so PIEZA rows are recorded
-                    ' as 0.
-                    Cantidad = CantidadPiezas
+                    ' PIEZA quantities are per piece, so they are multiplied by the pieces per
+                    ' box and the boxes reversed.
+                    Cantidad = (Cantidad * IPiezasxCaja) * CajasDesechoL
                 End If
 
 
@@ -175,7 +177,7 @@ Partial Public Class FrmPalletsLote
                 Cantidad = Format(Cantidad * -1, "#.00")
 
                 Dim TotalIngredienteKG = Cantidad
-                Dim Conexioningrediente2 As New SqlConnection
+                Using Conexioningrediente2 As New SqlConnection
                 Conexioningrediente2.ConnectionString = conection
                 Conexioningrediente2.Open()
                 ' The same negated value goes into both Cantidad and CantidadKG, and Porcentaje is
@@ -189,12 +191,14 @@ Partial Public Class FrmPalletsLote
 
                 InsertIng2.ExecuteNonQuery()
                 Conexioningrediente2.Close()
+                End Using
 
             End While
             Conexion.Close()
+            End Using
 
 
-            Dim Conexion1 As New SqlConnection
+            Using Conexion1 As New SqlConnection
             Conexion1.ConnectionString = conection
             Conexion1.Open()
             Dim Select_Formula As New SqlCommand("SELECT * FROM Detalle_Formulas where Id_Formula = @Id_Formula", Conexion1)
@@ -205,7 +209,7 @@ Partial Public Class FrmPalletsLote
 
                 IProducto = R_Formula(1)
                 PorcientoIngrediente = R_Formula(3)
-                Dim Conexioningrediente3 As New SqlConnection
+                Using Conexioningrediente3 As New SqlConnection
                 Conexioningrediente3.ConnectionString = conection
                 Conexioningrediente3.Open()
                 Dim Select_ingrediente3 As New SqlCommand("SELECT * FROM Catalogo_Productos where Id_Producto = @Id_Producto", Conexioningrediente3)
@@ -215,22 +219,25 @@ Partial Public Class FrmPalletsLote
                     Producto = R_ingrediente3(1)
                 End While
                 Conexioningrediente3.Close()
+                End Using
 
                 ' Example: 25 % of 18.00 lb is 4.50, and 25 % of 8.16 kg is 2.04. Both are stored
                 ' negated.
                 CantidadIngrediente = (PorcientoIngrediente / 100) * TotalGeneradoKG
-                ' Amounts of 0.01 or less skip this block. Cantidad is then inserted unrounded and
-                ' positive, and CantidadKGIngrediente keeps its last value in this call (0 if none
-                ' yet).
+                ' Amounts of 0.01 or less skip the rounding. Both values are then negated
+                ' unrounded in the Else branch.
                 If CantidadIngrediente > 0.01 Then
                     CantidadIngrediente = Format((PorcientoIngrediente / 100) * TotalGeneradoKG, "#.00")
                     CantidadKGIngrediente = Format((PorcientoIngrediente / 100) * TotalGeneradoXpresentacion, "#.00")
                     CantidadIngrediente = Format(CantidadIngrediente * -1, "#.00")
                     CantidadKGIngrediente = Format(CantidadKGIngrediente * -1, "#.00")
 
+                Else
+                    CantidadIngrediente = CantidadIngrediente * -1
+                    CantidadKGIngrediente = ((PorcientoIngrediente / 100) * TotalGeneradoXpresentacion) * -1
                 End If
 
-                Dim Conexioningrediente2 As New SqlConnection
+                Using Conexioningrediente2 As New SqlConnection
                 Conexioningrediente2.ConnectionString = conection
                 Conexioningrediente2.Open()
                 Dim InsertIng2 As New SqlCommand("INSERT INTO Detalle_MaterialPallet(Id_MaterialPallet, Id_Producto, Producto, Cantidad,Porcentaje, TProducto, CantidadKG, Id_Pallet) VALUES (@Id_MaterialPallet, @Id_Producto, @Producto, @Cantidad, @Porcentaje, 'INGREDIENTES', @CantidadKG, @Id_Pallet)", Conexioningrediente2)
@@ -243,12 +250,15 @@ Partial Public Class FrmPalletsLote
                 InsertIng2.Parameters.AddWithValue("@Id_Pallet", Ipallet)
                 InsertIng2.ExecuteNonQuery()
                 Conexioningrediente2.Close()
+                End Using
 
             End While
             Conexion1.Close()
+            End Using
 
         End While
         conexionProduct.Close()
+        End Using
 
     End Sub
     ''' <summary>
@@ -311,7 +321,7 @@ Partial Public Class FrmPalletsLote
         End While
         conexionMaterial.Close()
 
-        Dim conexionProduct As New SqlConnection
+        Using conexionProduct As New SqlConnection
         conexionProduct.ConnectionString = conection
         conexionProduct.Open()
         Dim leerProduct As SqlCommand = New SqlCommand("SELECT * FROM Catalogo_Presentaciones where Codigo_Presentacion = @Codigo_Presentacion", conexionProduct)
@@ -328,7 +338,7 @@ Partial Public Class FrmPalletsLote
             Iunidad = SqlLeeProduct(6)
             IPiezasxCaja = SqlLeeProduct(2)
             ICajasxPallet = SqlLeeProduct(3)
-            Dim ConexionUnidad As New SqlConnection
+            Using ConexionUnidad As New SqlConnection
             ConexionUnidad.ConnectionString = conection
             ConexionUnidad.Open()
             Dim SqlUnidad As New SqlCommand("SELECT * FROM Catalogo_UnidadMedida where Id_UnidadMedida = @Id_UnidadMedida", ConexionUnidad)
@@ -338,6 +348,7 @@ Partial Public Class FrmPalletsLote
                 Sunidad = RowUnidad(1)
             End While
             ConexionUnidad.Close()
+            End Using
 
 
             If Sunidad = "LIBRAS" Then
@@ -356,7 +367,7 @@ Partial Public Class FrmPalletsLote
             TotalGeneradoXpresentacion = Format(TotalGeneradoXpresentacion, "#.00")
 
             'OBTENER EL PRODUCTO DE LA PRESENTACION
-            Dim Conexion As New SqlConnection
+            Using Conexion As New SqlConnection
             Conexion.ConnectionString = conection
             Conexion.Open()
             ' There is no Tipo_Material filter here. Every detail row is read, and the insert
@@ -370,7 +381,7 @@ Partial Public Class FrmPalletsLote
                 IProducto = R_Product(2)
                 Cantidad = R_Product(4)
                 TProductoInsert = R_Product(5)
-                Dim Conexioningrediente As New SqlConnection
+                Using Conexioningrediente As New SqlConnection
                 Conexioningrediente.ConnectionString = conection
                 Conexioningrediente.Open()
                 Dim Select_ingrediente As New SqlCommand("SELECT * FROM Catalogo_Productos where Id_Producto = @Id_Producto", Conexioningrediente)
@@ -380,6 +391,7 @@ Partial Public Class FrmPalletsLote
                     Producto = R_ingrediente(1)
                 End While
                 Conexioningrediente.Close()
+                End Using
 
                 If TProductoInsert = "PALLET" Then
                     Cantidad = Cantidad * CajasEmpacar
@@ -397,7 +409,7 @@ Partial Public Class FrmPalletsLote
                 End If
 
                 Dim TotalIngredienteKG = Cantidad
-                Dim Conexioningrediente2 As New SqlConnection
+                Using Conexioningrediente2 As New SqlConnection
                 Conexioningrediente2.ConnectionString = conection
                 Conexioningrediente2.Open()
                 Dim InsertIng2 As New SqlCommand("INSERT INTO Detalle_MaterialPallet(Id_MaterialPallet, Id_Producto, Producto, Cantidad,Porcentaje, TProducto, CantidadKG, Id_Pallet) VALUES (@Id_MaterialPallet, @Id_Producto, @Producto, @Cantidad, 0, 'M. PALETIZADO', @Cantidad, @Id_Pallet)", Conexioningrediente2)
@@ -409,12 +421,14 @@ Partial Public Class FrmPalletsLote
 
                 InsertIng2.ExecuteNonQuery()
                 Conexioningrediente2.Close()
+                End Using
 
             End While
             Conexion.Close()
+            End Using
 
 
-            Dim Conexion1 As New SqlConnection
+            Using Conexion1 As New SqlConnection
             Conexion1.ConnectionString = conection
             Conexion1.Open()
             Dim Select_Formula As New SqlCommand("SELECT * FROM Detalle_Formulas where Id_Formula = @Id_Formula", Conexion1)
@@ -425,7 +439,7 @@ Partial Public Class FrmPalletsLote
 
                 IProducto = R_Formula(1)
                 PorcientoIngrediente = R_Formula(3)
-                Dim Conexioningrediente3 As New SqlConnection
+                Using Conexioningrediente3 As New SqlConnection
                 Conexioningrediente3.ConnectionString = conection
                 Conexioningrediente3.Open()
                 Dim Select_ingrediente3 As New SqlCommand("SELECT * FROM Catalogo_Productos where Id_Producto = @Id_Producto", Conexioningrediente3)
@@ -435,16 +449,19 @@ Partial Public Class FrmPalletsLote
                     Producto = R_ingrediente3(1)
                 End While
                 Conexioningrediente3.Close()
+                End Using
 
                 CantidadIngrediente = (PorcientoIngrediente / 100) * TotalGeneradoKG
-                ' Amounts of 0.01 or less are inserted unrounded, and CantidadKGIngrediente keeps
-                ' its last value in this call (0 if none yet).
+                ' Amounts of 0.01 or less are inserted unrounded, with their own unrounded
+                ' CantidadKGIngrediente.
                 If CantidadIngrediente > 0.01 Then
                     CantidadIngrediente = Format((PorcientoIngrediente / 100) * TotalGeneradoKG, "#.00")
                     CantidadKGIngrediente = Format((PorcientoIngrediente / 100) * TotalGeneradoXpresentacion, "#.00")
+                Else
+                    CantidadKGIngrediente = (PorcientoIngrediente / 100) * TotalGeneradoXpresentacion
                 End If
 
-                Dim Conexioningrediente2 As New SqlConnection
+                Using Conexioningrediente2 As New SqlConnection
                 Conexioningrediente2.ConnectionString = conection
                 Conexioningrediente2.Open()
                 Dim InsertIng2 As New SqlCommand("INSERT INTO Detalle_MaterialPallet(Id_MaterialPallet, Id_Producto, Producto, Cantidad,Porcentaje, TProducto, CantidadKG, Id_Pallet) VALUES (@Id_MaterialPallet, @Id_Producto, @Producto, @Cantidad, @Porcentaje, 'INGREDIENTES', @CantidadKG, @Id_Pallet)", Conexioningrediente2)
@@ -457,12 +474,15 @@ Partial Public Class FrmPalletsLote
                 InsertIng2.Parameters.AddWithValue("@Id_Pallet", Ipallet)
                 InsertIng2.ExecuteNonQuery()
                 Conexioningrediente2.Close()
+                End Using
 
             End While
             Conexion1.Close()
+            End Using
 
         End While
         conexionProduct.Close()
+        End Using
 
     End Sub
     ''' <summary>
