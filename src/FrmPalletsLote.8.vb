@@ -275,10 +275,10 @@ Partial Public Class FrmPalletsLote
                             Dim consu2 As New SqlCommand("SELECT count(distinct(No_Caja)) FROM Cajas_Pallet where Id_Pallet = " & Ipallet & "", cone2)
                             Dim Fcajas As Integer
                             Fcajas = consu2.ExecuteScalar()
+                            cone2.Close()
                             ' This is the box count after adding the typed quantity. For example,
                             ' 10 distinct boxes plus 5 typed gives 15.
                             NoCaja = Fcajas + CInt(TxtCajasDescargar.Text)
-                            cone2.Close()
 
                             Ienvazado = LblIDEnvazado.Text
                             lote = LblBatch2.Text
@@ -341,6 +341,7 @@ Partial Public Class FrmPalletsLote
                             'OBTENER EL TIEMPO DE EMPACADO
                             Dim M1 As Date = HinicioEmpacado.Value.ToLongTimeString
                             Dim M2 As Date = HoraFinEmpacado.Value.ToLongTimeString
+                            If M2 < M1 Then M2 = M2.AddDays(1)
                             Dim M As Integer = DateDiff(DateInterval.Hour, M1, M2)
                             Iresutado = DateDiff(DateInterval.Minute, M1, M2)
                             Dim Isecund As Integer = DateDiff(DateInterval.Second, M1, M2)
