@@ -25,6 +25,15 @@ Partial Public Class FrmPalletsLote
             ' other value shows the "not a combined box" message.
             CajaCombinada = Datos_Cajas.Item(5, Datos_Cajas.CurrentRow.Index).Value
             If (TxtPiezasDescargar.Text <> "") And (CajaCombinada = "SI" Or CajaCombinada = "MIX") Then
+                Try
+                    Dim piezasCapturadas As Integer = CInt(TxtPiezasDescargar.Text)
+                Catch ex As InvalidCastException
+                    MsgBox("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", 0 + 16)
+                    Exit Sub
+                Catch ex As OverflowException
+                    MsgBox("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", 0 + 16)
+                    Exit Sub
+                End Try
                 Ienvazado = LblIDEnvazado.Text
                 lote = LblBatch2.Text
                 IDcodigoEnvasado = LblCodigo.Text
@@ -38,7 +47,7 @@ Partial Public Class FrmPalletsLote
                 connection68.ConnectionString = conection
                 connection68.Open()
                 ' This sum plus the typed amount is the box total checked below. The CInt on the
-                ' text box that follows throws on non-numeric input before anything is written.
+                ' text box that follows was already checked above, before anything is written.
                 Dim sqlcmd68 As New SqlCommand("SELECT No_Piezas FROM Piezas_Cajas where Id_CajasPallet = " & ICaja & "", connection68)
                 Dim reader68 As SqlDataReader = sqlcmd68.ExecuteReader()
                 While reader68.Read()
@@ -422,7 +431,7 @@ Partial Public Class FrmPalletsLote
     Private Sub Datos_Pallets_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Pallets.CellClick
         ' Only the BtnCheck column asks to close the pallet. The grid reloads after this If run on
         ' every cell click.
-        If Datos_Pallets.Columns(e.ColumnIndex).Name.ToString = "BtnCheck" Then
+        If e.ColumnIndex >= 0 AndAlso Datos_Pallets.Columns(e.ColumnIndex).Name.ToString = "BtnCheck" Then
             Dim respuesta1 As MsgBoxResult = MsgBox("¿Este Pallet ha sido completado?", MsgBoxStyle.YesNo)
             If respuesta1 = MsgBoxResult.Yes Then
                 Ipallet = Datos_Pallets.Item(0, Datos_Pallets.CurrentRow.Index).Value
