@@ -23,6 +23,7 @@ Public Class FrmPapeletas
             Conex = New SqlConnection
             Conex.ConnectionString = conection
             Conex.Open()
+            Try
             Comando = New SqlCommand("select Fecha_CreacionBinDevolucion from Detalle_RecibaBinsProceso where id_BinProceso=@idBin", Conex)
             ' AddWithValue with a String sends the parameter as nvarchar.
             Comando.Parameters.AddWithValue("@idBin", ComboBox1.Text)
@@ -32,7 +33,9 @@ Public Class FrmPapeletas
             While Reader.Read
                 vFechaHoy = Reader.Item(0)
             End While
-            Conex.Close()
+            Finally
+                Conex.Close()
+            End Try
 
             Dim col As Integer = 9
             Dim row As Integer = 1
@@ -66,7 +69,7 @@ Public Class FrmPapeletas
             Dim vCorrida As String = ""
             Dim vPesoUnitLB As Decimal = 0
             Dim vPesoUnitKGS As Decimal = 0
-            Dim Color As Color = Color.FromArgb(0, 168, 208, 141)
+            Dim Color As Integer = RGB(168, 208, 141)
             Producto = ""
 
             Dim xlsApp As Excel.Application
@@ -145,6 +148,7 @@ Public Class FrmPapeletas
             Conex1 = New SqlConnection
             Conex1.ConnectionString = conection
             Conex1.Open()
+            Try
             Comando1 = New SqlCommand("SELECT * FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso  = @idBin", Conex1)
             Comando1.Parameters.AddWithValue("@idBin", binNoSeleccionado)
             Reader1 = Comando1.ExecuteReader
@@ -154,7 +158,9 @@ Public Class FrmPapeletas
             While Reader1.Read
                 var3 = Reader1.Item(3)
             End While
-            Conex1.Close()
+            Finally
+                Conex1.Close()
+            End Try
 
             ' Rows start at 10, and each block is one merged band. The bin is rows 10-13, the date
             ' rows 14-16, the weight rows 17-20 and the signatures rows 21-23. Changing a block's
