@@ -15,10 +15,12 @@ Partial Public Class FrmPedidos
             oCmd.Parameters.AddWithValue("@descripcion", If(presentacion, ""))
             Dim oDr As SqlDataReader = oCmd.ExecuteReader
 
+            Dim encontrada As Boolean = False
             ' If no presentation matches, IPresentacion keeps the value from an earlier lookup.
-            ' The delete below then targets that presentation.
+            ' The delete below then runs only when a presentation was found.
             While oDr.Read
                 IPresentacion = CInt(oDr.Item(0))
+                encontrada = True
             End While
             conex.Close()
 
@@ -30,7 +32,7 @@ Partial Public Class FrmPedidos
             ' whole order.
             Dim eliminar_pre As New SqlCommand("DELETE FROM Detalle_Pedido where Id_Pedido = @folio and Id_Presentacion= " & IPresentacion & " ", conex2)
             eliminar_pre.Parameters.AddWithValue("@folio", LblFolio.Text)
-            eliminar_pre.ExecuteNonQuery()
+            If encontrada Then eliminar_pre.ExecuteNonQuery()
             conex2.Close()
 
             ' The grid row is removed only after the database delete returns. An exception above
@@ -165,8 +167,9 @@ Partial Public Class FrmPedidos
                 Dim cmdcliente As New SqlCommand("SELECT * FROM Catalogo_Clientes where Nombre_Cliente = @cliente", conexcliente)
                 cmdcliente.Parameters.AddWithValue("@cliente", TxtCliente.Text)
                 Dim drcliente As SqlDataReader = cmdcliente.ExecuteReader
-                ' If no customer has this exact name, Icliente keeps its value from an earlier
-                ' save or edit.
+                ' If no customer has this exact name, the order is saved with customer 0, not the
+                ' id left from an earlier save or edit.
+                Icliente = 0
                 While drcliente.Read
                     Icliente = CInt(drcliente.Item(0))
                 End While
@@ -246,6 +249,7 @@ Partial Public Class FrmPedidos
                 Dim cmdcliente As New SqlCommand("SELECT * FROM Catalogo_Clientes where Nombre_Cliente = @cliente", conexcliente)
                 cmdcliente.Parameters.AddWithValue("@cliente", TxtCliente.Text)
                 Dim drcliente As SqlDataReader = cmdcliente.ExecuteReader
+                Icliente = 0
                 While drcliente.Read
                     Icliente = CInt(drcliente.Item(0))
                 End While
@@ -277,6 +281,7 @@ Partial Public Class FrmPedidos
         Dim cmdconsulta As New SqlCommand("SELECT count(*) FROM Pedidos where Id_Pedido = @folio", conex)
         cmdconsulta.Parameters.AddWithValue("@folio", LblFolio.Text)
         Dim resultadoconsulta As Integer = cmdconsulta.ExecuteScalar()
+        conex.Close()
 
 
         If resultadoconsulta = 0 Then
@@ -320,6 +325,7 @@ Partial Public Class FrmPedidos
                 ' left it goes back to 0.
                 Dim cmdconsultaFolio As New SqlCommand("SELECT count(*) FROM Pedidos", conex3)
                 Dim resultadoFolio As Integer = cmdconsultaFolio.ExecuteScalar()
+                conex3.Close()
 
                 If (resultadoFolio > 0) Then
                     Dim conex4 As New SqlConnection()
@@ -333,6 +339,8 @@ Partial Public Class FrmPedidos
                     While drFolio.Read
                         consecutivo = CInt(drFolio.Item(0))
                     End While
+                    drFolio.Close()
+                    conex4.Close()
 
                     If (consecutivo = LblFolio.Text) Then
                         consecutivo = consecutivo - 1
