@@ -38,6 +38,7 @@ Partial Public Class FrmPedidos
         Dim CNVERDEC As Color = Color.FromArgb(0, 169, 208, 142)
         Dim CNAZULC As Color = Color.FromArgb(0, 142, 169, 219)
         Dim Pallet As Decimal
+        Dim conn_pres, conn_um, conn_detall_form, conn_producto, conn_pres_deta, conn_prodd As SqlConnection
 
         appExcel = New Microsoft.Office.Interop.Excel.Application
         appExcel.Visible = True
@@ -126,13 +127,13 @@ Partial Public Class FrmPedidos
         Dim dr_detall As SqlDataReader
         conn_detall = New SqlConnection
         conn_detall.ConnectionString = conection
+        Try
         conn_detall.Open()
         ' Every query here reads columns by position from SELECT *, so reordering table columns
         ' shifts the values read.
         query_detall = New SqlCommand("SELECT * FROM Detalle_Pedido WHERE Id_Pedido = @Id_Pedido", conn_detall)
         query_detall.Parameters.AddWithValue("@Id_Pedido", Me.LblFolio.Text)
 
-        Dim conn_pres As SqlConnection
         Dim query_pres As SqlCommand
         Dim dr_pres As SqlDataReader
 
@@ -225,7 +226,6 @@ Partial Public Class FrmPedidos
                 IRegPorCaja = dr_pres.Item(2)
 
 
-                Dim conn_um As SqlConnection
                 Dim query_um As SqlCommand
                 Dim dr_um As SqlDataReader
 
@@ -268,7 +268,6 @@ Partial Public Class FrmPedidos
             Loop
                 conn_pres.Close()
 
-                Dim conn_detall_form As SqlConnection
                 Dim query_detall_form As SqlCommand
                 Dim dr_detall_form As SqlDataReader
 
@@ -285,7 +284,6 @@ Partial Public Class FrmPedidos
                     IProducto = dr_detall_form.Item(1)
                     Porcentaje = dr_detall_form.Item(3)
 
-                    Dim conn_producto As SqlConnection
                     Dim query_producto As SqlCommand
                     Dim dr_producto As SqlDataReader
 
@@ -319,7 +317,6 @@ Partial Public Class FrmPedidos
                 conn_detall_form.Close()
 
 
-                Dim conn_pres_deta As SqlConnection
                 Dim query_pres_deta As SqlCommand
                 Dim dr_pres_deta As SqlDataReader
 
@@ -337,7 +334,6 @@ Partial Public Class FrmPedidos
                     cantidad = dr_pres_deta.Item(4)
                     UnidadMedidaProducto = dr_pres_deta.Item(5)
 
-                    Dim conn_producto As SqlConnection
                     Dim query_producto As SqlCommand
                     Dim dr_producto As SqlDataReader
 
@@ -418,7 +414,6 @@ Partial Public Class FrmPedidos
         Fila = Fila + 1
 
 
-        Dim conn_prodd As SqlConnection
         Dim query_prodd As SqlCommand
         Dim dr_prodd As SqlDataReader
         conn_prodd = New SqlConnection
@@ -471,8 +466,17 @@ Partial Public Class FrmPedidos
         hoja.Range(hoja.Cells(9, 12), hoja.Cells(Fila, 12)).Cells.HorizontalAlignment = XlHAlign.xlHAlignRight
         hoja.Range(hoja.Cells(9, 12), hoja.Cells(Fila, 33)).Columns.AutoFit()
         ' The workbook is left open and unsaved in Excel.
-        appExcel.Cursor = XlMousePointer.xlDefault
-        appExcel.Interactive = True
+        Finally
+            If conn_prodd IsNot Nothing Then conn_prodd.Close()
+            If conn_pres_deta IsNot Nothing Then conn_pres_deta.Close()
+            If conn_producto IsNot Nothing Then conn_producto.Close()
+            If conn_detall_form IsNot Nothing Then conn_detall_form.Close()
+            If conn_um IsNot Nothing Then conn_um.Close()
+            If conn_pres IsNot Nothing Then conn_pres.Close()
+            conn_detall.Close()
+            appExcel.Cursor = XlMousePointer.xlDefault
+            appExcel.Interactive = True
+        End Try
     End Sub
 
 End Class
