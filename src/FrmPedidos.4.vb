@@ -90,6 +90,7 @@ Partial Public Class FrmPedidos
                 cn12 = New SqlClient.SqlConnection
                 cn12.ConnectionString = Modulo.conection
                 cn12.Open()
+                Try
                 Dim cmd12 As New SqlClient.SqlCommand("SELECT * FROM Catalogo_Presentaciones where Codigo_Presentacion = @Codigo", cn12)
                 cmd12.Parameters.AddWithValue("@Codigo", CD_Presentacion)
                 dr4 = cmd12.ExecuteReader
@@ -98,12 +99,15 @@ Partial Public Class FrmPedidos
                 While dr4.Read() = True
                     IPresentacion = dr4.Item(0)
                 End While
+                Finally
                 cn12.Close()
+                End Try
                 Dim cn2 As SqlClient.SqlConnection
                 Dim cmd2 As SqlClient.SqlCommand
                 cn2 = New SqlClient.SqlConnection
                 cn2.ConnectionString = Modulo.conection
                 cn2.Open()
+                Try
                 ' A presentation may appear only once per order folio. When it is already there,
                 ' nothing is saved and only a message is shown.
                 cmd2 = New SqlClient.SqlCommand("SELECT count(*) FROM Detalle_Pedido where Id_Presentacion = " & IPresentacion & " and Id_Pedido = @Folio ", cn2)
@@ -115,6 +119,7 @@ Partial Public Class FrmPedidos
                     cn = New SqlClient.SqlConnection
                     cn.ConnectionString = Modulo.conection
                     cn.Open()
+                    Try
                     ' Columns are read by position, so these indexes follow the column order of
                     ' Catalogo_Presentaciones, which comes first through CP.*.
                     Dim cmd As New SqlClient.SqlCommand("SELECT CP.*,UM.Unidad_Medida FROM Catalogo_Presentaciones CP inner join Catalogo_UnidadMedida UM on CP.Id_UnidadMedida=UM.Id_UnidadMedida where Codigo_Presentacion = @Codigo", cn)
@@ -129,7 +134,9 @@ Partial Public Class FrmPedidos
                         fileserial = dr.Item(3)
                         Unidad_Medida = dr.Item("Unidad_Medida")
                     End While
+                    Finally
                     cn.Close()
+                    End Try
 
                     'Libras o onzas
                     Select Case ComboUnidad.SelectedItem
@@ -168,12 +175,15 @@ Partial Public Class FrmPedidos
                     cn_2 = New SqlClient.SqlConnection
                     cn_2.ConnectionString = Modulo.conection
                     cn_2.Open()
+                    Try
                     ' Cantidad is in pounds. Processed, packed and missing pounds and Estatus all
                     ' start at 0.
                     cmd_2 = New SqlClient.SqlCommand("INSERT INTO Detalle_Pedido(Id_Pedido, Id_Presentacion, Cantidad, Lbs_Procesadas, Lbs_Empacadas, Lbs_Faltantes, Estatus, Cajas, Piezas) VALUES (@Folio," & IPresentacion & ", " & CantidadPedido & ", " & 0 & ", " & 0 & ", " & 0 & ", " & 0 & ", " & Cantidad_Cajap & ", " & Cantidad_Piezasp & ")", cn_2)
                     cmd_2.Parameters.AddWithValue("@Folio", LblFolio.Text)
                     cmd_2.ExecuteNonQuery()
+                    Finally
                     cn_2.Close()
+                    End Try
                     ' The column order is pounds, boxes, pieces, code, name. BtnQuitar reads the
                     ' code from column 3 and subtracts columns 0 to 2, so the order must stay the
                     ' same in both places.
@@ -196,6 +206,7 @@ Partial Public Class FrmPedidos
                     Dim cmd302 As SqlClient.SqlCommand
                     cn9.ConnectionString = Modulo.conection
                     cn9.Open()
+                    Try
                     cmd302 = New SqlClient.SqlCommand("SELECT * FROM Detalle_Presentaciones where Id_Presentacion = " & IPresentacion & "", cn9)
                     dr32 = cmd302.ExecuteReader
                     While dr32.Read()
@@ -215,12 +226,15 @@ Partial Public Class FrmPedidos
                         Dim cmd303 As SqlClient.SqlCommand
                         cn10.ConnectionString = Modulo.conection
                         cn10.Open()
+                        Try
                         cmd303 = New SqlClient.SqlCommand("SELECT * FROM Catalogo_Productos where Id_Producto = " & IProducto & "", cn10)
                         dr33 = cmd303.ExecuteReader
                         While dr33.Read()
                             Producto = dr33.Item(1)
                         End While
+                        Finally
                         cn10.Close()
+                        End Try
                         ' The material amount per unit is scaled by this line's boxes or pieces.
                         ' For example, 2 per box on a 10-box line stores 20. An unknown unit keeps
                         ' the per-unit amount.
@@ -237,6 +251,7 @@ Partial Public Class FrmPedidos
                         cn320 = New SqlClient.SqlConnection
                         cn320.ConnectionString = Modulo.conection
                         cn320.Open()
+                        Try
                         ' Packaging rows are tagged M. ENVASADO with percentage and kilograms set
                         ' to 0, while the ingredient rows below carry both. BtnQuitar removes both
                         ' kinds by folio and presentation code.
@@ -245,9 +260,13 @@ Partial Public Class FrmPedidos
                         cmd320.Parameters.AddWithValue("@Codigo", TxtCodigo.Text)
                         cmd320.Parameters.AddWithValue("@Producto", If(Producto, ""))
                         cmd320.ExecuteNonQuery()
+                        Finally
                         cn320.Close()
+                        End Try
                     End While
+                    Finally
                     cn9.Close()
+                    End Try
                     ''Ingredientes
                     Dim cn2546 As SqlClient.SqlConnection
                     Dim dr2255 As SqlClient.SqlDataReader
@@ -255,6 +274,7 @@ Partial Public Class FrmPedidos
                     Dim cmd302255 As SqlClient.SqlCommand
                     cn2546.ConnectionString = Modulo.conection
                     cn2546.Open()
+                    Try
                     cmd302255 = New SqlClient.SqlCommand("SELECT * FROM Detalle_Formulas where Id_Formula = " & IFormula & "", cn2546)
                     dr2255 = cmd302255.ExecuteReader
                     While dr2255.Read()
@@ -270,12 +290,15 @@ Partial Public Class FrmPedidos
                         Dim cmd3022552 As SqlClient.SqlCommand
                         cn2544.ConnectionString = Modulo.conection
                         cn2544.Open()
+                        Try
                         cmd3022552 = New SqlClient.SqlCommand("SELECT * FROM Catalogo_Productos where Id_Producto = " & IProducto & "", cn2544)
                         dr22552 = cmd3022552.ExecuteReader
                         While dr22552.Read()
                             Producto = dr22552.Item(1)
                         End While
+                        Finally
                         cn2544.Close()
+                        End Try
                         CantidadIngredientesI = (Proporcion / 100) * Proceso
                         ' Each ingredient amount is the formula percentage applied to the line's
                         ' pounds and kilograms, kept to six decimals. For example, 25% of 60 lb is
@@ -287,18 +310,25 @@ Partial Public Class FrmPedidos
                         cn3204 = New SqlClient.SqlConnection
                         cn3204.ConnectionString = Modulo.conection
                         cn3204.Open()
+                        Try
                         cmd3204 = New SqlClient.SqlCommand("INSERT INTO Detalle_ProductosPedido(No_Pedido, Codigo_Presentacion, Id_Producto, Producto, Cantidad, Porcentaje, TProducto, CantidadKG) VALUES (@Folio,@Codigo," & IProducto & ", @Producto," & CantidadIngredientesI & "," & Proporcion & ", '" & "INGREDIENTES" & "', " & CantidadMedidaI2 & ")", cn3204)
                         cmd3204.Parameters.AddWithValue("@Folio", LblFolio.Text)
                         cmd3204.Parameters.AddWithValue("@Codigo", TxtCodigo.Text)
                         cmd3204.Parameters.AddWithValue("@Producto", If(Producto, ""))
                         cmd3204.ExecuteNonQuery()
+                        Finally
                         cn3204.Close()
+                        End Try
                     End While
+                    Finally
                     cn2546.Close()
+                    End Try
                 Else
                     MsgBox("Este Producto ya esta en la lista", MsgBoxStyle.Information)
                 End If
+                Finally
                 cn2.Close()
+                End Try
             End If
         Else
             MsgBox("Algunos campos estan vacios", MsgBoxStyle.Information)
@@ -349,9 +379,9 @@ Partial Public Class FrmPedidos
 
             ' Totals are reduced by the values shown in the grid, which were formatted to at most
             ' five decimals.
-            lblLibras.Text -= Datos_Combo.CurrentRow.Cells(0).Value
-            lblCajas.Text -= Datos_Combo.CurrentRow.Cells(1).Value
-            lblPiezas.Text -= Datos_Combo.CurrentRow.Cells(2).Value
+            lblLibras.Text -= CDec("0" & Datos_Combo.CurrentRow.Cells(0).Value)
+            lblCajas.Text -= CDec("0" & Datos_Combo.CurrentRow.Cells(1).Value)
+            lblPiezas.Text -= CDec("0" & Datos_Combo.CurrentRow.Cells(2).Value)
 
             Datos_Combo.Rows.Remove(Datos_Combo.CurrentRow)
         End If
@@ -471,5 +501,7 @@ Partial Public Class FrmPedidos
             cn2.Close()
         End While
         cn.Close()
+        xs.Interactive = True
+        xs.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
     End Sub
 End Class
