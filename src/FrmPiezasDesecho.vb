@@ -220,7 +220,6 @@ Public Class FrmPiezasDesecho
 
             Dim cn9 As New SqlConnection
             cn9.ConnectionString = conection
-            cn9.Open()
             Dim cmd_consulta9 As New SqlCommand("INSERT INTO Piezas_DesechoProduccion(Id_PresentacionProduccion, Lote, Piezas, Libras, OrigenDesecho,  LibrasRestantes, Fecha,  Piezas_Restantes, Id_Producto, Producto, Motivo) VALUES (@IdPresentacion, @Lote, @Piezas, @Libras, 'PRODUCCION', @LibrasRestantes, @Fecha, @PiezasRestantes, @IdProducto, @Producto, @Motivo)", cn9)
             cmd_consulta9.Parameters.AddWithValue("@IdPresentacion", CInt(LblID.Text))
             cmd_consulta9.Parameters.AddWithValue("@Lote", LblBtachEnvasado.Text)
@@ -233,6 +232,7 @@ Public Class FrmPiezasDesecho
             cmd_consulta9.Parameters.AddWithValue("@IdProducto", FolioDespiece)
             cmd_consulta9.Parameters.AddWithValue("@Producto", ComboMaterial.Text)
             cmd_consulta9.Parameters.AddWithValue("@Motivo", TxtObservaciones.Text)
+            cn9.Open()
             cmd_consulta9.ExecuteNonQuery()
             cn9.Close()
 
@@ -321,11 +321,15 @@ Public Class FrmPiezasDesecho
         If TxtLibrasProducto.Text = "" Then
             TxtLibrasProducto.Text = "0"
         End If
+        Dim piezas As Decimal
+        If Not Decimal.TryParse(TxtCantidadProducto.Text, piezas) Then
+            Exit Sub
+        End If
         consultapresentacion()
         If UninadMedida = "LIBRAS" Then
-            TxtLibrasProducto.Text = PublicLibras * CDec(TxtCantidadProducto.Text)
+            TxtLibrasProducto.Text = PublicLibras * piezas
         ElseIf UninadMedida = "ONZAS" Then
-            TxtLibrasProducto.Text = (PublicLibras / 16) * CDec(TxtCantidadProducto.Text)
+            TxtLibrasProducto.Text = (PublicLibras / 16) * piezas
         End If
     End Sub
 
