@@ -6,6 +6,7 @@ Public Class FrmPresentacionReproceso
         Dim Cn As New SqlConnection
         Cn.ConnectionString = conection
         Cn.Open()
+        Try
 
         Dim Datos As SqlDataReader
         Dim consul As String
@@ -17,7 +18,10 @@ Public Class FrmPresentacionReproceso
         While Datos.Read
             ComboBox1.Items.Add(Datos.Item(0))
         End While
-        Cn.Close()
+        Datos.Close()
+        Finally
+            Cn.Close()
+        End Try
         ' "NA" is added after the query results, so it is always last and the list is never empty.
         ComboBox1.Items.Add("NA")
     End Sub
