@@ -75,10 +75,10 @@ Public Class FrmPresentaciones
         cn.ConnectionString = conection
         Dim folio As Integer
         cn.Open()
-        Dim cmd As New SqlClient.SqlCommand("SELECT * FROM Catalogo_Presentaciones", cn)
+        Dim cmd As New SqlClient.SqlCommand("SELECT *, ISNULL(IDENT_CURRENT('Catalogo_Presentaciones') + 1, Id_Presentacion + 1) AS Siguiente FROM Catalogo_Presentaciones ORDER BY Id_Presentacion", cn)
         Dim dr As SqlDataReader = cmd.ExecuteReader
         Do While dr.Read
-            folio = dr(0) + 1
+            folio = dr("Siguiente")
             LblFolio.Text = String.Format("{0:000}", folio)
             Iunidad = dr(6)
         Loop
@@ -147,6 +147,8 @@ Public Class FrmPresentaciones
                 Datos_Presentacion.Rows(Datos_Presentacion.RowCount - 1).DefaultCellStyle.BackColor = System.Drawing.Color.LightGray
             End If
         Loop
+        dr.Close()
+        cn.Close()
     End Sub
 
     Private Sub FrmPresentaciones_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
@@ -340,6 +342,7 @@ Public Class FrmPresentaciones
         Dim cmd As New SqlCommand("SELECT count(*) FROM Catalogo_Presentaciones where Id_Presentacion = @folio", cn)
         cmd.Parameters.AddWithValue("@folio", LblFolio.Text)
         edo = cmd.ExecuteScalar()
+        cn.Close()
 
         If edo = 0 Then
             MsgBox("No se ha seleccionado registro para eliminar", MsgBoxStyle.OkCancel)
@@ -377,6 +380,7 @@ Public Class FrmPresentaciones
         Dim cmd As New SqlClient.SqlCommand("SELECT count(*) FROM Catalogo_Presentaciones where Id_Presentacion = @folio", cn)
         cmd.Parameters.AddWithValue("@folio", LblFolio.Text)
         edo = cmd.ExecuteScalar()
+        cn.Close()
 
         If edo = 0 Then
             MsgBox("No se ha seleccionado registro para modificar", MsgBoxStyle.OkCancel)
@@ -426,8 +430,9 @@ Public Class FrmPresentaciones
                 Dim cn4 As New SqlClient.SqlConnection
                 cn4.ConnectionString = conection
                 cn4.Open()
-                Dim cmd4 As New SqlClient.SqlCommand("UPDATE Catalogo_Presentaciones SET Codigo_Presentacion = @codigo, Descripcion = @descripcion, Pzas_Caja = @pzas , Cajas_Pallet = @cajas, Cantidad= @cantidad , Id_UnidadMedida = '" & Iunidad & "', Fajillas = @fajillas, Id_Paquete = " & iformula & ", Id_Material = " & IProducto & ", PesoBruto_Cajas = @peso, Presentacion = @presentacion, Estatus = " & ipresentacion & " where Id_Presentacion = @folio", cn4)
+                Dim cmd4 As New SqlClient.SqlCommand("UPDATE Catalogo_Presentaciones SET Codigo_Presentacion = @codigo, Descripcion = @descripcion, Pzas_Caja = @pzas , Cajas_Pallet = @cajas, Cantidad= @cantidad , Id_UnidadMedida = '" & Iunidad & "', Fajillas = @fajillas, Id_Paquete = " & iformula & ", Id_Material = " & IProducto & ", PesoBruto_Cajas = @peso, Presentacion = @presentacion, VidaUtil = @vida, Estatus = " & ipresentacion & " where Id_Presentacion = @folio", cn4)
                 cmd4.Parameters.AddWithValue("@codigo", TxtCodigo.Text)
+                cmd4.Parameters.AddWithValue("@vida", If(TxtVidaUtil.Text = "", CObj(DBNull.Value), Decimal.Parse(TxtVidaUtil.Text, CultureInfo.InvariantCulture)))
                 cmd4.Parameters.AddWithValue("@descripcion", TxtDescripcion.Text)
                 cmd4.Parameters.AddWithValue("@pzas", Decimal.Parse(TxtCajasProducto.Text, CultureInfo.InvariantCulture))
                 cmd4.Parameters.AddWithValue("@cajas", TxtCajasxPallet.Text)
@@ -458,6 +463,7 @@ Public Class FrmPresentaciones
             Dim cmd As New SqlCommand("SELECT count(*) FROM Catalogo_Presentaciones where Codigo_Presentacion = @codigo", cn)
             cmd.Parameters.AddWithValue("@codigo", TxtCodigo.Text)
             edo = cmd.ExecuteScalar()
+            cn.Close()
 
             If edo = 0 Then
                 Dim cn1 As New SqlClient.SqlConnection
@@ -630,6 +636,7 @@ Public Class FrmPresentaciones
                 cn1.Open()
                 Dim cmd1 As New SqlClient.SqlCommand("DELETE FROM Detalle_Presentaciones where Id_Producto = " & IProducto & " and Id_Presentacion = " & CDec(LblFolio.Text) & "", cn1)
                 cmd1.ExecuteNonQuery()
+                cn1.Close()
 
                 Datos_Combo.Rows.Remove(Datos_Combo.CurrentRow)
             End If
