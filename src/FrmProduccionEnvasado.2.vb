@@ -168,6 +168,8 @@ Partial Public Class FrmProduccionEnvasado
 
             LblFolio.Text = String.Format("{0:0000}", Ifolio)
         End While
+        dr.Close()
+        conn.Close()
 
 
     End Sub
