@@ -26,6 +26,7 @@ Partial Public Class FrmProduccionEnvasado
         conexionMezcladora.ConnectionString = conection
 
         conexionMezcladora.Open()
+        Try
         Dim Comando As New SqlCommand
         ' Each flag is 1 when the step is done and 0 when it is missing. A SUM over a left join
         ' with no match is NULL, and NULL > 0 is not true. So a batch with no piece, avocado-lot
@@ -88,7 +89,9 @@ Partial Public Class FrmProduccionEnvasado
             Next
         End While
 
-        conexionMezcladora.Close()
+        Finally
+            conexionMezcladora.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -504,7 +507,7 @@ Partial Public Class FrmProduccionEnvasado
         Dtinillenado.CustomFormat = "HH:mm"
         DTFinllenado.CustomFormat = "HH:mm"
 
-        DTHInicio.ShowUpDown = True
+        Dtinillenado.ShowUpDown = True
         DTFinllenado.ShowUpDown = True
 
         Call formato_Presentaciones()
