@@ -283,6 +283,7 @@ Partial Public Class FrmProduccionEnvasado
             cmdSQL.ConnectionString = conection
 
             cmdSQL.Open()
+            Try
             ' Values are positional and must stay in the same order as the column list. The "/" in
             ' the date format becomes the current culture's date separator.
             Dim comando As New SqlCommand("INSERT INTO Produccion(Folio_Produccion, Fecha_Produccion,  Id_Reciba, Lote_Aguacate, Desecho_ProduccionKG, FrutaMaduraKG, FrutaMaduraLB, Pulpa_UtilizadaLB, Aguacate_UtilizadoLB, Merma_AguacateKG, Merma_AguacateLB, RendimientoCIngredientes,  RendimientoSIngredientes, Estatus_Paletizado, Tipo_Proceso, Id_Pedido) " &
@@ -292,7 +293,9 @@ Partial Public Class FrmProduccionEnvasado
 
             comando.ExecuteNonQuery()
 
-            cmdSQL.Close()
+            Finally
+                cmdSQL.Close()
+            End Try
 
             ' Runs only after the insert succeeds; if ExecuteNonQuery throws, the folio is not
             ' advanced.
