@@ -142,6 +142,7 @@ Partial Public Class FrmProduccionEnvasado
                 Dim SqlTc As New SqlCommand("SELECT count(*) FROM Detalle_LotificacionProductos where Id_LotificacionProducto in (SELECT Id_LotificacionProductos FROM Lotificacion_Productos where Id_DetallePresentacionesProduccion = " & Lotificacion & ")", ConPer)
                 Dim rsTc As Integer
                 rsTc = SqlTc.ExecuteScalar
+                ConPer.Close()
                 ' Deletion goes ahead only when both counts are zero: traceability here, then
                 ' reprocess. A row in either table blocks it.
                 If rsTc = 0 Then
@@ -157,6 +158,7 @@ Partial Public Class FrmProduccionEnvasado
                     Dim SqlTcMed As New SqlCommand("SELECT count(*) FROM Reproceso_Agregado where Id_presentacionproduccion = " & Lotificacion & "", ConPermed)
                     Dim rsTcmed As Integer
                     rsTcmed = SqlTcMed.ExecuteScalar
+                    ConPermed.Close()
                     If rsTcmed = 0 Then
                         'RETORNA si no se ha ejecutado ninguna accion sobre este batch en medidas, es decir no se selecciono nada para agregar
                         'RETURN LA VARIABLE rsTcmed 0 SI TODO ESTA DESCARCADO DE LA MEDIDA LOTIFICACIONES, BD Reproceso_Agregado
@@ -166,22 +168,28 @@ Partial Public Class FrmProduccionEnvasado
                         Dim SbatchPro As Integer = 0 'INICIAMOS VARIABLES PARA SELECCIONAR LOS DATOS DEL LOTE EN LA BD DE LotificacionProductos 
                         Dim SbatchFormula As Decimal = 0
                         Dim SMerma As Decimal = 0
+                        Dim cn As New SqlConnection  'EJECUTAMOS CONEXIÓN Y COMANDO DELETE PARA ELIMINAR UN REGISTRO 
+                        Dim Tr As SqlTransaction = Nothing
+                        Dim PulpaPrev As String = LblPulpaUTotal.Text
+                        Dim AguacatePrev As String = LblAguacateULB.Text
+                        Dim RenCPrev As String = LblRenCIng.Text
+                        Dim RenSPrev As String = LblRendSIng.Text
                         Try
 
 
-                            Dim cn As New SqlConnection  'EJECUTAMOS CONEXIÓN Y COMANDO DELETE PARA ELIMINAR UN REGISTRO 
                             cn.ConnectionString = conection
                             cn.Open()
+                            Tr = cn.BeginTransaction()
                             ' The child rows in Lotificacion_Productos and
                             ' Detalle_PresentacionesPiezas are deleted before the parent
-                            ' Detalle_PresentacionesProduccion row. The three deletes share no
-                            ' transaction, so if a later one fails the earlier ones stay and the
-                            ' Catch only shows the message.
-                            Dim Sql As New SqlCommand("DELETE FROM Lotificacion_Productos WHERE Id_detallepresentacionesproduccion = " & Lotificacion & "", cn)
+                            ' Detalle_PresentacionesProduccion row. The three deletes and the
+                            ' Produccion update share one transaction, which the Catch rolls
+                            ' back if any step fails.
+                            Dim Sql As New SqlCommand("DELETE FROM Lotificacion_Productos WHERE Id_detallepresentacionesproduccion = " & Lotificacion & "", cn, Tr)
                             Sql.ExecuteNonQuery()
-                            Sql = New SqlCommand("DELETE FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = " & Lotificacion & "", cn)
+                            Sql = New SqlCommand("DELETE FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = " & Lotificacion & "", cn, Tr)
                             Sql.ExecuteNonQuery()
-                            Sql = New SqlCommand("DELETE FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = " & Lotificacion & "", cn)
+                            Sql = New SqlCommand("DELETE FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = " & Lotificacion & "", cn, Tr)
                             Sql.ExecuteNonQuery()
 
                             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -252,14 +260,15 @@ Partial Public Class FrmProduccionEnvasado
                                & " Merma_AguacateLB = " & (0) & "," _
                                & " RendimientoCIngredientes = " & CDec(LblRenCIng.Text) & ", " _
                                 & "RendimientoSIngredientes = " & CDec(LblRendSIng.Text) & "" _
-                               & " where Folio_Produccion = @Folio", Cv)
+                               & " where Folio_Produccion = @Folio", cn, Tr)
                             Cm.Parameters.AddWithValue("@Folio", LblFolio.Text)
                             Cm.ExecuteNonQuery()
+                            Tr.Commit()
                             Cv.Close()
 
                             ' The grid row is removed only after all database steps succeed. On
-                            ' any exception it stays, and the totals labels may already be
-                            ' reduced.
+                            ' an exception before the commit it stays, and the totals labels are
+                            ' put back.
                             DatosPresentaciones.Rows.Remove(DatosPresentaciones.CurrentRow)
                             formato_Ingredientes()
                             formato_materiales()
@@ -270,7 +279,16 @@ Partial Public Class FrmProduccionEnvasado
                             consulta_Estatus_Mezcladora()
 
                         Catch ex As Exception
+                            If Tr IsNot Nothing AndAlso Tr.Connection IsNot Nothing Then
+                                Tr.Rollback()
+                                LblPulpaUTotal.Text = PulpaPrev
+                                LblAguacateULB.Text = AguacatePrev
+                                LblRenCIng.Text = RenCPrev
+                                LblRendSIng.Text = RenSPrev
+                            End If
                             MsgBox(ex.Message)
+                        Finally
+                            cn.Close()
                         End Try
 
 
@@ -397,6 +415,7 @@ Partial Public Class FrmProduccionEnvasado
                 pzasdisponibles = pzasdisponibles + readerEnvasadoP(2)
             End While
             readerEnvasadoP.Close()
+            EnvsadoP.Close()
 
             Dim Mostrar As New SqlConnection
             Mostrar.ConnectionString = conection
@@ -420,11 +439,13 @@ Partial Public Class FrmProduccionEnvasado
                 Mostraru.Open()
 
                 'almacenamos en la variable total1 todas las pzas restantes
-                Dim Mostrar_PiezaUt As New SqlCommand("SELECT  sum(librasenviadas)  FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = " & CInt(LblIDMezcladora.Text) & " group by Presentacion ORDER BY Presentacion DESC", Mostraru)
+                Dim Mostrar_PiezaUt As New SqlCommand("SELECT  Presentacion, sum(librasenviadas)  FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = " & CInt(LblIDMezcladora.Text) & " group by Presentacion ORDER BY Presentacion DESC", Mostraru)
                 Dim readerUtilizados As SqlDataReader
                 readerUtilizados = Mostrar_PiezaUt.ExecuteReader()
                 While readerUtilizados.Read()
-                    Resumen_Piezas.Rows(cont).Cells(3).Value = readerUtilizados(0)
+                    For Each filaRes As DataGridViewRow In Resumen_Piezas.Rows
+                        If Convert.ToString(filaRes.Cells(1).Value) = Convert.ToString(readerUtilizados(0)) Then filaRes.Cells(3).Value = readerUtilizados(1)
+                    Next
                     cont += 1
                 End While
                 Mostraru.Close()
