@@ -275,12 +275,12 @@ Partial Public Class FrmProduccionEnvasado
                     inicio = e.RowIndex
                     IDdetallePresentaciones = DatosPresentaciones(0, DatosPresentaciones.CurrentRow.Index).Value.ToString()
                     ' Pcantidad is an Integer, so typed pounds are rounded to even: 2.5 becomes 2
-                    ' and 3.5 becomes 4. Non-numeric text throws, and the outer Catch drops the
-                    ' edit.
+                    ' and 3.5 becomes 4. Non-numeric text throws, and the outer Catch reports the
+                    ' error.
                     Pcantidad = DatosPresentaciones(e.ColumnIndex, DatosPresentaciones.CurrentRow.Index).Value.ToString()
                     Try
 
-                        Dim con As New SqlClient.SqlConnection
+                        Using con As New SqlClient.SqlConnection
                         con.ConnectionString = conection
                         con.Open()
 
@@ -288,8 +288,8 @@ Partial Public Class FrmProduccionEnvasado
                         ' Detalle_PresentacionesProduccion must keep their positions.
                         Dim comando As New SqlClient.SqlCommand(" select * from Detalle_PresentacionesProduccion where Id_DetallePresentacionProduccion = '" & IDdetallePresentaciones & "' ", con)
                         Dim registro As SqlClient.SqlDataReader
-                        ' If this read fails, the Catch below leaves all four values at 0 and the
-                        ' update still runs, writing a Merma equal to the adjustment.
+                        ' If this read fails, the Catch below reports the error and leaves without
+                        ' running the update.
                         registro = comando.ExecuteReader
 
                         While registro.Read
@@ -298,8 +298,10 @@ Partial Public Class FrmProduccionEnvasado
                             librasnetas = registro(9)
                             Merma = registro(11)
                         End While
+                        End Using
                     Catch ex As Exception
-
+                        MessageBox.Show("No se pudo leer el detalle de la presentación: " & ex.Message)
+                        Exit Sub
                     End Try
 
                     ' Example: column 7 = 100, column 10 = 95, column 9 = 90, column 11 = 4 and an
@@ -309,7 +311,7 @@ Partial Public Class FrmProduccionEnvasado
                     total = total - librasnetas + Merma
                     ajuste = nuevacantidad - total
 
-                    Dim cnn As New SqlClient.SqlConnection
+                    Using cnn As New SqlClient.SqlConnection
                     cnn.ConnectionString = conection
                     cnn.Open()
 
@@ -317,13 +319,14 @@ Partial Public Class FrmProduccionEnvasado
                     ' replaces Merma.
                     Dim cmd As New SqlClient.SqlCommand(" update Detalle_PresentacionesProduccion set AjusteAguacate = '" & Pcantidad & "', Merma = '" & ajuste & "'  where Id_DetallePresentacionProduccion = '" & IDdetallePresentaciones & "' ", cnn)
                     cmd.ExecuteNonQuery()
+                    End Using
                     consulta_presentaciones()
                     consulta_Estatus_Mezcladora()
                 End If
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show("No se pudo guardar el ajuste: " & ex.Message)
         End Try
     End Sub
 
