@@ -15,16 +15,16 @@ Partial Public Class FrmReciba2
 
 
         If DatosReciba.RowCount > 0 Then
-            ' The kg text is converted to a number for this comparison, so blank or non-numeric
-            ' text throws instead of reaching the message box.
-            If TxtKgsRecibidos.Text <> 0 And CmbCamara.Text <> "" And CmbTFruta.Text <> "" Then
+            ' Blank kg text reaches the message box. Other text is converted to a number for this
+            ' comparison, so non-numeric text throws.
+            If TxtKgsRecibidos.Text <> "" AndAlso TxtKgsRecibidos.Text <> 0 And CmbCamara.Text <> "" And CmbTFruta.Text <> "" Then
                 Dim LoteFolio As String = ""
                 Dim digitos As Integer = 0
                 FechaRec = FechaReciba.Text
 
                 'SE INGRESA EL GRANO AGUACATE HASS PARA OBTENER EL ID EN UN SELECT
                 Producto = "AGUACATE HASS"
-                Dim conexionProd As New SqlConnection
+                Using conexionProd As New SqlConnection
                 Dim comandoProd As SqlCommand
                 Dim drProd As SqlDataReader
                 conexionProd.ConnectionString = conection
@@ -38,9 +38,10 @@ Partial Public Class FrmReciba2
                     IProducto = drProd.Item(0)
                 Loop
                 conexionProd.Close()
+                End Using
 
                 'se obtiene el folio para los lotes 
-                Dim conexion As New SqlConnection
+                Using conexion As New SqlConnection
                 Dim comando As SqlCommand
                 Dim dt As SqlDataReader
                 conexion.ConnectionString = conection
@@ -54,6 +55,7 @@ Partial Public Class FrmReciba2
                     LoteFolio = dt.Item(2)
                 Loop
                 conexion.Close()
+                End Using
                 'se valida si lote es igual a null
                 If LoteFolio <> "" Then
                     If CheckCaja.Checked = False Then
@@ -82,6 +84,10 @@ Partial Public Class FrmReciba2
                 ' negative differences.
                 Inicial = DTHInicio.Value.ToLongTimeString
                 Final = DTHFin.Value.ToLongTimeString
+                If Inicial = Final Then
+                    MsgBox("informacion incompleta, favor de verificar", MsgBoxStyle.Critical)
+                    Exit Sub
+                End If
                 Dim diferencia As Integer
 
                 'en horas 
@@ -95,9 +101,8 @@ Partial Public Class FrmReciba2
                 segundos = segundos Mod 60
                 ' TimeVac joins whole minutes and leftover seconds with a dot, so it is not
                 ' decimal minutes. For example, 12 min 45 s gives "12.45" and 12 min 5 s gives
-                ' "12.5". It is also the divisor of the washing rate (500 kg over "12.45" is about
-                ' 40.16). Equal start and end times make that division fail before anything is
-                ' saved.
+                ' "12.5". The washing rate divides by the elapsed minutes instead (500 kg over
+                ' 12 min 45 s is about 39.22). Equal start and end times are rejected above.
                 TimeVac = Minutos & "." & segundos
                 minutosacum = Minutos + minutosacum
 
@@ -110,13 +115,18 @@ Partial Public Class FrmReciba2
 
 
                 'ritmo de lavado: kgs recibidos entre el tiempo de vaciado
-                Dim op As Decimal = Convert.ToDouble(CDec(TxtKgsRecibidos.Text)) / TimeVac
+                Dim op As Decimal = Convert.ToDouble(CDec(TxtKgsRecibidos.Text)) / (DateDiff(DateInterval.Second, Inicial, Final, FirstDayOfWeek.Sunday) / 60)
                 'Esta es la validacion que pondria en mi caso para convertir los valores de la hora a Decimal
                 Dim HoraFin As Decimal = CDec(horas & Minutos & "." & segundos)
 
                 'SE AGREGAN LOS DATOS EN GRID DE BINS DE PROCESO HORARIO Y SE INTRODUCEN EN LA BASE 
 
-                DatosBinsProceso.Rows.Add(LoteFolio2, TxtKgsRecibidos.Text, CmbCamara.Text, CmbTFruta.Text, CmbCaracterizacion.Text, TxtDcorte.Text, TxtDFrio.Text, DTHInicio.Text, DTHFin.Text, TimeVac)
+                Dim prevTotalProceso As String = LblTotalProceso.Text
+                Dim prevKgsDif As String = LblKgsDif.Text
+                Dim prevRendimiento As String = LblRendimiento.Text
+                Dim filaBin As Integer = -1
+                Try
+                filaBin = DatosBinsProceso.Rows.Add(LoteFolio2, TxtKgsRecibidos.Text, CmbCamara.Text, CmbTFruta.Text, CmbCaracterizacion.Text, TxtDcorte.Text, TxtDFrio.Text, DTHInicio.Text, DTHFin.Text, TimeVac)
                 'sumatoria de kgs recibidos + total acumulado y rendimiento del lote
                 LblTotalProceso.Text = Format(CDec(TxtKgsRecibidos.Text) + CDec(LblTotalProceso.Text), "#.0000")
                 ' This must run after the process total above is updated, since it reads that
@@ -129,15 +139,16 @@ Partial Public Class FrmReciba2
                 LblRendimiento.Text = Format(CDec(LblRendimiento.Text), "#.0000")
 
                 ' The grid row and labels are already changed here. If this insert or the update
-                ' below throws, they stay changed. An insert that succeeds followed by a failed
-                ' update leaves the bin saved without the new lot totals.
-                Dim conexion1 As New SqlConnection()
+                ' below throws, they are put back. The insert is committed only after the update
+                ' succeeds.
+                Using conexion1 As New SqlConnection()
                 Dim comando1 As SqlCommand
                 conexion1.ConnectionString = conection
                 conexion1.Open()
+                Dim transaccion As SqlTransaction = conexion1.BeginTransaction()
                 ' Kgs_Bin and kgs_Restantes both get the received weight, so a new bin starts with
                 ' nothing used. The other quantity columns start at 0.
-                comando1 = New SqlCommand("INSERT INTO Detalle_RecibaBinsProceso(Id_Reciba, Id_BinProceso, Kgs_Bin, Kgs_Maduros, Kgs_Deshidratacion, Porcen_Deshidratacion, Estatus, Estatus2, Camara, Desecho, Basura, Verdes, Muestra, TotalLibras, TipoFruta, Caracterizacion, DiasCorte, DiasFrio, kgs_Restantes, Hora_IniVaciado, Hora_FinVaciado, Tiempo_acumulado, Ritmo_Lavado) VALUES (@IdReciba, @IdBinProceso, @KgsBin, " & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ", @Camara, " & 0 & "," & 0 & "," & 0 & "," & 0 & ", " & 0 & ", @TipoFruta, @Caracterizacion, @DiasCorte, @DiasFrio, @KgsRestantes, @HoraIni, @HoraFin, @TiempoAcumulado, @RitmoLavado)", conexion1)
+                comando1 = New SqlCommand("INSERT INTO Detalle_RecibaBinsProceso(Id_Reciba, Id_BinProceso, Kgs_Bin, Kgs_Maduros, Kgs_Deshidratacion, Porcen_Deshidratacion, Estatus, Estatus2, Camara, Desecho, Basura, Verdes, Muestra, TotalLibras, TipoFruta, Caracterizacion, DiasCorte, DiasFrio, kgs_Restantes, Hora_IniVaciado, Hora_FinVaciado, Tiempo_acumulado, Ritmo_Lavado) VALUES (@IdReciba, @IdBinProceso, @KgsBin, " & 0 & "," & 0 & "," & 0 & "," & 0 & "," & 0 & ", @Camara, " & 0 & "," & 0 & "," & 0 & "," & 0 & ", " & 0 & ", @TipoFruta, @Caracterizacion, @DiasCorte, @DiasFrio, @KgsRestantes, @HoraIni, @HoraFin, @TiempoAcumulado, @RitmoLavado)", conexion1, transaccion)
                 comando1.Parameters.AddWithValue("@IdReciba", LblFolio.Text)
                 comando1.Parameters.AddWithValue("@IdBinProceso", LoteFolio2)
                 comando1.Parameters.AddWithValue("@KgsBin", TxtKgsRecibidos.Text)
@@ -152,10 +163,9 @@ Partial Public Class FrmReciba2
                 comando1.Parameters.AddWithValue("@TiempoAcumulado", TimeVac)
                 comando1.Parameters.AddWithValue("@RitmoLavado", CStr(op))
                 comando1.ExecuteNonQuery()
-                conexion1.Close()
 
 
-                Dim conexion2 As New SqlConnection()
+                Using conexion2 As New SqlConnection()
                 Dim comando2 As SqlCommand
                 conexion2.ConnectionString = conection
                 conexion2.Open()
@@ -171,6 +181,18 @@ Partial Public Class FrmReciba2
                 comando2.Parameters.AddWithValue("@IdReciba", CInt(LblFolio.Text))
                 comando2.ExecuteNonQuery()
                 conexion2.Close()
+                End Using
+                transaccion.Commit()
+                conexion1.Close()
+                End Using
+                Catch
+                    If filaBin >= 0 Then DatosBinsProceso.Rows.RemoveAt(filaBin)
+                    LblTotalProceso.Text = prevTotalProceso
+                    LblKgsDif.Text = prevKgsDif
+                    LblRendimiento.Text = prevRendimiento
+                    minutosacum -= DateDiff(DateInterval.Minute, Inicial, Final, FirstDayOfWeek.Sunday)
+                    Throw
+                End Try
 
                 ' This is reached only when both writes succeed.
                 Call FrmListadoRecepcion.consulta_RecibaAvo()
