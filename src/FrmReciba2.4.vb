@@ -102,6 +102,8 @@ Partial Public Class FrmReciba2
         While dr5.Read()
             TotalBin = dr5(0)
         End While
+        dr5.Close()
+        cn5.Close()
         Dim cn6 As New SqlClient.SqlConnection
         Dim cmd6 As SqlClient.SqlCommand
         Dim dr6 As SqlClient.SqlDataReader
