@@ -24,7 +24,7 @@ Partial Public Class FrmReciba2
             ' 998.5 gives 1.5. The "#.0000" format drops the leading zero, so 0.5 shows as
             ' ".5000", which CDec still reads back.
             lblDifTickets.Text = Convert.ToDouble(CDec(TxtPesoRecibido.Text)) - Format(CDec(LblTotalLote.Text), "#.0000")
-            Dim SqlRecibidodif As New SqlClient.SqlConnection
+            Using SqlRecibidodif As New SqlClient.SqlConnection
             SqlRecibidodif.ConnectionString = conection
             SqlRecibidodif.Open()
             Dim sqlRB As New SqlClient.SqlCommand("UPDATE Reciba SET  DiferenciaTicket = @difTicket, PesoRecibido = @pesoRecibido,  Kgs_Verdes_REC = @kgsVerdes where Id_Reciba = @idReciba", SqlRecibidodif)
@@ -37,7 +37,7 @@ Partial Public Class FrmReciba2
             ' after the connection is already open.
             sqlRB.Parameters.AddWithValue("@idReciba", CInt(LblFolio.Text))
             sqlRB.ExecuteNonQuery()
-            SqlRecibidodif.Close()
+            End Using
             FrmListadoRecepcion.consulta_RecibaAvo()
         End If
     End Sub
@@ -141,7 +141,7 @@ Partial Public Class FrmReciba2
             ' The difference is usable pounds minus the process total. Example: 950 - 940 gives
             ' 10.
             LblKgsDif.Text = Format(CDec(LblAprovechados.Text) - CDec(LblTotalProceso.Text), "#.0000")
-            Dim SqlRecibidoprocde As New SqlClient.SqlConnection
+            Using SqlRecibidoprocde As New SqlClient.SqlConnection
             SqlRecibidoprocde.ConnectionString = conection
             SqlRecibidoprocde.Open()
             ' This UPDATE and its parameters are repeated in TxtNoAptosKG_TextChanged. Both must
@@ -155,7 +155,7 @@ Partial Public Class FrmReciba2
             sqlRB.Parameters.AddWithValue("@kgsDif", LblKgsDif.Text)
             sqlRB.Parameters.AddWithValue("@idReciba", CInt(LblFolio.Text))
             sqlRB.ExecuteNonQuery()
-            SqlRecibidoprocde.Close()
+            End Using
             FrmListadoRecepcion.consulta_RecibaAvo()
         End If
 
@@ -189,7 +189,7 @@ Partial Public Class FrmReciba2
         If CDec(LblTotalLote.Text) <> 0 Then
             LblAprovechados.Text = Format(CDec(LblTotalLote.Text) - CDec(TxtDesecho.Text) - CDec(TxtNoAptos.Text), "#.0000")
             LblKgsDif.Text = Format(CDec(LblAprovechados.Text) - CDec(LblTotalProceso.Text), "#.0000")
-            Dim SqlProcDev As New SqlClient.SqlConnection
+            Using SqlProcDev As New SqlClient.SqlConnection
             SqlProcDev.ConnectionString = conection
             SqlProcDev.Open()
             Dim sqlRB As New SqlClient.SqlCommand("UPDATE Reciba SET  Kgs_Recibidos_REC = @kgsRecibidos, Kgs_Devolucion_REC = @kgsDevolucion,  Kgs_Verdes_REC = @kgsVerdes, Kgs_Desecho_REC = @kgsDesecho,  Kgs_Rendimiento_REC = @kgsRendimiento, Kgs_Dif_REC = @kgsDif where Id_Reciba=@idReciba", SqlProcDev)
@@ -201,7 +201,7 @@ Partial Public Class FrmReciba2
             sqlRB.Parameters.AddWithValue("@kgsDif", LblKgsDif.Text)
             sqlRB.Parameters.AddWithValue("@idReciba", CInt(LblFolio.Text))
             sqlRB.ExecuteNonQuery()
-            SqlProcDev.Close()
+            End Using
             FrmListadoRecepcion.consulta_RecibaAvo()
         End If
 
@@ -297,7 +297,7 @@ Partial Public Class FrmReciba2
             'Obtenemos el total de kilos verdes
             If (DatosReciba.RowCount > 0) Then
                 'insertamos
-                Dim SqlConn As New SqlClient.SqlConnection
+                Using SqlConn As New SqlClient.SqlConnection
                 SqlConn.ConnectionString = conection
                 SqlConn.Open()
 
@@ -311,7 +311,7 @@ Partial Public Class FrmReciba2
                 sqlComm.Parameters.AddWithValue("@horaFin", HoraFin)
                 sqlComm.Parameters.AddWithValue("@fecha", fechaViajeReciba)
                 sqlComm.ExecuteNonQuery()
-                SqlConn.Close()
+                End Using
                 ' Reloading refreshes the grid and sets TxtNoViaje to the next free number.
                 MostrarViajesReciba()
             Else
