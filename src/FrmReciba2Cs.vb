@@ -81,6 +81,7 @@ Partial Public Class FrmReciba2
         Dim LtIdentificacion As New SqlConnection
         LtIdentificacion.ConnectionString = conection
         LtIdentificacion.Open()
+        Try
         ' SELECT * is read by position below, so adding or reordering columns in Reciba shifts
         ' every Item index. A DBNull in any of those columns makes its assignment throw.
         Dim laIdentificación As New SqlCommand("SELECT * FROM Reciba WHERE Id_Reciba = @IdReciba", LtIdentificacion)
@@ -101,9 +102,12 @@ Partial Public Class FrmReciba2
             percala5 = dataIdentificación.Item(27)
             Organico = dataIdentificación.Item(32)
         End While
-        LtIdentificacion.Close()
+        Finally
+            LtIdentificacion.Close()
+        End Try
         'multibins
 
+        If DatosBinsProceso.CurrentRow IsNot Nothing Then
         Dim cadena As String
         ' Reads the first column of the selected grid row and keeps the text before the first "-",
         ' so "12 - A" gives "12". A value without "-" makes Substring throw.
@@ -113,6 +117,7 @@ Partial Public Class FrmReciba2
         Dim LtBinProceso As New SqlConnection
         LtBinProceso.ConnectionString = conection
         LtBinProceso.Open()
+        Try
         Dim laBinProceso As New SqlCommand("SELECT * FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso  = @IdBinProceso", LtBinProceso)
         laBinProceso.Parameters.AddWithValue("@IdBinProceso", cadena)
         Dim dataBinProceso As SqlDataReader = laBinProceso.ExecuteReader()
@@ -124,18 +129,24 @@ Partial Public Class FrmReciba2
             Contador = dataBinProceso.Item(17)
             Bin2 = dataBinProceso.Item(18)
         End While
-        LtBinProceso.Close()
+        Finally
+            LtBinProceso.Close()
+        End Try
+        End If
 
         Dim LtProveedores As New SqlConnection
         LtProveedores.ConnectionString = conection
         LtProveedores.Open()
+        Try
         ' IdProveedor is 0 when no Reciba row matched, and then NombreProveedor stays empty.
         Dim laProveedores As New SqlCommand("SELECT * FROM Catalogo_Proveedores WHERE Id_Proveedor  = " & IdProveedor & "", LtProveedores)
         Dim dataProveedores As SqlDataReader = laProveedores.ExecuteReader()
         While dataProveedores.Read()
             NombreProveedor = dataProveedores.Item(1).ToString
         End While
-        LtProveedores.Close()
+        Finally
+            LtProveedores.Close()
+        End Try
         ' The body starts at row 10, overriding the starting value of 9.
         Fila = 10
         'SGCI V2
