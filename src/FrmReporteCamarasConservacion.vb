@@ -77,6 +77,7 @@ Public Class FrmReporteCamarasConservacion
         Dim con As New SqlConnection
         con.ConnectionString = conection
         con.Open()
+        Try
         ' Only reprocessed lots of this type that still have pounds remaining are listed.
         Dim consulta As New SqlCommand("select * from reproceso R inner join Detalle_PresentacionesProduccion  DPP  on R.Id_PresentacionProduccion = DPP.Id_DetallePresentacionProduccion inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula where librasrestantes > " & 0 & "  and tipo_Reproceso = 'REPROCESO ENV. A CAMARAS'", con)
         Dim dr As SqlDataReader
@@ -97,13 +98,16 @@ Public Class FrmReporteCamarasConservacion
             xlHoja1.Cells(Fila, 10) = dr("Producto")
             Fila += 1
         End While
+        Finally
         con.Close()
+        End Try
         '***************************************************************************************
         '*************************************************************************************
         Dim var = 0
         Dim conulta0 As New SqlConnection
         conulta0.ConnectionString = conection
         conulta0.Open()
+        Try
         Dim Consulta11 As New SqlCommand("select * from Piezas_Sobrantes PS inner join Envazado_Lotes   EL  on Ps.Id_Envasado  = EL.Pzas_Sobrantes  inner join Detalle_PresentacionesProduccion  DPP on EL.Id_PresentacionProduccion  = DPP.Id_DetallePresentacionProduccion inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula where ps.libras_sobrantes > " & 0 & "" & "", conulta0)
         Dim Leer2 As SqlDataReader
         Dim contador As Integer
@@ -128,13 +132,16 @@ Public Class FrmReporteCamarasConservacion
             xlHoja1.Cells(Fila, 9) = Leer2("Piezas_Sobrantes")
             Fila += 1
         End While
+        Finally
         conulta0.Close()
+        End Try
 
         '****************************************************************************
         '*********************************************************************
         Dim cone As New SqlConnection
         cone.ConnectionString = conection
         cone.Open()
+        Try
         ' Pulp rows have no formula or presentation, so fixed text fills those columns and
         ' Id_Produccion goes in the lot column.
         Dim Consult As New SqlCommand("select * from reproceso_Pulpa a where libras_restantes > " & 0 & "" & "", cone)
@@ -154,7 +161,9 @@ Public Class FrmReporteCamarasConservacion
 
             Fila += 1
         End While
+        Finally
         cone.Close()
+        End Try
     End Sub
 
     Private Sub FrmReporteCamarasConservacion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
