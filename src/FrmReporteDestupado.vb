@@ -361,6 +361,7 @@ Public Class FrmReporteDestupado
                     Hoja2.Range(Hoja2.Cells(fila, 1), Hoja2.Cells(fila, 16)).HorizontalAlignment = Microsoft.Office.Interop.Excel.Constants.xlCenter
 
                 End While
+                _ConexionCAI2.Close()
 
                 ' The grand totals row follows the last lot's returns row, with one blank row
                 ' between them.
