@@ -41,6 +41,7 @@ Public Class FrmReporteEstatusCaptura
         ' User input to Excel stays blocked until the end of this handler turns Interactive back
         ' on.
         objAppExcel.Interactive = False
+        Try
         objLibro = objAppExcel.Workbooks.Add
         objHoja = objLibro.Worksheets.Add()
         Dim regla1 As Excel.FormatCondition
@@ -115,7 +116,8 @@ Microsoft.Office.Interop.Excel.XlFormatConditionOperator.xlEqual, "Ok")
         ' SqlDbType.Date drops the time, and BETWEEN includes both the first and last day.
         comando.Parameters.Add("@fechainicio", SqlDbType.Date).Value = fechainicio.Date
         comando.Parameters.Add("@fechafin", SqlDbType.Date).Value = fechafin.Date
-        Dim registros As SqlDataReader
+        Dim registros As SqlDataReader = Nothing
+        Try
         registros = comando.ExecuteReader
 
         While registros.Read()
@@ -135,7 +137,10 @@ Microsoft.Office.Interop.Excel.XlFormatConditionOperator.xlEqual, "Ok")
             objHoja.Cells(fila, 12) = registros.Item(11)
             fila = fila + 1
         End While
-        cn.Close()
+        Finally
+            If registros IsNot Nothing Then registros.Close()
+            cn.Close()
+        End Try
 
         ' With no rows, fila - 1 is 1, so this and the border range cover only the header.
         objHoja.Range(objHoja.Cells(1, 3), objHoja.Cells(fila - 1, 4)).Columns.AutoFit()
@@ -147,8 +152,10 @@ Microsoft.Office.Interop.Excel.XlFormatConditionOperator.xlEqual, "Ok")
         objHoja.Range(objHoja.Cells(2, 1), objHoja.Cells(fila - 1, 2)).HorizontalAlignment = Microsoft.Office.Interop.Excel.XlHAlign.xlHAlignCenter
         objHoja.Range(objHoja.Cells(2, 6), objHoja.Cells(fila - 1, 12)).HorizontalAlignment = Microsoft.Office.Interop.Excel.XlHAlign.xlHAlignCenter
 
-        objAppExcel.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
-        objAppExcel.Interactive = True
+        Finally
+            objAppExcel.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+            objAppExcel.Interactive = True
+        End Try
     End Sub
 
     Private Sub BtnCancelar_Click(sender As Object, e As EventArgs) Handles BtnCancelar.Click
