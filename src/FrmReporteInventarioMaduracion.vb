@@ -21,7 +21,7 @@ Public Class FrmReporteInventarioMaduracion
     ''' </summary>
     Private Sub BtnAceptar_Click(sender As Object, e As EventArgs) Handles BtnAceptar.Click
 
-        Dim DTAlta As System.Data.SqlClient.SqlDataReader
+        Dim DTAlta As System.Data.SqlClient.SqlDataReader = Nothing
         Dim DTAlta0 As System.Data.SqlClient.SqlDataReader
         Dim FechaReciba As Date
         Dim x As Integer
@@ -33,6 +33,7 @@ Public Class FrmReporteInventarioMaduracion
         Sql = New System.Data.SqlClient.SqlConnection
         Sql.ConnectionString = conection
         Sql.Open()
+        Try
 
         Dim xlapp As Microsoft.Office.Interop.Excel.Application
         xlapp = New Microsoft.Office.Interop.Excel.Application
@@ -252,9 +253,12 @@ Public Class FrmReporteInventarioMaduracion
         xlapp.SendKeys("{NUMLOCK}")
         xlapp.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
         xlapp.Interactive = True
-        ' The connection closes only at the end. Any exception above leaves it open, along with
-        ' the visible Excel instance.
+        Finally
+        ' The connection and reader close at the end, also when an exception is raised above.
+        ' The visible Excel instance stays open.
+        If DTAlta IsNot Nothing Then DTAlta.Close()
         Sql.Close()
+        End Try
 
     End Sub
 
