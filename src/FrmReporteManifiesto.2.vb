@@ -110,9 +110,9 @@ Partial Public Class FrmReporteManifiesto
             Facturas = Facturas & ", " & data("Num_Pedido")
         End While
         conexion.Close()
-        ' Drops the leading ", " that the loop puts before every order number. This needs at least
-        ' one row; on an empty string, Remove throws.
-        Facturas = Facturas.Remove(0, 2)
+        ' Drops the leading ", " that the loop puts before every order number. With no rows the
+        ' string stays empty.
+        If Facturas <> "" Then Facturas = Facturas.Remove(0, 2)
         cont = 9
         Hoja.Cells(cont, 2).Font.Name = "Calibri"
         Hoja.Cells(cont, 2) = "Llenar la información solicitada cada vez que se complete el producto solicitado en la orden de compra."
@@ -272,6 +272,7 @@ Partial Public Class FrmReporteManifiesto
             Dim Cmd_Pedido As New SqlClient.SqlCommand("select isnull(Id_Pedido,'NULL') from Pallets_Lote where No_Pallet=@pallet", Conn)
             Cmd_Pedido.Parameters.AddWithValue("@pallet", LECTOR2("Id_Pallet").ToString)
             Dim PedidoP As String = Cmd_Pedido.ExecuteScalar
+            If PedidoP Is Nothing Then PedidoP = "NULL"
             Dim Cmd_NPedido As New SqlClient.SqlCommand("select isnull(Num_Pedido,'') from Pedidos where id_Pedido=" & PedidoP, Conn)
             Dim PedidoTxt As String = Cmd_NPedido.ExecuteScalar
             Conn.Close()
@@ -394,6 +395,7 @@ Partial Public Class FrmReporteManifiesto
                     Connpz.ConnectionString = conection
                     Connpz.Open()
                     Cmdpz = New SqlClient.SqlCommand("SELECT * from Catalogo_UnidadMedida where Id_UnidadMedida =" & Medida & "", Connpz)
+                    UnidMed = ""
                     Datapz = Cmdpz.ExecuteReader
                     While Datapz.Read
                         UnidMed = Datapz.Item(1)
@@ -530,6 +532,7 @@ Partial Public Class FrmReporteManifiesto
                         TotalPiezas = Piezas + TotalPiezas
 
                         'Cálculo de Peso según la medida
+                        cadPeso = 0
                         If UnidMed = "LIBRAS" Then
                             ' Pounds: pieces times the per-piece figure from column 5 of
                             ' Catalogo_Presentaciones.
@@ -552,7 +555,7 @@ Partial Public Class FrmReporteManifiesto
                         If Caja_Combinada = 0 Then
                             Hoja.Cells(cont, 13) = "NO"
                             Hoja.Range(Hoja.Cells(cont, 14), Hoja.Cells(cont, 15)).Borders(Excel.XlBordersIndex.xlDiagonalUp).LineStyle = Excel.XlLineStyle.xlContinuous
-                        ElseIf Caja_Combinada = 1 Then
+                        ElseIf Caja_Combinada > 0 Then
                             Hoja.Cells(cont, 13) = "SI"
                             ' A combined-box row is made taller for its lot list and counts one
                             ' extra row against the page budget.
@@ -631,7 +634,7 @@ Partial Public Class FrmReporteManifiesto
                     While DataMixtosPrin.Read
                         Dim Num_Celda As Integer = cont
                         ' A MIX box prints one row per piece it holds. Its box count is written
-                        ' once, in column G merged over those rows.
+                        ' once, in column H merged over those rows.
                         Dim Caja_Mixta As Integer = DataMixtosPrin.Item("Id_CajaPallet")
                         Dim ConMixtosDet As New SqlClient.SqlConnection
                         Dim ComMixtosDet As SqlClient.SqlCommand
@@ -643,6 +646,7 @@ Partial Public Class FrmReporteManifiesto
                         DataMixtosDet = ComMixtosDet.ExecuteReader
                         While DataMixtosDet.Read
                             'Cálculo de Peso según la medida
+                            cadPeso = 0
                             If DataMixtosDet("Unidad_Medida") = "LIBRAS" Then
                                 ' Same pound/ounce rule as for single-presentation lots, using
                                 ' Cantidad as the per-piece figure.
@@ -669,9 +673,9 @@ Partial Public Class FrmReporteManifiesto
                             TotalPeso = TotalPeso + cadPeso
                         End While
                         ConMixtosDet.Close()
-                        Hoja.Range("G" & Num_Celda & ":G" & cont - 1).Merge()
-                        Hoja.Range("G" & Num_Celda & ":G" & cont - 1).Value = DataMixtosPrin("No_Caja")
-                        Hoja.Range("G" & Num_Celda & ":G" & cont - 1).VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
+                        Hoja.Range("H" & Num_Celda & ":H" & cont - 1).Merge()
+                        Hoja.Range("H" & Num_Celda & ":H" & cont - 1).Value = DataMixtosPrin("No_Caja")
+                        Hoja.Range("H" & Num_Celda & ":H" & cont - 1).VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
                         Hoja.Range("M" & Num_Celda & ":N" & cont - 1).Merge()
                         Hoja.Range("M" & Num_Celda & ":N" & cont - 1).Borders(Excel.XlBordersIndex.xlDiagonalUp).LineStyle = Excel.XlLineStyle.xlContinuous
                         ' The box count is added once per MIX box, not once per piece row.
