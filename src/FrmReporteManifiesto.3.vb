@@ -358,12 +358,13 @@ Partial Public Class FrmReporteManifiesto
             Consulta_aguacate.ConnectionString = conection
             Consulta_aguacate.Open()
             ' Existe holds the presentation's id_paquete and is used here as the formula id.
-            ' PesoLibralote is not reset per presentation, so a formula with no AGUACATE HASS row
-            ' reuses the previous percentage, or 0 on the first row.
+            ' PesoLibralote is reset per presentation, so a formula with no AGUACATE HASS row
+            ' gives 0.
             Dim Consulta_pg As New SqlCommand(" SELECT * from Detalle_Formulas DF inner join catalogo_productos CP ON DF.Id_Producto = CP.Id_Producto where DF.Id_Formula = @Id_Formula and CP.Nombre_Producto = 'AGUACATE HASS'", Consulta_aguacate)
             Consulta_pg.Parameters.AddWithValue("@Id_Formula", Existe)
             Dim Find_pg As SqlDataReader
             Find_pg = Consulta_pg.ExecuteReader
+            PesoLibralote = 0
             While Find_pg.Read
                 PesoLibralote = Find_pg("Cantidad_Producto")
             End While
@@ -372,11 +373,11 @@ Partial Public Class FrmReporteManifiesto
 
             'UNIDADES  NETO
 
+            Total_Peso_Neto = 0
             If NombreUnidadMedida = "LB" Then
                 ' The ordered quantity is divided by the per-piece weight to get pieces, e.g. 1200
                 ' / 2 LB = 600. Total_Peso_Neto is an Integer, so the formatted string is
-                ' converted back and rounded. A unit other than LB or OZ leaves the previous
-                ' presentation's value.
+                ' converted back and rounded. A unit other than LB or OZ leaves 0.
                 Total_Peso_Neto = Format(Total_Piezas / PesoLibras, "#.00")
 
             ElseIf NombreUnidadMedida = "OZ" Then
