@@ -64,7 +64,7 @@ Partial Public Class FrmReporteManifiesto
         Dim bulto As Integer
         Dim UMTemp_1 As Integer = 0
         Dim Litros_1 As Decimal
-        Dim NoPiezas As Integer
+        Dim NoPiezas As Decimal
         Dim CodEnvasados As String = ""
         Dim totPiezas2 As Integer = 0
         Dim totPiezasII As Integer = 0
@@ -197,7 +197,7 @@ Partial Public Class FrmReporteManifiesto
         ' This connection stays open for the whole outer read. Every nested query opens its own
         ' connection because a SqlConnection serves only one open reader at a time unless MARS is
         ' enabled.
-        Dim CnGridT As New SqlConnection
+        Using CnGridT As New SqlConnection
         CnGridT.ConnectionString = conection
         CnGridT.Open()
         ' The NORMAL part sums boxes per presentation, skipping blank and 'MIX' codes. The MIX
@@ -215,7 +215,7 @@ Partial Public Class FrmReporteManifiesto
             If drapre("Tipo_Caja") = "MIX" Then
                 nocajas = drapre("No_Caja")
             End If
-            Dim Cn As New SqlConnection
+            Using Cn As New SqlConnection
             CN.ConnectionString = conection
             CN.Open()
             Dim SDA As New SqlCommand("SELECT * from Catalogo_Presentaciones where Codigo_Presentacion = @codigo", CN)
@@ -227,18 +227,18 @@ Partial Public Class FrmReporteManifiesto
                 Presentacion = dr.Item(1)
                 UMTemp_1 = dr.Item(6) 'Unidad Medida
                 Especificaciones2 = dr.Item(8)
-                ' Litros_1 keeps column 5 as a Decimal for the presentation weight. NoPiezas is
-                ' the same column converted to Integer, so a fractional piece weight is rounded
-                ' there; it is used for the per-lot weights in the multi-code branch.
+                ' Litros_1 keeps column 5 as a Decimal for the presentation weight. NoPiezas keeps
+                ' the same column as a Decimal too; it is used for the per-lot weights in the
+                ' multi-code branch.
                 Litros_1 = dr.Item(5) 'Litros
                 NoPiezas = dr.Item(5)
                 tempCajas = dr.Item(2)
                 Especificaciones = dr.Item(0)
             End While
-            CN.Close()
+            End Using
 
             '# Catalogo_UnidadMedida
-            Dim CnUM As New SqlConnection
+            Using CnUM As New SqlConnection
             CnUM.ConnectionString = conection
             CnUM.Open()
             Dim SDAUM As New SqlCommand("SELECT * from Catalogo_UnidadMedida where Id_UnidadMedida = @id", CnUM)
@@ -250,11 +250,11 @@ Partial Public Class FrmReporteManifiesto
 
 
             End While
-            CnUM.Close()
+            End Using
             CodEnvasados = ""
             totPiezasII = 0
 
-            Dim CnTotPiezas As New SqlConnection
+            Using CnTotPiezas As New SqlConnection
             CnTotPiezas.ConnectionString = conection
             CnTotPiezas.Open()
             ' Pieces from normal boxes, grouped by packing code. A group whose sum is NULL is
@@ -271,9 +271,9 @@ Partial Public Class FrmReporteManifiesto
 
 
             End While
-            CnTotPiezas.Close()
+            End Using
 
-            Dim CnTotPiezasII As New SqlConnection
+            Using CnTotPiezasII As New SqlConnection
             CnTotPiezasII.ConnectionString = conection
             CnTotPiezasII.Open()
             ' Pieces from mixed boxes for the same presentation; they are added to the normal
@@ -286,7 +286,7 @@ Partial Public Class FrmReporteManifiesto
                 totPiezasII += drTotPiezasII.Item(0)
                 CodEnvasados = drTotPiezasII.Item(1).ToString + " " + CodEnvasados
             End While
-            CnTotPiezasII.Close()
+            End Using
             totPiezas2 = totPiezas2 + totPiezasII
             If drapre("Tipo_Caja") = "NORMAL" Then
                 ' "/" divides in floating point, and assigning to Integer rounds to nearest with
@@ -355,7 +355,7 @@ Partial Public Class FrmReporteManifiesto
             fila = fila + 1
             Dim filaInicio As Integer = fila
             Dim filaFinal As Integer = fila
-            Dim CnDetallePresentacion As New SqlConnection
+            Using CnDetallePresentacion As New SqlConnection
             CnDetallePresentacion.ConnectionString = conection
             CnDetallePresentacion.Open()
             Dim SDADetallePresentacion As New SqlCommand("SELECT * FROM Detalle_Presentaciones where Id_Presentacion = @id order by Nombre_Producto", CnDetallePresentacion)
@@ -365,7 +365,7 @@ Partial Public Class FrmReporteManifiesto
                 IProducto = drDetallePresentacion.Item(2)
                 Litros_1 = drDetallePresentacion.Item(4)
                 NombreProducto2 = drDetallePresentacion.Item(5)
-                Dim CnProducto As New SqlConnection
+                Using CnProducto As New SqlConnection
                 CnProducto.ConnectionString = conection
                 CnProducto.Open()
                 Dim SDAProducto As New SqlCommand("SELECT * FROM Catalogo_Productos where Id_Producto = @id", CnProducto)
@@ -377,7 +377,7 @@ Partial Public Class FrmReporteManifiesto
                     codigoInt = drProducto.Item(7)
                 End While
 
-                CnProducto.Close()
+                End Using
                 ' A PALLET quantity is taken as is, CAJA is multiplied by boxes and PIEZA by
                 ' pieces; any other kind also stays as is. Example: 0.5 per PIEZA × 200 pieces =
                 ' 100.
@@ -422,7 +422,7 @@ CodigoUnidad:
                 filaFinal = fila
                 fila = fila + 1
             End While
-            CnDetallePresentacion.Close()
+            End Using
             fila = filaInicio
             Dim Tablalist As String = CodEnvasados.Trim()
             Dim valores As Integer = 0
@@ -447,7 +447,7 @@ CodigoUnidad:
 
                 For Each item In ListaSinDuplicados
 
-                    Dim cnp As New SqlConnection
+                    Using cnp As New SqlConnection
                     cnp.ConnectionString = conection
                     cnp.Open()
                     ' Each row this returns reruns the whole formula below, so several production
@@ -458,7 +458,7 @@ CodigoUnidad:
                     While dp.Read
                         codprod = dp(0)
 
-                        Dim CnDetallePresentacion1 As New SqlConnection
+                        Using CnDetallePresentacion1 As New SqlConnection
                         CnDetallePresentacion1.ConnectionString = conection
                         CnDetallePresentacion1.Open()
                         Dim SDADetallePresentacion1 As New SqlCommand("SELECT DF.*,CP.Nombre_Producto, CP.CodigoInterno from Detalle_Formulas DF inner join Catalogo_Productos CP on DF.Id_Producto=CP.Id_Producto where Id_Formula = @formula order by Nombre_Producto", CnDetallePresentacion1)
@@ -481,7 +481,7 @@ CodigoUnidad:
                             TotalMerma = 0
                             TotalLibrasProduccion = 0
 
-                            Dim CnLotificacionProductos As New SqlConnection
+                            Using CnLotificacionProductos As New SqlConnection
                             CnLotificacionProductos.ConnectionString = conection
                             CnLotificacionProductos.Open()
                             Dim SDALotificacionProductos As New SqlCommand(" SELECT * FROM Lotificacion_Productos where Id_DetallePresentacionesProduccion=@id and Producto = @producto and AdicionCantidad='SI' ", CnLotificacionProductos)
@@ -498,11 +498,11 @@ CodigoUnidad:
                                     ajuste = drLotificacionProductos.Item(11)
                                     LibrasN1 = drLotificacionProductos.Item(3)
                                 ElseIf drLotificacionProductos.Item(11) = drLotificacionProductos.Item(3) Then
-                                    Dim CnDProduccion As New SqlConnection
+                                    Using CnDProduccion As New SqlConnection
                                     CnDProduccion.ConnectionString = conection
                                     CnDProduccion.Open()
                                     Dim SDADProduccion As New SqlCommand(" SELECT DP.Libras_Batch,LP.Libras_Necesarias,LP.AjusteLbs  FROM Detalle_PresentacionesProduccion DP inner join Lotificacion_Productos LP  on  DP.Id_DetallePresentacionProduccion=LP.Id_DetallePresentacionesProduccion  WHERE Id_DetallePresentacionProduccion= @id and AdicionCantidad='SI' and LP.Producto = @producto ", CnDProduccion)
-                                    SDADProduccion.Parameters.AddWithValue("@id", item)
+                                    SDADProduccion.Parameters.AddWithValue("@id", codprod)
                                     SDADProduccion.Parameters.AddWithValue("@producto", Producto)
                                     Dim drDProduccion As SqlDataReader = SDADProduccion.ExecuteReader
                                     While drDProduccion.Read
@@ -521,11 +521,11 @@ CodigoUnidad:
 
                                     End While
 
-                                    CnDProduccion.Close()
+                                    End Using
 
                                 End If
                             End While
-                            CnLotificacionProductos.Close()
+                            End Using
                             ' Both branches compute the same thing, and an ajuste of exactly 0
                             ' skips them, leaving the adjustment at 0. porcentajeAjuste = ajuste ×
                             ' formula% ÷ (LibrasN1 − ajuste), applied to the presentation pounds.
@@ -589,11 +589,11 @@ CodigoUnidad:
                             fila = fila + 1
                         End While
 
-                        CnDetallePresentacion1.Close()
+                        End Using
 
                     End While
 
-                    cnp.Close()
+                    End Using
                 Next
             ElseIf contador <> 1 Then
 
@@ -602,7 +602,7 @@ CodigoUnidad:
 
                 For Each item In ListaSinDuplicados
 
-                    Dim cnp As New SqlConnection
+                    Using cnp As New SqlConnection
                     cnp.ConnectionString = conection
                     cnp.Open()
                     Dim sdap As New SqlCommand(" select Id_PresentacionProduccion,DE.Pzas_Empacadas from Detalle_Envasado DE inner join Envazado_Lotes EL on DE.Id_Envasado=EL.Id_Envasado   WHERE Id_CodigoEnvasado =@codigo ", cnp)
@@ -612,12 +612,18 @@ CodigoUnidad:
 
                         CodProd2 = dp(0) & " " & CodProd2
 
-                        ' conta2 counts production rows read across all packing codes, not the
-                        ' codes themselves. The formula block runs once, at the row whose count
-                        ' equals the number of distinct codes, using the production ids gathered
-                        ' up to that row. conta2 restarts at 1 for each presentation because its
-                        ' Dim has an initializer.
-                        If conta2 = contador Then
+                        conta2 = conta2 + 1
+
+                    End While
+
+                    End Using
+                Next
+
+                ' conta2 counts production rows read across all packing codes, not the
+                ' codes themselves. The formula block runs once, after the rows of every
+                ' code are read, using all the production ids gathered. conta2 restarts at
+                ' 1 for each presentation because its Dim has an initializer.
+                If conta2 > 1 Then
 
                             Dim Tablalist2 As String = CodProd2.Trim()
 
@@ -631,7 +637,7 @@ CodigoUnidad:
                             Dim ListaSinDuplicados2 As List(Of String) = Lista22.Distinct().ToList()
                             Dim contador2 As Integer = ListaSinDuplicados2.Count
 
-                            Dim CnDetallePresentacion1 As New SqlConnection
+                            Using CnDetallePresentacion1 As New SqlConnection
                             CnDetallePresentacion1.ConnectionString = conection
                             CnDetallePresentacion1.Open()
                             Dim SDADetallePresentacion1 As New SqlCommand("SELECT DF.*,CP.Nombre_Producto, CP.CodigoInterno from Detalle_Formulas DF inner join Catalogo_Productos CP on DF.Id_Producto=CP.Id_Producto where Id_Formula = @formula order by Nombre_Producto", CnDetallePresentacion1)
@@ -665,7 +671,7 @@ CodigoUnidad:
                                 ' TotalMerma.
                                 For Each itemProduccion In ListaSinDuplicados2
 
-                                    Dim CnLotificacionProductos As New SqlConnection
+                                    Using CnLotificacionProductos As New SqlConnection
                                     CnLotificacionProductos.ConnectionString = conection
                                     CnLotificacionProductos.Open()
                                     Dim SDALotificacionProductos As New SqlCommand(" SELECT * FROM Lotificacion_Productos where Id_DetallePresentacionesProduccion=@id and Producto = @producto and AdicionCantidad='SI' ", CnLotificacionProductos)
@@ -674,7 +680,7 @@ CodigoUnidad:
                                     Dim drLotificacionProductos As SqlDataReader = SDALotificacionProductos.ExecuteReader
                                     While drLotificacionProductos.Read
 
-                                        Dim CnPzasEnvasadas As New SqlConnection
+                                        Using CnPzasEnvasadas As New SqlConnection
                                         CnPzasEnvasadas.ConnectionString = conection
                                         CnPzasEnvasadas.Open()
                                         ' If several packed-piece values come back, the last one
@@ -687,7 +693,7 @@ CodigoUnidad:
                                             PzasEnvasadas = drPzasEnvasadas.Item(0)
 
                                         End While
-                                        CnPzasEnvasadas.Close()
+                                        End Using
 
                                         ' Packed weight of this lot in pounds: piece weight ×
                                         ' packed pieces, with ounces divided by 16 first. Example:
@@ -704,7 +710,7 @@ CodigoUnidad:
                                             ajuste = drLotificacionProductos.Item(11)
                                             LibrasN1 = drLotificacionProductos.Item(3)
                                         ElseIf drLotificacionProductos.Item(11) = drLotificacionProductos.Item(3) Then
-                                            Dim CnDProduccion As New SqlConnection
+                                            Using CnDProduccion As New SqlConnection
                                             CnDProduccion.ConnectionString = conection
                                             CnDProduccion.Open()
                                             Dim SDADProduccion As New SqlCommand(" SELECT DP.Libras_Batch,LP.Libras_Necesarias,LP.AjusteLbs  FROM Detalle_PresentacionesProduccion DP inner join Lotificacion_Productos LP  on  DP.Id_DetallePresentacionProduccion=LP.Id_DetallePresentacionesProduccion  WHERE Id_DetallePresentacionProduccion= @id and AdicionCantidad='SI' and LP.Producto = @producto ", CnDProduccion)
@@ -723,10 +729,12 @@ CodigoUnidad:
 
                                             End While
 
-                                            CnDProduccion.Close()
+                                            End Using
 
                                         End If
 
+                                        LFinal = 0
+                                        MermaFinal = 0
                                         If ajuste < 0 Then
 
                                             SUM = LibrasN1 - ajuste
@@ -743,13 +751,12 @@ CodigoUnidad:
                                         End If
 
 
-                                        ' Lots with a zero adjustment add whatever LFinal and
-                                        ' MermaFinal last held in this ingredient.
+                                        ' Lots with a zero adjustment add nothing.
                                         TotalLibrasProduccion = TotalLibrasProduccion + LFinal
                                         TotalMerma = TotalMerma + MermaFinal
 
                                     End While
-                                    CnLotificacionProductos.Close()
+                                    End Using
 
                                 Next
                                 TotalLibrasProduccion = Format(TotalLibrasProduccion, "#.0000")
@@ -788,22 +795,15 @@ CodigoUnidad:
 
                                 fila = fila + 1
                             End While
-                            CnDetallePresentacion1.Close()
+                            End Using
 
 
                         End If
 
-                        conta2 = conta2 + 1
-
-                    End While
-
-                    cnp.Close()
-                Next
-
             End If
             ' Both branches leave two blank rows below whichever list ran longer. filaFinal is the
             ' last material row written, while fila is already one past the last ingredient row.
-            If fila < filaFinal Then
+            If fila <= filaFinal Then
                 fila = filaFinal + 3
             Else
                 fila = fila + 2
@@ -811,7 +811,7 @@ CodigoUnidad:
 
         End While
 
-        CnGridT.Close()
+        End Using
         ' The summaries restart at row 10, to the right of the blocks: ingredient totals in O–V
         ' and material totals in W–Z.
         fila = 10
