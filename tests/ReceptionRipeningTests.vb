@@ -106,12 +106,13 @@ Public Class ReceptionRipeningTests
         r.BtnAregarTicket.PerformClick()
     End Sub
 
-    Private Shared Sub AddBin(r As GalbeRen.FrmReciba2, kg As String)
+    ''' <summary>A bin of kg emptied from 8:00 in the given seconds (12 min 45 s unless told).</summary>
+    Private Shared Sub AddBin(r As GalbeRen.FrmReciba2, kg As String, Optional seconds As Integer = 765)
         r.TxtKgsR.Text = kg
         r.CmbCamara.SelectedIndex = 0
         r.CmbTFruta.SelectedIndex = 0
         r.DTHInicio.Value = Date.Today.AddHours(8)
-        r.DTHFin.Value = Date.Today.AddHours(8).AddMinutes(12).AddSeconds(45)
+        r.DTHFin.Value = Date.Today.AddHours(8).AddSeconds(seconds)
         r.BtnAgregar.PerformClick()
     End Sub
 
@@ -193,6 +194,24 @@ Public Class ReceptionRipeningTests
         Assert.Equal(154.322D, CDec(Ui.Scalar("SELECT Kgs_Verdes_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
         Assert.Equal("12.45", CStr(Ui.Scalar("SELECT Tiempo_acumulado FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso = @p0 AND Id_Reciba = @p1", r.LblLote.Text & "-1", id)))
         Assert.Equal("IMPRIMIR", r.DatosBinsProceso.Columns(10).Name)
+    End Sub
+
+    ' 50 kg (110.23 lb) emptied in 12 min 45 s is 8.6455 lb a minute; "12.45" read as minutes gave 8.8538.
+    <Fact>
+    Public Sub WashingRateIsPoundsPerMinuteOfTheEmptyingTime()
+        Dim r = NewReception()
+        AddBin(r, "50")
+        Assert.Equal(8.6455D, CDec(Ui.Scalar("SELECT Ritmo_Lavado FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso = @p0 AND Id_Reciba = @p1", r.LblLote.Text & "-1", CInt(r.LblFolio.Text))))
+    End Sub
+
+    ' Start and end left at the same time gave no washing rate to divide by, and the click threw.
+    <Fact>
+    Public Sub BinWithEqualStartAndEndTimesIsRefused()
+        Dim r = NewReception()
+        AddBin(r, "50", 0)
+        Assert.Contains("informacion incompleta, favor de verificar", Ui.Messages)
+        Assert.Equal(0, r.DatosBinsProceso.RowCount)
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaBinsProceso WHERE Id_Reciba = @p0", CInt(r.LblFolio.Text))))
     End Sub
 
     <Fact>
