@@ -674,6 +674,15 @@ Public Class ReceptionRipeningTests
         Ui.Pump()
         Assert.Contains(r.LblLote.Text & "-1", Sheets())
     End Sub
+
+    ' With no bin row there is no current row; the return slip of the reception is printed all the same.
+    <Fact>
+    Public Sub ReturnSlipOfAReceptionWithoutBinsIsPrinted()
+        Dim r = NewReception()
+        r.BtnImprimir.PerformClick()
+        Ui.Pump()
+        Assert.Contains("PROV " & U, Sheets())
+    End Sub
     <Fact>
     Public Sub ConservationChambersReportIsBuilt()
         Dim rep = F.FrmReporteCamarasConservacion
