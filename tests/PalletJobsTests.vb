@@ -214,6 +214,34 @@ Public Class PalletJobsTests
                         End Sub)
     End Sub
 
+    ' Faults: a box taken off a pallet reverses its pallet material counted by piece (1 a piece, 12 pieces:
+    ' -12, not 0), and a formula ingredient of 0.01 lb or less with its own negated pounds and kilograms
+    ' (0.1 % of 9 lb: -0.009 lb, -0.0041 kg), not positive with the kilograms of the ingredient before it.
+    <Fact>
+    Public Sub Pallets_QuitarCaja_RevierteMaterialPorPiezaEIngredienteMenor()
+        Envasa()
+        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "FORMULA " & U))
+        Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto) VALUES (@p0), (@p1)", "TAPA " & U, "SAL " & U)
+        Dim tapa = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "TAPA " & U))
+        Dim sal = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "SAL " & U))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (@p0, @p1, 0.1)", sal, formula)
+        Ui.Exec("INSERT INTO Detalle_Presentaciones (Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor, Tipo_Material) VALUES ((SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0), @p1, @p2, 1, 'PIEZA', 'M. PALETIZADO')", "C12" & U, tapa, "TAPA " & U)
+        Dim folio = 0
+        EnPallets("12", Sub(p)
+                            p.CmbCodigoProducto.SelectedItem = p.CmbCodigoProducto.Items.Cast(Of Object).First(Function(i) i.ToString().Contains("C12" & U))
+                            p.BtnAgregarCodigoProducto.PerformClick()
+                            ClickCelda(p.Datos_ResumenPresentacion, 1, 0)
+                            folio = RegistraPallet(p)
+                            p.TxtCajasDescargar.Text = "1"
+                            p.BtnAgregarDetPal.PerformClick()
+                            ClickCelda(p.Datos_Cajas, 1, 0)
+                            p.BtnEliminarDetPal.PerformClick()
+                        End Sub)
+        Dim material = Function(producto As Integer) Q("SELECT CONCAT(Cantidad, '/', CantidadKG) FROM Detalle_MaterialPallet WHERE Id_Pallet = @p0 AND Id_Producto = @p1", folio, producto)
+        Assert.Equal("-12.0000/-12.0000", material(tapa))
+        Assert.Equal("-0.0090/-0.0041", material(sal))
+    End Sub
+
     ''' <summary>A mouse click on a grid cell (Mono ends the edit of a check or button cell it leaves).</summary>
     Private Shared Sub Pulsa(g As DataGridView, col As Integer, row As Integer)
         Dim rc = g.GetCellDisplayRectangle(col, row, False)
