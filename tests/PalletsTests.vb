@@ -420,6 +420,24 @@ Public Class PalletsTests
         End Try
     End Sub
 
+    ' Fault: a completed pallet stored without an internal number (NULL) stopped the form's Load; it is
+    ' listed with an empty one, as an open pallet is.
+    <Fact>
+    Public Sub PalletsLote_Abre_ListaPalletCompletoSinNumeroInterno()
+        Dim folio = 900000000 + CInt(DateTime.Now.ToString("HHmmssf"))
+        Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Formula) VALUES (@p0, @p1, 'COMPLETO', 'SIN ENVIAR', 'FORMULA PRUEBA')", folio, Date.Today)
+        Dim frm As New FrmPalletsLote()
+        Ui.Watch()
+        Try
+            frm.Show()
+            Dim fila = frm.Datos_PalletsTerminados.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = folio)
+            Assert.Equal("", CStr(fila.Cells(1).Value))
+        Finally
+            frm.Close()
+            Ui.Exec("DELETE FROM Pallets_Lote WHERE No_Pallet = @p0", folio)
+        End Try
+    End Sub
+
     ' Job: a reprocess transfer header is saved with its folio, which then moves the folio
     ' counter; the same folio is refused a second time.
     <Fact>
