@@ -348,8 +348,8 @@ Partial Public Class FrmPalletsLote
                             Isecund = Isecund Mod 60
                             ' The result is whole minutes, a dot, then the leftover seconds. For
                             ' example, 08:00:00 to 08:12:30 gives 12 minutes and 750 mod 60 = 30,
-                            ' so "12.30". Seconds are not padded, so 5 seconds gives "12.5".
-                            tiempoEmpacado = Iresutado & "." & Isecund
+                            ' so "12.30". Seconds take two digits, so 5 seconds gives "12.05".
+                            tiempoEmpacado = Iresutado & "." & Format(Isecund, "00")
                             Dim ESTADO As String = "NO"
 
                             'INSERTO EN LA TABLA CAJAS_PALLET
