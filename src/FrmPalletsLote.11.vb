@@ -24,12 +24,12 @@ Partial Public Class FrmPalletsLote
                 lote = LblBatch2.Text
 
                 ' Going through ToLongTimeString drops the date part of each picker, so all three
-                ' times fall on the same day and only the time of day counts. If the exit time is
-                ' earlier than the start, as when a run crosses midnight, the differences below
-                ' come out negative.
+                ' times fall on the same day and only the time of day counts. An exit time
+                ' earlier than the start is taken as falling on the next day, as across midnight.
                 Dim HI As Date = CDate(DTHInicio.Value.ToLongTimeString)
                 Dim HT As Date = CDate(DTHTerminoIng.Value.ToLongTimeString)
                 Dim HS As Date = CDate(DTHSalida.Value.ToLongTimeString)
+                If HS < HI Then HS = HS.AddDays(1)
                 Dim horas, segundos As Integer
                 Dim minutos As String
                 horas = CInt(DateDiff(DateInterval.Hour, HI, HS))
