@@ -372,20 +372,21 @@ Partial Public Class FrmPalletsLote
             If MsgBox("¿Deseas actualizar los tiempos de empacado?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
                 ' Round-tripping through ToLongTimeString keeps only the time of day, so both
-                ' values fall on the same date. An end time earlier than the start gives negative
-                ' differences.
+                ' values fall on the same date. An end time earlier than the start is taken as
+                ' falling on the next day (tFinDia), as across midnight; the stored times stay as read.
                 Dim tHIniEmpacado As DateTime = CDate(HinicioEmpacado.Value.ToLongTimeString)
                 Dim tHFinEmpacado As DateTime = CDate(HoraFinEmpacado.Value.ToLongTimeString)
-                Dim resultado22 As Integer = DateDiff(DateInterval.Hour, tHIniEmpacado, tHFinEmpacado)
-                SafeTiempoH = DateDiff(DateInterval.Minute, tHIniEmpacado, tHFinEmpacado)
+                Dim tFinDia As DateTime = If(tHFinEmpacado < tHIniEmpacado, tHFinEmpacado.AddDays(1), tHFinEmpacado)
+                Dim resultado22 As Integer = DateDiff(DateInterval.Hour, tHIniEmpacado, tFinDia)
+                SafeTiempoH = DateDiff(DateInterval.Minute, tHIniEmpacado, tFinDia)
 
-                Dim resultado22S As Integer = DateDiff(DateInterval.Second, tHIniEmpacado, tHFinEmpacado)
+                Dim resultado22S As Integer = DateDiff(DateInterval.Second, tHIniEmpacado, tFinDia)
                 SafeTiempoS += resultado22S
                 resultado22S = resultado22S Mod 60
                 ' Tiempo is whole minutes, a dot, then leftover seconds, not a decimal fraction.
                 ' For example, 08:00:00 to 09:15:30 gives 75 minutes and 4530 s mod 60 = 30,
-                ' stored as "75.30".
-                tiempo = SafeTiempoH & "." & resultado22S
+                ' stored as "75.30"; seconds take two digits, so 5 seconds gives "75.05".
+                tiempo = SafeTiempoH & "." & Format(resultado22S, "00")
                 totalTiempoH += SafeTiempoH
 
                 valorP = Math.Floor(SafeTiempoS / 3600)
@@ -435,18 +436,20 @@ Partial Public Class FrmPalletsLote
                 Dim tHIniIQF As DateTime = CDate(DTHInicio.Value.ToLongTimeString)
                 Dim tHFinIQF As DateTime = CDate(DTHTerminoIng.Value.ToLongTimeString)
                 Dim tHSalIQF As DateTime = CDate(DTHSalida.Value.ToLongTimeString)
+                ' An exit earlier than the start falls on the next day, as across midnight.
+                Dim tSalDia As DateTime = If(tHSalIQF < tHIniIQF, tHSalIQF.AddDays(1), tHSalIQF)
 
-                Dim resultado22 As Integer = DateDiff(DateInterval.Hour, tHIniIQF, tHSalIQF)
+                Dim resultado22 As Integer = DateDiff(DateInterval.Hour, tHIniIQF, tSalDia)
                 ' IQF time runs from start to exit (DTHSalida). The end-of-entry time is stored
                 ' but plays no part in the duration.
-                SafeTiempoH = DateDiff(DateInterval.Minute, tHIniIQF, tHSalIQF)
+                SafeTiempoH = DateDiff(DateInterval.Minute, tHIniIQF, tSalDia)
 
-                Dim resultado22S As Integer = DateDiff(DateInterval.Second, tHIniIQF, tHSalIQF)
+                Dim resultado22S As Integer = DateDiff(DateInterval.Second, tHIniIQF, tSalDia)
                 SafeTiempoS += resultado22S
                 resultado22S = resultado22S Mod 60
                 ' Uses the same minutes-dot-seconds format as the packing time. For example, 3725
-                ' s gives 62 minutes and 5 seconds, stored as "62.5".
-                tiempo = SafeTiempoH & "." & resultado22S
+                ' s gives 62 minutes and 5 seconds, stored as "62.05".
+                tiempo = SafeTiempoH & "." & Format(resultado22S, "00")
                 totalTiempoH += SafeTiempoH
 
                 valorP = Math.Floor(SafeTiempoS / 3600)
