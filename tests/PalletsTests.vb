@@ -81,6 +81,43 @@ Public Class PalletsTests
         End Try
     End Sub
 
+    ' A run from 23:55:00 to 00:07:05 the next day lasts 12 min 5 s: stored as 12.05 (minutes.seconds),
+    ' neither negative nor 12.5, the number of 12 min 50 s.
+    Private Shared ReadOnly Inicio As Date = Date.Today.AddHours(23).AddMinutes(55)
+    Private Shared ReadOnly Fin As Date = Date.Today.AddMinutes(7).AddSeconds(5)
+
+    ' Job: the lot's packing and IQF times and an IQF entry of a run past midnight.
+    <Fact>
+    Public Sub PalletsLote_Tiempos_PasadaLaMedianoche()
+        Dim lote = "PM" & DateTime.Now.ToString("HHmmssfff")
+        Dim ids = LoteEnvasado(lote)
+        Ui.Watch()
+        Dim frm = F.FrmPalletsLote
+        Try
+            AbrePalletsLote(ids(0), lote)
+            ClickCelda(frm.Datos_Lotes, 1, 1)
+            frm.Tabcontrol.SelectedTab = frm.Paletizado
+            frm.HinicioEmpacado.Value = Inicio
+            frm.HoraFinEmpacado.Value = Fin
+            frm.TxtTemperaturaEmpacado.Text = "4"
+            frm.BtnTiemposEmpacado.PerformClick()
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoEmpacado FROM Envazado_Lotes WHERE Id_Envasado = @p0", ids(1))))
+
+            frm.Tabcontrol.SelectedTab = frm.Lotes
+            frm.DTHInicio.Value = Inicio
+            frm.DTHTerminoIng.Value = Inicio.AddMinutes(4)
+            frm.DTHSalida.Value = Fin
+            frm.TxtTemperaturaAIQF.Text = "5" : frm.TxtTemperaturaTIQF.Text = "-10" : frm.TxtTemperaturaSIQF.Text = "-18"
+            frm.BtnTiemposIQF.PerformClick()
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoIQF FROM Envazado_Lotes WHERE Id_Envasado = @p0", ids(1))))
+            frm.TxtPiezasIQF.Text = "10" : frm.TxtLibrasIQF.Text = "7.5"
+            frm.BtnAgregarIQF.PerformClick()
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoAcum FROM Piezas_IQF WHERE Id_Envasado = @p0", ids(1))))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     ''' <summary>A 12 oz code of the test formula, 12 pieces a box, with its cap lot; and the pallet material.</summary>
     Private Shared Function NuevoCodigo() As String
         Dim codigo = "C" & DateTime.Now.ToString("HHmmssfff")
@@ -216,6 +253,38 @@ Public Class PalletsTests
             frm.Datos_Secundario.CurrentCell = frm.Datos_Secundario.Item(1, 0)
             frm.BtnEliminarSecundario.PerformClick()
             Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Piezas_EmpSecundario WHERE Codigo_Presentacion = @p0", codigo)))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ' Job: complete boxes and secondary packing of a run past midnight keep its time (see Inicio).
+    <Fact>
+    Public Sub PalletsLote_CajasYSecundario_PasadaLaMedianoche()
+        Dim lote = "PN" & DateTime.Now.ToString("HHmmssfff")
+        Dim codigo = NuevoCodigo()
+        Dim ids = LoteEnvasado(lote)
+        Ui.Watch()
+        Dim frm = F.FrmPalletsLote
+        Try
+            AbrePalletsLote(ids(0), lote)
+            ClickCelda(frm.Datos_Lotes, 1, 1)
+            EligeCodigo(frm, codigo)
+            frm.TxtSecEtiquetado.Text = "10"
+            frm.TxtSecTapadas.Text = "9"
+            frm.TxtSecEnfajillado.Text = "8"
+            frm.TxtTempSecundario.Text = "5"
+            frm.DTSecInicio.Value = Inicio
+            frm.DTSecFin.Value = Fin
+            frm.BtnAgregarSecundario.PerformClick()
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoAcum FROM Piezas_EmpSecundario WHERE Codigo_Presentacion = @p0 AND Lote = @p1", codigo, lote)))
+
+            Dim folio = RegistraPallet(frm)
+            frm.HinicioEmpacado.Value = Inicio
+            frm.HoraFinEmpacado.Value = Fin
+            frm.TxtCajasDescargar.Text = "1"
+            frm.BtnAgregarDetPal.PerformClick()
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoEmpacado FROM Cajas_Pallet WHERE Id_Pallet = @p0", folio)))
         Finally
             frm.Close()
         End Try
