@@ -228,6 +228,32 @@ Public Class PalletsTests
         End Try
     End Sub
 
+    ' Job: a combined box refuses pieces typed as text with a message, and the form stays up.
+    <Fact>
+    Public Sub PalletsLote_CajaCombinada_PiezasNoNumericas()
+        Dim lote = "PY" & DateTime.Now.ToString("HHmmssfff")
+        Dim codigo = NuevoCodigo()
+        Dim ids = LoteEnvasado(lote)
+        Ui.Watch()
+        Dim frm = F.FrmPalletsLote
+        Try
+            AbrePalletsLote(ids(0), lote)
+            ClickCelda(frm.Datos_Lotes, 1, 1)
+            EligeCodigo(frm, codigo)
+            Dim folio = RegistraPallet(frm)
+            frm.CheckCaja.Checked = True
+            frm.TxtCajasDescargar.Text = "1"
+            frm.BtnAgregarDetPal.PerformClick()
+            frm.Datos_Cajas.CurrentCell = frm.Datos_Cajas.Item(1, frm.Datos_Cajas.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(5).Value) = "SI").Index)
+            frm.TxtPiezasDescargar.Text = "5A"
+            frm.Button3.PerformClick()
+            Assert.Contains("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", Ui.Messages)
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Piezas_Cajas WHERE Id_Pallet = @p0", folio)))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     ' Job: secondary packing of the picked code is recorded with the cap lot of its catalog row,
     ' and removed again.
     <Fact>
