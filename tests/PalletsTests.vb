@@ -385,6 +385,31 @@ Public Class PalletsTests
                        "SELECT COUNT(*) FROM Piezas_Muestra WHERE Id_Envasado = @p0 AND Lote = @p1 AND Piezas = 3", "Muestras", 3)
     End Sub
 
+    ' Job: a reprocess entry with its pounds box cleared, and a second sample (Agregar 2) with its
+    ' destination cleared, are not saved, and the form stays up.
+    <Fact>
+    Public Sub PalletsLote_ReprocesoSinLibras_y_Muestra2SinDestino()
+        Dim lote = "PV" & DateTime.Now.ToString("HHmmssfff")
+        Dim ids = LoteEnvasado(lote)
+        Ui.Watch()
+        Dim frm = F.FrmPalletsLote
+        Try
+            AbrePalletsLote(ids(0), lote)
+            ClickCelda(frm.Datos_Lotes, 1, 1)
+            frm.TxtReprocesoT.Text = "5"
+            frm.TxtLibrasReprocesoT.Text = ""
+            frm.Button9.PerformClick()
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Reproceso WHERE Lote = @p0", lote)))
+
+            frm.TxtPzasMuestra2.Text = "2"
+            frm.CmbOrigenMuestra2.Text = ""
+            frm.Button14.PerformClick()
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Piezas_Muestra WHERE Lote = @p0", lote)))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     ' Job: the packing-material lots of a formula, opened from FrmPalletsLote, are saved through
     ' the stored procedure into its presentations.
     <Fact>
