@@ -360,6 +360,29 @@ Public Class ProductionTests
         Assert.Equal(2D, CDec(Ui.Scalar("SELECT Piezas FROM Piezas_DesechoProduccion WHERE Id_PresentacionProduccion = @p0 AND Motivo = 'GOLPEADO'", mezcladora)))
     End Sub
 
+    ' A minus sign typed first in the waste pieces box (before the digits) leaves the form up.
+    <Fact>
+    Public Sub WastePiecesBoxTakesAMinusSignWhileTyping()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        AddPieces(pe, "10")
+        pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas(1, 0)
+        Run(pe, "Resumen_Piezas_Click")
+        OnEachDialog(Sub(d)
+                         Dim w = DirectCast(d, GalbeRen.FrmPiezasDesecho)
+                         w.ComboMaterial.SelectedItem = Material
+                         w.TxtCantidadProducto.Text = "-"
+                         w.TxtCantidadProducto.Text = "3"
+                         w.TxtObservaciones.Text = "SIGNO"
+                         w.BtnAgregarPresentacion.PerformClick()
+                         w.Close()
+                     End Sub)
+        Run(pe, "btnPzasDesecho_Click")
+        Assert.Equal(3D, CDec(Ui.Scalar("SELECT Piezas FROM Piezas_DesechoProduccion WHERE Id_PresentacionProduccion = @p0 AND Motivo = 'SIGNO'", mezcladora)))
+    End Sub
+
     <Fact>
     Public Sub ListingOpensASavedRunWithItsBatches()
         Catalogs()
