@@ -45,6 +45,24 @@ Public Class PalletsTests
         Return frm
     End Function
 
+    ''' <summary>Opens a fresh lot (prefijo and the time) and picks it; with conCodigo, adds a new code and picks it.
+    ''' Runs job with the form, the lot and the code (Nothing without one), then closes the form.</summary>
+    Private Sub EnLote(prefijo As String, conCodigo As Boolean, job As Action(Of FrmPalletsLote, String, String))
+        Dim lote = prefijo & DateTime.Now.ToString("HHmmssfff")
+        Dim codigo = If(conCodigo, NuevoCodigo(), Nothing)
+        Dim ids = LoteEnvasado(lote)
+        Ui.Watch()
+        Dim frm = F.FrmPalletsLote
+        Try
+            AbrePalletsLote(ids(0), lote)
+            ClickCelda(frm.Datos_Lotes, 1, 1)
+            If conCodigo Then EligeCodigo(frm, codigo)
+            job(frm, lote, codigo)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     ' Job: pick a presentation, open its lot, and save the lot's packing and IQF times.
     <Fact>
     Public Sub PalletsLote_AbreLote_y_GuardaTiempos()
@@ -89,19 +107,13 @@ Public Class PalletsTests
     ' Job: the lot's packing and IQF times and an IQF entry of a run past midnight.
     <Fact>
     Public Sub PalletsLote_Tiempos_PasadaLaMedianoche()
-        Dim lote = "PM" & DateTime.Now.ToString("HHmmssfff")
-        Dim ids = LoteEnvasado(lote)
-        Ui.Watch()
-        Dim frm = F.FrmPalletsLote
-        Try
-            AbrePalletsLote(ids(0), lote)
-            ClickCelda(frm.Datos_Lotes, 1, 1)
+        EnLote("PM", False, Sub(frm, lote, codigo)
             frm.Tabcontrol.SelectedTab = frm.Paletizado
             frm.HinicioEmpacado.Value = Inicio
             frm.HoraFinEmpacado.Value = Fin
             frm.TxtTemperaturaEmpacado.Text = "4"
             frm.BtnTiemposEmpacado.PerformClick()
-            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoEmpacado FROM Envazado_Lotes WHERE Id_Envasado = @p0", ids(1))))
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoEmpacado FROM Envazado_Lotes WHERE Id_Envasado = @p0", frm.LblIDEnvazado.Text)))
 
             frm.Tabcontrol.SelectedTab = frm.Lotes
             frm.DTHInicio.Value = Inicio
@@ -109,13 +121,11 @@ Public Class PalletsTests
             frm.DTHSalida.Value = Fin
             frm.TxtTemperaturaAIQF.Text = "5" : frm.TxtTemperaturaTIQF.Text = "-10" : frm.TxtTemperaturaSIQF.Text = "-18"
             frm.BtnTiemposIQF.PerformClick()
-            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoIQF FROM Envazado_Lotes WHERE Id_Envasado = @p0", ids(1))))
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoIQF FROM Envazado_Lotes WHERE Id_Envasado = @p0", frm.LblIDEnvazado.Text)))
             frm.TxtPiezasIQF.Text = "10" : frm.TxtLibrasIQF.Text = "7.5"
             frm.BtnAgregarIQF.PerformClick()
-            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoAcum FROM Piezas_IQF WHERE Id_Envasado = @p0", ids(1))))
-        Finally
-            frm.Close()
-        End Try
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoAcum FROM Piezas_IQF WHERE Id_Envasado = @p0", frm.LblIDEnvazado.Text)))
+        End Sub)
     End Sub
 
     ''' <summary>A 12 oz code of the test formula, 12 pieces a box, with its cap lot; and the pallet material.</summary>
@@ -231,15 +241,7 @@ Public Class PalletsTests
     ' Job: a combined box refuses pieces typed as text with a message, and the form stays up.
     <Fact>
     Public Sub PalletsLote_CajaCombinada_PiezasNoNumericas()
-        Dim lote = "PY" & DateTime.Now.ToString("HHmmssfff")
-        Dim codigo = NuevoCodigo()
-        Dim ids = LoteEnvasado(lote)
-        Ui.Watch()
-        Dim frm = F.FrmPalletsLote
-        Try
-            AbrePalletsLote(ids(0), lote)
-            ClickCelda(frm.Datos_Lotes, 1, 1)
-            EligeCodigo(frm, codigo)
+        EnLote("PY", True, Sub(frm, lote, codigo)
             Dim folio = RegistraPallet(frm)
             frm.CheckCaja.Checked = True
             frm.TxtCajasDescargar.Text = "1"
@@ -249,9 +251,7 @@ Public Class PalletsTests
             frm.Button3.PerformClick()
             Assert.Contains("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", Ui.Messages)
             Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Piezas_Cajas WHERE Id_Pallet = @p0", folio)))
-        Finally
-            frm.Close()
-        End Try
+        End Sub)
     End Sub
 
     ' Job: secondary packing of the picked code is recorded with the cap lot of its catalog row,
@@ -287,15 +287,7 @@ Public Class PalletsTests
     ' Job: complete boxes and secondary packing of a run past midnight keep its time (see Inicio).
     <Fact>
     Public Sub PalletsLote_CajasYSecundario_PasadaLaMedianoche()
-        Dim lote = "PN" & DateTime.Now.ToString("HHmmssfff")
-        Dim codigo = NuevoCodigo()
-        Dim ids = LoteEnvasado(lote)
-        Ui.Watch()
-        Dim frm = F.FrmPalletsLote
-        Try
-            AbrePalletsLote(ids(0), lote)
-            ClickCelda(frm.Datos_Lotes, 1, 1)
-            EligeCodigo(frm, codigo)
+        EnLote("PN", True, Sub(frm, lote, codigo)
             frm.TxtSecEtiquetado.Text = "10"
             frm.TxtSecTapadas.Text = "9"
             frm.TxtSecEnfajillado.Text = "8"
@@ -311,9 +303,7 @@ Public Class PalletsTests
             frm.TxtCajasDescargar.Text = "1"
             frm.BtnAgregarDetPal.PerformClick()
             Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoEmpacado FROM Cajas_Pallet WHERE Id_Pallet = @p0", folio)))
-        Finally
-            frm.Close()
-        End Try
+        End Sub)
     End Sub
 
     ''' <summary>Opens a fresh lot, fills an entry of it, adds it and checks its row (query on @p0 Id_Envasado,
@@ -389,13 +379,7 @@ Public Class PalletsTests
     ' destination cleared, are not saved, and the form stays up.
     <Fact>
     Public Sub PalletsLote_ReprocesoSinLibras_y_Muestra2SinDestino()
-        Dim lote = "PV" & DateTime.Now.ToString("HHmmssfff")
-        Dim ids = LoteEnvasado(lote)
-        Ui.Watch()
-        Dim frm = F.FrmPalletsLote
-        Try
-            AbrePalletsLote(ids(0), lote)
-            ClickCelda(frm.Datos_Lotes, 1, 1)
+        EnLote("PV", False, Sub(frm, lote, codigo)
             frm.TxtReprocesoT.Text = "5"
             frm.TxtLibrasReprocesoT.Text = ""
             frm.Button9.PerformClick()
@@ -405,9 +389,7 @@ Public Class PalletsTests
             frm.CmbOrigenMuestra2.Text = ""
             frm.Button14.PerformClick()
             Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Piezas_Muestra WHERE Lote = @p0", lote)))
-        Finally
-            frm.Close()
-        End Try
+        End Sub)
     End Sub
 
     ' Job: the packing-material lots of a formula, opened from FrmPalletsLote, are saved through
