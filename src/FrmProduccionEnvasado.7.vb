@@ -165,14 +165,13 @@ Partial Public Class FrmProduccionEnvasado
                     Resumen_DetaPiezaP2.ConnectionString = conection
                     Resumen_DetaPiezaP2.Open()
 
-                    ' Sums are matched to summary rows by position. Both this query and the one
-                    ' above must sort by Presentacion DESC, and Envazado_lotes must hold one row
-                    ' per presentation. An extra group makes the indexer below throw into the
-                    ' Catch.
-                    Dim Resumen_datospieza2 As New SqlClient.SqlCommand("SELECT  sum(librasenviadas)  FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = " & CInt(LblIDMezcladora.Text) & " group by Presentacion ORDER BY Presentacion DESC", Resumen_DetaPiezaP2)
+                    ' Sums are matched to summary rows by presentation.
+                    Dim Resumen_datospieza2 As New SqlClient.SqlCommand("SELECT  Presentacion, sum(librasenviadas)  FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = " & CInt(LblIDMezcladora.Text) & " group by Presentacion ORDER BY Presentacion DESC", Resumen_DetaPiezaP2)
                     Dim DR_REn2 As SqlClient.SqlDataReader = Resumen_datospieza2.ExecuteReader
                     Do While DR_REn2.Read
-                        Resumen_Piezas.Item(3, PVarA).Value = DR_REn2.Item(0)
+                        For Each filaRes As DataGridViewRow In Resumen_Piezas.Rows
+                            If Convert.ToString(filaRes.Cells(1).Value) = Convert.ToString(DR_REn2.Item(0)) Then filaRes.Cells(3).Value = DR_REn2.Item(1)
+                        Next
                         PVarA = PVarA + 1
                     Loop
                     Resumen_DetaPiezaP2.Close()
