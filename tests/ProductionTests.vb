@@ -202,6 +202,34 @@ Public Class ProductionTests
         Assert.Equal(10D, CDec(Ui.Scalar("SELECT Unidades_Producidas FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", mezcladora)))
     End Sub
 
+    ''' <summary>A run whose batch has a basket of 10 pieces of 16 oz and a basket of 5 lb pieces left
+    ''' with no Envazado_lotes row, as an add that failed half-way leaves it; its pounds sort first.</summary>
+    Private Function RunWithStrayBasket() As GalbeRen.FrmProduccionEnvasado
+        Catalogs()
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        AddPieces(pe, "10")
+        Ui.Exec("INSERT INTO Detalle_PresentacionesPiezas (Id_PresentacionProduccion, PiezasEnviadas, No_Canasto, Presentacion, Fecha, LibrasEnviadas) VALUES (@p0, 4, 9, '5 LIBRAS', @p1, 20)", mezcladora, Today)
+        Return pe
+    End Function
+
+    <Fact>
+    Public Sub SummaryShowsEachPresentationsOwnPounds()
+        Dim pe = RunWithStrayBasket()
+        SelectBatch(pe)
+        Assert.Equal(1, pe.Resumen_Piezas.RowCount)
+        Assert.Equal(10D, CDec(pe.Resumen_Piezas(3, 0).Value))
+    End Sub
+
+    <Fact>
+    Public Sub RemovePiecesKeepsEachPresentationsOwnPoundsInTheSummary()
+        Dim pe = RunWithStrayBasket()
+        AddPieces(pe, "6")
+        Run(pe, "btnremovepzas_Click")
+        Assert.Equal(10D, CDec(pe.Resumen_Piezas(3, 0).Value))
+    End Sub
+
     <Fact>
     Public Sub DeleteBatchIsRefusedOnceALotIsAssigned()
         Catalogs()
