@@ -359,6 +359,40 @@ Public Class WarehouseTests
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "PR" & U)))
     End Sub
 
+    ''' <summary>A presentation with every box the edit reads; returns its id.</summary>
+    Private Function Presentacion(codigo As String) As Integer
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Fajillas, Id_Paquete, Codigo_Presentacion, PesoBruto_Cajas, Presentacion, VidaUtil) VALUES (@p0, 12, 90, 2, 5, 0, 0, @p0, 1.5, '2 ONZAS', 30)", codigo)
+        Return CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", codigo))
+    End Function
+
+    <Fact>
+    Public Sub Presentaciones_NuevoNoReusaElIdDeLaUltimaBorrada()
+        Ui.Watch()
+        Presentacion("PA" & U)
+        Dim borrada = Presentacion("PB" & U)
+        Ui.Exec("DELETE FROM Catalogo_Presentaciones WHERE Id_Presentacion = @p0", borrada)
+        Dim p = F.FrmPresentaciones
+        p.Show()
+        Ui.Pump()
+        p.BtnNuevo.PerformClick()
+        Assert.Equal(borrada + 1, CInt(p.LblFolio.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Presentaciones_EditarGuardaLaVidaUtil()
+        Ui.Watch(DialogResult.OK)
+        Dim id = Presentacion("PV" & U)
+        Dim p = F.FrmPresentaciones
+        p.Show()
+        Ui.Pump()
+        p.Datos_Presentacion.CurrentCell = p.Datos_Presentacion.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "PV" & U).Cells(0)
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p.Datos_Presentacion, {EventArgs.Empty})
+        p.TxtVidaUtil.Text = "45"
+        p.BtnEditar.PerformClick()
+        Assert.Contains("Registros Modificado", Ui.Messages)
+        Assert.Equal(45, CInt(Ui.Scalar("SELECT VidaUtil FROM Catalogo_Presentaciones WHERE Id_Presentacion = @p0", id)))
+    End Sub
+
     <Fact>
     Public Sub ListadoEntradas_ReabreLaEntradaConSusLineas()
         Ui.Watch()
