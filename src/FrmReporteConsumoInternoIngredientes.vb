@@ -126,6 +126,7 @@ Public Class FrmReporteConsumoInternoIngredientes
 
         conexion.ConnectionString = conection
         conexion.Open()
+        Try
 
         consulta = New SqlCommand("select * from TraspasosImD where Fecha_Salida between @FechaInicio and @FechaFin", conexion)
         ' The dates are sent as yyyy-MM-dd strings so SQL Server reads them the same way whatever
@@ -143,7 +144,7 @@ Public Class FrmReporteConsumoInternoIngredientes
             sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 5)).Value = consultaDr("Producto")
             ' Products longer than 42 characters get a taller row and wrapped text so the name
             ' fits in the merged B:E cell. The value is read from B, the first cell of the merge.
-            If Len(sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 2)).Value.ToString) > 42 Then
+            If Len(Convert.ToString(sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 2)).Value)) > 42 Then
                 sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 5)).RowHeight = 28
                 sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 5)).WrapText = True
             End If
@@ -173,7 +174,9 @@ Public Class FrmReporteConsumoInternoIngredientes
         ' The laboratory rows continue from the current VFila, so they always come after all I+D
         ' rows. Neither query has ORDER BY, so the order inside each block is whatever the server
         ' returns.
-        conexion.Close()
+        Finally
+            conexion.Close()
+        End Try
 
         Dim conexionLAB As New SqlConnection
         Dim consultaLAB As SqlCommand
@@ -181,6 +184,7 @@ Public Class FrmReporteConsumoInternoIngredientes
 
         conexionLAB.ConnectionString = conection
         conexionLAB.Open()
+        Try
 
         consultaLAB = New SqlCommand("select * from TraspasosLAB where Fecha_Salida between @FechaInicio and @FechaFin", conexionLAB)
         consultaLAB.Parameters.AddWithValue("@FechaInicio", Format(CDate(MaskFInicio.Text), "yyyy-MM-dd"))
@@ -193,7 +197,7 @@ Public Class FrmReporteConsumoInternoIngredientes
             sheeta.Range(sheeta.Cells(VFila, 1), sheeta.Cells(VFila, 1)).Value = consultaDrLAB("Fecha_Salida")
             sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 5)).Merge()
             sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 5)).Value = consultaDrLAB("Producto")
-            If Len(sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 2)).Value.ToString) > 42 Then
+            If Len(Convert.ToString(sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 2)).Value)) > 42 Then
                 sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 5)).RowHeight = 28
                 sheeta.Range(sheeta.Cells(VFila, 2), sheeta.Cells(VFila, 5)).WrapText = True
             End If
@@ -215,7 +219,9 @@ Public Class FrmReporteConsumoInternoIngredientes
             VFila = VFila + 1
 
         Loop
-        conexionLAB.Close()
+        Finally
+            conexionLAB.Close()
+        End Try
 
         'Continuamos con el salto de fila para iniciar con las firmas
 
