@@ -40,6 +40,7 @@ Partial Public Class FrmMaterialIngredienteSalida
                     ' the sheet from disturbing the cells being written until it is turned back on
                     ' at the end.
                     myExcelApp.Interactive = False
+                    Try
                     For Each vwindows As Excel.Window In myExcelApp.Windows
                         vwindows.Activate()
                     Next
@@ -649,6 +650,8 @@ Partial Public Class FrmMaterialIngredienteSalida
                                 ' The product column is copied only when it is not null.
                                 If IsDBNull(ReadReproceso(21)) = False Then
                                     Id_producto = ReadReproceso(21)
+                                Else
+                                    Id_producto = 0
                                 End If
                                 'SI ES DE PRODUCCION Y NO CUENTA CON ID_PRODUCTO SE BUSCA Y OBTIENE EL MATERIAL
                                 If OrigenReproceso = "PRODUCCION" And Id_producto = 0 Then
@@ -1461,6 +1464,8 @@ Partial Public Class FrmMaterialIngredienteSalida
                                 ' when it has a value.
                                 If IsDBNull(ReadDesecho(65)) = False Then
                                     Id_producto = ReadDesecho(65)
+                                Else
+                                    Id_producto = 0
                                 End If
                                 'SI ES DE PRODUCCION Y NO CUENTA CON ID_PRODUCTO SE BUSCA Y OBTIENE EL MATERIAL
                                 If OrigenReproceso = "PRODUCCION" And Id_producto = 0 Then
@@ -2867,10 +2872,12 @@ Partial Public Class FrmMaterialIngredienteSalida
                     ' row.
                     FILA = 14
                     'SE INSERTA LA INFORMACION EN EL EXCEL
-                    mySheet.Range("A" & CStr(FILA) & ":" & "B" & CStr(FILA + Num)).Value = itemsI
-                    ' Pounds go to column E and kilograms to column F, in the same row order as
-                    ' the codes and names because both arrays come from the same sorted table.
-                    mySheet.Range("E" & CStr(FILA) & ":" & "F" & CStr(FILA + Num)).Value = itemsLK
+                    If Num >= 0 Then
+                        mySheet.Range("A" & CStr(FILA) & ":" & "B" & CStr(FILA + Num)).Value = itemsI
+                        ' Pounds go to column E and kilograms to column F, in the same row order as
+                        ' the codes and names because both arrays come from the same sorted table.
+                        mySheet.Range("E" & CStr(FILA) & ":" & "F" & CStr(FILA + Num)).Value = itemsLK
+                    End If
                     ' Widens the code columns of both tables so the internal codes fit.
                     mySheet.Columns.Range("A:A").ColumnWidth = 16.14
                     mySheet.Columns.Range("H:H").ColumnWidth = 16.14
@@ -2919,12 +2926,14 @@ Partial Public Class FrmMaterialIngredienteSalida
                     ' Reset because the formatting loop advanced FILA.
                     FILA = 14
                     'SE INSERTA LA INFORMACION EN EL EXCEL
-                    mySheet.Range("H" & CStr(FILA) & ":" & "I" & CStr(FILA + NumM)).Value = itemsM
-                    ' Quantities fill column M from row 14, in the same order as the codes and
-                    ' names.
-                    mySheet.Range("M" & CStr(FILA) & ":" & "M" & CStr(FILA + NumM)).Value = itemsC
-                    ' Units fill column N in the same row order.
-                    mySheet.Range("N" & CStr(FILA) & ":" & "N" & CStr(FILA + NumM)).Value = itemsU
+                    If NumM >= 0 Then
+                        mySheet.Range("H" & CStr(FILA) & ":" & "I" & CStr(FILA + NumM)).Value = itemsM
+                        ' Quantities fill column M from row 14, in the same order as the codes and
+                        ' names.
+                        mySheet.Range("M" & CStr(FILA) & ":" & "M" & CStr(FILA + NumM)).Value = itemsC
+                        ' Units fill column N in the same row order.
+                        mySheet.Range("N" & CStr(FILA) & ":" & "N" & CStr(FILA + NumM)).Value = itemsU
+                    End If
                     'SE DECLARE DEPENDIENDO EL ULTIMO VALOR DE TABLA DEL REPORTE SE INSERTA EL (VERIFICO)
                     If Num > NumM Then
                         ' The "Verificó" label goes four rows below the first data row plus the
@@ -2977,6 +2986,10 @@ Partial Public Class FrmMaterialIngredienteSalida
                     myExcelApp.SendKeys("{NUMLOCK}")
                     myExcelApp.Cursor = Excel.XlMousePointer.xlDefault
                     myExcelApp.Interactive = True
+                    Finally
+                        myExcelApp.Cursor = Excel.XlMousePointer.xlDefault
+                        myExcelApp.Interactive = True
+                    End Try
                 Else
                     ' Reached when no year radio is chosen. Nothing is created in Excel.
                     MsgBox("Seleccionar Fuente.", MsgBoxStyle.Information)
