@@ -827,10 +827,12 @@ Partial Public Class FrmMaterialIngredienteSalida
                     ' A14:B23 from a 10 x 2 array. Column B is the left cell of the B:D merge, so
                     ' the name shows across all three columns. Writing the whole array in one
                     ' assignment needs a single call into Excel instead of one per cell.
-                    xlhoja.Range("A" & Fila & ":" & "B" & Fila + RowsIngredientes).Value() = DataIngredientes
-                    ' Pounds go to E and kilos to F, matching the "LIBRAS" and "KILOS" headers set
-                    ' in columns 5 and 6.
-                    xlhoja.Range("E" & Fila & ":" & "F" & Fila + RowsIngredientes).Value() = DataLOT
+                    If RowsIngredientes >= 0 Then
+                        xlhoja.Range("A" & Fila & ":" & "B" & Fila + RowsIngredientes).Value() = DataIngredientes
+                        ' Pounds go to E and kilos to F, matching the "LIBRAS" and "KILOS" headers set
+                        ' in columns 5 and 6.
+                        xlhoja.Range("E" & Fila & ":" & "F" & Fila + RowsIngredientes).Value() = DataLOT
+                    End If
                     ' Only the two code columns, A for ingredients and H for materials, are
                     ' widened. The other columns keep Excel's default width.
                     xlhoja.Columns.Range("A:A").ColumnWidth = 16.14
@@ -878,9 +880,11 @@ Partial Public Class FrmMaterialIngredienteSalida
                     Fila = 14
                     ' Codes go to H and names to I. Amounts go to M and units to N, each from its
                     ' own single-column array.
-                    xlhoja.Range("H" & Fila & ":" & "I" & Fila + RowsMateriales).Value() = DataMateriales
-                    xlhoja.Range("M" & Fila & ":" & "M" & Fila + RowsMateriales).Value() = DataLOTMat
-                    xlhoja.Range("N" & Fila & ":" & "N" & Fila + RowsMateriales).Value() = DataUnMat
+                    If RowsMateriales >= 0 Then
+                        xlhoja.Range("H" & Fila & ":" & "I" & Fila + RowsMateriales).Value() = DataMateriales
+                        xlhoja.Range("M" & Fila & ":" & "M" & Fila + RowsMateriales).Value() = DataLOTMat
+                        xlhoja.Range("N" & Fila & ":" & "N" & Fila + RowsMateriales).Value() = DataUnMat
+                    End If
 
                     ' The signature line is placed three rows below the longer list. For example,
                     ' with 10 ingredients and 6 materials, RowsIngredientes = 9 and Fila = 14 + 9
@@ -1629,8 +1633,10 @@ Partial Public Class FrmMaterialIngredienteSalida
                     Fila = 14
                     ' Only the ingredient code and name go through this range. The amounts are
                     ' written separately to E:F.
-                    xlhoja.Range("A" & Fila & ":" & "B" & Fila + RowsIngredientes).Value() = DataIngredientes
-                    xlhoja.Range("E" & Fila & ":" & "F" & Fila + RowsIngredientes).Value() = DataLOT
+                    If RowsIngredientes >= 0 Then
+                        xlhoja.Range("A" & Fila & ":" & "B" & Fila + RowsIngredientes).Value() = DataIngredientes
+                        xlhoja.Range("E" & Fila & ":" & "F" & Fila + RowsIngredientes).Value() = DataLOT
+                    End If
                     xlhoja.Columns.Range("A:A").ColumnWidth = 16.14
                     xlhoja.Columns.Range("H:H").ColumnWidth = 16.14
                     'PARA LOS MATERIALES
@@ -1665,9 +1671,11 @@ Partial Public Class FrmMaterialIngredienteSalida
                     Next
 
                     Fila = 14
-                    xlhoja.Range("H" & Fila & ":" & "I" & Fila + RowsMateriales).Value() = DataMateriales
-                    xlhoja.Range("M" & Fila & ":" & "M" & Fila + RowsMateriales).Value() = DataLOTMat
-                    xlhoja.Range("N" & Fila & ":" & "N" & Fila + RowsMateriales).Value() = DataUnMat
+                    If RowsMateriales >= 0 Then
+                        xlhoja.Range("H" & Fila & ":" & "I" & Fila + RowsMateriales).Value() = DataMateriales
+                        xlhoja.Range("M" & Fila & ":" & "M" & Fila + RowsMateriales).Value() = DataLOTMat
+                        xlhoja.Range("N" & Fila & ":" & "N" & Fila + RowsMateriales).Value() = DataUnMat
+                    End If
 
                     ' The signature row sits three empty rows below the longer list, as worked out
                     ' in the 2023 branch.
@@ -2390,8 +2398,10 @@ Partial Public Class FrmMaterialIngredienteSalida
                     Next
                     Fila = 14
                     ' The range height equals the number of ingredient rows, starting at row 14.
-                    xlhoja.Range("A" & Fila & ":" & "B" & Fila + RowsIngredientes).Value() = DataIngredientes
-                    xlhoja.Range("E" & Fila & ":" & "F" & Fila + RowsIngredientes).Value() = DataLOT
+                    If RowsIngredientes >= 0 Then
+                        xlhoja.Range("A" & Fila & ":" & "B" & Fila + RowsIngredientes).Value() = DataIngredientes
+                        xlhoja.Range("E" & Fila & ":" & "F" & Fila + RowsIngredientes).Value() = DataLOT
+                    End If
                     xlhoja.Columns.Range("A:A").ColumnWidth = 16.14
                     xlhoja.Columns.Range("H:H").ColumnWidth = 16.14
                     'PARA LOS MATERIALES
@@ -2426,9 +2436,11 @@ Partial Public Class FrmMaterialIngredienteSalida
                     Next
 
                     Fila = 14
-                    xlhoja.Range("H" & Fila & ":" & "I" & Fila + RowsMateriales).Value() = DataMateriales
-                    xlhoja.Range("M" & Fila & ":" & "M" & Fila + RowsMateriales).Value() = DataLOTMat
-                    xlhoja.Range("N" & Fila & ":" & "N" & Fila + RowsMateriales).Value() = DataUnMat
+                    If RowsMateriales >= 0 Then
+                        xlhoja.Range("H" & Fila & ":" & "I" & Fila + RowsMateriales).Value() = DataMateriales
+                        xlhoja.Range("M" & Fila & ":" & "M" & Fila + RowsMateriales).Value() = DataLOTMat
+                        xlhoja.Range("N" & Fila & ":" & "N" & Fila + RowsMateriales).Value() = DataUnMat
+                    End If
 
                     ' The signature row is computed from the longer of the two lists, as in the
                     ' other branches.
