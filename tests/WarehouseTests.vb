@@ -260,6 +260,22 @@ Public Class WarehouseTests
         Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "200" & vbTab & "PIEZAS", hoja)
     End Sub
     <Fact>
+    Public Sub ReporteSalidas_SinSalidasConservaLosEncabezados()
+        Ui.Watch()
+        Dim r = F.FrmMaterialIngredienteSalida
+        r.Show()
+        ' A day with no exits gives no ingredients and no materials.
+        r.DTPFechaInicio.Value = New Date(1999, 1, 4)
+        r.DTPFechaFin.Value = New Date(1999, 1, 4)
+        r.CmbTipoSalida.Text = "SALIDA DE PULPA 100%"
+        r.Rb2023.Checked = True
+        For Each boton In {r.BtnAceptar2, r.BtnAceptar}
+            boton.PerformClick()
+            Ui.Pump()
+            Assert.Contains("CÓDIGO INTERNO" & vbTab & "INGREDIENTES" & vbTab & vbTab & vbTab & "LIBRAS" & vbTab & "KILOS" & vbTab & vbTab & "CÓDIGO INTERNO" & vbTab & "MATERIALES", Ui.ExcelSheet("PULPA"))
+        Next
+    End Sub
+    <Fact>
     Public Sub ReporteReprocesos_PeliculaDe2OnzasPorPieza()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
