@@ -304,6 +304,19 @@ Public Class BatchFormulasTests
     End Sub
 
     <Fact>
+    Public Sub ConsumoInterno_IngredienteSinNombreNoDetieneElReporte()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Ui.Exec("INSERT INTO TraspasosImD (Fecha_Salida, Id_Producto, Producto, Lote, Saco, Libras, IExistencia) VALUES (@p0, 0, NULL, @p1, '1', 5, 0)", fecha, "L" & U)
+        Dim ci = F.FrmReporteConsumoInternoIngredientes
+        ci.Show()
+        Ui.Pump()
+        ci.MaskFInicio.Text = Format(fecha, "dd/MM/yyyy") : ci.MaskFfin.Text = Format(fecha, "dd/MM/yyyy")
+        ci.BtnAceptar.PerformClick()
+        Ui.Pump()
+        Assert.Contains("L" & U, Ui.ExcelSheet("CONSUMO"))
+    End Sub
+
+    <Fact>
     Public Sub PreparacionDeIngredientes_ImprimeSoloLosCodigosDeSuMezcladora()
         ' A mixer batch packed under one presentation code.
         Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Formula, Codigo_Presentacion, Presentacion, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (0, 0, @p0, @p1, '16 ONZAS', @p2, 500, @p3)", "PICO " & U, "P" & U, "B" & U, Today)
