@@ -390,13 +390,19 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ''' <summary>A complete pallet, not yet shipped, of a new order P+u; returns its number.</summary>
+    Private Shared Function PalletDePedido(u As Integer) As Integer
+        Dim pallet = 90000 + u Mod 9999
+        Ui.Exec("INSERT INTO Pedidos(Id_Pedido, Id_Cliente, Fecha_Pedido, Num_Pedido, Estatus) VALUES (@p0, 0, '2026-01-01', @p1, 'COMPLETO')", u, "P" & u)
+        Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Id_Pedido, NoPalletInterno, Formula) VALUES (@p0, '2026-01-01', 'COMPLETO', 'SIN ENVIAR', @p1, 'INT1', '')", pallet, u)
+        Return pallet
+    End Function
+
     <Fact>
     Public Sub Manifiestos_AgregaPalletImprimeListaDeEmpaqueYQuitaPallet()
         Ui.Watch(DialogResult.OK)
         Dim u = Unico()
-        Dim pallet = 90000 + u Mod 9999
-        Ui.Exec("INSERT INTO Pedidos(Id_Pedido, Id_Cliente, Fecha_Pedido, Num_Pedido, Estatus) VALUES (@p0, 0, '2026-01-01', @p1, 'COMPLETO')", u, "P" & u)
-        Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Id_Pedido, NoPalletInterno, Formula) VALUES (@p0, '2026-01-01', 'COMPLETO', 'SIN ENVIAR', @p1, 'INT1', '')", pallet, u)
+        Dim pallet = PalletDePedido(u)
         Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion) VALUES (@p0, 12, 50, 10, 1002, @p1)", "GUACAMOLE " & u, "C" & u)
         Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada) VALUES (3, @p0, @p1, @p2, 12, 36, 'NO')", pallet, "L" & u, "C" & u)
         Dim r = F.FrmReporteManifiesto
@@ -425,6 +431,45 @@ Public Class ShippingOrdersTests
             End Sub)
         Finally
             r.Close()
+            F.FrmListadoManifiestos.Close()
+        End Try
+    End Sub
+
+    ''' <summary>A box of the pallet with its piece lines (lot, presentation, pieces).</summary>
+    Private Shared Sub CajaConPiezas(pallet As Integer, cajas As Integer, lote As String, codigo As String, combinada As String, ParamArray piezas() As Object)
+        Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Fecha_Caducidad, Piezas_Requeridas, Caja_Combinada) VALUES (@p0, @p1, @p2, @p3, '2026-06-30', 12, @p4)", cajas, pallet, lote, codigo, combinada)
+        Dim id = Ui.Scalar("SELECT MAX(Id_CajaPallet) FROM Cajas_Pallet where Id_Pallet = @p0", pallet)
+        For i = 0 To piezas.Length - 1 Step 3
+            Ui.Exec("INSERT INTO Piezas_Cajas(Id_CajasPallet, Id_Pallet, Lote, Codigo_Presentacion, No_Piezas) VALUES (@p0, @p1, @p2, @p3, @p4)", id, pallet, piezas(i), piezas(i + 1), piezas(i + 2))
+        Next
+    End Sub
+
+    ' The printed manifest: a MIX box's count goes in "# de Cajas" (H) and its rows keep "NO" in
+    ' "Caja Combinada" (M); a lot in two combined boxes is marked SI.
+    <Fact>
+    Public Sub Manifiestos_ImprimeCajaMixYCajasCombinadasEnSusColumnas()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Dim pallet = PalletDePedido(u)
+        For Each p In {"C", "D"}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion, PesoBruto_Cajas) VALUES (@p0, 12, 50, 10, 1002, @p1, 2)", p & "GUACAMOLE " & u, p & u)
+        Next
+        CajaConPiezas(pallet, 2, "M" & u, "MIX", "MIX", "M" & u, "C" & u, 5, "N" & u, "D" & u, 3)
+        CajaConPiezas(pallet, 1, "K" & u, "C" & u, "SI", "K" & u, "C" & u, 6)
+        CajaConPiezas(pallet, 1, "K" & u, "C" & u, "SI", "K" & u, "C" & u, 6)
+        Try
+            NuevoManifiesto(u, Sub(m)
+            m.CmbTAG.SelectedItem = m.CmbTAG.Items.Cast(Of String).Single(Function(t) t.StartsWith(CStr(pallet)))
+            m.Agregar_Pallet.PerformClick()
+            m.BtnExcel.PerformClick()
+            End Sub)
+            Dim filas = Ui.ExcelSheet("MANIFIESTO").Split(CChar(vbLf))
+            Dim fila = Function(lote As String) filas.Single(Function(l) l.StartsWith(lote & vbTab)).Split(CChar(vbTab))
+            ' A to O: Lote (A:B), Caducidad, Producto (D:G), # de Cajas, # de Piezas, Peso Caja, Peso Tarima, Peso Total, Caja Combinada, Lotes (N:O).
+            Assert.Equal({"CGUACAMOLE " & u, "2", "5", "NO"}, {fila("M" & u)(3), fila("M" & u)(7), fila("M" & u)(8), fila("M" & u)(12)})
+            Assert.Equal({"DGUACAMOLE " & u, "", "3", "NO"}, {fila("N" & u)(3), fila("N" & u)(7), fila("N" & u)(8), fila("N" & u)(12)})
+            Assert.Equal({"2", "SI"}, {fila("K" & u)(7), fila("K" & u)(12)})
+        Finally
             F.FrmListadoManifiestos.Close()
         End Try
     End Sub
