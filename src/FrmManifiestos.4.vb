@@ -363,6 +363,7 @@ Partial Public Class FrmManifiestos
 
             Dim contadorPag2 As New SqlCommand("select isnull(Id_Pedido,'NULL') from Pallets_Lote where No_Pallet='" & paginas("Id_Pallet") & "'", contadorPag1)
             Dim Readers As String = contadorPag2.ExecuteScalar
+            If Readers Is Nothing Then Readers = "NULL"
             '--------------------------------
 
             '--Sacando Num_Pedido de la tarima
