@@ -410,8 +410,8 @@ Partial Public Class FrmManifiestos
 
             End If
 
-            ' Per-pallet totals start from zero here. PesoTotal, Cantidad and DescUMedida are not
-            ' reset and carry over from earlier rows.
+            ' Per-pallet totals start from zero here. Cantidad is not reset and carries over from
+            ' earlier rows.
             CajasPallet = 0
             BultosPiezasNumeros = 0
             BultosPIezas = 0
@@ -527,6 +527,7 @@ Partial Public Class FrmManifiestos
 
                     cmd3 = New SqlCommand("SELECT * from Catalogo_UnidadMedida where Id_UnidadMedida =" & UnidadMedida & "", conn3P)
                     Reader3 = cmd3.ExecuteReader
+                    DescUMedida = ""
 
                     While Reader3.Read
                         DescUMedida = Reader3.Item(1)
@@ -710,6 +711,7 @@ Partial Public Class FrmManifiestos
                         ' Cantidad is used as the per-piece amount in the catalog unit. In VB, /
                         ' always divides in floating point, so ounces convert without truncation:
                         ' 8 oz per piece and 120 pieces give 8 / 16 × 120 = 60 lb.
+                        PesoTotal = 0
                         If DescUMedida = "LIBRAS" Then
                             PesoTotal = (PiezasCajas * Cantidad)
                         ElseIf DescUMedida = "ONZAS" Then
@@ -849,6 +851,7 @@ Partial Public Class FrmManifiestos
 
                         While Reader3Mix.Read
 
+                            PesoTotal = 0
                             If Reader3Mix.Item("Unidad_Medida") = "LIBRAS" Then
                                 PesoTotal = (Reader3Mix.Item("No_Piezas") * Reader3Mix.Item("Cantidad"))
                             ElseIf Reader3Mix.Item("Unidad_Medida") = "ONZAS" Then
