@@ -496,6 +496,75 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ''' <summary>Runs one of FrmReporteManifiesto's reports for a manifest (or order) as its list leaves it
+    ''' chosen, and returns the sheet it printed.</summary>
+    Private Shared Function ImprimeReporte(reporte As String, folio As Integer, hoja As String) As String
+        ' Lets an Excel left by an earlier test write its sheets first, so the newest sheet is this report's.
+        Ui.Pump(0)
+        GalbeRen.Modulo.Reporte = reporte
+        GalbeRen.Modulo.folio = folio
+        Dim r = F.FrmReporteManifiesto
+        r.Show()
+        Try
+            r.TxtLote.Text = CStr(folio)
+            r.BtnAceptar.PerformClick()
+            Ui.Pump()
+            Return Ui.ExcelSheet(hoja)
+        Finally
+            r.Close()
+        End Try
+    End Function
+
+    ''' <summary>The cells of the first printed row that has a cell equal to texto (in column columna, if given).</summary>
+    Private Shared Function Celdas(hoja As String, texto As String, Optional columna As Integer = -1) As String()
+        Return hoja.Split(CChar(vbLf)).Select(Function(l) l.TrimEnd(CChar(vbCr)).Split(CChar(vbTab))).First(Function(c) If(columna < 0, c.Contains(texto), c.Length > columna AndAlso c(columna) = texto))
+    End Function
+
+    Private Shared Sub ManifiestoConPallets(u As Integer, ParamArray pallets() As Integer)
+        Ui.Exec("INSERT INTO Manifiestos(Id_Manifiesto, Fecha_Embarque, Transportista, Factura, Cliente, PaisDestino) VALUES (@p0, '2026-01-01', 'TRANSPORTES', @p1, @p2, 'USA')", u, "FAC" & u, "CLIENTE " & u)
+        For Each p In pallets
+            Ui.Exec("INSERT INTO Detalle_Manifiesto(Id_Manifiesto, Id_Pallet, Temperatura, Marca, PesoTarima, PalletInterno) VALUES (@p0, @p1, 2, '', 40, @p2)", u, p, "INT" & p)
+        Next
+    End Sub
+
+    ' A manifest saved before any pallet is added still prints its header.
+    <Fact>
+    Public Sub ReporteManifiesto_ManifiestoSinPalletsSeImprime()
+        Ui.Watch()
+        Dim u = Unico()
+        ManifiestoConPallets(u)
+        Assert.Contains("CLIENTE " & u, ImprimeReporte("MANIFIESTOCARGA", u, "MANIFIESTO"))
+    End Sub
+
+    ' A pallet of the manifest with no row in Pallets_Lote prints without an order number.
+    <Fact>
+    Public Sub ReporteManifiesto_PalletSinRegistroDePalletSeImprime()
+        Ui.Watch()
+        Dim u = Unico()
+        ManifiestoConPallets(u, u)
+        Assert.Contains(" INT" & u, ImprimeReporte("MANIFIESTOCARGA", u, "MANIFIESTO"))
+    End Sub
+
+    ' A lot of a presentation counted in pieces has no pound weight: it must not print the previous
+    ' pallet's lot weight nor add it to its pallet's net weight.
+    <Fact>
+    Public Sub ReporteManifiesto_LoteEnPiezasNoRepiteElPesoDelLoteAnterior()
+        Ui.Watch()
+        Dim u = Unico()
+        For Each pres In {({"L", "1002"}), ({"Z", "1"})}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion, PesoBruto_Cajas) VALUES (@p0, 12, 50, 1, @p1, @p0, 2)", pres(0) & u, CInt(pres(1)))
+            Dim pallet = If(pres(0) = "L", u, u + 1)
+            Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, NoPalletInterno, Formula) VALUES (@p0, '2026-01-01', 'COMPLETO', 'ENVIADO', @p1, '')", pallet, "INT" & pallet)
+            Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada, Fecha_Caducidad) VALUES (2, @p0, @p1, @p2, 12, 24, 'NO', '2026-06-01')", pallet, "LOTE" & pres(0) & u, pres(0) & u)
+        Next
+        ManifiestoConPallets(u, u, u + 1)
+        Dim hoja = ImprimeReporte("MANIFIESTOCARGA", u, "MANIFIESTO")
+        ' Column L: 24 one-pound pieces weigh 24 lb; the pieces of the second pallet weigh nothing.
+        Assert.Equal("24", Celdas(hoja, "LOTEL" & u)(11))
+        Assert.Equal("0", Celdas(hoja, "LOTEZ" & u)(11))
+        Assert.Equal({"24", "0"}, hoja.Split(CChar(vbLf)).Where(Function(l) l.StartsWith("Peso Bruto Lb:")).Select(Function(l) l.TrimEnd(CChar(vbCr)).Split(CChar(vbTab))(12)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub DisposicionProductoCalidad_ExportaLasSalidasDeDesechoDelPeriodo()
         Ui.Watch()
