@@ -725,4 +725,26 @@ Public Class ShippingOrdersTests
             r.Close()
         End Try
     End Sub
+
+    ' Three presentations in one order: with avocado, without avocado and counted in pieces. Each row
+    ' shows its own avocado percentage and pieces, not the previous row's, and the totals add them.
+    <Fact>
+    Public Sub ReporteFacturacion_CadaPresentacionConSuAguacateYSusPiezas()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Pedidos(Id_Pedido, Id_Cliente, Fecha_Pedido, Num_Pedido, Estatus) VALUES (@p0, 0, '2026-01-01', @p1, 'COMPLETO')", u, "PA" & u)
+        Ui.Exec("INSERT INTO Detalle_Formulas(Id_Producto, Id_Formula, Cantidad_Producto) VALUES ((SELECT Id_Producto FROM Catalogo_Productos where Nombre_Producto = 'AGUACATE HASS'), @p0, 60)", u)
+        For Each pres In {({"A", u, 1002, 24}), ({"N", u + 1, 1002, 12}), ({"Z", u + 1, 1, 12})}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Fajillas, Id_Paquete, Codigo_Presentacion, PesoBruto_Cajas, Presentacion) VALUES (@p0, 12, 50, 1, @p1, 0, @p2, @p3, 13, @p0)", "PULPA " & pres(0) & u, pres(2), pres(1), pres(0) & u)
+            Ui.Exec("INSERT INTO Detalle_Pedido(Id_Pedido, Id_Presentacion, Cantidad) VALUES (@p0, (SELECT Id_Presentacion FROM Catalogo_Presentaciones where Codigo_Presentacion = @p1), @p2)", u, pres(0) & u, pres(3))
+        Next
+        GalbeRen.Modulo.referencia = CStr(u)
+        Dim hoja = ImprimeReporte("FACTURACION", u, "FACTURACI")
+        ' Columns H (pieces), O (avocado %) and P (avocado lb).
+        Dim cols = Function(texto As String) Celdas(hoja, texto).Where(Function(c, i) i = 7 OrElse i = 14 OrElse i = 15).ToArray()
+        Assert.Equal({"24", "60.0000%", "14.4"}, cols("A" & u))
+        Assert.Equal({"12", "0%", ""}, cols("N" & u))
+        Assert.Equal({"", "0%", ""}, cols("Z" & u))
+        Assert.Equal({"36", "NA", "14.4"}, cols("TOTALES:"))
+    End Sub
 End Class
