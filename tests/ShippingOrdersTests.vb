@@ -565,6 +565,56 @@ Public Class ShippingOrdersTests
         Assert.Equal({"24", "0"}, hoja.Split(CChar(vbLf)).Where(Function(l) l.StartsWith("Peso Bruto Lb:")).Select(Function(l) l.TrimEnd(CChar(vbCr)).Split(CChar(vbTab))(12)).ToArray())
     End Sub
 
+    ''' <summary>A one-pound presentation "I"+u made by formula u (ingredient "SAL "+u at pct %), with one
+    ''' tray per box, and the manifest u with pallet u.</summary>
+    Private Shared Sub PresentacionConFormula(u As Integer, pct As Integer)
+        Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto, Estatus_Producto, CodigoInterno) VALUES (@p0, 'ACTIVO', @p1)", "SAL " & u, "SA" & u)
+        Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto, Estatus_Producto, CodigoInterno) VALUES (@p0, 'ACTIVO', @p1)", "CHAROLA " & u, "CH" & u)
+        Ui.Exec("INSERT INTO Detalle_Formulas(Id_Producto, Id_Formula, Cantidad_Producto) VALUES ((SELECT Id_Producto FROM Catalogo_Productos where Nombre_Producto = @p0), @p1, @p2)", "SAL " & u, u, pct)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 10, 50, 1, 1002, @p1, @p2)", "PULPA " & u, u, "I" & u)
+        Dim pres = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones where Codigo_Presentacion = @p0", "I" & u))
+        Ui.Exec("INSERT INTO Detalle_Presentaciones(Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor) VALUES (@p0, (SELECT Id_Producto FROM Catalogo_Productos where Nombre_Producto = @p1), 'CAJA', 1, 'CAJA')", pres, "CHAROLA " & u)
+        ManifiestoConPallets(u, u)
+    End Sub
+
+    ''' <summary>Packs 100 pieces of presentation "I"+u from production produccion under a new packing code, boxes
+    ''' them on pallet u, and records the ingredient's lotification row of that production.</summary>
+    Private Shared Sub EnvasadoConAjuste(u As Integer, produccion As Integer, necesarias As Decimal, ajuste As Decimal)
+        Ui.Exec("INSERT INTO Envazado_Lotes(Id_PresentacionProduccion) VALUES (@p0)", produccion)
+        Dim envasado = CInt(Ui.Scalar("SELECT MAX(Id_Envasado) FROM Envazado_Lotes where Id_PresentacionProduccion = @p0", produccion))
+        Ui.Exec("INSERT INTO Detalle_Envasado(Id_Envasado, Codigo_Presentacion, Pzas_Empacadas) VALUES (@p0, @p1, 100)", envasado, "I" & u)
+        Dim codigo = CInt(Ui.Scalar("SELECT MAX(Id_CodigoEnvasado) FROM Detalle_Envasado where Id_Envasado = @p0", envasado))
+        Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Id_CodigoEnvasado, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada) VALUES (10, @p0, @p1, @p2, @p3, 10, 100, 'NO')", u, codigo, "LOTE" & codigo, "I" & u)
+        Ui.Exec("INSERT INTO Lotificacion_Productos(Id_Producto, Libras_Necesarias, Producto, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (0, @p0, @p1, 'SI', @p2, @p3)", necesarias, "SAL " & u, ajuste, produccion)
+    End Sub
+
+    ' One packing code whose lotification row has equal adjustment and base: the adjustment comes from
+    ' its production batch (500 lb at 12 % is 60 lb, 65 lb were added: 5 lb over, 1 % of the 100 lb).
+    <Fact>
+    Public Sub IngredientesMateriales_AjusteSaleDelBatchDeLaProduccion()
+        Ui.Watch()
+        Dim u = Unico()
+        PresentacionConFormula(u, 12)
+        ' The production's id is not one of the packing codes' ids.
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion(Id_DetallePresentacionProduccion, Id_Produccion, Id_Formula, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, @p0, @p0, 'B1', 500, '2026-01-01')", u)
+        EnvasadoConAjuste(u, u, 65, 65)
+        Dim fila = Celdas(ImprimeReporte("INGREDIENTESMATERIALES", u, "MANIFIESTO"), "SAL " & u, 1)
+        Assert.Equal({"12", "5.4432", "1", "0.4536"}, {fila(5), fila(6), fila(7), fila(8)})
+    End Sub
+
+    ' Two packing codes: the first lot was adjusted by 1 lb, the second not at all; the second must
+    ' not add the first one's adjustment again.
+    <Fact>
+    Public Sub IngredientesMateriales_LoteSinAjusteNoRepiteElAjusteAnterior()
+        Ui.Watch()
+        Dim u = Unico()
+        PresentacionConFormula(u, 10)
+        EnvasadoConAjuste(u, u, 55, 5)
+        EnvasadoConAjuste(u, u + 1, 55, 0)
+        Dim fila = Celdas(ImprimeReporte("INGREDIENTESMATERIALES", u, "MANIFIESTO"), "SAL " & u, 1)
+        Assert.Equal({"20", "9.072", "1", "0.4536"}, {fila(5), fila(6), fila(7), fila(8)})
+    End Sub
+
     <Fact>
     Public Sub DisposicionProductoCalidad_ExportaLasSalidasDeDesechoDelPeriodo()
         Ui.Watch()
