@@ -244,6 +244,7 @@ Partial Public Class FrmReporteManifiesto
             Dim SDAUM As New SqlCommand("SELECT * from Catalogo_UnidadMedida where Id_UnidadMedida = @id", CnUM)
             SDAUM.Parameters.AddWithValue("@id", UMTemp_1)
             Dim drUM As SqlDataReader = SDAUM.ExecuteReader
+            unidadMed = ""
             While drUM.Read
                 unidadMed = drUM.Item(1)
 
@@ -296,8 +297,8 @@ Partial Public Class FrmReporteManifiesto
             End If
             ' Presentation weight in pounds: LIBRAS weight per piece × pieces, with ONZAS divided
             ' by 16 first. Example: 8 oz × 100 pieces = 50.00 lb. Formatting to "#.00" rounds to
-            ' two decimals before the value converts back. Any other unit keeps the previous
-            ' presentation's value.
+            ' two decimals before the value converts back. Any other unit gives 0.
+            porcentaje = 0
             If unidadMed = "LIBRAS" Then
                 porcentaje = Format((Litros_1 * totPiezas2), "#.00")
             ElseIf unidadMed = "ONZAS" Then
@@ -697,8 +698,8 @@ CodigoUnidad:
 
                                         ' Packed weight of this lot in pounds: piece weight ×
                                         ' packed pieces, with ounces divided by 16 first. Example:
-                                        ' 8 oz, 120 pieces → 60.00 lb. Any other unit leaves the
-                                        ' previous value.
+                                        ' 8 oz, 120 pieces → 60.00 lb. Any other unit gives 0.
+                                        LficialII = 0
                                         If unidadMed = "LIBRAS" Then
                                             LficialII = Format((NoPiezas * PzasEnvasadas), "#.00")
                                         ElseIf unidadMed = "ONZAS" Then
