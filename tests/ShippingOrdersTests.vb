@@ -615,6 +615,21 @@ Public Class ShippingOrdersTests
         Assert.Equal({"20", "9.072", "1", "0.4536"}, {fila(5), fila(6), fila(7), fila(8)})
     End Sub
 
+    ' A presentation counted in pieces, after a one-pound one, has no pounds of its own to print.
+    <Fact>
+    Public Sub IngredientesMateriales_PresentacionEnPiezasNoRepiteLasLibrasAnteriores()
+        Ui.Watch()
+        Dim u = Unico()
+        PresentacionConFormula(u, 10)
+        EnvasadoConAjuste(u, u, 55, 0)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 10, 50, 1, 1, @p1, @p2)", "PIEZA " & u, u, "J" & u)
+        Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada) VALUES (5, @p0, @p1, @p2, 10, 50, 'NO')", u, "LOTEJ" & u, "J" & u)
+        Dim hoja = ImprimeReporte("INGREDIENTESMATERIALES", u, "MANIFIESTO")
+        ' Columns I (pieces) and L (pounds).
+        Assert.Equal({"100", "100"}, {Celdas(hoja, "I" & u, 1)(8), Celdas(hoja, "I" & u, 1)(11)})
+        Assert.Equal({"50", "0"}, {Celdas(hoja, "J" & u, 1)(8), Celdas(hoja, "J" & u, 1)(11)})
+    End Sub
+
     <Fact>
     Public Sub DisposicionProductoCalidad_ExportaLasSalidasDeDesechoDelPeriodo()
         Ui.Watch()
