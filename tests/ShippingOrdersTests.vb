@@ -566,8 +566,9 @@ Public Class ShippingOrdersTests
     End Sub
 
     ''' <summary>A one-pound presentation "I"+u made by formula u (ingredient "SAL "+u at pct %), with one
-    ''' tray per box, and the manifest u with pallet u.</summary>
-    Private Shared Sub PresentacionConFormula(u As Integer, pct As Integer)
+    ''' tray per box, and the manifest u with pallet u; returns u.</summary>
+    Private Shared Function PresentacionConFormula(pct As Integer) As Integer
+        Dim u = Unico()
         Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto, Estatus_Producto, CodigoInterno) VALUES (@p0, 'ACTIVO', @p1)", "SAL " & u, "SA" & u)
         Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto, Estatus_Producto, CodigoInterno) VALUES (@p0, 'ACTIVO', @p1)", "CHAROLA " & u, "CH" & u)
         Ui.Exec("INSERT INTO Detalle_Formulas(Id_Producto, Id_Formula, Cantidad_Producto) VALUES ((SELECT Id_Producto FROM Catalogo_Productos where Nombre_Producto = @p0), @p1, @p2)", "SAL " & u, u, pct)
@@ -575,7 +576,8 @@ Public Class ShippingOrdersTests
         Dim pres = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones where Codigo_Presentacion = @p0", "I" & u))
         Ui.Exec("INSERT INTO Detalle_Presentaciones(Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor) VALUES (@p0, (SELECT Id_Producto FROM Catalogo_Productos where Nombre_Producto = @p1), 'CAJA', 1, 'CAJA')", pres, "CHAROLA " & u)
         ManifiestoConPallets(u, u)
-    End Sub
+        Return u
+    End Function
 
     ''' <summary>Packs 100 pieces of presentation "I"+u from production produccion under a new packing code, boxes
     ''' them on pallet u, and records the ingredient's lotification row of that production.</summary>
@@ -593,8 +595,7 @@ Public Class ShippingOrdersTests
     <Fact>
     Public Sub IngredientesMateriales_AjusteSaleDelBatchDeLaProduccion()
         Ui.Watch()
-        Dim u = Unico()
-        PresentacionConFormula(u, 12)
+        Dim u = PresentacionConFormula(12)
         ' The production's id is not one of the packing codes' ids.
         Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion(Id_DetallePresentacionProduccion, Id_Produccion, Id_Formula, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, @p0, @p0, 'B1', 500, '2026-01-01')", u)
         EnvasadoConAjuste(u, u, 65, 65)
@@ -607,8 +608,7 @@ Public Class ShippingOrdersTests
     <Fact>
     Public Sub IngredientesMateriales_LoteSinAjusteNoRepiteElAjusteAnterior()
         Ui.Watch()
-        Dim u = Unico()
-        PresentacionConFormula(u, 10)
+        Dim u = PresentacionConFormula(10)
         EnvasadoConAjuste(u, u, 55, 5)
         EnvasadoConAjuste(u, u + 1, 55, 0)
         Dim fila = Celdas(ImprimeReporte("INGREDIENTESMATERIALES", u, "MANIFIESTO"), "SAL " & u, 1)
@@ -619,8 +619,7 @@ Public Class ShippingOrdersTests
     <Fact>
     Public Sub IngredientesMateriales_PresentacionEnPiezasNoRepiteLasLibrasAnteriores()
         Ui.Watch()
-        Dim u = Unico()
-        PresentacionConFormula(u, 10)
+        Dim u = PresentacionConFormula(10)
         EnvasadoConAjuste(u, u, 55, 0)
         Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 10, 50, 1, 1, @p1, @p2)", "PIEZA " & u, u, "J" & u)
         Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada) VALUES (5, @p0, @p1, @p2, 10, 50, 'NO')", u, "LOTEJ" & u, "J" & u)
