@@ -348,8 +348,12 @@ Partial Public Class FrmPedidos
             Dim cmd As New SqlClient.SqlCommand("SELECT * FROM Catalogo_Presentaciones where Codigo_Presentacion = @Codigo", cn)
             cmd.Parameters.AddWithValue("@Codigo", If(Modulo.codigopresentacion, ""))
             dr = cmd.ExecuteReader
+            ' With no match, IPresentacion keeps an earlier lookup's value, so the Detalle_Pedido
+            ' delete runs only when this code was found.
+            Dim encontrada As Boolean = False
             While dr.Read() = True
                 IPresentacion = dr.Item(0)
+                encontrada = True
             End While
             cn.Close()
 
@@ -360,7 +364,7 @@ Partial Public Class FrmPedidos
             cn5.Open()
             cmd5 = New SqlClient.SqlCommand("DELETE FROM Detalle_Pedido where Id_Pedido = @Folio and Id_Presentacion= " & IPresentacion & " ", cn5)
             cmd5.Parameters.AddWithValue("@Folio", LblFolio.Text)
-            cmd5.ExecuteNonQuery()
+            If encontrada Then cmd5.ExecuteNonQuery()
             cn5.Close()
 
             Dim cn2212 As SqlClient.SqlConnection
