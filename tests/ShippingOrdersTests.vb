@@ -184,6 +184,52 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ''' <summary>Opens FrmPedidos from its list, saves the header of an order for a new catalog client
+    ''' ("CLIENTE u", order number "PED-u") and runs work on it while it is shown.</summary>
+    Private Shared Sub NuevoPedido(u As Integer, work As Action(Of GalbeRen.FrmPedidos))
+        Ui.Exec("INSERT INTO Catalogo_Clientes(Nombre_Cliente, RFC) VALUES (@p0, '')", "CLIENTE " & u)
+        Dim lista = F.FrmListadoPedidos
+        lista.Show()
+        lista.BtnNuevo.PerformClick()
+        Dim p = F.FrmPedidos
+        Try
+            p.TxtCliente.Text = "CLIENTE " & u
+            p.RadioButtonProduccion.Checked = True
+            p.txtNumPedido.Text = "PED-" & u
+            p.BtnGuardar.PerformClick()
+            work(p)
+        Finally
+            p.Close()
+            lista.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Pedidos_ClienteFueraDelCatalogoNoTomaElClienteAnterior()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        NuevoPedido(u, Sub(p)
+                           Dim cliente = CInt(Ui.Scalar("SELECT Id_Cliente FROM Catalogo_Clientes where Nombre_Cliente = @p0", "CLIENTE " & u))
+                           Assert.Equal(cliente, CInt(Ui.Scalar("SELECT Id_Cliente FROM Pedidos where Num_Pedido = @p0", "PED-" & u)))
+                           ' The next order is for a name typed by hand that the catalog lacks: it is saved, under no client.
+                           p.BtnNuevo.PerformClick()
+                           Dim folio = CInt(p.LblFolio.Text)
+                           p.TxtCliente.Text = "MOSTRADOR " & u
+                           p.RadioButtonProduccion.Checked = True
+                           p.txtNumPedido.Text = "PEDM-" & u
+                           p.BtnGuardar.PerformClick()
+                           Assert.Equal(0, CInt(Ui.Scalar("SELECT Id_Cliente FROM Pedidos where Id_Pedido = @p0 and Num_Pedido = @p1", folio, "PEDM-" & u)))
+                           ' Editing: a catalog client is stored, then a name the catalog lacks stores no client, not the earlier one.
+                           p.TxtCliente.Text = "CLIENTE " & u
+                           p.BtnEditar.PerformClick()
+                           Assert.Equal(cliente, CInt(Ui.Scalar("SELECT Id_Cliente FROM Pedidos where Id_Pedido = @p0", folio)))
+                           p.TxtCliente.Text = "MOSTRADOR " & u
+                           p.BtnEditar.PerformClick()
+                           Assert.Equal(0, CInt(Ui.Scalar("SELECT Id_Cliente FROM Pedidos where Id_Pedido = @p0", folio)))
+                           Assert.Equal("Informacion Actualizada", Ui.Messages.Last())
+                       End Sub)
+    End Sub
+
     Private Shared Function Transportista(u As Integer) As String
         Dim empresa = "TRANSPORTES " & u
         Ui.Exec("INSERT INTO Catalogo_Transportistas(Empresa, Nombre, Ciudad, Estado) VALUES (@p0, 'CONTACTO', 'URUAPAN', 'MICHOACAN')", empresa)
