@@ -813,6 +813,33 @@ Public Class ShippingOrdersTests
     End Sub
 
     <Fact>
+    Public Sub Pedidos_QuitarLineaCuyoCodigoYaNoEstaEnElCatalogoNoBorraOtraLinea()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        For Each c In {"S", "T"}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, 1002, @p1, @p2)", "PULPA " & c & u, u, c & u)
+        Next
+        NuevoPedido(u, Sub(p)
+                           Dim folio = CInt(p.LblFolio.Text)
+                           For Each c In {"S", "T"}
+                               p.TxtCodigo.Text = c & u
+                               p.TxtProducto.Text = "PULPA " & c & u
+                               p.TxtCantidad.Text = "2"
+                               p.ComboUnidad.SelectedItem = "CAJAS"
+                               p.BtnAgregar.PerformClick()
+                           Next
+                           Dim otra = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones where Codigo_Presentacion = @p0", "T" & u))
+                           ' The first line's presentation gets another code in the catalog while the order is open.
+                           Ui.Exec("UPDATE Catalogo_Presentaciones SET Codigo_Presentacion = @p0 where Codigo_Presentacion = @p1", "X" & u, "S" & u)
+                           p.Datos_Combo.CurrentCell = p.Datos_Combo.Rows(0).Cells(0)
+                           p.BtnQuitar.PerformClick()
+                           Assert.Equal({"T" & u}, p.Datos_Combo.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).ToArray())
+                           ' The line still on screen keeps its order line.
+                           Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_Pedido where Id_Pedido = @p0 and Id_Presentacion = @p1", folio, otra)))
+                       End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ReporteFacturacion_PedidoSinManifiestoSeExporta()
         Ui.Watch(DialogResult.OK)
         Dim u = Unico()
