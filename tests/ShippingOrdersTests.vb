@@ -840,6 +840,28 @@ Public Class ShippingOrdersTests
     End Sub
 
     <Fact>
+    Public Sub Pedidos_QuitarLineaEnKilogramosSinPiezasNiCajas()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        ' A presentation in KILOGRAMOS: the line gets no pieces or boxes, shown as empty cells.
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, 2, @p1, @p2)", "PULPA KG " & u, u, "K" & u)
+        NuevoPedido(u, Sub(p)
+                           Dim folio = CInt(p.LblFolio.Text)
+                           p.TxtCodigo.Text = "K" & u
+                           p.TxtProducto.Text = "PULPA KG " & u
+                           p.TxtCantidad.Text = "10"
+                           p.ComboUnidad.SelectedItem = "LIBRAS"
+                           p.BtnAgregar.PerformClick()
+                           Assert.Equal({"10", "0", "0"}, {p.lblLibras.Text, p.lblCajas.Text, p.lblPiezas.Text})
+                           p.Datos_Combo.CurrentCell = p.Datos_Combo.Rows(0).Cells(0)
+                           p.BtnQuitar.PerformClick()
+                           Assert.Equal(0, p.Datos_Combo.RowCount)
+                           Assert.Equal({"0", "0", "0"}, {p.lblLibras.Text, p.lblCajas.Text, p.lblPiezas.Text})
+                           Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_Pedido where Id_Pedido = @p0", folio)))
+                       End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ReporteFacturacion_PedidoSinManifiestoSeExporta()
         Ui.Watch(DialogResult.OK)
         Dim u = Unico()
