@@ -215,7 +215,7 @@ Partial Public Class FrmProduccionEnvasado
         Dim dTHIniciohora As DateTime = CDate(DTHInicio.Value.ToLongTimeString)
         Dim dTHFinhora As DateTime = CDate(DTHFin.Value.ToLongTimeString)
         Dim sDifSec As Integer = DateDiff(DateInterval.Second, dTHIniciohora, dTHFinhora)
-        Dim sTotalMin As Decimal = Val(DateDiff(DateInterval.Minute, dTHIniciohora, dTHFinhora) & "." & (sDifSec Mod 60))
+        Dim sTotalMin As Decimal = Val(DateDiff(DateInterval.Minute, dTHIniciohora, dTHFinhora) & "." & Format(sDifSec Mod 60, "00"))
         Try
             Dim cn As New SqlConnection
             cn.ConnectionString = conection
@@ -377,8 +377,8 @@ Partial Public Class FrmProduccionEnvasado
                 iSegundost = iSegundost + sDifSec
                 sDifSec = sDifSec Mod 60
                 ' TiempoEnvasado is written as minutes, a dot, then the leftover seconds, not as
-                ' decimal minutes. 65 min 30 s gives 65.30, and 65 min 5 s gives 65.5.
-                sTotalMin = sDifMin & "." & sDifSec
+                ' decimal minutes. 65 min 30 s gives 65.30, and 65 min 5 s gives 65.05.
+                sTotalMin = sDifMin & "." & Format(sDifSec, "00")
                 sLosmxmas = sDifMin + sLosmxmas
                 iHorast = CInt(Math.Floor(iSegundost / 3600))
                 iMinutost = CInt(Math.Floor((iSegundost - (iHorast * 3600)) / 60))
