@@ -2904,8 +2904,10 @@ Partial Public Class FrmMaterialIngredienteReproceso
                     ' One Range.Value assignment writes the whole block in a single COM call. The
                     ' range must have as many rows and columns as the array. Example: 10
                     ' ingredients give No_Ingredientes 9 and the range A14:B23.
-                    oWkST.Range("A" & x & ":" & "B" & x + No_Ingredientes).Value = ArrayIngrediente
-                    oWkST.Range("E" & x & ":" & "F" & x + No_Ingredientes).Value = ArrayProduccionIngrediente
+                    If No_Ingredientes >= 0 Then
+                        oWkST.Range("A" & x & ":" & "B" & x + No_Ingredientes).Value = ArrayIngrediente
+                        oWkST.Range("E" & x & ":" & "F" & x + No_Ingredientes).Value = ArrayProduccionIngrediente
+                    End If
 
                     'AJUSTAMOS EL ANCHO AUTOMATICO DE LA COLUMNA
                     oWkST.Columns("A:A").ColumnWidth = 16.14
@@ -2957,9 +2959,11 @@ Partial Public Class FrmMaterialIngredienteReproceso
 
                     x = 14
                     ' Code goes to H and name to I, the top-left cell of the I:L merge.
-                    oWkST.Range("H" & x & ":" & "I" & x + No_Materiales).Value = ArrayMaterial
-                    oWkST.Range("M" & x & ":" & "M" & x + No_Materiales).Value = ArrayProduccionMaterial
-                    oWkST.Range("N" & x & ":" & "N" & x + No_Materiales).Value = ArrayUnidadMaterial
+                    If No_Materiales >= 0 Then
+                        oWkST.Range("H" & x & ":" & "I" & x + No_Materiales).Value = ArrayMaterial
+                        oWkST.Range("M" & x & ":" & "M" & x + No_Materiales).Value = ArrayProduccionMaterial
+                        oWkST.Range("N" & x & ":" & "N" & x + No_Materiales).Value = ArrayUnidadMaterial
+                    End If
 
                     'VERIFICAR QUE TABLA HA GENERADO MÁS COLUMNAS
                     If No_Ingredientes > No_Materiales Then
