@@ -260,7 +260,7 @@ Public Class WarehouseTests
         Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "200" & vbTab & "PIEZAS", hoja)
     End Sub
     <Fact>
-    Public Sub ReporteSalidas_SinSalidasConservaLosEncabezados()
+    Public Sub ReportesSalidasYReprocesos_SinMovimientosConservanLosEncabezados()
         Ui.Watch()
         Dim r = F.FrmMaterialIngredienteSalida
         r.Show()
@@ -272,9 +272,12 @@ Public Class WarehouseTests
         For Each boton In {r.BtnAceptar2, r.BtnAceptar}
             boton.PerformClick()
             Ui.Pump()
-            Assert.Contains("CÓDIGO INTERNO" & vbTab & "INGREDIENTES" & vbTab & vbTab & vbTab & "LIBRAS" & vbTab & "KILOS" & vbTab & vbTab & "CÓDIGO INTERNO" & vbTab & "MATERIALES", Ui.ExcelSheet("PULPA"))
+            Assert.Contains(Encabezados, Ui.ExcelSheet("PULPA"))
         Next
+        ' The reprocess report has the same two tables.
+        Assert.Contains(Encabezados, ReporteReproceso1(New Date(1999, 1, 4)))
     End Sub
+    Private Const Encabezados = "CÓDIGO INTERNO" & vbTab & "INGREDIENTES" & vbTab & vbTab & vbTab & "LIBRAS" & vbTab & "KILOS" & vbTab & vbTab & "CÓDIGO INTERNO" & vbTab & "MATERIALES"
     <Fact>
     Public Sub ReporteReprocesos_PeliculaDe2OnzasPorPieza()
         Ui.Watch()
