@@ -520,6 +520,31 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ' A lot of a presentation counted in pieces prints no weight of the lot printed before it.
+    <Fact>
+    Public Sub Manifiestos_LoteEnPiezasNoRepiteElPesoDelLoteAnterior()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Dim pallet = PalletDePedido(u)
+        For Each pres In {({"L", "1002"}), ({"Z", "1"})}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion, PesoBruto_Cajas) VALUES (@p0, 12, 50, 1, @p1, @p0, 2)", pres(0) & u, CInt(pres(1)))
+            Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada, Fecha_Caducidad) VALUES (2, @p0, @p1, @p2, 12, 24, 'NO', '2026-06-01')", pallet, "LOTE" & pres(0) & u, pres(0) & u)
+        Next
+        Try
+            NuevoManifiesto(u, Sub(m)
+            m.CmbTAG.SelectedItem = m.CmbTAG.Items.Cast(Of String).Single(Function(t) t.StartsWith(CStr(pallet)))
+            m.Agregar_Pallet.PerformClick()
+            m.BtnExcel.PerformClick()
+            End Sub)
+            Dim filas = Ui.ExcelSheet("MANIFIESTO").Split(CChar(vbLf))
+            Dim peso = Function(lote As String) filas.Single(Function(l) l.StartsWith(lote & vbTab)).Split(CChar(vbTab))(11)
+            ' Column L, Peso Total: 24 one-pound pieces weigh 24 lb; the pieces of the other lot nothing.
+            Assert.Equal({"24", "0"}, {peso("LOTEL" & u), peso("LOTEZ" & u)})
+        Finally
+            F.FrmListadoManifiestos.Close()
+        End Try
+    End Sub
+
     <Theory>
     <InlineData("MANIFIESTOCARGA")>
     <InlineData("INGREDIENTESMATERIALES")>
