@@ -676,8 +676,8 @@ Partial Public Class FrmReporteManifiesto
                         Hoja.Range("H" & Num_Celda & ":H" & cont - 1).Merge()
                         Hoja.Range("H" & Num_Celda & ":H" & cont - 1).Value = DataMixtosPrin("No_Caja")
                         Hoja.Range("H" & Num_Celda & ":H" & cont - 1).VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
-                        Hoja.Range("M" & Num_Celda & ":N" & cont - 1).Merge()
-                        Hoja.Range("M" & Num_Celda & ":N" & cont - 1).Borders(Excel.XlBordersIndex.xlDiagonalUp).LineStyle = Excel.XlLineStyle.xlContinuous
+                        Hoja.Range("N" & Num_Celda & ":O" & cont - 1).Merge()
+                        Hoja.Range("N" & Num_Celda & ":O" & cont - 1).Borders(Excel.XlBordersIndex.xlDiagonalUp).LineStyle = Excel.XlLineStyle.xlContinuous
                         ' The box count is added once per MIX box, not once per piece row.
                         SumaCajas = SumaCajas + DataMixtosPrin("No_Caja")
                         TotalCajas = TotalCajas + DataMixtosPrin("No_Caja")
