@@ -598,6 +598,21 @@ Public Class ShippingOrdersTests
         Next
     End Sub
 
+    ' Each line of a MIX box keeps "NO" in "Caja Combinada" (M); the crossed-out Lotes are N:O.
+    <Fact>
+    Public Sub ReporteManifiesto_CajaMixConservaElNoDeCadaLinea()
+        Ui.Watch()
+        Dim u = Unico()
+        Dim pallet = PalletDePedido(u)
+        For Each p In {"C", "D"}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion, PesoBruto_Cajas) VALUES (@p0, 12, 50, 10, 1002, @p1, 2)", p & "GUACAMOLE " & u, p & u)
+        Next
+        CajaConPiezas(pallet, 2, "M" & u, "MIX", "MIX", "M" & u, "C" & u, 5, "N" & u, "D" & u, 3)
+        ManifiestoConPallets(u, pallet)
+        Dim hoja = ImprimeReporte("MANIFIESTOCARGA", u, "MANIFIESTO")
+        Assert.Equal({"NO", "NO"}, {Celdas(hoja, "M" & u, 0)(12), Celdas(hoja, "N" & u, 0)(12)})
+    End Sub
+
     ' A manifest saved before any pallet is added still prints its header.
     <Fact>
     Public Sub ReporteManifiesto_ManifiestoSinPalletsSeImprime()
