@@ -244,8 +244,8 @@ Partial Public Class FrmPedidos
 
                 ' Pieces needed: pounds divided by content per piece, with ounces at 16 per pound.
                 ' Example: 1000 lb in 16 oz pieces gives 1000*16/16 = 1000 pieces. Any other unit
-                ' leaves CantidadNecesaria unchanged, and a zero content raises
-                ' DivideByZeroException.
+                ' gives 0, and a zero content raises DivideByZeroException.
+                CantidadNecesaria = 0
                 If UnidadMedida = "LIBRAS" Then
                     CantidadNecesaria = CantidadLibras / cantidad
                 ElseIf UnidadMedida = "ONZAS" Then
