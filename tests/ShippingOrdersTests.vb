@@ -901,6 +901,33 @@ Public Class ShippingOrdersTests
                        End Sub)
     End Sub
 
+    ' The order's dispersion sheet: a line in KILOGRAMOS needs no pieces, boxes or pallets, not
+    ' those of the line before it.
+    <Fact>
+    Public Sub Pedidos_DispersionLineaEnKilogramosNoTomaLasPiezasDeLaAnterior()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        For Each pres In {({"LB", "1002"}), ({"KG", "2"})}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, @p1, @p2, @p3)", "PULPA " & pres(0) & u, CInt(pres(1)), u, pres(0) & u)
+        Next
+        NuevoPedido(u, Sub(p)
+                           For Each c In {"LB", "KG"}
+                               p.TxtCodigo.Text = c & u
+                               p.TxtProducto.Text = "PULPA " & c & u
+                               p.TxtCantidad.Text = "24"
+                               p.ComboUnidad.SelectedItem = "LIBRAS"
+                               p.BtnAgregar.PerformClick()
+                           Next
+                           p.BtnImprimir.PerformClick()
+                           Ui.Pump()
+                       End Sub)
+        Dim filas = Ui.ExcelSheet("DISPERSION PEDIDO").Split(CChar(vbLf)).Select(Function(l) l.TrimEnd(CChar(vbCr)).Split(CChar(vbTab)))
+        Dim piezas = Function(codigo As String) filas.First(Function(c) c(0) = codigo).Skip(7).Take(3).ToArray()
+        ' PZAS, CAJAS, PALLETS: 24 one-pound pieces fill 2 boxes of 12 and one pallet.
+        Assert.Equal({"24", "2", "1"}, piezas("LB" & u))
+        Assert.Equal({"0", "0", "0"}, piezas("KG" & u))
+    End Sub
+
     <Fact>
     Public Sub ReporteFacturacion_PedidoSinManifiestoSeExporta()
         Ui.Watch(DialogResult.OK)
