@@ -275,10 +275,10 @@ Partial Public Class FrmPalletsLote
                             Dim consu2 As New SqlCommand("SELECT count(distinct(No_Caja)) FROM Cajas_Pallet where Id_Pallet = " & Ipallet & "", cone2)
                             Dim Fcajas As Integer
                             Fcajas = consu2.ExecuteScalar()
+                            cone2.Close()
                             ' This is the box count after adding the typed quantity. For example,
                             ' 10 distinct boxes plus 5 typed gives 15.
                             NoCaja = Fcajas + CInt(TxtCajasDescargar.Text)
-                            cone2.Close()
 
                             Ienvazado = LblIDEnvazado.Text
                             lote = LblBatch2.Text
@@ -341,14 +341,15 @@ Partial Public Class FrmPalletsLote
                             'OBTENER EL TIEMPO DE EMPACADO
                             Dim M1 As Date = HinicioEmpacado.Value.ToLongTimeString
                             Dim M2 As Date = HoraFinEmpacado.Value.ToLongTimeString
+                            If M2 < M1 Then M2 = M2.AddDays(1)
                             Dim M As Integer = DateDiff(DateInterval.Hour, M1, M2)
                             Iresutado = DateDiff(DateInterval.Minute, M1, M2)
                             Dim Isecund As Integer = DateDiff(DateInterval.Second, M1, M2)
                             Isecund = Isecund Mod 60
                             ' The result is whole minutes, a dot, then the leftover seconds. For
                             ' example, 08:00:00 to 08:12:30 gives 12 minutes and 750 mod 60 = 30,
-                            ' so "12.30". Seconds are not padded, so 5 seconds gives "12.5".
-                            tiempoEmpacado = Iresutado & "." & Isecund
+                            ' so "12.30". Seconds take two digits, so 5 seconds gives "12.05".
+                            tiempoEmpacado = Iresutado & "." & Format(Isecund, "00")
                             Dim ESTADO As String = "NO"
 
                             'INSERTO EN LA TABLA CAJAS_PALLET

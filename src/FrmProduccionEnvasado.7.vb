@@ -165,14 +165,13 @@ Partial Public Class FrmProduccionEnvasado
                     Resumen_DetaPiezaP2.ConnectionString = conection
                     Resumen_DetaPiezaP2.Open()
 
-                    ' Sums are matched to summary rows by position. Both this query and the one
-                    ' above must sort by Presentacion DESC, and Envazado_lotes must hold one row
-                    ' per presentation. An extra group makes the indexer below throw into the
-                    ' Catch.
-                    Dim Resumen_datospieza2 As New SqlClient.SqlCommand("SELECT  sum(librasenviadas)  FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = " & CInt(LblIDMezcladora.Text) & " group by Presentacion ORDER BY Presentacion DESC", Resumen_DetaPiezaP2)
+                    ' Sums are matched to summary rows by presentation.
+                    Dim Resumen_datospieza2 As New SqlClient.SqlCommand("SELECT  Presentacion, sum(librasenviadas)  FROM Detalle_PresentacionesPiezas where Id_PresentacionProduccion = " & CInt(LblIDMezcladora.Text) & " group by Presentacion ORDER BY Presentacion DESC", Resumen_DetaPiezaP2)
                     Dim DR_REn2 As SqlClient.SqlDataReader = Resumen_datospieza2.ExecuteReader
                     Do While DR_REn2.Read
-                        Resumen_Piezas.Item(3, PVarA).Value = DR_REn2.Item(0)
+                        For Each filaRes As DataGridViewRow In Resumen_Piezas.Rows
+                            If Convert.ToString(filaRes.Cells(1).Value) = Convert.ToString(DR_REn2.Item(0)) Then filaRes.Cells(3).Value = DR_REn2.Item(1)
+                        Next
                         PVarA = PVarA + 1
                     Loop
                     Resumen_DetaPiezaP2.Close()
@@ -216,7 +215,7 @@ Partial Public Class FrmProduccionEnvasado
         Dim dTHIniciohora As DateTime = CDate(DTHInicio.Value.ToLongTimeString)
         Dim dTHFinhora As DateTime = CDate(DTHFin.Value.ToLongTimeString)
         Dim sDifSec As Integer = DateDiff(DateInterval.Second, dTHIniciohora, dTHFinhora)
-        Dim sTotalMin As Decimal = Val(DateDiff(DateInterval.Minute, dTHIniciohora, dTHFinhora) & "." & (sDifSec Mod 60))
+        Dim sTotalMin As Decimal = Val(DateDiff(DateInterval.Minute, dTHIniciohora, dTHFinhora) & "." & Format(sDifSec Mod 60, "00"))
         Try
             Dim cn As New SqlConnection
             cn.ConnectionString = conection
@@ -378,8 +377,8 @@ Partial Public Class FrmProduccionEnvasado
                 iSegundost = iSegundost + sDifSec
                 sDifSec = sDifSec Mod 60
                 ' TiempoEnvasado is written as minutes, a dot, then the leftover seconds, not as
-                ' decimal minutes. 65 min 30 s gives 65.30, and 65 min 5 s gives 65.5.
-                sTotalMin = sDifMin & "." & sDifSec
+                ' decimal minutes. 65 min 30 s gives 65.30, and 65 min 5 s gives 65.05.
+                sTotalMin = sDifMin & "." & Format(sDifSec, "00")
                 sLosmxmas = sDifMin + sLosmxmas
                 iHorast = CInt(Math.Floor(iSegundost / 3600))
                 iMinutost = CInt(Math.Floor((iSegundost - (iHorast * 3600)) / 60))

@@ -45,6 +45,24 @@ Public Class PalletsTests
         Return frm
     End Function
 
+    ''' <summary>Opens a fresh lot (prefijo and the time) and picks it; with conCodigo, adds a new code and picks it.
+    ''' Runs job with the form, the lot and the code (Nothing without one), then closes the form.</summary>
+    Private Sub EnLote(prefijo As String, conCodigo As Boolean, job As Action(Of FrmPalletsLote, String, String))
+        Dim lote = prefijo & DateTime.Now.ToString("HHmmssfff")
+        Dim codigo = If(conCodigo, NuevoCodigo(), Nothing)
+        Dim ids = LoteEnvasado(lote)
+        Ui.Watch()
+        Dim frm = F.FrmPalletsLote
+        Try
+            AbrePalletsLote(ids(0), lote)
+            ClickCelda(frm.Datos_Lotes, 1, 1)
+            If conCodigo Then EligeCodigo(frm, codigo)
+            job(frm, lote, codigo)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     ' Job: pick a presentation, open its lot, and save the lot's packing and IQF times.
     <Fact>
     Public Sub PalletsLote_AbreLote_y_GuardaTiempos()
@@ -79,6 +97,35 @@ Public Class PalletsTests
         Finally
             frm.Close()
         End Try
+    End Sub
+
+    ' A run from 23:55:00 to 00:07:05 the next day lasts 12 min 5 s: stored as 12.05 (minutes.seconds),
+    ' neither negative nor 12.5, the number of 12 min 50 s.
+    Private Shared ReadOnly Inicio As Date = Date.Today.AddHours(23).AddMinutes(55)
+    Private Shared ReadOnly Fin As Date = Date.Today.AddMinutes(7).AddSeconds(5)
+
+    ' Job: the lot's packing and IQF times and an IQF entry of a run past midnight.
+    <Fact>
+    Public Sub PalletsLote_Tiempos_PasadaLaMedianoche()
+        EnLote("PM", False, Sub(frm, lote, codigo)
+            frm.Tabcontrol.SelectedTab = frm.Paletizado
+            frm.HinicioEmpacado.Value = Inicio
+            frm.HoraFinEmpacado.Value = Fin
+            frm.TxtTemperaturaEmpacado.Text = "4"
+            frm.BtnTiemposEmpacado.PerformClick()
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoEmpacado FROM Envazado_Lotes WHERE Id_Envasado = @p0", frm.LblIDEnvazado.Text)))
+
+            frm.Tabcontrol.SelectedTab = frm.Lotes
+            frm.DTHInicio.Value = Inicio
+            frm.DTHTerminoIng.Value = Inicio.AddMinutes(4)
+            frm.DTHSalida.Value = Fin
+            frm.TxtTemperaturaAIQF.Text = "5" : frm.TxtTemperaturaTIQF.Text = "-10" : frm.TxtTemperaturaSIQF.Text = "-18"
+            frm.BtnTiemposIQF.PerformClick()
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoIQF FROM Envazado_Lotes WHERE Id_Envasado = @p0", frm.LblIDEnvazado.Text)))
+            frm.TxtPiezasIQF.Text = "10" : frm.TxtLibrasIQF.Text = "7.5"
+            frm.BtnAgregarIQF.PerformClick()
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoAcum FROM Piezas_IQF WHERE Id_Envasado = @p0", frm.LblIDEnvazado.Text)))
+        End Sub)
     End Sub
 
     ''' <summary>A 12 oz code of the test formula, 12 pieces a box, with its cap lot; and the pallet material.</summary>
@@ -191,6 +238,22 @@ Public Class PalletsTests
         End Try
     End Sub
 
+    ' Job: a combined box refuses pieces typed as text with a message, and the form stays up.
+    <Fact>
+    Public Sub PalletsLote_CajaCombinada_PiezasNoNumericas()
+        EnLote("PY", True, Sub(frm, lote, codigo)
+            Dim folio = RegistraPallet(frm)
+            frm.CheckCaja.Checked = True
+            frm.TxtCajasDescargar.Text = "1"
+            frm.BtnAgregarDetPal.PerformClick()
+            frm.Datos_Cajas.CurrentCell = frm.Datos_Cajas.Item(1, frm.Datos_Cajas.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(5).Value) = "SI").Index)
+            frm.TxtPiezasDescargar.Text = "5A"
+            frm.Button3.PerformClick()
+            Assert.Contains("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", Ui.Messages)
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Piezas_Cajas WHERE Id_Pallet = @p0", folio)))
+        End Sub)
+    End Sub
+
     ' Job: secondary packing of the picked code is recorded with the cap lot of its catalog row,
     ' and removed again.
     <Fact>
@@ -219,6 +282,28 @@ Public Class PalletsTests
         Finally
             frm.Close()
         End Try
+    End Sub
+
+    ' Job: complete boxes and secondary packing of a run past midnight keep its time (see Inicio).
+    <Fact>
+    Public Sub PalletsLote_CajasYSecundario_PasadaLaMedianoche()
+        EnLote("PN", True, Sub(frm, lote, codigo)
+            frm.TxtSecEtiquetado.Text = "10"
+            frm.TxtSecTapadas.Text = "9"
+            frm.TxtSecEnfajillado.Text = "8"
+            frm.TxtTempSecundario.Text = "5"
+            frm.DTSecInicio.Value = Inicio
+            frm.DTSecFin.Value = Fin
+            frm.BtnAgregarSecundario.PerformClick()
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoAcum FROM Piezas_EmpSecundario WHERE Codigo_Presentacion = @p0 AND Lote = @p1", codigo, lote)))
+
+            Dim folio = RegistraPallet(frm)
+            frm.HinicioEmpacado.Value = Inicio
+            frm.HoraFinEmpacado.Value = Fin
+            frm.TxtCajasDescargar.Text = "1"
+            frm.BtnAgregarDetPal.PerformClick()
+            Assert.Equal(12.05D, CDec(Ui.Scalar("SELECT TiempoEmpacado FROM Cajas_Pallet WHERE Id_Pallet = @p0", folio)))
+        End Sub)
     End Sub
 
     ''' <summary>Opens a fresh lot, fills an entry of it, adds it and checks its row (query on @p0 Id_Envasado,
@@ -288,6 +373,23 @@ Public Class PalletsTests
                        End Sub,
                        Function(f) f.Button13, Function(f) f.Button12, Function(f) f.Datos_Muestra,
                        "SELECT COUNT(*) FROM Piezas_Muestra WHERE Id_Envasado = @p0 AND Lote = @p1 AND Piezas = 3", "Muestras", 3)
+    End Sub
+
+    ' Job: a reprocess entry with its pounds box cleared, and a second sample (Agregar 2) with its
+    ' destination cleared, are not saved, and the form stays up.
+    <Fact>
+    Public Sub PalletsLote_ReprocesoSinLibras_y_Muestra2SinDestino()
+        EnLote("PV", False, Sub(frm, lote, codigo)
+            frm.TxtReprocesoT.Text = "5"
+            frm.TxtLibrasReprocesoT.Text = ""
+            frm.Button9.PerformClick()
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Reproceso WHERE Lote = @p0", lote)))
+
+            frm.TxtPzasMuestra2.Text = "2"
+            frm.CmbOrigenMuestra2.Text = ""
+            frm.Button14.PerformClick()
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM Piezas_Muestra WHERE Lote = @p0", lote)))
+        End Sub)
     End Sub
 
     ' Job: the packing-material lots of a formula, opened from FrmPalletsLote, are saved through
@@ -417,6 +519,24 @@ Public Class PalletsTests
             Assert.Contains("Elige el tipo de tarima a utilizar", Ui.Messages)
         Finally
             frm.Close()
+        End Try
+    End Sub
+
+    ' Fault: a completed pallet stored without an internal number (NULL) stopped the form's Load; it is
+    ' listed with an empty one, as an open pallet is.
+    <Fact>
+    Public Sub PalletsLote_Abre_ListaPalletCompletoSinNumeroInterno()
+        Dim folio = 900000000 + CInt(DateTime.Now.ToString("HHmmssf"))
+        Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Formula) VALUES (@p0, @p1, 'COMPLETO', 'SIN ENVIAR', 'FORMULA PRUEBA')", folio, Date.Today)
+        Dim frm As New FrmPalletsLote()
+        Ui.Watch()
+        Try
+            frm.Show()
+            Dim fila = frm.Datos_PalletsTerminados.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = folio)
+            Assert.Equal("", CStr(fila.Cells(1).Value))
+        Finally
+            frm.Close()
+            Ui.Exec("DELETE FROM Pallets_Lote WHERE No_Pallet = @p0", folio)
         End Try
     End Sub
 

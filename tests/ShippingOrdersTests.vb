@@ -184,6 +184,52 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ''' <summary>Opens FrmPedidos from its list, saves the header of an order for a new catalog client
+    ''' ("CLIENTE u", order number "PED-u") and runs work on it while it is shown.</summary>
+    Private Shared Sub NuevoPedido(u As Integer, work As Action(Of GalbeRen.FrmPedidos))
+        Ui.Exec("INSERT INTO Catalogo_Clientes(Nombre_Cliente, RFC) VALUES (@p0, '')", "CLIENTE " & u)
+        Dim lista = F.FrmListadoPedidos
+        lista.Show()
+        lista.BtnNuevo.PerformClick()
+        Dim p = F.FrmPedidos
+        Try
+            p.TxtCliente.Text = "CLIENTE " & u
+            p.RadioButtonProduccion.Checked = True
+            p.txtNumPedido.Text = "PED-" & u
+            p.BtnGuardar.PerformClick()
+            work(p)
+        Finally
+            p.Close()
+            lista.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Pedidos_ClienteFueraDelCatalogoNoTomaElClienteAnterior()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        NuevoPedido(u, Sub(p)
+                           Dim cliente = CInt(Ui.Scalar("SELECT Id_Cliente FROM Catalogo_Clientes where Nombre_Cliente = @p0", "CLIENTE " & u))
+                           Assert.Equal(cliente, CInt(Ui.Scalar("SELECT Id_Cliente FROM Pedidos where Num_Pedido = @p0", "PED-" & u)))
+                           ' The next order is for a name typed by hand that the catalog lacks: it is saved, under no client.
+                           p.BtnNuevo.PerformClick()
+                           Dim folio = CInt(p.LblFolio.Text)
+                           p.TxtCliente.Text = "MOSTRADOR " & u
+                           p.RadioButtonProduccion.Checked = True
+                           p.txtNumPedido.Text = "PEDM-" & u
+                           p.BtnGuardar.PerformClick()
+                           Assert.Equal(0, CInt(Ui.Scalar("SELECT Id_Cliente FROM Pedidos where Id_Pedido = @p0 and Num_Pedido = @p1", folio, "PEDM-" & u)))
+                           ' Editing: a catalog client is stored, then a name the catalog lacks stores no client, not the earlier one.
+                           p.TxtCliente.Text = "CLIENTE " & u
+                           p.BtnEditar.PerformClick()
+                           Assert.Equal(cliente, CInt(Ui.Scalar("SELECT Id_Cliente FROM Pedidos where Id_Pedido = @p0", folio)))
+                           p.TxtCliente.Text = "MOSTRADOR " & u
+                           p.BtnEditar.PerformClick()
+                           Assert.Equal(0, CInt(Ui.Scalar("SELECT Id_Cliente FROM Pedidos where Id_Pedido = @p0", folio)))
+                           Assert.Equal("Informacion Actualizada", Ui.Messages.Last())
+                       End Sub)
+    End Sub
+
     Private Shared Function Transportista(u As Integer) As String
         Dim empresa = "TRANSPORTES " & u
         Ui.Exec("INSERT INTO Catalogo_Transportistas(Empresa, Nombre, Ciudad, Estado) VALUES (@p0, 'CONTACTO', 'URUAPAN', 'MICHOACAN')", empresa)
@@ -390,13 +436,19 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ''' <summary>A complete pallet, not yet shipped, of a new order P+u; returns its number.</summary>
+    Private Shared Function PalletDePedido(u As Integer) As Integer
+        Dim pallet = 90000 + u Mod 9999
+        Ui.Exec("INSERT INTO Pedidos(Id_Pedido, Id_Cliente, Fecha_Pedido, Num_Pedido, Estatus) VALUES (@p0, 0, '2026-01-01', @p1, 'COMPLETO')", u, "P" & u)
+        Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Id_Pedido, NoPalletInterno, Formula) VALUES (@p0, '2026-01-01', 'COMPLETO', 'SIN ENVIAR', @p1, 'INT1', '')", pallet, u)
+        Return pallet
+    End Function
+
     <Fact>
     Public Sub Manifiestos_AgregaPalletImprimeListaDeEmpaqueYQuitaPallet()
         Ui.Watch(DialogResult.OK)
         Dim u = Unico()
-        Dim pallet = 90000 + u Mod 9999
-        Ui.Exec("INSERT INTO Pedidos(Id_Pedido, Id_Cliente, Fecha_Pedido, Num_Pedido, Estatus) VALUES (@p0, 0, '2026-01-01', @p1, 'COMPLETO')", u, "P" & u)
-        Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Id_Pedido, NoPalletInterno, Formula) VALUES (@p0, '2026-01-01', 'COMPLETO', 'SIN ENVIAR', @p1, 'INT1', '')", pallet, u)
+        Dim pallet = PalletDePedido(u)
         Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion) VALUES (@p0, 12, 50, 10, 1002, @p1)", "GUACAMOLE " & u, "C" & u)
         Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada) VALUES (3, @p0, @p1, @p2, 12, 36, 'NO')", pallet, "L" & u, "C" & u)
         Dim r = F.FrmReporteManifiesto
@@ -429,6 +481,70 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ''' <summary>A box of the pallet with its piece lines (lot, presentation, pieces).</summary>
+    Private Shared Sub CajaConPiezas(pallet As Integer, cajas As Integer, lote As String, codigo As String, combinada As String, ParamArray piezas() As Object)
+        Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Fecha_Caducidad, Piezas_Requeridas, Caja_Combinada) VALUES (@p0, @p1, @p2, @p3, '2026-06-30', 12, @p4)", cajas, pallet, lote, codigo, combinada)
+        Dim id = Ui.Scalar("SELECT MAX(Id_CajaPallet) FROM Cajas_Pallet where Id_Pallet = @p0", pallet)
+        For i = 0 To piezas.Length - 1 Step 3
+            Ui.Exec("INSERT INTO Piezas_Cajas(Id_CajasPallet, Id_Pallet, Lote, Codigo_Presentacion, No_Piezas) VALUES (@p0, @p1, @p2, @p3, @p4)", id, pallet, piezas(i), piezas(i + 1), piezas(i + 2))
+        Next
+    End Sub
+
+    ' The printed manifest: a MIX box's count goes in "# de Cajas" (H) and its rows keep "NO" in
+    ' "Caja Combinada" (M); a lot in two combined boxes is marked SI.
+    <Fact>
+    Public Sub Manifiestos_ImprimeCajaMixYCajasCombinadasEnSusColumnas()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Dim pallet = PalletDePedido(u)
+        For Each p In {"C", "D"}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion, PesoBruto_Cajas) VALUES (@p0, 12, 50, 10, 1002, @p1, 2)", p & "GUACAMOLE " & u, p & u)
+        Next
+        CajaConPiezas(pallet, 2, "M" & u, "MIX", "MIX", "M" & u, "C" & u, 5, "N" & u, "D" & u, 3)
+        CajaConPiezas(pallet, 1, "K" & u, "C" & u, "SI", "K" & u, "C" & u, 6)
+        CajaConPiezas(pallet, 1, "K" & u, "C" & u, "SI", "K" & u, "C" & u, 6)
+        Try
+            NuevoManifiesto(u, Sub(m)
+            m.CmbTAG.SelectedItem = m.CmbTAG.Items.Cast(Of String).Single(Function(t) t.StartsWith(CStr(pallet)))
+            m.Agregar_Pallet.PerformClick()
+            m.BtnExcel.PerformClick()
+            End Sub)
+            Dim filas = Ui.ExcelSheet("MANIFIESTO").Split(CChar(vbLf))
+            Dim fila = Function(lote As String) filas.Single(Function(l) l.StartsWith(lote & vbTab)).Split(CChar(vbTab))
+            ' A to O: Lote (A:B), Caducidad, Producto (D:G), # de Cajas, # de Piezas, Peso Caja, Peso Tarima, Peso Total, Caja Combinada, Lotes (N:O).
+            Assert.Equal({"CGUACAMOLE " & u, "2", "5", "NO"}, {fila("M" & u)(3), fila("M" & u)(7), fila("M" & u)(8), fila("M" & u)(12)})
+            Assert.Equal({"DGUACAMOLE " & u, "", "3", "NO"}, {fila("N" & u)(3), fila("N" & u)(7), fila("N" & u)(8), fila("N" & u)(12)})
+            Assert.Equal({"2", "SI"}, {fila("K" & u)(7), fila("K" & u)(12)})
+        Finally
+            F.FrmListadoManifiestos.Close()
+        End Try
+    End Sub
+
+    ' A lot of a presentation counted in pieces prints no weight of the lot printed before it.
+    <Fact>
+    Public Sub Manifiestos_LoteEnPiezasNoRepiteElPesoDelLoteAnterior()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Dim pallet = PalletDePedido(u)
+        For Each pres In {({"L", "1002"}), ({"Z", "1"})}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion, PesoBruto_Cajas) VALUES (@p0, 12, 50, 1, @p1, @p0, 2)", pres(0) & u, CInt(pres(1)))
+            Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada, Fecha_Caducidad) VALUES (2, @p0, @p1, @p2, 12, 24, 'NO', '2026-06-01')", pallet, "LOTE" & pres(0) & u, pres(0) & u)
+        Next
+        Try
+            NuevoManifiesto(u, Sub(m)
+            m.CmbTAG.SelectedItem = m.CmbTAG.Items.Cast(Of String).Single(Function(t) t.StartsWith(CStr(pallet)))
+            m.Agregar_Pallet.PerformClick()
+            m.BtnExcel.PerformClick()
+            End Sub)
+            Dim filas = Ui.ExcelSheet("MANIFIESTO").Split(CChar(vbLf))
+            Dim peso = Function(lote As String) filas.Single(Function(l) l.StartsWith(lote & vbTab)).Split(CChar(vbTab))(11)
+            ' Column L, Peso Total: 24 one-pound pieces weigh 24 lb; the pieces of the other lot nothing.
+            Assert.Equal({"24", "0"}, {peso("LOTEL" & u), peso("LOTEZ" & u)})
+        Finally
+            F.FrmListadoManifiestos.Close()
+        End Try
+    End Sub
+
     <Theory>
     <InlineData("MANIFIESTOCARGA")>
     <InlineData("INGREDIENTESMATERIALES")>
@@ -449,6 +565,154 @@ Public Class ShippingOrdersTests
         Finally
             r.Close()
         End Try
+    End Sub
+
+    ''' <summary>Runs one of FrmReporteManifiesto's reports for a manifest (or order) as its list leaves it
+    ''' chosen, and returns the sheet it printed.</summary>
+    Private Shared Function ImprimeReporte(reporte As String, folio As Integer, hoja As String) As String
+        ' Lets an Excel left by an earlier test write its sheets first, so the newest sheet is this report's.
+        Ui.Pump(0)
+        GalbeRen.Modulo.Reporte = reporte
+        GalbeRen.Modulo.folio = folio
+        Dim r = F.FrmReporteManifiesto
+        r.Show()
+        Try
+            r.TxtLote.Text = CStr(folio)
+            r.BtnAceptar.PerformClick()
+            Ui.Pump()
+            Return Ui.ExcelSheet(hoja)
+        Finally
+            r.Close()
+        End Try
+    End Function
+
+    ''' <summary>The cells of the first printed row that has a cell equal to texto (in column columna, if given).</summary>
+    Private Shared Function Celdas(hoja As String, texto As String, Optional columna As Integer = -1) As String()
+        Return hoja.Split(CChar(vbLf)).Select(Function(l) l.TrimEnd(CChar(vbCr)).Split(CChar(vbTab))).First(Function(c) If(columna < 0, c.Contains(texto), c.Length > columna AndAlso c(columna) = texto))
+    End Function
+
+    Private Shared Sub ManifiestoConPallets(u As Integer, ParamArray pallets() As Integer)
+        Ui.Exec("INSERT INTO Manifiestos(Id_Manifiesto, Fecha_Embarque, Transportista, Factura, Cliente, PaisDestino) VALUES (@p0, '2026-01-01', 'TRANSPORTES', @p1, @p2, 'USA')", u, "FAC" & u, "CLIENTE " & u)
+        For Each p In pallets
+            Ui.Exec("INSERT INTO Detalle_Manifiesto(Id_Manifiesto, Id_Pallet, Temperatura, Marca, PesoTarima, PalletInterno) VALUES (@p0, @p1, 2, '', 40, @p2)", u, p, "INT" & p)
+        Next
+    End Sub
+
+    ' Each line of a MIX box keeps "NO" in "Caja Combinada" (M); the crossed-out Lotes are N:O.
+    <Fact>
+    Public Sub ReporteManifiesto_CajaMixConservaElNoDeCadaLinea()
+        Ui.Watch()
+        Dim u = Unico()
+        Dim pallet = PalletDePedido(u)
+        For Each p In {"C", "D"}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion, PesoBruto_Cajas) VALUES (@p0, 12, 50, 10, 1002, @p1, 2)", p & "GUACAMOLE " & u, p & u)
+        Next
+        CajaConPiezas(pallet, 2, "M" & u, "MIX", "MIX", "M" & u, "C" & u, 5, "N" & u, "D" & u, 3)
+        ManifiestoConPallets(u, pallet)
+        Dim hoja = ImprimeReporte("MANIFIESTOCARGA", u, "MANIFIESTO")
+        Assert.Equal({"NO", "NO"}, {Celdas(hoja, "M" & u, 0)(12), Celdas(hoja, "N" & u, 0)(12)})
+    End Sub
+
+    ' A manifest saved before any pallet is added still prints its header.
+    <Fact>
+    Public Sub ReporteManifiesto_ManifiestoSinPalletsSeImprime()
+        Ui.Watch()
+        Dim u = Unico()
+        ManifiestoConPallets(u)
+        Assert.Contains("CLIENTE " & u, ImprimeReporte("MANIFIESTOCARGA", u, "MANIFIESTO"))
+    End Sub
+
+    ' A pallet of the manifest with no row in Pallets_Lote prints without an order number.
+    <Fact>
+    Public Sub ReporteManifiesto_PalletSinRegistroDePalletSeImprime()
+        Ui.Watch()
+        Dim u = Unico()
+        ManifiestoConPallets(u, u)
+        Assert.Contains(" INT" & u, ImprimeReporte("MANIFIESTOCARGA", u, "MANIFIESTO"))
+    End Sub
+
+    ' A lot of a presentation counted in pieces has no pound weight: it must not print the previous
+    ' pallet's lot weight nor add it to its pallet's net weight.
+    <Fact>
+    Public Sub ReporteManifiesto_LoteEnPiezasNoRepiteElPesoDelLoteAnterior()
+        Ui.Watch()
+        Dim u = Unico()
+        For Each pres In {({"L", "1002"}), ({"Z", "1"})}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion, PesoBruto_Cajas) VALUES (@p0, 12, 50, 1, @p1, @p0, 2)", pres(0) & u, CInt(pres(1)))
+            Dim pallet = If(pres(0) = "L", u, u + 1)
+            Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, NoPalletInterno, Formula) VALUES (@p0, '2026-01-01', 'COMPLETO', 'ENVIADO', @p1, '')", pallet, "INT" & pallet)
+            Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada, Fecha_Caducidad) VALUES (2, @p0, @p1, @p2, 12, 24, 'NO', '2026-06-01')", pallet, "LOTE" & pres(0) & u, pres(0) & u)
+        Next
+        ManifiestoConPallets(u, u, u + 1)
+        Dim hoja = ImprimeReporte("MANIFIESTOCARGA", u, "MANIFIESTO")
+        ' Column L: 24 one-pound pieces weigh 24 lb; the pieces of the second pallet weigh nothing.
+        Assert.Equal("24", Celdas(hoja, "LOTEL" & u)(11))
+        Assert.Equal("0", Celdas(hoja, "LOTEZ" & u)(11))
+        Assert.Equal({"24", "0"}, hoja.Split(CChar(vbLf)).Where(Function(l) l.StartsWith("Peso Bruto Lb:")).Select(Function(l) l.TrimEnd(CChar(vbCr)).Split(CChar(vbTab))(12)).ToArray())
+    End Sub
+
+    ''' <summary>A one-pound presentation "I"+u made by formula u (ingredient "SAL "+u at pct %), with one
+    ''' tray per box, and the manifest u with pallet u; returns u.</summary>
+    Private Shared Function PresentacionConFormula(pct As Integer) As Integer
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto, Estatus_Producto, CodigoInterno) VALUES (@p0, 'ACTIVO', @p1)", "SAL " & u, "SA" & u)
+        Ui.Exec("INSERT INTO Catalogo_Productos(Nombre_Producto, Estatus_Producto, CodigoInterno) VALUES (@p0, 'ACTIVO', @p1)", "CHAROLA " & u, "CH" & u)
+        Ui.Exec("INSERT INTO Detalle_Formulas(Id_Producto, Id_Formula, Cantidad_Producto) VALUES ((SELECT Id_Producto FROM Catalogo_Productos where Nombre_Producto = @p0), @p1, @p2)", "SAL " & u, u, pct)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 10, 50, 1, 1002, @p1, @p2)", "PULPA " & u, u, "I" & u)
+        Dim pres = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones where Codigo_Presentacion = @p0", "I" & u))
+        Ui.Exec("INSERT INTO Detalle_Presentaciones(Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor) VALUES (@p0, (SELECT Id_Producto FROM Catalogo_Productos where Nombre_Producto = @p1), 'CAJA', 1, 'CAJA')", pres, "CHAROLA " & u)
+        ManifiestoConPallets(u, u)
+        Return u
+    End Function
+
+    ''' <summary>Packs 100 pieces of presentation "I"+u from production produccion under a new packing code, boxes
+    ''' them on pallet u, and records the ingredient's lotification row of that production.</summary>
+    Private Shared Sub EnvasadoConAjuste(u As Integer, produccion As Integer, necesarias As Decimal, ajuste As Decimal)
+        Ui.Exec("INSERT INTO Envazado_Lotes(Id_PresentacionProduccion) VALUES (@p0)", produccion)
+        Dim envasado = CInt(Ui.Scalar("SELECT MAX(Id_Envasado) FROM Envazado_Lotes where Id_PresentacionProduccion = @p0", produccion))
+        Ui.Exec("INSERT INTO Detalle_Envasado(Id_Envasado, Codigo_Presentacion, Pzas_Empacadas) VALUES (@p0, @p1, 100)", envasado, "I" & u)
+        Dim codigo = CInt(Ui.Scalar("SELECT MAX(Id_CodigoEnvasado) FROM Detalle_Envasado where Id_Envasado = @p0", envasado))
+        Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Id_CodigoEnvasado, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada) VALUES (10, @p0, @p1, @p2, @p3, 10, 100, 'NO')", u, codigo, "LOTE" & codigo, "I" & u)
+        Ui.Exec("INSERT INTO Lotificacion_Productos(Id_Producto, Libras_Necesarias, Producto, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (0, @p0, @p1, 'SI', @p2, @p3)", necesarias, "SAL " & u, ajuste, produccion)
+    End Sub
+
+    ' One packing code whose lotification row has equal adjustment and base: the adjustment comes from
+    ' its production batch (500 lb at 12 % is 60 lb, 65 lb were added: 5 lb over, 1 % of the 100 lb).
+    <Fact>
+    Public Sub IngredientesMateriales_AjusteSaleDelBatchDeLaProduccion()
+        Ui.Watch()
+        Dim u = PresentacionConFormula(12)
+        ' The production's id is not one of the packing codes' ids.
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion(Id_DetallePresentacionProduccion, Id_Produccion, Id_Formula, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, @p0, @p0, 'B1', 500, '2026-01-01')", u)
+        EnvasadoConAjuste(u, u, 65, 65)
+        Dim fila = Celdas(ImprimeReporte("INGREDIENTESMATERIALES", u, "MANIFIESTO"), "SAL " & u, 1)
+        Assert.Equal({"12", "5.4432", "1", "0.4536"}, {fila(5), fila(6), fila(7), fila(8)})
+    End Sub
+
+    ' Two packing codes: the first lot was adjusted by 1 lb, the second not at all; the second must
+    ' not add the first one's adjustment again.
+    <Fact>
+    Public Sub IngredientesMateriales_LoteSinAjusteNoRepiteElAjusteAnterior()
+        Ui.Watch()
+        Dim u = PresentacionConFormula(10)
+        EnvasadoConAjuste(u, u, 55, 5)
+        EnvasadoConAjuste(u, u + 1, 55, 0)
+        Dim fila = Celdas(ImprimeReporte("INGREDIENTESMATERIALES", u, "MANIFIESTO"), "SAL " & u, 1)
+        Assert.Equal({"20", "9.072", "1", "0.4536"}, {fila(5), fila(6), fila(7), fila(8)})
+    End Sub
+
+    ' A presentation counted in pieces, after a one-pound one, has no pounds of its own to print.
+    <Fact>
+    Public Sub IngredientesMateriales_PresentacionEnPiezasNoRepiteLasLibrasAnteriores()
+        Ui.Watch()
+        Dim u = PresentacionConFormula(10)
+        EnvasadoConAjuste(u, u, 55, 0)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 10, 50, 1, 1, @p1, @p2)", "PIEZA " & u, u, "J" & u)
+        Ui.Exec("INSERT INTO Cajas_Pallet(No_Caja, Id_Pallet, Lote, Codigo_Presentacion, Piezas_Requeridas, No_Piezas, Caja_Combinada) VALUES (5, @p0, @p1, @p2, 10, 50, 'NO')", u, "LOTEJ" & u, "J" & u)
+        Dim hoja = ImprimeReporte("INGREDIENTESMATERIALES", u, "MANIFIESTO")
+        ' Columns I (pieces) and L (pounds).
+        Assert.Equal({"100", "100"}, {Celdas(hoja, "I" & u, 1)(8), Celdas(hoja, "I" & u, 1)(11)})
+        Assert.Equal({"50", "0"}, {Celdas(hoja, "J" & u, 1)(8), Celdas(hoja, "J" & u, 1)(11)})
     End Sub
 
     <Fact>
@@ -589,6 +853,82 @@ Public Class ShippingOrdersTests
     End Sub
 
     <Fact>
+    Public Sub Pedidos_QuitarLineaCuyoCodigoYaNoEstaEnElCatalogoNoBorraOtraLinea()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        For Each c In {"S", "T"}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, 1002, @p1, @p2)", "PULPA " & c & u, u, c & u)
+        Next
+        NuevoPedido(u, Sub(p)
+                           Dim folio = CInt(p.LblFolio.Text)
+                           For Each c In {"S", "T"}
+                               p.TxtCodigo.Text = c & u
+                               p.TxtProducto.Text = "PULPA " & c & u
+                               p.TxtCantidad.Text = "2"
+                               p.ComboUnidad.SelectedItem = "CAJAS"
+                               p.BtnAgregar.PerformClick()
+                           Next
+                           Dim otra = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones where Codigo_Presentacion = @p0", "T" & u))
+                           ' The first line's presentation gets another code in the catalog while the order is open.
+                           Ui.Exec("UPDATE Catalogo_Presentaciones SET Codigo_Presentacion = @p0 where Codigo_Presentacion = @p1", "X" & u, "S" & u)
+                           p.Datos_Combo.CurrentCell = p.Datos_Combo.Rows(0).Cells(0)
+                           p.BtnQuitar.PerformClick()
+                           Assert.Equal({"T" & u}, p.Datos_Combo.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).ToArray())
+                           ' The line still on screen keeps its order line.
+                           Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_Pedido where Id_Pedido = @p0 and Id_Presentacion = @p1", folio, otra)))
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Pedidos_QuitarLineaEnKilogramosSinPiezasNiCajas()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        ' A presentation in KILOGRAMOS: the line gets no pieces or boxes, shown as empty cells.
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, 2, @p1, @p2)", "PULPA KG " & u, u, "K" & u)
+        NuevoPedido(u, Sub(p)
+                           Dim folio = CInt(p.LblFolio.Text)
+                           p.TxtCodigo.Text = "K" & u
+                           p.TxtProducto.Text = "PULPA KG " & u
+                           p.TxtCantidad.Text = "10"
+                           p.ComboUnidad.SelectedItem = "LIBRAS"
+                           p.BtnAgregar.PerformClick()
+                           Assert.Equal({"10", "0", "0"}, {p.lblLibras.Text, p.lblCajas.Text, p.lblPiezas.Text})
+                           p.Datos_Combo.CurrentCell = p.Datos_Combo.Rows(0).Cells(0)
+                           p.BtnQuitar.PerformClick()
+                           Assert.Equal(0, p.Datos_Combo.RowCount)
+                           Assert.Equal({"0", "0", "0"}, {p.lblLibras.Text, p.lblCajas.Text, p.lblPiezas.Text})
+                           Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_Pedido where Id_Pedido = @p0", folio)))
+                       End Sub)
+    End Sub
+
+    ' The order's dispersion sheet: a line in KILOGRAMOS needs no pieces, boxes or pallets, not
+    ' those of the line before it.
+    <Fact>
+    Public Sub Pedidos_DispersionLineaEnKilogramosNoTomaLasPiezasDeLaAnterior()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        For Each pres In {({"LB", "1002"}), ({"KG", "2"})}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, @p1, @p2, @p3)", "PULPA " & pres(0) & u, CInt(pres(1)), u, pres(0) & u)
+        Next
+        NuevoPedido(u, Sub(p)
+                           For Each c In {"LB", "KG"}
+                               p.TxtCodigo.Text = c & u
+                               p.TxtProducto.Text = "PULPA " & c & u
+                               p.TxtCantidad.Text = "24"
+                               p.ComboUnidad.SelectedItem = "LIBRAS"
+                               p.BtnAgregar.PerformClick()
+                           Next
+                           p.BtnImprimir.PerformClick()
+                           Ui.Pump()
+                       End Sub)
+        Dim filas = Ui.ExcelSheet("DISPERSION PEDIDO").Split(CChar(vbLf)).Select(Function(l) l.TrimEnd(CChar(vbCr)).Split(CChar(vbTab)))
+        Dim piezas = Function(codigo As String) filas.First(Function(c) c(0) = codigo).Skip(7).Take(3).ToArray()
+        ' PZAS, CAJAS, PALLETS: 24 one-pound pieces fill 2 boxes of 12 and one pallet.
+        Assert.Equal({"24", "2", "1"}, piezas("LB" & u))
+        Assert.Equal({"0", "0", "0"}, piezas("KG" & u))
+    End Sub
+
+    <Fact>
     Public Sub ReporteFacturacion_PedidoSinManifiestoSeExporta()
         Ui.Watch(DialogResult.OK)
         Dim u = Unico()
@@ -610,5 +950,27 @@ Public Class ShippingOrdersTests
         Finally
             r.Close()
         End Try
+    End Sub
+
+    ' Three presentations in one order: with avocado, without avocado and counted in pieces. Each row
+    ' shows its own avocado percentage and pieces, not the previous row's, and the totals add them.
+    <Fact>
+    Public Sub ReporteFacturacion_CadaPresentacionConSuAguacateYSusPiezas()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Pedidos(Id_Pedido, Id_Cliente, Fecha_Pedido, Num_Pedido, Estatus) VALUES (@p0, 0, '2026-01-01', @p1, 'COMPLETO')", u, "PA" & u)
+        Ui.Exec("INSERT INTO Detalle_Formulas(Id_Producto, Id_Formula, Cantidad_Producto) VALUES ((SELECT Id_Producto FROM Catalogo_Productos where Nombre_Producto = 'AGUACATE HASS'), @p0, 60)", u)
+        For Each pres In {({"A", u, 1002, 24}), ({"N", u + 1, 1002, 12}), ({"Z", u + 1, 1, 12})}
+            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Fajillas, Id_Paquete, Codigo_Presentacion, PesoBruto_Cajas, Presentacion) VALUES (@p0, 12, 50, 1, @p1, 0, @p2, @p3, 13, @p0)", "PULPA " & pres(0) & u, pres(2), pres(1), pres(0) & u)
+            Ui.Exec("INSERT INTO Detalle_Pedido(Id_Pedido, Id_Presentacion, Cantidad) VALUES (@p0, (SELECT Id_Presentacion FROM Catalogo_Presentaciones where Codigo_Presentacion = @p1), @p2)", u, pres(0) & u, pres(3))
+        Next
+        GalbeRen.Modulo.referencia = CStr(u)
+        Dim hoja = ImprimeReporte("FACTURACION", u, "FACTURACI")
+        ' Columns H (pieces), O (avocado %) and P (avocado lb).
+        Dim cols = Function(texto As String) Celdas(hoja, texto).Where(Function(c, i) i = 7 OrElse i = 14 OrElse i = 15).ToArray()
+        Assert.Equal({"24", "60.0000%", "14.4"}, cols("A" & u))
+        Assert.Equal({"12", "0%", ""}, cols("N" & u))
+        Assert.Equal({"", "0%", ""}, cols("Z" & u))
+        Assert.Equal({"36", "NA", "14.4"}, cols("TOTALES:"))
     End Sub
 End Class

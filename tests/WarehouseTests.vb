@@ -260,6 +260,25 @@ Public Class WarehouseTests
         Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "200" & vbTab & "PIEZAS", hoja)
     End Sub
     <Fact>
+    Public Sub ReportesSalidasYReprocesos_SinMovimientosConservanLosEncabezados()
+        Ui.Watch()
+        Dim r = F.FrmMaterialIngredienteSalida
+        r.Show()
+        ' A day with no exits gives no ingredients and no materials.
+        r.DTPFechaInicio.Value = New Date(1999, 1, 4)
+        r.DTPFechaFin.Value = New Date(1999, 1, 4)
+        r.CmbTipoSalida.Text = "SALIDA DE PULPA 100%"
+        r.Rb2023.Checked = True
+        For Each boton In {r.BtnAceptar2, r.BtnAceptar}
+            boton.PerformClick()
+            Ui.Pump()
+            Assert.Contains(Encabezados, Ui.ExcelSheet("PULPA"))
+        Next
+        ' The reprocess report has the same two tables.
+        Assert.Contains(Encabezados, ReporteReproceso1(New Date(1999, 1, 4)))
+    End Sub
+    Private Const Encabezados = "CÓDIGO INTERNO" & vbTab & "INGREDIENTES" & vbTab & vbTab & vbTab & "LIBRAS" & vbTab & "KILOS" & vbTab & vbTab & "CÓDIGO INTERNO" & vbTab & "MATERIALES"
+    <Fact>
     Public Sub ReporteReprocesos_PeliculaDe2OnzasPorPieza()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
@@ -357,6 +376,40 @@ Public Class WarehouseTests
         Run(p, "BtnGuardar_Click")
         Assert.Contains("El codigo de Producto ya existe", Ui.Messages)
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "PR" & U)))
+    End Sub
+
+    ''' <summary>A presentation with every box the edit reads; returns its id.</summary>
+    Private Function Presentacion(codigo As String) As Integer
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Fajillas, Id_Paquete, Codigo_Presentacion, PesoBruto_Cajas, Presentacion, VidaUtil) VALUES (@p0, 12, 90, 2, 5, 0, 0, @p0, 1.5, '2 ONZAS', 30)", codigo)
+        Return CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", codigo))
+    End Function
+
+    <Fact>
+    Public Sub Presentaciones_NuevoNoReusaElIdDeLaUltimaBorrada()
+        Ui.Watch()
+        Presentacion("PA" & U)
+        Dim borrada = Presentacion("PB" & U)
+        Ui.Exec("DELETE FROM Catalogo_Presentaciones WHERE Id_Presentacion = @p0", borrada)
+        Dim p = F.FrmPresentaciones
+        p.Show()
+        Ui.Pump()
+        p.BtnNuevo.PerformClick()
+        Assert.Equal(borrada + 1, CInt(p.LblFolio.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Presentaciones_EditarGuardaLaVidaUtil()
+        Ui.Watch(DialogResult.OK)
+        Dim id = Presentacion("PV" & U)
+        Dim p = F.FrmPresentaciones
+        p.Show()
+        Ui.Pump()
+        p.Datos_Presentacion.CurrentCell = p.Datos_Presentacion.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "PV" & U).Cells(0)
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p.Datos_Presentacion, {EventArgs.Empty})
+        p.TxtVidaUtil.Text = "45"
+        p.BtnEditar.PerformClick()
+        Assert.Contains("Registros Modificado", Ui.Messages)
+        Assert.Equal(45, CInt(Ui.Scalar("SELECT VidaUtil FROM Catalogo_Presentaciones WHERE Id_Presentacion = @p0", id)))
     End Sub
 
     <Fact>
