@@ -387,7 +387,6 @@ Partial Public Class FrmProduccionEnvasado
             Dim pzasdisponibles As Integer = 0
             formato_prentacionesenvasado()
             formato_ResumentPiezas()
-            Dim cont As Integer = 0
             CmbPresentacionPzas.Items.Clear()
             ' Column 0 is the packing id. The queries below convert it with CInt, so a non-numeric
             ' value throws.
@@ -446,7 +445,6 @@ Partial Public Class FrmProduccionEnvasado
                     For Each filaRes As DataGridViewRow In Resumen_Piezas.Rows
                         If Convert.ToString(filaRes.Cells(1).Value) = Convert.ToString(readerUtilizados(0)) Then filaRes.Cells(3).Value = readerUtilizados(1)
                     Next
-                    cont += 1
                 End While
                 Mostraru.Close()
 

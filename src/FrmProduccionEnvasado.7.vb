@@ -28,7 +28,6 @@ Partial Public Class FrmProduccionEnvasado
         Dim NuevasLibras As Decimal = 0
         Dim NuevasUnidades As Decimal = 0
         Dim TotalesLTotales As Decimal = 0
-        Dim PVarA As Integer = 0
         ' The last grid row is treated as the entry to remove: column 0 holds its id, column 3 the
         ' presentation and column 6 its pieces. With no rows nothing is deleted.
         If Datos_PEnvasado.RowCount > 0 Then
@@ -172,7 +171,6 @@ Partial Public Class FrmProduccionEnvasado
                         For Each filaRes As DataGridViewRow In Resumen_Piezas.Rows
                             If Convert.ToString(filaRes.Cells(1).Value) = Convert.ToString(DR_REn2.Item(0)) Then filaRes.Cells(3).Value = DR_REn2.Item(1)
                         Next
-                        PVarA = PVarA + 1
                     Loop
                     Resumen_DetaPiezaP2.Close()
                 End If
