@@ -376,38 +376,24 @@ Public Class ProductionTests
         AddPieces(pe, "10")
         pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas(1, 0)
         Run(pe, "Resumen_Piezas_Click")
-        OnEachDialog(Sub(d)
-                         Dim w = DirectCast(d, GalbeRen.FrmPiezasDesecho)
-                         w.ComboMaterial.SelectedItem = Material
-                         w.TxtCantidadProducto.Text = "2"
-                         w.TxtObservaciones.Text = "GOLPEADO"
-                         w.BtnAgregarPresentacion.PerformClick()
-                         w.Close()
-                     End Sub)
-        Run(pe, "btnPzasDesecho_Click")
+        ' Types each text in turn into the pieces box of the waste window, then saves it with motivo.
+        Dim desecha = Sub(tecleado As String(), motivo As String)
+                          OnEachDialog(Sub(d)
+                                           Dim w = DirectCast(d, GalbeRen.FrmPiezasDesecho)
+                                           w.ComboMaterial.SelectedItem = Material
+                                           For Each t In tecleado
+                                               w.TxtCantidadProducto.Text = t
+                                           Next
+                                           w.TxtObservaciones.Text = motivo
+                                           w.BtnAgregarPresentacion.PerformClick()
+                                           w.Close()
+                                       End Sub)
+                          Run(pe, "btnPzasDesecho_Click")
+                      End Sub
+        desecha({"2"}, "GOLPEADO")
         Assert.Equal(2D, CDec(Ui.Scalar("SELECT Piezas FROM Piezas_DesechoProduccion WHERE Id_PresentacionProduccion = @p0 AND Motivo = 'GOLPEADO'", mezcladora)))
-    End Sub
-
-    ' A minus sign typed first in the waste pieces box (before the digits) leaves the form up.
-    <Fact>
-    Public Sub WastePiecesBoxTakesAMinusSignWhileTyping()
-        Catalogs()
-        Dim pe = NewRun()
-        Dim mezcladora = AddBatch(pe, "B" & U)
-        SelectBatch(pe)
-        AddPieces(pe, "10")
-        pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas(1, 0)
-        Run(pe, "Resumen_Piezas_Click")
-        OnEachDialog(Sub(d)
-                         Dim w = DirectCast(d, GalbeRen.FrmPiezasDesecho)
-                         w.ComboMaterial.SelectedItem = Material
-                         w.TxtCantidadProducto.Text = "-"
-                         w.TxtCantidadProducto.Text = "3"
-                         w.TxtObservaciones.Text = "SIGNO"
-                         w.BtnAgregarPresentacion.PerformClick()
-                         w.Close()
-                     End Sub)
-        Run(pe, "btnPzasDesecho_Click")
+        ' A minus sign typed first in the waste pieces box (before the digits) leaves the form up.
+        desecha({"-", "3"}, "SIGNO")
         Assert.Equal(3D, CDec(Ui.Scalar("SELECT Piezas FROM Piezas_DesechoProduccion WHERE Id_PresentacionProduccion = @p0 AND Motivo = 'SIGNO'", mezcladora)))
     End Sub
 
