@@ -204,6 +204,21 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ''' <summary>A catalog presentation codigo, "PULPA " & codigo, of one unit (Id_UnidadMedida unidad) a piece,
+    ''' 12 pieces a box and 50 boxes a pallet, of formula u.</summary>
+    Private Shared Sub PresentacionDePedido(codigo As String, unidad As Integer, u As Integer)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, @p1, @p2, @p3)", "PULPA " & codigo, unidad, u, codigo)
+    End Sub
+
+    ''' <summary>Adds to the order shown in p a line of cantidad unidad of a presentation made by PresentacionDePedido.</summary>
+    Private Shared Sub AgregaLinea(p As GalbeRen.FrmPedidos, codigo As String, cantidad As String, unidad As String)
+        p.TxtCodigo.Text = codigo
+        p.TxtProducto.Text = "PULPA " & codigo
+        p.TxtCantidad.Text = cantidad
+        p.ComboUnidad.SelectedItem = unidad
+        p.BtnAgregar.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub Pedidos_ClienteFueraDelCatalogoNoTomaElClienteAnterior()
         Ui.Watch(DialogResult.OK)
@@ -857,16 +872,12 @@ Public Class ShippingOrdersTests
         Ui.Watch(DialogResult.OK)
         Dim u = Unico()
         For Each c In {"S", "T"}
-            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, 1002, @p1, @p2)", "PULPA " & c & u, u, c & u)
+            PresentacionDePedido(c & u, 1002, u)
         Next
         NuevoPedido(u, Sub(p)
                            Dim folio = CInt(p.LblFolio.Text)
                            For Each c In {"S", "T"}
-                               p.TxtCodigo.Text = c & u
-                               p.TxtProducto.Text = "PULPA " & c & u
-                               p.TxtCantidad.Text = "2"
-                               p.ComboUnidad.SelectedItem = "CAJAS"
-                               p.BtnAgregar.PerformClick()
+                               AgregaLinea(p, c & u, "2", "CAJAS")
                            Next
                            Dim otra = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones where Codigo_Presentacion = @p0", "T" & u))
                            ' The first line's presentation gets another code in the catalog while the order is open.
@@ -884,14 +895,10 @@ Public Class ShippingOrdersTests
         Ui.Watch(DialogResult.OK)
         Dim u = Unico()
         ' A presentation in KILOGRAMOS: the line gets no pieces or boxes, shown as empty cells.
-        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, 2, @p1, @p2)", "PULPA KG " & u, u, "K" & u)
+        PresentacionDePedido("KG" & u, 2, u)
         NuevoPedido(u, Sub(p)
                            Dim folio = CInt(p.LblFolio.Text)
-                           p.TxtCodigo.Text = "K" & u
-                           p.TxtProducto.Text = "PULPA KG " & u
-                           p.TxtCantidad.Text = "10"
-                           p.ComboUnidad.SelectedItem = "LIBRAS"
-                           p.BtnAgregar.PerformClick()
+                           AgregaLinea(p, "KG" & u, "10", "LIBRAS")
                            Assert.Equal({"10", "0", "0"}, {p.lblLibras.Text, p.lblCajas.Text, p.lblPiezas.Text})
                            p.Datos_Combo.CurrentCell = p.Datos_Combo.Rows(0).Cells(0)
                            p.BtnQuitar.PerformClick()
@@ -907,17 +914,11 @@ Public Class ShippingOrdersTests
     Public Sub Pedidos_DispersionLineaEnKilogramosNoTomaLasPiezasDeLaAnterior()
         Ui.Watch(DialogResult.OK)
         Dim u = Unico()
-        For Each pres In {({"LB", "1002"}), ({"KG", "2"})}
-            Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, @p1, @p2, @p3)", "PULPA " & pres(0) & u, CInt(pres(1)), u, pres(0) & u)
-        Next
+        PresentacionDePedido("LB" & u, 1002, u)
+        PresentacionDePedido("KG" & u, 2, u)
         NuevoPedido(u, Sub(p)
-                           For Each c In {"LB", "KG"}
-                               p.TxtCodigo.Text = c & u
-                               p.TxtProducto.Text = "PULPA " & c & u
-                               p.TxtCantidad.Text = "24"
-                               p.ComboUnidad.SelectedItem = "LIBRAS"
-                               p.BtnAgregar.PerformClick()
-                           Next
+                           AgregaLinea(p, "LB" & u, "24", "LIBRAS")
+                           AgregaLinea(p, "KG" & u, "24", "LIBRAS")
                            p.BtnImprimir.PerformClick()
                            Ui.Pump()
                        End Sub)
