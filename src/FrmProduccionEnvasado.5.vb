@@ -247,9 +247,6 @@ Partial Public Class FrmProduccionEnvasado
                             Else : LblRendSIng.Text = "0"
                             End If
 
-                            Dim Cv As New SqlConnection
-                            Cv.ConnectionString = conection
-                            Cv.Open()
                             ' Both Merma_Aguacate columns are reset to 0 every time a packing
                             ' record is deleted.
                             Dim Cm As New SqlCommand("UPDATE Produccion" _
@@ -264,7 +261,6 @@ Partial Public Class FrmProduccionEnvasado
                             Cm.Parameters.AddWithValue("@Folio", LblFolio.Text)
                             Cm.ExecuteNonQuery()
                             Tr.Commit()
-                            Cv.Close()
 
                             ' The grid row is removed only after all database steps succeed. On
                             ' an exception before the commit it stays, and the totals labels are
