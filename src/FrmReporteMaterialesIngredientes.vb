@@ -303,7 +303,7 @@ Public Class FrmReporteMaterialesIngredientes
                 Rows1 = Rows
                 ' The bounds given are upper bounds, so the array is Rows+1 by 1, the same height
                 ' as the target range. With an empty table Rows is -1, the array has no rows, and
-                ' the address becomes "Bn:B(n-1)".
+                ' nothing is written to the sheet.
                 Dim valores(,) As String = New String(Rows, 0) {}
                 For k As Integer = 0 To Rows
                     valores(k, 0) = tabla.Rows(k).Item(0)
@@ -315,8 +315,10 @@ Public Class FrmReporteMaterialesIngredientes
                     valores1(k, 0) = tabla.Rows(k).Item("Libras")
                     valores1(k, 1) = tabla.Rows(k).Item("Kilos")
                 Next
-                hoja.Range("B" & filas & ":" & "B" & filas + Rows).Value = valores
-                hoja.Range("G" & filas & ":" & "H" & filas + Rows).Value = valores1
+                If Rows >= 0 Then
+                    hoja.Range("B" & filas & ":" & "B" & filas + Rows).Value = valores
+                    hoja.Range("G" & filas & ":" & "H" & filas + Rows).Value = valores1
+                End If
                 'Reordenar Nombres
                 Rows = tabla1.Rows.Count - 1
                 Rows2 = Rows
@@ -328,8 +330,10 @@ Public Class FrmReporteMaterialesIngredientes
                 For k As Integer = 0 To Rows
                     valores3(k, 0) = tabla1.Rows(k).Item("Cantidad")
                 Next
-                hoja.Range("J" & filas & ":" & "J" & filas + Rows).Value = valores2
-                hoja.Range("M" & filas & ":" & "M" & filas + Rows).Value = valores3
+                If Rows >= 0 Then
+                    hoja.Range("J" & filas & ":" & "J" & filas + Rows).Value = valores2
+                    hoja.Range("M" & filas & ":" & "M" & filas + Rows).Value = valores3
+                End If
                 ' Ingredients (columns B, G, H) and materials (columns J, M) start on the same row
                 ' side by side. The next section therefore starts below the longer list. Example:
                 ' 5 ingredients (Rows1 = 4) and 7 materials (Rows2 = 6) move filas by 6+3, which
@@ -381,11 +385,10 @@ Public Class FrmReporteMaterialesIngredientes
                 Dim dr10 As SqlClient.SqlDataReader = cmd10.ExecuteReader()
                 While dr10.Read
                     ' The query returns two columns named Presentacion: R.Presentacion and the
-                    ' CASE result. A read by name returns only one of them, so the code and the
-                    ' description written to the sheet come from the same column. The CASE text is
-                    ' never read here by name.
+                    ' CASE result. A read by name returns only the first of them, so the
+                    ' description written to the sheet is read by ordinal from the CASE column.
                     Modulo.codigopresentacion = dr10("Presentacion")
-                    Modulo.Presentacion = dr10("Presentacion")
+                    Modulo.Presentacion = dr10(1)
                     'Consulta materiales para reproceso
                     If dr10("id_ProductoReproceso") = 0 Then
                         'Materiales de Envasado(todos los productos del Reproceso de la misma Presentación)    
@@ -505,8 +508,10 @@ Public Class FrmReporteMaterialesIngredientes
                     valores1(k, 0) = tabla.Rows(k).Item("Libras")
                     valores1(k, 1) = tabla.Rows(k).Item("Kilos")
                 Next
-                hoja.Range("B" & filas & ":" & "B" & filas + Rows).Value = valores
-                hoja.Range("G" & filas & ":" & "H" & filas + Rows).Value = valores1
+                If Rows >= 0 Then
+                    hoja.Range("B" & filas & ":" & "B" & filas + Rows).Value = valores
+                    hoja.Range("G" & filas & ":" & "H" & filas + Rows).Value = valores1
+                End If
                 'Reordenar Nombres
                 Rows = tabla1.Rows.Count - 1
                 Rows2 = Rows
@@ -520,8 +525,10 @@ Public Class FrmReporteMaterialesIngredientes
                 For k As Integer = 0 To Rows
                     valores3(k, 0) = tabla1.Rows(k).Item("Cantidad")
                 Next
-                hoja.Range("J" & filas & ":" & "J" & filas + Rows).Value = valores2
-                hoja.Range("M" & filas & ":" & "M" & filas + Rows).Value = valores3
+                If Rows >= 0 Then
+                    hoja.Range("J" & filas & ":" & "J" & filas + Rows).Value = valores2
+                    hoja.Range("M" & filas & ":" & "M" & filas + Rows).Value = valores3
+                End If
                 If Rows1 < Rows2 Then
                     filas = filas + Rows2 + 3
                 Else
@@ -567,7 +574,7 @@ Public Class FrmReporteMaterialesIngredientes
                 Dim dr11 As SqlClient.SqlDataReader = cmd11.ExecuteReader()
                 While dr11.Read
                     Modulo.codigopresentacion = dr11("Presentacion")
-                    Modulo.Presentacion = dr11("Presentacion")
+                    Modulo.Presentacion = dr11(1)
                     'Consulta materiales para reproceso
                     If dr11("id_ProductoReproceso") = 0 Then
                         'Materiales de Envasado(todos los productos del Reproceso de la misma Presentación)
@@ -683,8 +690,10 @@ Public Class FrmReporteMaterialesIngredientes
                     valores1(k, 0) = tabla.Rows(k).Item("Libras")
                     valores1(k, 1) = tabla.Rows(k).Item("Kilos")
                 Next
-                hoja.Range("B" & filas & ":" & "B" & filas + Rows).Value = valores
-                hoja.Range("G" & filas & ":" & "H" & filas + Rows).Value = valores1
+                If Rows >= 0 Then
+                    hoja.Range("B" & filas & ":" & "B" & filas + Rows).Value = valores
+                    hoja.Range("G" & filas & ":" & "H" & filas + Rows).Value = valores1
+                End If
                 'Reordenar Nombres
                 Rows = tabla1.Rows.Count - 1
                 Rows2 = Rows
@@ -698,8 +707,10 @@ Public Class FrmReporteMaterialesIngredientes
                 For k As Integer = 0 To Rows
                     valores3(k, 0) = tabla1.Rows(k).Item("Cantidad")
                 Next
-                hoja.Range("J" & filas & ":" & "J" & filas + Rows).Value = valores2
-                hoja.Range("M" & filas & ":" & "M" & filas + Rows).Value = valores3
+                If Rows >= 0 Then
+                    hoja.Range("J" & filas & ":" & "J" & filas + Rows).Value = valores2
+                    hoja.Range("M" & filas & ":" & "M" & filas + Rows).Value = valores3
+                End If
                 If Rows1 < Rows2 Then
                     filas = filas + Rows2 + 3
                 Else
@@ -746,7 +757,7 @@ Public Class FrmReporteMaterialesIngredientes
                 Dim dr14 As SqlClient.SqlDataReader = cmd14.ExecuteReader()
                 While dr14.Read
                     Modulo.codigopresentacion = dr14("Presentacion")
-                    Modulo.Presentacion = dr14("Presentacion")
+                    Modulo.Presentacion = dr14(1)
                     'Consulta materiales para desecho
                     If dr14("id_ProductoDesecho") = 0 Then
                         'Materiales de Envasado(todos los productos del Desecho de la misma Presentación)
@@ -863,8 +874,10 @@ Public Class FrmReporteMaterialesIngredientes
                     valores1(k, 0) = tabla.Rows(k).Item("Libras")
                     valores1(k, 1) = tabla.Rows(k).Item("Kilos")
                 Next
-                hoja.Range("B" & filas & ":" & "B" & filas + Rows).Value = valores
-                hoja.Range("G" & filas & ":" & "H" & filas + Rows).Value = valores1
+                If Rows >= 0 Then
+                    hoja.Range("B" & filas & ":" & "B" & filas + Rows).Value = valores
+                    hoja.Range("G" & filas & ":" & "H" & filas + Rows).Value = valores1
+                End If
                 'Reordenar Nombres
                 Rows = tabla1.Rows.Count - 1
                 Rows2 = Rows
@@ -878,8 +891,10 @@ Public Class FrmReporteMaterialesIngredientes
                 For k As Integer = 0 To Rows
                     valores3(k, 0) = tabla1.Rows(k).Item("Cantidad")
                 Next
-                hoja.Range("J" & filas & ":" & "J" & filas + Rows).Value = valores2
-                hoja.Range("M" & filas & ":" & "M" & filas + Rows).Value = valores3
+                If Rows >= 0 Then
+                    hoja.Range("J" & filas & ":" & "J" & filas + Rows).Value = valores2
+                    hoja.Range("M" & filas & ":" & "M" & filas + Rows).Value = valores3
+                End If
                 If Rows1 < Rows2 Then
                     filas = filas + Rows2 + 3
                 Else
@@ -1121,11 +1136,10 @@ Public Class FrmReporteMaterialesIngredientes
                     cn25.ConnectionString = Modulo.conection
                     cn25.Open()
 
-                    ' The CTE can hold the same Id_Formula and No_Batch more than once when
-                    ' several presentations of the folio share them. Each such CTE row joins
-                    ' again, so a Lotificacion_Productos row is added to tabla, and to fruta, once
-                    ' per matching CTE row.
-                    Dim cmd23 As New SqlClient.SqlCommand("with Formulas as (select DP_Pro.Id_Formula, DP_Pro.formula, DP_Pro.No_Batch from Produccion P  " &
+                    ' The CTE lists each Id_Formula and No_Batch once, even when several
+                    ' presentations of the folio share them, so a Lotificacion_Productos row is
+                    ' added to tabla, and to fruta, only once.
+                    Dim cmd23 As New SqlClient.SqlCommand("with Formulas as (select distinct DP_Pro.Id_Formula, DP_Pro.formula, DP_Pro.No_Batch from Produccion P  " &
                                                           "inner join Detalle_PresentacionesProduccion DP_Pro on DP_Pro.Id_Produccion=P.Folio_Produccion " &
                                                           "where P.Folio_Produccion=@folio) " &
                                                           "select * from Lotificacion_Productos LP " &
@@ -1170,8 +1184,10 @@ Public Class FrmReporteMaterialesIngredientes
                     For k As Integer = 0 To Rows
                         valores1(k, 0) = tabla.Rows(k).Item("Libras")
                     Next
-                    hoja.Range(hoja.Cells(filas, 1), hoja.Cells(filas + Rows, 1)).Value = valores
-                    hoja.Range(hoja.Cells(filas, 10), hoja.Cells(filas + Rows, 10)).Value = valores1
+                    If Rows >= 0 Then
+                        hoja.Range(hoja.Cells(filas, 1), hoja.Cells(filas + Rows, 1)).Value = valores
+                        hoja.Range(hoja.Cells(filas, 10), hoja.Cells(filas + Rows, 10)).Value = valores1
+                    End If
                     ' Values were written first into A and J, the leftmost cells of each merge, so
                     ' merging keeps them and the other cells have nothing to lose. There is one
                     ' merged and bordered row for each table row, matching the height of the block
