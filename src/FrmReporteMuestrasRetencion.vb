@@ -104,7 +104,11 @@ Public Class FrmReporteMuestrasRetencion
         Dim regLeidos As Integer = 0
         Dim regLimite As Integer = 50
         Using conectionSQL As New SqlConnection(conection)
-            conectionSQL.Open()
+            Try
+                conectionSQL.Open()
+            Catch ex As Exception
+                msgError = "Error: " & ex.Message
+            End Try
             If conectionSQL.State = ConnectionState.Open Then
                 Using cmd As New SqlCommand("sp_GetMuestrasRetencion", conectionSQL)
                     cmd.CommandType = CommandType.StoredProcedure
@@ -178,6 +182,12 @@ Public Class FrmReporteMuestrasRetencion
                 msgError = "Error: No se pudo establecer la conexión a sql."
             End If
         End Using
+        If msgError <> String.Empty Then
+            misExcel.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+            misExcel.Interactive = True
+            MessageBox.Show(msgError)
+            Exit Sub
+        End If
         ' No closing block is written when the row count is an exact multiple of 46, because the
         ' loop already closed that page. None is written either when no rows were read.
         If regLeidos > 0 Then
