@@ -136,15 +136,15 @@ Public Class FrmReportePaletizadoEmpaqueSecundario
             cmdSQLEmp.Parameters.AddWithValue("@FechaFin", FechaFin)
             dtrEmp = cmdSQLEmp.ExecuteReader
 
-            ' A NULL in any column, such as a missing HoraInicio, becomes DBNull, and assigning it
-            ' to a String throws.
+            ' A NULL in another column becomes DBNull, and assigning it to a String throws. A
+            ' missing HoraInicio or HoraFin is written as an empty cell.
             While dtrEmp.Read
                 FechaActual = Format(dtrEmp(0), "yyyy-MM-dd")
                 CodigoProd = dtrEmp(1)
                 CodigoProd2 = dtrEmp(2)
                 CodigoProd3 = dtrEmp(3)
-                CodigoProd4 = dtrEmp(4)
-                CodigoProd5 = dtrEmp(5)
+                CodigoProd4 = dtrEmp(4).ToString()
+                CodigoProd5 = dtrEmp(5).ToString()
 
                 hoja_trabajo.Cells(j, 2) = FechaActual
                 hoja_trabajo.Cells(j, 3) = CodigoProd
@@ -161,6 +161,8 @@ Public Class FrmReportePaletizadoEmpaqueSecundario
                 j = j + 1
 
             End While
+            dtrEmp.Close()
+            ConSQLEmp.Close()
 
             ' The pallet sheet keeps its own row counter, so it restarts at row 11, just below its
             ' header in row 10.
@@ -204,16 +206,16 @@ Public Class FrmReportePaletizadoEmpaqueSecundario
             cmdSQLPal.Parameters.AddWithValue("@FechaFin", FechaFin)
             dtrPal = cmdSQLPal.ExecuteReader
 
-            ' A pallet with no rows in Cajas_Pallet gets NULL in every subquery, and assigning
-            ' that DBNull to a String throws. There is no ORDER BY, so pallets come in whatever
+            ' A pallet with no rows in Cajas_Pallet gets NULL in every subquery, and those
+            ' columns are written as empty cells. There is no ORDER BY, so pallets come in whatever
             ' order the server returns.
             While dtrPal.Read
                 FechaActual = Format(dtrPal(0), "yyyy-MM-dd")
-                CodigoProd6 = dtrPal(1)
-                CodigoProd7 = dtrPal(2)
-                CodigoProd8 = dtrPal(3)
-                CodigoProd9 = dtrPal(4)
-                CodigoProd10 = dtrPal(5)
+                CodigoProd6 = dtrPal(1).ToString()
+                CodigoProd7 = dtrPal(2).ToString()
+                CodigoProd8 = dtrPal(3).ToString()
+                CodigoProd9 = dtrPal(4).ToString()
+                CodigoProd10 = dtrPal(5).ToString()
 
                 HojaPal.Cells(j, 2) = FechaActual
                 HojaPal.Cells(j, 3) = CodigoProd6
@@ -230,6 +232,8 @@ Public Class FrmReportePaletizadoEmpaqueSecundario
                 j = j + 1
 
             End While
+            dtrPal.Close()
+            ConSQLPal.Close()
 
 
             hoja_trabajo.PageSetup.Orientation = Microsoft.Office.Interop.Excel.XlPageOrientation.xlPortrait ' PAGESETUP
