@@ -129,7 +129,7 @@ Public Class FrmReportePorFecha
 
         Dim CuentaNumeroCajas As Integer = 0
 
-        Dim cn3 As New SqlConnection
+        Using cn3 As New SqlConnection
         cn3.ConnectionString = conection
         cn3.Open()
 
@@ -169,7 +169,7 @@ Public Class FrmReportePorFecha
             Id_Formula = DatosNumeroCajas_rotacion1.Item(2)
             codigopresentacion = DatosNumeroCajas_rotacion1.Item(8)
 
-            Dim cn2 As New SqlConnection
+            Using cn2 As New SqlConnection
             cn2.ConnectionString = conection
             cn2.Open()
 
@@ -182,21 +182,23 @@ Public Class FrmReportePorFecha
                 Nombre_de_Formula = DatosFormulas_rotacion1.Item(1).ToString
             End While
             cn2.Close()
+            End Using
 
             'esta consulta obtiene el nombre de la presentacion
-            Dim cn4 As New SqlConnection
+            Using cn4 As New SqlConnection
             cn4.ConnectionString = conection
             cn4.Open()
 
             Dim comand_Presentacion As New SqlCommand("SELECT * FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @CodigoPresentacion", cn4)
             comand_Presentacion.Parameters.AddWithValue("@CodigoPresentacion", If(codigopresentacion, ""))
             Dim DatosPresentacion_rotacion1 As SqlDataReader = comand_Presentacion.ExecuteReader
-            ' Same rule as the formula lookup: last match wins, and with no match the previous
-            ' batch's presentation name stays in row 7.
+            ' Last match wins, and with no match row 7 is left empty for this batch.
+            Nombre_Presentacion = ""
             While DatosPresentacion_rotacion1.Read
                 Nombre_Presentacion = DatosPresentacion_rotacion1.Item(1)
             End While
             cn4.Close()
+            End Using
 
             ' Row 6 numbers the batches 1, 2, 3… in the order the reader returns them.
             HojaExcel.Cells(6, colu) = reporte
@@ -223,6 +225,7 @@ Public Class FrmReportePorFecha
         End While
         ' Closing cn3 also ends the reader that was opened on it.
         cn3.Close()
+        End Using
 
         ' The summary block reuses column 1 for labels. Row 19 is left blank but is still bordered
         ' with rows 20 to 25.
