@@ -143,6 +143,7 @@ Public Class FrmReportePresentaciones
             ' rows, unlike the sorted combo list.
             Dim Comando As New SqlClient.SqlCommand("SELECT * FROM Catalogo_Presentaciones", Conexion)
             Dim lector As SqlClient.SqlDataReader
+            Try
             lector = Comando.ExecuteReader
             Do While lector.Read()
                 ' The catalog's column 0 must be read into idproducto before the detail query is
@@ -218,6 +219,7 @@ Public Class FrmReportePresentaciones
                 ConexionD.Open()
                 Dim ComandoD As New SqlClient.SqlCommand("SELECT * FROM Detalle_Presentaciones where Id_Presentacion = " & idproducto & "", ConexionD)
                 Dim lectorD As SqlClient.SqlDataReader
+                Try
                 lectorD = ComandoD.ExecuteReader
                 Do While lectorD.Read()
                     idproducto = lectorD(0)
@@ -245,12 +247,16 @@ Public Class FrmReportePresentaciones
                     hoja.Range(hoja.Cells(fila, 2), hoja.Cells(fila, 10)).WrapText = True
                     fila = fila + 1
                 Loop
-                ConexionD.Close()
+                Finally
+                    ConexionD.Close()
+                End Try
 
                 ' The extra row leaves one blank line before the next presentation's block.
                 fila = fila + 1
             Loop
-            Conexion.Close()
+            Finally
+                Conexion.Close()
+            End Try
 
             ' The message also appears when the catalog is empty, and the sheet then has only the
             ' header.
@@ -295,7 +301,7 @@ Public Class FrmReportePresentaciones
                 hoja.Cells(fila, 8) = "CAJAS POR PALLET"
                 hoja.Cells(fila, 8).Interior.ColorIndex = 43
                 hoja.Range(hoja.Cells(fila, 8), hoja.Cells(fila, 9)).Merge()
-                hoja.Range(hoja.Cells(fila, 1), hoja.Cells(fila, 8)).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
+                hoja.Range(hoja.Cells(fila, 1), hoja.Cells(fila, 9)).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
                 hoja.Range(hoja.Cells(fila, 1), hoja.Cells(fila, 9)).WrapText = True
                 fila += 1
                 hoja.Cells.Item(fila, 1) = lector(9)
@@ -340,7 +346,11 @@ Public Class FrmReportePresentaciones
                     Producto = lectorD(3)
                     cantidadproducto = lectorD(4)
                     unidad = lectorD(5)
-                    dataproducto = lectorD(6)
+                    If Not IsDBNull(lectorD(6)) Then
+                        dataproducto = lectorD(6)
+                    Else
+                        dataproducto = ""
+                    End If
                     hoja.Cells.Item(fila, 2) = Producto
                     hoja.Range(hoja.Cells(fila, 2), hoja.Cells(fila, 4)).Merge()
                     hoja.Cells.Item(fila, 5) = cantidadproducto
