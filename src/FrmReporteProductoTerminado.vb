@@ -129,6 +129,7 @@ Partial Public Class FrmReporteProductoTerminado
 
 
         ElseIf ChkHabilitar.Checked = False Then
+            ComboBox1.Enabled = True
 
             DTPFechaFin.Enabled = False
             DTPFechaInicio.Enabled = False
