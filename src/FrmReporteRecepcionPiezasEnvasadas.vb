@@ -87,6 +87,8 @@ Public Class FrmReporteRecepcionPiezasEnvasadas
             ' stays 0 and the sheet says Convencional.
             org = lector(0)
         End While
+        lector.Close()
+        CBOrganico.Close()
         ' 0 means conventional and any other value means organic.
         If org = 0 Then
             objH.Cells(fila, 10) = "Convencional"
@@ -159,6 +161,8 @@ Public Class FrmReporteRecepcionPiezasEnvasadas
                 ' always starts with the separator. For example, two rows A and B give " ' A ' B".
                 presentaciones = presentaciones & " ' " & it_
             End While
+            lectorDTE.Close()
+            CB2.Close()
 
 
             objH.Cells(fila, 2) = lectorEnva(1).ToString()
@@ -177,9 +181,9 @@ Public Class FrmReporteRecepcionPiezasEnvasadas
             objH.Cells(fila, 10) = lectorEnva(6).ToString()
 
             ' muestras holds pzas_envazadas, not the Muestras column. A NULL turns into an empty
-            ' string, and an empty string cannot be converted to Integer.
-            muestras = lectorEnva(4).ToString()
-            prezurizadas = lectorEnva(5).ToString()
+            ' string, which Val reads as 0.
+            muestras = Val(lectorEnva(4).ToString())
+            prezurizadas = Val(lectorEnva(5).ToString())
             ' Diferencia is received minus verified, and the Muestras column is not part of it.
             ' For example, 120 received and 118 verified gives 2.
             total = muestras - prezurizadas
