@@ -85,6 +85,7 @@ Public Class FrmReporteRecepcionYlavadoFruta
                 Dim CADCosecha As New SqlClient.SqlConnection
                 CADCosecha.ConnectionString = conection
                 CADCosecha.Open()
+                Try
 
                 Dim comentarioCom As New SqlClient.SqlCommand("SELECT * FROM Reciba WHERE Id_Reciba = @folio", CADCosecha)
                 comentarioCom.Parameters.AddWithValue("@folio", folio)
@@ -111,7 +112,7 @@ Public Class FrmReporteRecepcionYlavadoFruta
                     cliente_proveedor = drComent(33)
                     Observaciones = drComent(34)
 
-                    Dim provNombre As New SqlClient.SqlConnection
+                    Using provNombre As New SqlClient.SqlConnection
                     provNombre.ConnectionString = conection
                     provNombre.Open()
 
@@ -126,6 +127,7 @@ Public Class FrmReporteRecepcionYlavadoFruta
                         NombreProveedor = drProv(1).ToString
                     End While
                     provNombre.Close()
+                    End Using
 
                     ' Format takes the month name from the current culture. Anything from the
                     ' first period on is cut off and the rest is title-cased, so "enero" becomes
@@ -347,7 +349,7 @@ Public Class FrmReporteRecepcionYlavadoFruta
                     Dim inicio = fila
                     Dim contaFila = 0
 
-                    Dim cadTicket As New SqlClient.SqlConnection
+                    Using cadTicket As New SqlClient.SqlConnection
                     cadTicket.ConnectionString = conection
                     cadTicket.Open()
 
@@ -371,6 +373,7 @@ Public Class FrmReporteRecepcionYlavadoFruta
                         fila = fila + 1
                     End While
                     cadTicket.Close()
+                    End Using
                     Dim FinFila As Integer
                     FinFila = fila
                     fila = inicio
@@ -382,7 +385,7 @@ Public Class FrmReporteRecepcionYlavadoFruta
                     HojaE.Range(HojaE.Cells(fila - 2, 4), HojaE.Cells(fila - 2, 5)).Merge()
                     HojaE.Cells(fila, 3) = drComent(5)
 
-                    Dim CadBinProceso As New SqlClient.SqlConnection
+                    Using CadBinProceso As New SqlClient.SqlConnection
                     CadBinProceso.ConnectionString = conection
                     CadBinProceso.Open()
 
@@ -426,6 +429,7 @@ Public Class FrmReporteRecepcionYlavadoFruta
                     End While
 
                     CadBinProceso.Close()
+                    End Using
 
                     ' Two groups of blocks are each merged and crossed by a single diagonal line.
                     ' The first is column 1, from the row after the last ticket down to the last
@@ -445,8 +449,13 @@ Public Class FrmReporteRecepcionYlavadoFruta
                     ' Leaves one blank row after each Reciba block.
                     fila = fila + 1
                 End While
-
+                Catch
+                    AppE.Cursor = Excel.XlMousePointer.xlDefault
+                    AppE.Interactive = True
+                    Throw
+                Finally
                 CADCosecha.Close()
+                End Try
 
                 HojaE.Cells(fila, 1) = "Tiempo total de fruta lavada (MIN):"
                 HojaE.Cells(fila, 1).Interior.Color = BackColor
@@ -471,7 +480,7 @@ Public Class FrmReporteRecepcionYlavadoFruta
                 HojaE.Range(HojaE.Cells(fila + 2, 1), HojaE.Cells(fila + 2, 4)).Merge()
                 ' The rate is weight over total minutes. For example, 12,000 / 320 = 37.5, shown
                 ' through "#.###" as "37.5".
-                HojaE.Cells(fila + 2, 5) = Format(PesoFrutaLavada / TiempoLavadoBinsTotal, "#.###")
+                If TiempoLavadoBinsTotal <> 0 Then HojaE.Cells(fila + 2, 5) = Format(PesoFrutaLavada / TiempoLavadoBinsTotal, "#.###")
 
                 HojaE.Range(HojaE.Cells(fila + 2, 5), HojaE.Cells(fila + 2, 14)).Merge()
                 HojaE.Range(HojaE.Cells(fila, 1), HojaE.Cells(fila + 2, 4)).Font.Name = "Arial"
