@@ -68,10 +68,12 @@ Public Class FrmReporteRendAguacate
             ' msoFalse for LinkToFile and msoTrue for SaveWithDocument embed a copy of the image,
             ' so the workbook no longer needs the file. AddPicture throws if the path cannot be
             ' read.
-            oSheet.Shapes.AddPicture("C:\Users\Usuario\Desktop\Brarotra-lge.gif", _
-                Microsoft.Office.Core.MsoTriState.msoFalse, _
-                Microsoft.Office.Core.MsoTriState.msoTrue, _
-                Left, Top, 110, 70)
+            If System.IO.File.Exists("C:\Users\Usuario\Desktop\Brarotra-lge.gif") Then
+                oSheet.Shapes.AddPicture("C:\Users\Usuario\Desktop\Brarotra-lge.gif", _
+                    Microsoft.Office.Core.MsoTriState.msoFalse, _
+                    Microsoft.Office.Core.MsoTriState.msoTrue, _
+                    Left, Top, 110, 70)
+            End If
         End With
 
         ' Escribir un contenido . Escribir los encabezados de columnas.
@@ -167,6 +169,7 @@ Public Class FrmReporteRendAguacate
         conexion.ConnectionString = conection
 
         conexion.Open()
+        Try
 
         ' SELECT * is read by column position, so reordering the Reciba columns changes what lands
         ' in each cell.
@@ -193,7 +196,9 @@ Public Class FrmReporteRendAguacate
 
         Loop
 
-        conexion.Close()
+        Finally
+            conexion.Close()
+        End Try
 
         'Busqueda del Proveedor 
 
@@ -261,15 +266,15 @@ Public Class FrmReporteRendAguacate
 
         oSheet.Range("G15").Font.Bold = False
 
-        oSheet.Range("G16").Value = kgsprocesoenvase
+        oSheet.Range("G16").Value = kgbasura
 
         oSheet.Range("G16").Font.Bold = False
 
-        oSheet.Range("G17").Value = kgmaduracion
+        oSheet.Range("G17").Value = porcentajerendimiento
 
         oSheet.Range("G17").Font.Bold = False
 
-        oSheet.Range("G18").Value = kgbasura
+        oSheet.Range("G18").Value = kgmaduracion
 
         oSheet.Range("G18").Font.Bold = False
         ' Busqueda Id de Producto
@@ -378,9 +383,11 @@ Public Class FrmReporteRendAguacate
             'Calculo de Libras y kilogramos
 
             If unidadmedida = "ONZAS" Then
-                totallibras = (cantidad * cantidadpiezas) * 0.06255
+                totallibras = (cantidad * cantidadpiezas) * 0.0625
             ElseIf unidadmedida = "LIBRAS" Then
                 totallibras = cantidad * cantidadpiezas
+            Else
+                totallibras = 0
             End If
 
             ' 0.453592 kg per pound, so 50.04 lb × 0.453592 ≈ 22.70 kg.
