@@ -147,6 +147,7 @@ Partial Public Class FrmReporteReproceso
                     TipoProceso = "I+D"
                 End If
                 Dim cone As New SqlConnection
+                Try
                 cone.ConnectionString = conection
                 cone.Open()
                 ' The UNION covers two ways a Reproceso row points to production. In the first
@@ -188,7 +189,8 @@ Partial Public Class FrmReporteReproceso
                     Dim dr3 As SqlDataReader
                     dr3 = cmd3.ExecuteReader()
                     ' The last row returned wins. formula is declared outside the record loop,
-                    ' so when no row matches it keeps the previous record's value.
+                    ' so it is cleared first and stays empty when no row matches.
+                    formula = ""
                     While dr3.Read = True
                         formula = dr3("formula")
 
@@ -275,11 +277,12 @@ Partial Public Class FrmReporteReproceso
                 cone4.Open()
                 ' Pulp reprocess is written on the same sheet right after the production rows.
                 ' The inner-join half only repeats rows the left-join half already returns, so
-                ' the UNION gives the left-join rows without duplicates. There is no
-                ' Tipo_Proceso filter here, so pulp rows appear for both process types.
-                Dim cmd5 As New SqlCommand(" SELECT R.*,P.Tipo_Proceso FROM Reproceso_Pulpa R  left join Produccion P on r.Id_Produccion=P.Folio_Produccion WHERE R.fecha between @FechaInicio and @FechaFin AND R.Origen = 'PRODUCCION' UNION SELECT R.*,P.Tipo_Proceso FROM Reproceso_Pulpa R  inner join Produccion P on P.Folio_Produccion=R.Id_Produccion  WHERE R.fecha between @FechaInicio and @FechaFin AND R.Origen = 'PRODUCCION' ORDER BY R.Fecha, R.Lote", cone4)
+                ' the UNION gives the left-join rows without duplicates. Rows are filtered
+                ' by the selected process type, as in the production query.
+                Dim cmd5 As New SqlCommand(" SELECT R.*,P.Tipo_Proceso FROM Reproceso_Pulpa R  left join Produccion P on r.Id_Produccion=P.Folio_Produccion WHERE R.fecha between @FechaInicio and @FechaFin AND R.Origen = 'PRODUCCION' AND P.Tipo_Proceso=@TipoProceso UNION SELECT R.*,P.Tipo_Proceso FROM Reproceso_Pulpa R  inner join Produccion P on P.Folio_Produccion=R.Id_Produccion  WHERE R.fecha between @FechaInicio and @FechaFin AND R.Origen = 'PRODUCCION' AND P.Tipo_Proceso=@TipoProceso ORDER BY R.Fecha, R.Lote", cone4)
                 cmd5.Parameters.AddWithValue("@FechaInicio", Format(FechaInicio, "yyyy-MM-dd"))
                 cmd5.Parameters.AddWithValue("@FechaFin", Format(FechaFin, "yyyy-MM-dd"))
+                cmd5.Parameters.AddWithValue("@TipoProceso", TipoProceso)
 
                 Dim dr4 As SqlDataReader
                 dr4 = cmd5.ExecuteReader()
@@ -387,6 +390,11 @@ Partial Public Class FrmReporteReproceso
                 ' Toggles Num Lock once after the shortcut. Keep it paired with the line
                 ' above.
                 xlApp.SendKeys("{NUMLOCK}")
+                Finally
+                    cone.Close()
+                    xlApp.Cursor = Excel.XlMousePointer.xlDefault
+                    xlApp.Interactive = True
+                End Try
             End If
         ElseIf LblNombre.Text = "Adicion de Reproceso" Then
             If radioButtonSeleccionado Is Nothing Then
@@ -633,10 +641,11 @@ Partial Public Class FrmReporteReproceso
 
                         Dim dr4 As SqlDataReader
                         dr4 = cmd4.ExecuteReader()
+                        Tipo_Fruta_Mezcladoras = ""
                         While dr4.Read = True
-                            ' Tipo_Fruta_Mezcladoras is declared outside the loops. When the
-                            ' lookup returns no row, it keeps the value of the previous
-                            ' presentation.
+                            ' Tipo_Fruta_Mezcladoras is declared outside the loops, so it is
+                            ' cleared before each lookup and stays empty when no row is
+                            ' returned.
                             Tipo_Fruta_Mezcladoras = dr4("Tipo_Fruta_Mezcladoras")
                         End While
 
@@ -751,6 +760,7 @@ Partial Public Class FrmReporteReproceso
 
                         Dim dr4 As SqlDataReader
                         dr4 = cmd4.ExecuteReader()
+                        Tipo_Fruta_Mezcladoras = ""
                         While dr4.Read = True
                             Tipo_Fruta_Mezcladoras = dr4("Tipo_Fruta_Mezcladoras")
                         End While
@@ -848,6 +858,7 @@ Partial Public Class FrmReporteReproceso
 
                         Dim dr4 As SqlDataReader
                         dr4 = cmd4.ExecuteReader()
+                        Tipo_Fruta_Mezcladoras = ""
                         While dr4.Read = True
                             Tipo_Fruta_Mezcladoras = dr4("Tipo_Fruta_Mezcladoras")
                         End While
@@ -1053,7 +1064,7 @@ Partial Public Class FrmReporteReproceso
                 sheetx.Range(sheetx.Cells(letra, 1), sheetx.Cells(letra, 11)).Cells.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
                 sheetx.Range(sheetx.Cells(letra, 1), sheetx.Cells(letra, 11)).Cells.Borders.LineStyle = Excel.XlLineStyle.xlContinuous
 
-                sheetx.Cells(letra, 14) = "En proceso"
+                sheetx.Cells(letra, 12) = "En proceso"
                 sheetx.Range(sheetx.Cells(letra, 12), sheetx.Cells(letra, 15)).Merge()
                 sheetx.Range(sheetx.Cells(letra, 12), sheetx.Cells(letra, 15)).Cells.Font.Bold = True
                 sheetx.Range(sheetx.Cells(letra, 12), sheetx.Cells(letra, 15)).Cells.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
@@ -1088,7 +1099,7 @@ Partial Public Class FrmReporteReproceso
                 sheetx.Cells(letra, 15) = "N° Lote"
                 sheetx.Range(sheetx.Cells(letra, 15), sheetx.Cells(letra + 1, 15)).Merge()
 
-                sheetx.Cells(letra, 16) = "Marca con una X el tipo de producto procesado"
+                sheetx.Cells(letra - 1, 16) = "Marca con una X el tipo de producto procesado"
                 sheetx.Range(sheetx.Cells(letra - 1, 16), sheetx.Cells(letra, 17)).Merge()
 
                 sheetx.Range(sheetx.Cells(letra - 1, 16), sheetx.Cells(letra, 17)).Interior.Color = ColorCeldillaClara
@@ -1191,14 +1202,14 @@ Partial Public Class FrmReporteReproceso
                         Libras = CDec(dr3("Libras"))
 
                         ' CStr on a NULL column raises InvalidCastException, so observaciones,
-                        ' presentacion, OrigenReproceso and the dpp2 formula must all be
-                        ' filled for the report to finish.
+                        ' presentacion and OrigenReproceso must all be filled for the report
+                        ' to finish.
                         Motivo = CStr(dr3("Observaciones"))
 
                         ' Read by position because the alias is spelled fomulaReprocesada.
                         ' This is the reprocessed product from dpp2, which is left joined and
-                        ' can be NULL.
-                        Formula2 = CStr(dr3(2))
+                        ' can be NULL, giving an empty name.
+                        Formula2 = dr3(2).ToString()
                         Formula = CStr(dr3("FormulaEnProceso"))
                         Presetacio = CStr(dr3("Presentacion"))
                         Origen = CStr(dr3("OrigenReproceso"))
@@ -1367,14 +1378,13 @@ Partial Public Class FrmReporteReproceso
                     End While
                     Conere4e.Close()
 
-                    ' Here any value other than "0" marks O, including an empty TipoFruta when
-                    ' the lookup finds no row. The other loops in this method mark nothing in
-                    ' that case.
+                    ' Only "0" and "1" mark a box here, as in the other loops of this method.
+                    ' An empty TipoFruta, when the lookup finds no row, leaves both blank.
                     If TipoFruta = "0" Then
                         sheetx.Cells(letra, 16) = "X"
                         sheetx.Cells(letra, 16).Font.Bold = True
                         sheetx.Cells(letra, 17).Borders(Excel.XlBordersIndex.xlDiagonalUp).LineStyle = Excel.XlLineStyle.xlContinuous
-                    Else
+                    ElseIf TipoFruta = "1" Then
                         sheetx.Cells(letra, 17) = "X"
                         sheetx.Cells(letra, 17).Font.Bold = True
                         sheetx.Cells(letra, 16).Borders(Excel.XlBordersIndex.xlDiagonalUp).LineStyle = Excel.XlLineStyle.xlContinuous
@@ -1528,14 +1538,14 @@ Partial Public Class FrmReporteReproceso
 
                         ' Entries are summed for the product and lot with no date filter, so
                         ' INV. INICIAL counts every entry ever recorded for that lot. When no
-                        ' entry exists, SUM returns NULL and CDec raises InvalidCastException.
+                        ' entry exists, SUM returns NULL and TotalEntrada stays 0.
                         Dim Cmd1 As New SqlCommand("SELECT sum(cantidadLbs) FROM Detalle_Entradas where  Id_Producto = @IdProducto and Lote = @Lote", Cone1)
                         Cmd1.Parameters.AddWithValue("@IdProducto", IdProducto)
                         Cmd1.Parameters.AddWithValue("@Lote", Lote)
                         Dim Dr1 As SqlDataReader
                         Dr1 = Cmd1.ExecuteReader()
                         While Dr1.Read = True
-                            TotalEntrada = CDec(Dr1(0))
+                            If Not IsDBNull(Dr1(0)) Then TotalEntrada = CDec(Dr1(0))
                         End While
                         Cone1.Close()
 
