@@ -10,16 +10,16 @@ Public Class FrmReporteSalidaIngredientes
         ' to 15 March; opened on 10 January, it is 1 January to 10 January.
         If Date.Now.Month > 1 Then
             Dim fechaInicio As New DateTime(Date.Now.Year, (Date.Now.Month - 1), 1)
-            DTHInicio.Value = Format(fechaInicio, "dd/MM/yyyy")
+            DTHInicio.Value = fechaInicio
         Else
             Dim fechainicio As New DateTime(Date.Now.Year, (Date.Now.Month), 1)
-            DTHInicio.Value = Format(fechainicio, "dd/MM/yyyy")
+            DTHInicio.Value = fechainicio
         End If
 
 
         ' The end date is today at midnight, with the time of day dropped.
         Dim fechaFin = New DateTime(Date.Now.Year, (Date.Now.Month), Date.Now.Day)
-        DTHFin.Value = Format(fechaFin, "dd/MM/yyyy")
+        DTHFin.Value = fechaFin
     End Sub
 
     Private Sub BtnAceptar_Click(sender As Object, e As EventArgs) Handles BtnAceptar.Click
@@ -99,7 +99,7 @@ Public Class FrmReporteSalidaIngredientes
             ' the same row with det_Desecho + 1.
             det_Desecho = 10   '10 Fila inicio detalle
 
-            Dim conexion As New SqlConnection
+            Using conexion As New SqlConnection
             conexion.ConnectionString = conection
             conexion.Open()
             Dim cmd8 As New SqlCommand("select * from desechoproduccion where Fecha_Salida between @inicio and @fin", conexion)
@@ -128,6 +128,7 @@ Public Class FrmReporteSalidaIngredientes
                 det_Desecho = det_Desecho + 1
             End While
             conexion.Close()
+            End Using
         ElseIf Reporte = "MERMA" Then
             hoja.Name = "MERMA INGREDIENTES MATERIALES"
 
@@ -173,7 +174,7 @@ Public Class FrmReporteSalidaIngredientes
             hoja.Range("A" & det_Desecho & ":M" & det_Desecho).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
             det_Desecho = det_Desecho + 1   '10 Fila inicio detalle
 
-            Dim conexion As New SqlConnection
+            Using conexion As New SqlConnection
             conexion.ConnectionString = conection
             conexion.Open()
             Dim cmd8 As New SqlCommand("select * from mermaproduccion where Fecha_Salida between @inicio and @fin", conexion)
@@ -193,6 +194,7 @@ Public Class FrmReporteSalidaIngredientes
                 det_Desecho = det_Desecho + 1
             End While
             conexion.Close()
+            End Using
         ElseIf Reporte = "I+D" Then
             hoja.Name = "I+D INGREDIENTES MATERIALES"
 
@@ -238,7 +240,7 @@ Public Class FrmReporteSalidaIngredientes
             hoja.Range("A" & det_Desecho & ":M" & det_Desecho).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
             det_Desecho = det_Desecho + 1   '10 Fila inicio detalle
 
-            Dim conexion As New SqlConnection
+            Using conexion As New SqlConnection
             conexion.ConnectionString = conection
             conexion.Open()
             Dim cmd8 As New SqlCommand("select * from TraspasosImD where Fecha_Salida between @inicio and @fin", conexion)
@@ -258,6 +260,7 @@ Public Class FrmReporteSalidaIngredientes
                 det_Desecho = det_Desecho + 1
             End While
             conexion.Close()
+            End Using
         ElseIf Reporte = "DEVOLUCIONESALMACEN" Then
             ' This layout is a fixed form: document details on rows 6 and 7, an instruction on row
             ' 9, column headers on row 11 and data from row 12. The sheet keeps its default name,
@@ -368,11 +371,11 @@ Public Class FrmReporteSalidaIngredientes
 
             det_Desecho = det_Desecho + 1
 
-            ' idunidadmedida is not reset per row, so a product with no match in
-            ' Catalogo_Productos looks up the unit of the previous row, or Id 0 on the first row.
+            ' idunidadmedida is reset for each row, so a product with no match in
+            ' Catalogo_Productos looks up Id 0.
             Dim idunidadmedida As Integer = 0
             Dim u As String = ""
-            Dim conexion As New SqlConnection
+            Using conexion As New SqlConnection
             conexion.ConnectionString = conection
             conexion.Open()
             Dim cmd8 As New SqlCommand("select * from devolucionesproduccion where Fecha_Devolucion between @inicio and @fin", conexion)
@@ -382,11 +385,12 @@ Public Class FrmReporteSalidaIngredientes
             While dr.Read()
 
                 hoja.Cells(det_Desecho, 1) = dr("Fecha_Devolucion")
+                idunidadmedida = 0
                 Producto = dr("Producto")
                 ' A second connection is needed because the outer reader still keeps conexion
                 ' busy; a SqlConnection serves one open reader at a time unless multiple active
                 ' result sets are enabled.
-                Dim conexionPrd As New SqlConnection 'Consulta a Sql Server.
+                Using conexionPrd As New SqlConnection 'Consulta a Sql Server.
                 conexionPrd.ConnectionString = conection 'Variable "conection" declarada en módulo.
                 conexionPrd.Open() 'Abre conexión al servidor.
                 Dim cmdPrd As New SqlCommand("select * from Catalogo_Productos where Nombre_Producto = @producto", conexionPrd)
@@ -399,8 +403,9 @@ Public Class FrmReporteSalidaIngredientes
                     idunidadmedida = drPrd("Id_unidadMedida")
                 End While
                 conexionPrd.Close()
+                End Using
 
-                Dim conexionPrd3 As New SqlConnection 'Consulta a Sql Server.
+                Using conexionPrd3 As New SqlConnection 'Consulta a Sql Server.
                 conexionPrd3.ConnectionString = conection 'Variable "conection" declarada en módulo.
                 conexionPrd3.Open() 'Abre conexión al servidor. 
                 Dim cmdPrd3 As New SqlCommand("select * from Catalogo_UnidadMedida where Id_UnidadMedida = @idunidad", conexionPrd3)
@@ -413,13 +418,14 @@ Public Class FrmReporteSalidaIngredientes
                 End While
 
                 conexionPrd3.Close()
+                End Using
 
                 hoja.Cells(det_Desecho, 3) = dr("Producto")
                 hoja.Range(hoja.Cells(det_Desecho, 3), hoja.Cells(det_Desecho, 7)).Merge()
 
-                ' Unlike the other reports, no apostrophe is added, so a digits-only lot is stored
-                ' as a number and loses any leading zeros.
-                hoja.Cells(det_Desecho, 8) = dr("lote")
+                ' As in the other reports, the apostrophe keeps a digits-only lot as text, so
+                ' leading zeros are kept.
+                hoja.Cells(det_Desecho, 8) = "'" & dr("lote")
                 hoja.Range(hoja.Cells(det_Desecho, 8), hoja.Cells(det_Desecho, 9)).Merge()
 
                 ' Cantidad is taken from libras, while column 12 shows the catalogue unit looked
@@ -432,6 +438,7 @@ Public Class FrmReporteSalidaIngredientes
             End While
 
             conexion.Close()
+            End Using
 
             ' Leaves two blank rows, then a three-row Observaciones block, the signatures six rows
             ' below its top and the notice four rows lower. Example: with no returns det_Desecho
@@ -495,7 +502,7 @@ Public Class FrmReporteSalidaIngredientes
             hoja.Range("A" & det_Desecho & ":M" & det_Desecho).Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
             det_Desecho = 10   '10 Fila inicio detalle
 
-            Dim conexion As New SqlConnection
+            Using conexion As New SqlConnection
             conexion.ConnectionString = conection
             conexion.Open()
             Dim cmd8 As New SqlCommand("select * from devolucionesproduccion where Fecha_Devolucion between @inicio and @fin", conexion)
@@ -515,6 +522,7 @@ Public Class FrmReporteSalidaIngredientes
                 det_Desecho = det_Desecho + 1
             End While
             conexion.Close()
+            End Using
         End If
     End Sub
 
