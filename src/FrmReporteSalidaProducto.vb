@@ -146,16 +146,15 @@ Public Class FrmReporteSalidaProducto
             comand.Parameters.AddWithValue("@FechaInicio", Format(DTHInicio.Value, "yyyy-MM-dd"))
             comand.Parameters.AddWithValue("@FechaFin", Format(DTHFin.Value, "yyyy-MM-dd"))
 
+            ' The period is written to I10 once, whether or not any sample row is returned.
+            hoja_trabajo.Cells(10, 9) = Format(FechaInicial, "dd/MM/yyyy") & " AL " & Format(FechaFinal, "dd/MM/yyyy")
+
             Dim consul As SqlDataReader = comand.ExecuteReader
             While consul.Read
                 ' Area is read by position (the eighth column of pm.*), so adding or reordering
                 ' columns in Piezas_Muestra changes which value lands here.
                 Dim Area As String = consul.Item(7)
 
-
-                ' This is written inside the loop, so the period only appears in I10 when at least
-                ' one sample row is returned.
-                hoja_trabajo.Cells(10, 9) = Format(FechaInicial, "dd/MM/yyyy") & " AL " & Format(FechaFinal, "dd/MM/yyyy")
 
                 hoja_trabajo.Cells(fila, 1) = consul("Formula")
                 hoja_trabajo.Range(hoja_trabajo.Cells(fila, 1), hoja_trabajo.Cells(fila, 5)).Merge()
