@@ -88,8 +88,8 @@ Public Class FrmReporteTrazabilidad
             Dim Top As Single = oRango.Top + (respectoAlFilaSuperior / 2) - 127.5
             If Top < 1 Then Top = 1
             ' The picture is embedded (LinkToFile false, SaveWithDocument true) at 110 x 70
-            ' points; AddPicture throws if the file is not at this path.
-            xHoja.Shapes.AddPicture("C:\Users\Midevel\Desktop\Brarotra-lge.gif", Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoTrue, Left, Top, 110, 70)
+            ' points; the picture is skipped if the file is not at this path.
+            If System.IO.File.Exists("C:\Users\Midevel\Desktop\Brarotra-lge.gif") Then xHoja.Shapes.AddPicture("C:\Users\Midevel\Desktop\Brarotra-lge.gif", Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoTrue, Left, Top, 110, 70)
             'Encabezados
 
             xHoja.Range("C3:F3").Merge()
@@ -121,7 +121,7 @@ Public Class FrmReporteTrazabilidad
             Fecha = DTFecha.Value.ToString("yyyy/MM/dd")
 
 
-            Dim conexion1 As New SqlConnection
+            Using conexion1 As New SqlConnection
             conexion1.ConnectionString = (conection)
             conexion1.Open()
             Dim comando1 As New SqlCommand("SELECT * FROM Lotificacion where Fecha_lotificacion = @Fecha and estatus = 1", conexion1)
@@ -156,7 +156,7 @@ Public Class FrmReporteTrazabilidad
 
                 Incremento = Incremento + 1
 
-                Dim conexionPresentacion As New SqlConnection
+                Using conexionPresentacion As New SqlConnection
                 conexionPresentacion.ConnectionString = (conection)
                 conexionPresentacion.Open()
                 Dim comandoPresentacion As New SqlCommand("SELECT * FROM Catalogo_Presentaciones where codigo_Presentacion = @Codigo", conexionPresentacion)
@@ -170,6 +170,7 @@ Public Class FrmReporteTrazabilidad
                     Presentacion = DrPresentacion.Item(1)
                 End While
                 conexionPresentacion.Close()
+                End Using
 
                 xHoja.Cells(Incremento, 1) = "PRESENTACION:"
                 xHoja.Cells(Incremento, 1).Font.Bold = True
@@ -198,7 +199,7 @@ Public Class FrmReporteTrazabilidad
 
 
 
-                Dim conexion As New SqlConnection
+                Using conexion As New SqlConnection
                 conexion.ConnectionString = (conection)
                 conexion.Open()
                 Dim comando As New SqlCommand("SELECT * FROM Lotificacion_Productos where Id_Batch = @Lote and Id_Presentacion = @Presentacion ", conexion)
@@ -212,7 +213,7 @@ Public Class FrmReporteTrazabilidad
                     IProducto = Dr.Item(2)
 
                     max = 4
-                    Dim conexion2 As New SqlConnection
+                    Using conexion2 As New SqlConnection
                     conexion2.ConnectionString = (conection)
                     conexion2.Open()
                     Dim Comando2 As New SqlCommand("SELECT * FROM Catalogo_Productos where ID_Producto = @IdProducto", conexion2)
@@ -225,7 +226,8 @@ Public Class FrmReporteTrazabilidad
                         xHoja.Cells(Incremento, 1) = Dr2.Item(1)
                     End While
                     conexion2.Close()
-                    Dim conexionDetalle As New SqlConnection
+                    End Using
+                    Using conexionDetalle As New SqlConnection
                     conexionDetalle.ConnectionString = (conection)
                     conexionDetalle.Open()
                     Dim comandoDetalle As New SqlCommand("SELECT * FROM Detalle_LotificacionProductos where Id_Producto = @IdProducto and Id_Batch = @Lote and Id_Presentacion = @Presentacion", conexionDetalle)
@@ -245,17 +247,19 @@ Public Class FrmReporteTrazabilidad
 
                     End While
                     conexionDetalle.Close()
+                    End Using
 
 
 
                     Incremento = Incremento + 1
                 End While
                 conexion.Close()
+                End Using
                 Incremento = Incremento + 1
 
                 xHoja.Cells(Incremento, 1) = "REPROCESO:"
                 xHoja.Cells(Incremento, 1).Font.Bold = True
-                Dim conexionBatch As New SqlConnection
+                Using conexionBatch As New SqlConnection
                 conexionBatch.ConnectionString = (conection)
                 conexionBatch.Open()
                 Dim ComandoBatch As New SqlCommand("SELECT * FROM Reproceso_Batch WHERE Id_Batch = @Lote and Codigo_Presentacion = @Presentacion", conexionBatch)
@@ -273,12 +277,14 @@ Public Class FrmReporteTrazabilidad
                     Incremento = Incremento + 1
                 Loop
                 conexionBatch.Close()
+                End Using
 
                 ' With no reprocess entries the next batch starts two rows below the label;
                 ' otherwise it starts three rows below the last entry.
                 Incremento = Incremento + 2
             End While
             conexion1.Close()
+            End Using
 
 
 
@@ -309,7 +315,7 @@ Public Class FrmReporteTrazabilidad
                 Dim respectoAlFilaSuperior As Double = oRango.Offset(1, 0).Top - oRango.Top
                 Dim Top As Single = oRango.Top + (respectoAlFilaSuperior / 2) - 127.5
                 If Top < 1 Then Top = 1
-                xHoja.Shapes.AddPicture("C:\Users\Midevel\Desktop\Brarotra-lge.gif", Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoTrue, Left, Top, 110, 70)
+                If System.IO.File.Exists("C:\Users\Midevel\Desktop\Brarotra-lge.gif") Then xHoja.Shapes.AddPicture("C:\Users\Midevel\Desktop\Brarotra-lge.gif", Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoTrue, Left, Top, 110, 70)
                 'Encabezados
 
                 xHoja.Range("C3:F3").Merge()
