@@ -143,7 +143,7 @@ Public Class FrmReprocesoPT
         Dim IdEmpaque As Integer = 0
         '--Aqui empiezan los detalles ----'
         If CmbTipo.Text = "REPROCESO 1 Y PULPA" Then
-            Dim ConsultaDetalleTraspaso = New SqlConnection
+            Using ConsultaDetalleTraspaso As New SqlConnection
             ConsultaDetalleTraspaso.ConnectionString = conection
             ConsultaDetalleTraspaso.Open()
 
@@ -160,7 +160,7 @@ Public Class FrmReprocesoPT
 
 
                 'Hacemos la nueva Consulta para extraer los datos
-                Dim ConsultaDetallleTraspaso = New SqlConnection
+                Using ConsultaDetallleTraspaso As New SqlConnection
                 ' A second connection is opened because the outer reader keeps the first
                 ' connection busy. Without multiple active result sets, a connection serves one
                 ' open reader at a time.
@@ -219,9 +219,11 @@ Public Class FrmReprocesoPT
                     fila = fila + 1
                 End While
                 ConsultaDetallleTraspaso.Close()
+                End Using
 
             End While
             ConsultaDetalleTraspaso.Close()
+            End Using
 
 
             ' Pulp transfers are appended below the finished-product transfers in the same list,
@@ -327,7 +329,7 @@ Public Class FrmReprocesoPT
                     End If
                     hojaExcel.Cells(fila, 2) = producto
                     hojaExcel.Range(hojaExcel.Cells(fila, 2), hojaExcel.Cells(fila, 6)).Merge()
-                    hojaExcel.Cells(fila, 5) = producto
+                    hojaExcel.Cells(fila, 2) = producto
                     hojaExcel.Cells(fila, 7) = "'" & lote
                     hojaExcel.Range(hojaExcel.Cells(fila, 7), hojaExcel.Cells(fila, 8)).Merge()
                     hojaExcel.Cells(fila, 9) = presentacion
@@ -476,10 +478,12 @@ Public Class FrmReprocesoPT
 
         ' Delivered (L:M) and received (N:O) become one tall cell each, from row 13 to the last
         ' detail row, so a single signature covers the whole list.
-        hojaExcel.Range(hojaExcel.Cells(13, 12), hojaExcel.Cells(fila - 1, 13)).Merge()
-        hojaExcel.Range(hojaExcel.Cells(13, 12), hojaExcel.Cells(fila - 1, 13)).WrapText = True
-        hojaExcel.Range(hojaExcel.Cells(13, 14), hojaExcel.Cells(fila - 1, 15)).Merge()
-        hojaExcel.Range(hojaExcel.Cells(13, 14), hojaExcel.Cells(fila - 1, 15)).WrapText = True
+        If fila > 13 Then
+            hojaExcel.Range(hojaExcel.Cells(13, 12), hojaExcel.Cells(fila - 1, 13)).Merge()
+            hojaExcel.Range(hojaExcel.Cells(13, 12), hojaExcel.Cells(fila - 1, 13)).WrapText = True
+            hojaExcel.Range(hojaExcel.Cells(13, 14), hojaExcel.Cells(fila - 1, 15)).Merge()
+            hojaExcel.Range(hojaExcel.Cells(13, 14), hojaExcel.Cells(fila - 1, 15)).WrapText = True
+        End If
 
         hojaExcel.Range(hojaExcel.Cells(fila, 1), hojaExcel.Cells(fila, 16)).Font.Size = 12
         hojaExcel.Cells(fila, 1) = "Total:"
