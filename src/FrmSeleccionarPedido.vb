@@ -79,6 +79,7 @@ Public Class FrmSeleccionarPedido
                         DGVListadoPedidos.Rows.Add(lectorPedidoR(0), False, lectorPedidoR(4), lectorPedidoR(10), Format(lectorPedidoR(3), "dd/MM/yyyy"))
                     End While
                     lectorPedidoR.Close()
+                    conPedidoR.Close()
                 Next
 
                 'MUESTRA PEDIDOS NO ASIGNADOS
@@ -160,7 +161,7 @@ Public Class FrmSeleccionarPedido
         conReactivacionP.ConnectionString = conection
         conReactivacionP.Open()
         comReactivacionP = New SqlClient.SqlCommand(" select * from Requerimiento_Fruta where " & _
-            " Id_RequerimientoFruta <> @Folio ", conReactivacionP)
+            " Folio <> @Folio ", conReactivacionP)
         comReactivacionP.Parameters.AddWithValue("@Folio", FrmRequerimientoDeFruta.TxtFolioRequerimiento.Text)
         lectorReactivacionP = comReactivacionP.ExecuteReader
 
@@ -196,6 +197,8 @@ Public Class FrmSeleccionarPedido
             Next
 
         End While
+        lectorReactivacionP.Close()
+        conReactivacionP.Close()
 
     End Sub
 
