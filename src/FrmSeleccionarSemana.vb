@@ -57,6 +57,7 @@ Public Class FrmSeleccionarSemana
         If ComboBox2.Text <> "" Then
             Dim Fecha As DateTime = DateTime.Now
             Dim Semana As Integer = 0
+            Dim AnioSemana As Integer = 0
             Dim contadorArreglo As Integer = 0
             ' Clearing the columns also drops the previous year's rows, so the grid is rebuilt on
             ' each year change.
@@ -64,14 +65,15 @@ Public Class FrmSeleccionarSemana
             Dim conec0 As New SqlConnection 'CONEXION CON EL SERVER
             conec0.ConnectionString = conectionAGROBI 'CADENA DE CONECCION enlace a nuestro Modulo
             conec0.Open()
-            ' Finds the week of the period that contains today, inclusive at both ends. If no
+            ' Finds the week and year of the period that contains today, inclusive at both ends. If no
             ' period matches, Semana stays 0 and no row is greyed; if several match, the last one
             ' read wins.
-            Dim myCommand0 As New SqlCommand("select semanaLD from Dim_Periodos  where Fecha_Inicio2 <= '" + Format(Fecha, "yyyy-MM-dd") + "' and Fecha_fin2 >= '" + Format(Fecha, "yyyy-MM-dd") + "'", conec0)
+            Dim myCommand0 As New SqlCommand("select semanaLD, year(Fecha_Inicio2) from Dim_Periodos  where Fecha_Inicio2 <= '" + Format(Fecha, "yyyy-MM-dd") + "' and Fecha_fin2 >= '" + Format(Fecha, "yyyy-MM-dd") + "'", conec0)
             Dim myReader0 As SqlDataReader
             myReader0 = myCommand0.ExecuteReader()
             While myReader0.Read()
                 Semana = CInt(myReader0.Item(0))
+                AnioSemana = CInt(myReader0.Item(1))
             End While
             conec0.Close()
 
@@ -87,8 +89,9 @@ Public Class FrmSeleccionarSemana
                 ' Item 0 is the key kept in the hidden column, item 7 the week number, items 5 and
                 ' 6 the start and end dates.
                 Datos_Peridoos.Rows.Add(myReader.Item(0), myReader.Item(7), Format(myReader.Item(5), "dd-MM-yyyy"), Format(myReader.Item(6), "dd-MM-yyyy"))
-                ' Rows with a week number below the current week are greyed as already past.
-                If Semana > myReader.Item(7) Then
+                ' Rows of an earlier year, or of the current year with a week number below the
+                ' current week, are greyed as already past.
+                If Semana > 0 AndAlso (AnioSemana > CInt(ComboBox2.Text) OrElse (AnioSemana = CInt(ComboBox2.Text) AndAlso Semana > myReader.Item(7))) Then
                     ' contadorArreglo is the index of the row just added, because the grid starts
                     ' empty and rows are added in read order.
                     Datos_Peridoos.Rows(contadorArreglo).DefaultCellStyle.BackColor = Color.LightGray
