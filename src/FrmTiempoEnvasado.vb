@@ -12,7 +12,7 @@ Public Class FrmTiempoEnvasado
         IPresentacion = CInt(FrmProduccionEnvasado.DatosPresentaciones(0, FrmProduccionEnvasado.DatosPresentaciones.CurrentRow.Index).Value)
 
         'Consulta de la informacion original
-        Dim cn As New SqlConnection
+        Using cn As New SqlConnection
         cn.ConnectionString = conection
         cn.Open()
         Dim cms As New SqlCommand("SELECT * FROM Detalle_PresentacionesProduccion where Id_DetallePresentacionProduccion = @Id", cn)
@@ -52,7 +52,7 @@ Public Class FrmTiempoEnvasado
                 CheckBox3.Checked = False
             End If
         End While
-        cn.Close()
+        End Using
     End Sub
 
     ''' <summary>
@@ -97,7 +97,7 @@ Public Class FrmTiempoEnvasado
     End Sub
 
     Private Sub BtnAceptar_Click(sender As System.Object, e As System.EventArgs) Handles BtnAceptar.Click
-        Dim cn As New SqlConnection
+        Using cn As New SqlConnection
         cn.ConnectionString = conection
         cn.Open()
         Dim cms As New SqlCommand("UPDATE Detalle_PresentacionesProduccion SET A1lbs = @A1lbs, A1Rev = @A1Rev,  A1T = @A1T,  A2lbs = @A2lbs, A2Rev = @A2Rev,  A2T = @A2T, A3lbs = @A3lbs, A3Rev = @A3Rev,  A3T = @A3T where Id_DetallePresentacionProduccion = @Id", cn)
@@ -114,7 +114,7 @@ Public Class FrmTiempoEnvasado
         cms.Parameters.AddWithValue("@A3T", Txtt3.Text)
         cms.Parameters.AddWithValue("@Id", IPresentacion)
         cms.ExecuteNonQuery()
-        cn.Close()
+        End Using
         MsgBox("INFORMACION ACTUALIZADA CORRECTAMENTE", vbInformation)
         Me.Close()
     End Sub
