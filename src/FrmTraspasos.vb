@@ -124,7 +124,7 @@ Public Class FrmTraspasos
 
     Private Sub devolver(ByVal idTraspaso As Integer, ByVal libras As Decimal, ByVal idExistencia As Integer, ByVal tipoTraspaso As String)
         Try
-            Dim dataConnection As SqlConnection = New SqlConnection()
+            Using dataConnection As SqlConnection = New SqlConnection()
             dataConnection.ConnectionString = conection
             dataConnection.Open()
             Using cmd As SqlCommand = New SqlCommand("sp_DevolucionTraspaso", dataConnection)
@@ -156,6 +156,7 @@ Public Class FrmTraspasos
                 End Using
             End Using
             dataConnection.Close()
+            End Using
 
         Catch ex As Exception
             MessageBox.Show("Error al insertar datos: " & ex.Message)
