@@ -34,6 +34,7 @@ Partial Public Class FrmTraspasosPT
                 ' Only this type's header table is counted, so the same folio can exist once in
                 ' each of the four tables.
                 Dim existe As Integer = CInt(cmd3.ExecuteScalar())
+                cn3.Close()
                 If existe = 0 Then
                     Dim cn As New SqlConnection()
                     cn.ConnectionString = conection
@@ -78,6 +79,7 @@ Partial Public Class FrmTraspasosPT
                 Dim cmd3 As New SqlCommand("SELECT count(*) FROM TraspasosPulpaPT where Folio = @Folio", cn3)
                 cmd3.Parameters.AddWithValue("@Folio", TxtFolio.Text)
                 Dim existe As Integer = CInt(cmd3.ExecuteScalar())
+                cn3.Close()
                 If existe = 0 Then
                     Dim cn As New SqlConnection()
                     cn.ConnectionString = conection
@@ -115,6 +117,7 @@ Partial Public Class FrmTraspasosPT
                 Dim cmd3 As New SqlCommand("SELECT count(*) FROM TraspasosSobrantesPT where Folio = @Folio", cn3)
                 cmd3.Parameters.AddWithValue("@Folio", TxtFolio.Text)
                 Dim existe As Integer = CInt(cmd3.ExecuteScalar())
+                cn3.Close()
                 If existe = 0 Then
                     Dim cn As New SqlConnection()
                     cn.ConnectionString = conection
@@ -150,6 +153,7 @@ Partial Public Class FrmTraspasosPT
                 Dim cmd3 As New SqlCommand("SELECT count(*) FROM TraspasosReproceso2PT where Folio = @Folio", cn3)
                 cmd3.Parameters.AddWithValue("@Folio", TxtFolio.Text)
                 Dim existe As Integer = CInt(cmd3.ExecuteScalar())
+                cn3.Close()
                 If existe = 0 Then
                     Dim cn As New SqlConnection()
                     cn.ConnectionString = conection
@@ -234,9 +238,10 @@ Partial Public Class FrmTraspasosPT
                     cmd.ExecuteNonQuery()
 
 
-                    ' Takes the table's highest id as the new line's id. This holds only if no
-                    ' other insert into the table lands between the two statements.
-                    Dim cmd0001 As New SqlCommand("SELECT max(id_DetalleTraspaso) FROM Detalle_TraspasosPT", cn)
+                    ' Takes this transfer's highest id as the new line's id, so lines that other
+                    ' users add to other transfers meanwhile are not taken.
+                    Dim cmd0001 As New SqlCommand("SELECT max(id_DetalleTraspaso) FROM Detalle_TraspasosPT WHERE Id_Traspaso = @Id_Traspaso", cn)
+                    cmd0001.Parameters.AddWithValue("@Id_Traspaso", FolioTraspaso)
                     Dim dr0001 As SqlDataReader = cmd0001.ExecuteReader()
 
                     ' MAX returns one row, so the loop keeps that single value. After the insert
@@ -245,6 +250,7 @@ Partial Public Class FrmTraspasosPT
                         id = dr0001(0)
                     End While
                     dr0001.Close()
+                    cn.Close()
 
                     ' Grid column order is source id, product, presentation, lot, pieces, pounds,
                     ' type, detail id. The last column is the only link back to the stored line.
@@ -301,6 +307,7 @@ Partial Public Class FrmTraspasosPT
                         id = dr0001(0)
                     End While
                     dr0001.Close()
+                    cn.Close()
 
                     Datos_CapturaSalida.Rows.Add(New Object() {folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text, referencia, id})
 
@@ -345,6 +352,7 @@ Partial Public Class FrmTraspasosPT
                         id = dr0001(0)
                     End While
                     dr0001.Close()
+                    cn.Close()
 
                     Datos_CapturaSalida.Rows.Add(New Object() {folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text, referencia, id})
 
@@ -394,6 +402,7 @@ Partial Public Class FrmTraspasosPT
                             id = dr0001(0)
                         End While
                         dr0001.Close()
+                        cn.Close()
 
                         Datos_CapturaSalida.Rows.Add(New Object() {folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text, referencia, id})
 
