@@ -45,6 +45,7 @@ Partial Public Class FrmTraspasosPT
             Dim comando As SqlCommand = New SqlCommand("SELECT count(*) FROM TraspasosPT where Folio = @Folio", Conexion)
             comando.Parameters.AddWithValue("@Folio", TxtFolio.Text)
             Dim count As Integer = comando.ExecuteScalar()
+            Conexion.Close()
 
             If count = 0 Then
                 MsgBox("No se ha seleccionado registro para eliminar", MsgBoxStyle.OkCancel)
@@ -75,6 +76,7 @@ Partial Public Class FrmTraspasosPT
                         Conexion4.Open()
                         Dim comando3 As SqlCommand = New SqlCommand("SELECT count(*) FROM TraspasosPT", Conexion4)
                         Dim count3 As Integer = comando3.ExecuteScalar()
+                        Conexion4.Close()
 
                         Dim Conexion5 As SqlConnection = New SqlConnection
                         Conexion5.ConnectionString = conection
@@ -120,6 +122,7 @@ Partial Public Class FrmTraspasosPT
                         ' there.
                         FrmListadoTraspasos.consulta_Traspasos()
                     Else
+                        Conexión2.Close()
                         MsgBox("No es posible eliminar este registro por que el documento tiene movimientos, favor de verificar")
                     End If
                 End If
@@ -131,6 +134,7 @@ Partial Public Class FrmTraspasosPT
             Dim comando As SqlCommand = New SqlCommand("SELECT count(*) FROM TraspasosPulpaPT where Folio = @Folio", Conexion)
             comando.Parameters.AddWithValue("@Folio", TxtFolio.Text)
             Dim count As Integer = comando.ExecuteScalar()
+            Conexion.Close()
 
             If count = 0 Then
                 MsgBox("No se ha seleccionado registro para eliminar", MsgBoxStyle.OkCancel)
@@ -198,6 +202,7 @@ Partial Public Class FrmTraspasosPT
             Dim comando As SqlCommand = New SqlCommand("SELECT count(*) FROM TraspasosSobrantesPT where Folio = @Folio", Conexion)
             comando.Parameters.AddWithValue("@Folio", TxtFolio.Text)
             Dim count As Integer = comando.ExecuteScalar()
+            Conexion.Close()
 
             If count = 0 Then
                 MsgBox("No se ha seleccionado registro para eliminar", MsgBoxStyle.OkCancel)
@@ -262,6 +267,7 @@ Partial Public Class FrmTraspasosPT
             Dim comando As SqlCommand = New SqlCommand("SELECT count(*) FROM TraspasosReproceso2PT where Folio = @Folio", Conexion)
             comando.Parameters.AddWithValue("@Folio", TxtFolio.Text)
             Dim count As Integer = comando.ExecuteScalar()
+            Conexion.Close()
 
             If count = 0 Then
                 MsgBox("No se ha seleccionado registro para eliminar", MsgBoxStyle.OkCancel)
