@@ -154,6 +154,8 @@ Partial Public Class FrmTraspasosPT
             i2 = dr(16) + 1
             folio = String.Format("{0:0000}", i2)
         End While
+        dr.Close()
+        conn.Close()
 
     End Sub
     Private Sub formato_CapturaSalida()
