@@ -124,7 +124,7 @@ Public Class FrmreporteFormulas
         hoja_de_trabajo.Shapes.AddPicture("C:\WallsBrarotra\GalbeRen-logo.png", Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoCTrue, 70, 25, 100, 80)
         ' Starting at row 10 leaves rows 8 and 9 blank under the header.
         Linea = 10
-        Dim conex1 = New System.Data.SqlClient.SqlConnection
+        Using conex1 As New System.Data.SqlClient.SqlConnection
         conex1.ConnectionString = conection
         conex1.Open()
         ' Columns are read by position, so their order in Catalogo_Formulas matters. Column 2 goes
@@ -180,7 +180,7 @@ Public Class FrmreporteFormulas
             ' The outer reader on conex1 stays open for the whole loop, and one SqlConnection
             ' serves only one open reader at a time, so the detail query needs its own connection
             ' for each formula.
-            Dim conex2 = New System.Data.SqlClient.SqlConnection
+            Using conex2 As New System.Data.SqlClient.SqlConnection
             conex2.ConnectionString = conection
             conex2.Open()
             Dim comandosql2 = New SqlClient.SqlCommand("SELECT * FROM Detalle_Formulas where Id_Formula = @IdFormula", conex2)
@@ -193,18 +193,20 @@ Public Class FrmreporteFormulas
                 CantidadFormula = dr2.Item(3)
                 ' This connection is opened for the same reason as conex2, once for every
                 ' ingredient row, because dr2 is still reading on conex2.
-                Dim conex3 = New System.Data.SqlClient.SqlConnection
+                Using conex3 As New System.Data.SqlClient.SqlConnection
                 conex3.ConnectionString = conection
                 conex3.Open()
                 Dim comandosql3 = New SqlClient.SqlCommand("SELECT * FROM Catalogo_Productos where id_Producto = @IdProducto", conex3)
                 comandosql3.Parameters.AddWithValue("@IdProducto", IProducto)
                 Dim DR3 As SqlClient.SqlDataReader = comandosql3.ExecuteReader
                 ' If several products match, the last one read wins. With no matching row, the
-                ' cell gets whatever Producto held before.
+                ' cell is left empty.
+                Producto = Nothing
                 While DR3.Read
                     Producto = DR3.Item(1)
                 End While
                 conex3.Close()
+                End Using
                 hoja_de_trabajo.Cells.Item(Linea, 2) = Producto
                 hoja_de_trabajo.Range(hoja_de_trabajo.Cells(Linea, 2), hoja_de_trabajo.Cells(Linea, 4)).Merge()
                 hoja_de_trabajo.Cells.Item(Linea, 5) = CantidadFormula
@@ -214,10 +216,12 @@ Public Class FrmreporteFormulas
                 Linea = Linea + 1
             End While
             conex2.Close()
+            End Using
             ' This leaves one blank row before the next formula block.
             Linea = Linea + 1
         End While
         conex1.Close()
+        End Using
         '--------------------------------
         MsgBox("Reporte generado exitosamente")
     End Sub
