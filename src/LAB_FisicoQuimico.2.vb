@@ -9,9 +9,9 @@ Partial Public Class LAB_FisicoQuimico
         llenarMateriaSeca()
         llenarPresentaciones()
 
-        dtpFin.CustomFormat = DateTimePickerFormat.Custom
-        dtpInicio.CustomFormat = DateTimePickerFormat.Custom
-        dtpHora.CustomFormat = DateTimePickerFormat.Custom
+        dtpFin.Format = DateTimePickerFormat.Custom
+        dtpInicio.Format = DateTimePickerFormat.Custom
+        dtpHora.Format = DateTimePickerFormat.Custom
 
 
         ' The "HH:mm" pattern shows 24-hour hours and minutes, for example 14:05.
@@ -22,7 +22,7 @@ Partial Public Class LAB_FisicoQuimico
         txtFirmeza.Focus()
     End Sub
     Sub llenarMateriaSeca()
-        Dim cn As New SqlConnection
+        Using cn As New SqlConnection
         cn.ConnectionString = conection
         cn.Open()
         Dim cmd As New SqlClient.SqlCommand("
@@ -41,11 +41,12 @@ Partial Public Class LAB_FisicoQuimico
         ' chosen until the user picks.
         cmbMSeca.SelectedIndex = -1
         cn.Close()
+        End Using
 
     End Sub
 
     Sub llenarPresentaciones()
-        Dim cn As New SqlConnection
+        Using cn As New SqlConnection
         cn.ConnectionString = conection
         cn.Open()
         Dim cmd As New SqlClient.SqlCommand("
@@ -63,6 +64,7 @@ Partial Public Class LAB_FisicoQuimico
         ' is chosen.
         cmbPresentacion.Text = "Seleccionar Presentacion..."
         cn.Close()
+        End Using
 
     End Sub
 
@@ -227,7 +229,7 @@ Partial Public Class LAB_FisicoQuimico
             .Columns.Clear()
             .Columns.Add("IdRegistro", "IdRegistro")
             .Columns.Add("NoAjuste", "Ajuste")
-            .Columns.Add("Valor", "PH")
+            .Columns.Add("Valor", "TROZO")
             .Columns.Add("Tipo", "Tipo")
 
         End With
@@ -282,7 +284,7 @@ Partial Public Class LAB_FisicoQuimico
         ' rather than into generated columns.
         formato_Presentaciones()
 
-        Dim cn As New SqlConnection
+        Using cn As New SqlConnection
         cn.ConnectionString = conection
         cn.Open()
         Dim cmd As New SqlCommand("LAB_GetDetalleProduccion", cn)
@@ -299,6 +301,7 @@ Partial Public Class LAB_FisicoQuimico
         lblTotalRows.Text = tabla.Rows.Count.ToString()
 
         cn.Close()
+        End Using
 
         ' Every row is compared with every row, so highlighting costs rows squared. For 200 rows
         ' that is 40,000 comparisons.
@@ -312,10 +315,13 @@ Partial Public Class LAB_FisicoQuimico
 
                 If noRegistro = relacion Then
 
-                    ' Both the row and the row that points to it through Relacion turn yellow. A
+                    ' Both the row and the row that points to it through Relacion turn yellow,
+                    ' unless the pointing row is non-compliant. A
                     ' row whose own Relacion equals its own NoRegistro also matches itself here.
                     row.DefaultCellStyle.BackColor = Color.LightYellow
-                    rowRelacion.DefaultCellStyle.BackColor = Color.LightYellow
+                    If ConvertirAEntero(rowRelacion.Cells("Incumplimiento").Value) <> 1 Then
+                        rowRelacion.DefaultCellStyle.BackColor = Color.LightYellow
+                    End If
 
                 End If
 
@@ -337,10 +343,9 @@ Partial Public Class LAB_FisicoQuimico
 
             End If
 
-            ' Pink is applied after this row's yellow pass, so a non-compliant row shows pink for
-            ' now. A later row can still repaint it yellow in its own inner loop. For example, if
-            ' row 5 is pink with Relacion 2 and row 7 has NoRegistro 2, row 5 becomes yellow
-            ' again.
+            ' Pink is applied after this row's yellow pass, so a non-compliant row shows pink.
+            ' A later row does not repaint it yellow in its own inner loop. For example, if
+            ' row 5 is pink with Relacion 2 and row 7 has NoRegistro 2, row 5 stays pink.
             If (incumplimiento = 1) Then
                 row.DefaultCellStyle.BackColor = Color.LightPink
             End If
