@@ -9,8 +9,8 @@ Partial Public Class LAB_FisicoQuimico
     ''' </summary>
     Public Sub SeedFQData(tipo As String)
         Dim filter As Integer
-        ' When the detail is linked to another one, the relation number replaces the detail id in
-        ' @idDetalleProduccion, so linked details read one shared set of readings.
+        ' When the detail is linked to another one, filter holds the relation number; the query
+        ' matches linked details through @idRelacion, so they read one shared set of readings.
         If Me.idRelacion <> 0 Then
             filter = Me.idRelacion
         Else
@@ -41,9 +41,8 @@ Partial Public Class LAB_FisicoQuimico
                 AND Tipo = @tipo
             ORDER BY IdRegistro DESC
         ", conn)
-        ' This is the chosen filter, not always idDetalleProduccion; @idRelacion below still gets
-        ' the raw relation.
-        cmd.Parameters.AddWithValue("@idDetalleProduccion", filter)
+        ' This is always the detail id itself; @idRelacion below gets the raw relation.
+        cmd.Parameters.AddWithValue("@idDetalleProduccion", Me.idDetalleProduccion)
         cmd.Parameters.AddWithValue("@idProduccion", Me.idProduccion)
         cmd.Parameters.AddWithValue("@tipo", tipo)
         cmd.Parameters.AddWithValue("@idRelacion", idRelacion)
@@ -155,11 +154,12 @@ Partial Public Class LAB_FisicoQuimico
             Else
                 Me.dtpInicio.Value = Convert.ToDateTime(rawHoraInicio)
             End If
-            ' A missing end time leaves the picker at whatever it showed before, and saving writes
-            ' that value back.
+            ' A detail with no end time shows the current time.
             Dim rawHoraFin As Object = DatosProduccion.Item("HoraFinFQ", Me.DatosProduccion.CurrentRow.Index).Value
             If (Not IsDBNull(rawHoraFin)) AndAlso (rawHoraFin IsNot Nothing) Then
                 Me.dtpFin.Value = Convert.ToDateTime(rawHoraFin)
+            Else
+                Me.dtpFin.Value = Date.Now
             End If
             Me.txtTiempoTotal.Text = Convert.ToString(Me.DatosProduccion.Item("TiempoTotal", Me.DatosProduccion.CurrentRow.Index).Value)
             Me.txtViscosidad.Text = Convert.ToString(Me.DatosProduccion.Item("Viscosidad", Me.DatosProduccion.CurrentRow.Index).Value)
@@ -207,7 +207,7 @@ Partial Public Class LAB_FisicoQuimico
             conn.Open()
 
             ' The same three-way match as in SeedFQData applies here, so linked details in this
-            ' production get the same values. Unlike the read, this match uses the detail id
+            ' production get the same values. As in the read, this match uses the detail id
             ' itself, not the relation number.
             Dim cmd = New SqlCommand(
                 "
@@ -297,10 +297,13 @@ Partial Public Class LAB_FisicoQuimico
         ' For a tipo other than these three, id stays 0.
         Select Case tipo
             Case "PH"
+                If dgvPh.SelectedRows.Count = 0 Then Return
                 id = CType(dgvPh.SelectedRows(0).Cells("IdRegistro").Value, Integer)
             Case "SAL"
+                If dgvSal.SelectedRows.Count = 0 Then Return
                 id = CType(dgvSal.SelectedRows(0).Cells("IdRegistro").Value, Integer)
             Case "TROZO"
+                If dgvTrozo.SelectedRows.Count = 0 Then Return
                 id = CType(dgvTrozo.SelectedRows(0).Cells("IdRegistro").Value, Integer)
         End Select
         Dim conn = New SqlConnection
