@@ -245,7 +245,7 @@ Partial Public Class MnuPrincipal
 
     Private Sub MnuCatPP_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuCatPP.Click
         PMnuCatalogos.Visible = True
-        PMnuProg.Visible = False
+        PMnuPro.Visible = False
         PMnuCatalogos.Location = New Point(0, 75)
     End Sub
 
