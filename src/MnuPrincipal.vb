@@ -220,11 +220,11 @@ Partial Public Class MnuPrincipal
         SProductosCatalogoPanel.BackColor = Color.FromArgb(154, 154, 154)
         SProductosCatalogoLabel.BackColor = Color.FromArgb(154, 154, 154)
     End Sub
-    Private Sub SubMnuRecLC_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub SubMnuRecLC_MouseLeave(sender As Object, e As EventArgs) Handles SProductosCatalogoLabel.MouseLeave
         SProductosCatalogoPanel.BackColor = Color.FromArgb(7, 36, 51)
         SProductosCatalogoLabel.BackColor = Color.FromArgb(7, 36, 51)
     End Sub
-    Private Sub SubMnuRecLC_MouseMove(sender As Object, e As MouseEventArgs)
+    Private Sub SubMnuRecLC_MouseMove(sender As Object, e As MouseEventArgs) Handles SProductosCatalogoLabel.MouseMove
         SProductosCatalogoPanel.BackColor = Color.FromArgb(154, 154, 154)
         SProductosCatalogoLabel.BackColor = Color.FromArgb(154, 154, 154)
     End Sub
