@@ -1,8 +1,8 @@
 Module Module2
     ''' <summary>
     ''' Both branches make ruta the current directory and set the PAQ name. Only "CONTPAQ I
-    ''' COMERCIAL" also opens the company at the fixed path. The result is "CONEXION ESTABLECIDA"
-    ''' even when fAbreEmpresa returns an error code.
+    ''' COMERCIAL" also opens the company at the fixed path. In that branch the result is
+    ''' "CONEXION ESTABLECIDA" only when fAbreEmpresa returns 0.
     ''' </summary>
     Public Function iniciarSistemasComerciales(ByVal sistema As String, ByVal ruta As String) 'Abre la ddbb y manda a llamar la empresa en cual se va a trabajar
         Dim conxonfirm As String = ""
@@ -13,7 +13,6 @@ Module Module2
             GalbeRen.SDKCommer.SetCurrentDirectory(ruta)
             GalbeRen.SDKCommer.fSetNombrePAQ(sistema)
 
-            conxonfirm = "CONEXION ESTABLECIDA"
 
 
             Dim ListaUsuarios As String
@@ -25,6 +24,8 @@ Module Module2
             ' A nonzero code from the SDK is passed to rError.
             If lError <> 0 Then
                 GalbeRen.SDKCommer.rError(lError)
+            Else
+                conxonfirm = "CONEXION ESTABLECIDA"
             End If
         Else
             Dim lError As Integer
