@@ -222,15 +222,17 @@ Public Class ReporteLlenadoMezcladoras
                         If Producto = reader4(6) Then
                             ' lote holds the first lot seen for the current ingredient. Rows with
                             ' that lot add to the first pair's quantity. Any other lot is shown in
-                            ' columns 9 and 11 with that row's own quantity. Column 13 always
+                            ' columns 9 and 11 with the sum of its rows' quantities. Column 13 always
                             ' carries the sum of every row.
                             If lote = reader4(3) Then
                                 Medida = Medida + reader4(4)
-                                hoja.Cells(GFila, 7) = Medida
+                                LoteAcumulado = LoteAcumulado + reader4(4)
+                                hoja.Cells(GFila, 7) = LoteAcumulado
                             Else
                                 Medida = Medida + reader4(4)
+                                MedidaAcumulado = MedidaAcumulado + reader4(4)
                                 hoja.Cells(GFila, 9) = reader4(3)
-                                hoja.Cells(GFila, 11) = reader4(4)
+                                hoja.Cells(GFila, 11) = MedidaAcumulado
                             End If
                             hoja.Cells(GFila, 13) = Medida
                         Else
@@ -248,6 +250,8 @@ Public Class ReporteLlenadoMezcladoras
                             ' Medida restarts from this row's quantity and becomes the running
                             ' total that later rows of the same ingredient add to.
                             Medida = reader4(4)
+                            LoteAcumulado = reader4(4)
+                            MedidaAcumulado = 0
                             hoja.Cells(GFila, 13) = Medida
                             hoja.Cells(GFila, 13).Font.Color = Color.Red
                         End If
@@ -519,6 +523,7 @@ Public Class ReporteLlenadoMezcladoras
                 conect = New SqlClient.SqlConnection
                 conect.ConnectionString = conection
                 conect.Open()
+                Try
                 consulta = New SqlClient.SqlCommand("SELECT * FROM Detalle_PresentacionesProduccion WHERE Id_Produccion = " & folio & "", conect)
                 reader = consulta.ExecuteReader
                 Do While reader.Read()
@@ -619,6 +624,7 @@ Public Class ReporteLlenadoMezcladoras
                         conexion = New SqlClient.SqlConnection
                         conexion.ConnectionString = conection
                         conexion.Open()
+                        Try
                         cmd = New SqlClient.SqlCommand("SELECT count(*) FROM Detalle_LotificacionMezcladoras where Id_Lotificacion = " & folio & " and codigo_Presentacion = @codigo", conexion)
                         cmd.Parameters.AddWithValue("@codigo", If(Codigopresentacion, ""))
                         ' COUNT(*) always returns one row, so ExecuteScalar never yields Nothing
@@ -626,7 +632,9 @@ Public Class ReporteLlenadoMezcladoras
                         result = cmd.ExecuteScalar()
                         hoja.Cells(GFila, 12) = result
                         TotalFilaAcumulado = result + TotalFilaAcumulado
+                        Finally
                         conexion.Close()
+                        End Try
                         hoja.Range(hoja.Cells(GFila, 1), hoja.Cells(GFila, 13)).Borders.LineStyle = XlLineStyle.xlContinuous
                         GFila = GFila + 1
                     Loop
@@ -647,7 +655,10 @@ Public Class ReporteLlenadoMezcladoras
                     '--------------------------------------------------------------
                     GFila = GFila + 3
                 Loop
+                Finally
                 conect.Close()
+                If conect2 IsNot Nothing Then conect2.Close()
+                End Try
             ElseIf Reporte = "LLENADOMEZCLADORA" Then
 
                 ' These report types open FrmConsultaBatch instead of building a sheet here.
@@ -767,27 +778,27 @@ Public Class ReporteLlenadoMezcladoras
                 GFila = GFila + 2
                 hoja.Cells(GFila, 1) = "Fecha:"
                 hoja.Cells(GFila + 1, 1) = "Presentacion"
-                hoja.Range("A9:A10").Interior.ColorIndex = 15
+                hoja.Range(hoja.Cells(GFila, 1), hoja.Cells(GFila + 1, 1)).Interior.ColorIndex = 15
 
                 hoja.Range(hoja.Cells(GFila, 2), hoja.Cells(GFila, 4)).Merge()
                 hoja.Range(hoja.Cells(GFila + 1, 2), hoja.Cells(GFila + 1, 4)).Merge()
                 hoja.Cells(GFila, 5) = "Producto"
                 hoja.Cells(GFila + 1, 5) = "Cliente"
-                hoja.Range("E9:E10").Interior.ColorIndex = 15
+                hoja.Range(hoja.Cells(GFila, 5), hoja.Cells(GFila + 1, 5)).Interior.ColorIndex = 15
 
                 hoja.Range(hoja.Cells(GFila, 6), hoja.Cells(GFila, 8)).Merge()
 
                 hoja.Range(hoja.Cells(GFila + 1, 6), hoja.Cells(GFila + 1, 12)).Merge()
                 hoja.Cells(GFila, 9) = "Codigo Producto"
                 hoja.Range(hoja.Cells(GFila, 9), hoja.Cells(GFila, 10)).Merge()
-                hoja.Range("I9").Interior.ColorIndex = 15
+                hoja.Cells(GFila, 9).Interior.ColorIndex = 15
 
                 hoja.Range(hoja.Cells(GFila, 11), hoja.Cells(GFila, 12)).Merge()
                 hoja.Range(hoja.Cells(GFila, 1), hoja.Cells(GFila + 1, 12)).Borders.LineStyle = XlLineStyle.xlContinuous
                 hoja.Range(hoja.Cells(GFila, 1), hoja.Cells(GFila + 1, 12)).WrapText = True
 
-                ' The column header takes rows 12 and 13, with each label merged over both rows.
-                GFila = 12
+                ' The column header takes rows 13 and 14, with each label merged over both rows.
+                GFila = GFila + 2
 
                 hoja.Range(hoja.Cells(GFila, 1), hoja.Cells(GFila + 1, 12)).Interior.ColorIndex = 15
 
@@ -817,9 +828,9 @@ Public Class ReporteLlenadoMezcladoras
                 hoja.Range(hoja.Cells(GFila, 1), hoja.Cells(GFila + 1, 12)).HorizontalAlignment = Constants.xlCenter
 
                 TColumna = TColumna + 1
-                ' Record values below are placed from row 9: the date, formula and code on this
-                ' row, and the presentation on the next.
-                GFila = 9
+                ' Record values below are placed from row 11, held in GFilaTot: the date, formula
+                ' and code on that row, and the presentation on the next.
+                GFilaTot = GFila - 2
 
                 conect = New SqlClient.SqlConnection
                 conect.ConnectionString = conection
@@ -858,13 +869,13 @@ Public Class ReporteLlenadoMezcladoras
                         Presentacion = reader3(1)
                     Loop
                     conect3.Close()
-                    hoja.Cells(GFila, 2) = Fecha
-                    hoja.Cells(GFila, 6) = Nombre_Formula
-                    hoja.Cells(GFila, 11) = Codigopresentacion
-                    hoja.Cells(GFila + 1, 2) = Presentacion
+                    hoja.Cells(GFilaTot, 2) = Fecha
+                    hoja.Cells(GFilaTot, 6) = Nombre_Formula
+                    hoja.Cells(GFilaTot, 11) = Codigopresentacion
+                    hoja.Cells(GFilaTot + 1, 2) = Presentacion
                     'PRIMERA TABLA
                     'CONSULTAMOS LA PRESENTACION DE LA PRODUCCION UTILIZADA
-                    GFila = 14
+                    GFila = Math.Max(GFila, GFilaTot + 4)
                     conect2 = New SqlClient.SqlConnection
                     conect2.ConnectionString = conection
                     conect2.Open()
