@@ -11,6 +11,7 @@ Public Class ReprocesoPT
         Dim CONECTIONCEROS As New SqlClient.SqlConnection
         CONECTIONCEROS.ConnectionString = conection
         CONECTIONCEROS.Open()
+        Try
 
 
         Dim CMDCEROS As New SqlClient.SqlCommand("SELECT * FROM Reproceso where LibrasRestantes > " & 0 & "", CONECTIONCEROS)
@@ -21,7 +22,9 @@ Public Class ReprocesoPT
             ' last column.
             Datos_Reproceso.Rows.Add(dataCPT(2), dataCPT(3), dataCPT(11), dataCPT(7), dataCPT(9), dataCPT(5), dataCPT(6), dataCPT(0))
         Loop
-        CONECTIONCEROS.Close()
+        Finally
+            CONECTIONCEROS.Close()
+        End Try
     End Sub
     Private Sub formato_reproceso()
         With Datos_Reproceso
