@@ -47,8 +47,9 @@ Partial Public Class SalidasPT
     ''' </summary>
     Private Sub BtnGuardar_Click(sender As System.Object, e As System.EventArgs) Handles BtnGuardar.Click
         Dim ConexionEncab As System.Data.SqlClient.SqlConnection
+        Dim guardado As Boolean = False
 
-        If TxtFolio.Text <> "" And TxtFolio.Text <> 0 And TxtConcepto.Text <> "" And CmbDestino.Text <> "" Then
+        If TxtFolio.Text <> "" AndAlso TxtFolio.Text <> 0 AndAlso TxtConcepto.Text <> "" AndAlso CmbDestino.Text <> "" Then
             If BusquedaProducto = "SALIDA PIEZAS SOBRANTES" Then
                 ' FechaSalida.Text is parsed as a Date using the machine's culture. It is then
                 ' sent as a "yyyy/MM/dd" string, so the stored order is year, month, day whatever
@@ -87,13 +88,16 @@ Partial Public Class SalidasPT
                     ' Read right after the insert and taken as the id of the header just written.
                     ' The detail inserts key on this value, so the insert must come before this
                     ' query.
-                    Dim comm_referenciaSalidasSobrantes As New SqlCommand("SELECT max(Id_SalidaPT) FROM SalidaPT", ConexionEncabselectReferencia)
+                    Dim comm_referenciaSalidasSobrantes As New SqlCommand("SELECT max(Id_SalidaPT) FROM SalidaPT where Folio = @Folio and TipoSalida = @TipoSalida", ConexionEncabselectReferencia)
+                    comm_referenciaSalidasSobrantes.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                    comm_referenciaSalidasSobrantes.Parameters.AddWithValue("@TipoSalida", TxtConcepto.Text)
                     Dim reader1 As SqlDataReader = comm_referenciaSalidasSobrantes.ExecuteReader()
 
                     While reader1.Read()
                         referenciaInteger = reader1(0)
                     End While
                     ConexionEncabselectReferencia.Close()
+                    guardado = True
                 Else
                     ' When the folio is rejected, no header is written and referenciaInteger keeps
                     ' whatever value it held before.
@@ -136,6 +140,7 @@ Partial Public Class SalidasPT
                         referenciaInteger = readerdesechos(0)
                     End While
                     ConexionEncabselecReferencia.Close()
+                    guardado = True
                 Else
                     MsgBox("No Folio ya existe, favor de verificar", MsgBoxStyle.Critical)
                 End If
@@ -179,6 +184,7 @@ Partial Public Class SalidasPT
                         referenciaInteger = readerreproceso(0)
                     End While
                     ConexionEncavSelectReferencia.Close()
+                    guardado = True
                 Else
                     MsgBox("No Folio ya existe, favor de verificar", MsgBoxStyle.Critical)
                 End If
@@ -225,6 +231,7 @@ Partial Public Class SalidasPT
                     End While
 
                     CoexionPulpa.Close()
+                    guardado = True
                 Else
                     MsgBox("No Folio ya existe, favor de verificar", MsgBoxStyle.Critical)
                 End If
@@ -233,12 +240,14 @@ Partial Public Class SalidasPT
             End If
             ' Header and body are swapped here: the header fields are locked, the line fields
             ' unlocked, and Guardar disabled, so lines can only be added after this step.
-            actualiza_folio()
-            BtnGuardar.Enabled = False
-            desbloquear_cuerpo()
-            bloquear_encabezado()
-            ' Reloads the exit listing so the new header shows there.
-            FrmListadoSalidaPT.consulta_Salidas()
+            If guardado Then
+                actualiza_folio()
+                BtnGuardar.Enabled = False
+                desbloquear_cuerpo()
+                bloquear_encabezado()
+                ' Reloads the exit listing so the new header shows there.
+                FrmListadoSalidaPT.consulta_Salidas()
+            End If
         Else
             MsgBox(" Falta Informacion, favor de verificar")
 
@@ -268,9 +277,8 @@ Partial Public Class SalidasPT
 
         If TxtProducto.Text <> "" And TxtLbsDes.Text <> "" And txtlote.Text <> "" And TxtProducto.Text <> "" And TxtPzasDes.Text <> "" Then
             Dim libarasRestantes As Decimal = 0
-            ' Only pounds are limited by the existence. Pieces are subtracted without a
-            ' comparison.
-            If CDec(TxtLbsDes.Text) <= CDec(TxtLbsExistencia.Text) Then
+            ' Pounds and pieces are both limited by the existence.
+            If CDec(TxtLbsDes.Text) <= CDec(TxtLbsExistencia.Text) AndAlso CInt(TxtPzasDes.Text) <= CInt(TxtPzasExistencia.Text) Then
                 Dim piezasRestantesDesechos As Integer = 0
                 ' Remaining stock is worked out here from the on-screen existence, not from the
                 ' database. For example, 120 pieces and 450.5 lb on screen, taking 20 pieces and
@@ -293,12 +301,14 @@ Partial Public Class SalidasPT
                         ConexionDetalleDesechosI.ConnectionString = conection
                         ConexionDetalleDesechosI.Open()
 
-                        Dim commdetalleDesechosI As New SqlCommand("INSERT INTO Detalle_SalidaPTDesecho(Id_SalidaPTDesecho, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasDesecho) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, " & CDec(TxtLbsDes.Text) & ", " & folio & ")", ConexionDetalleDesechosI)
+                        Dim commdetalleDesechosI As New SqlCommand("INSERT INTO Detalle_SalidaPTDesecho(Id_SalidaPTDesecho, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasDesecho) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, @Libras, " & folio & ")", ConexionDetalleDesechosI)
                         commdetalleDesechosI.Parameters.AddWithValue("@Producto", codigopresentacion)
                         commdetalleDesechosI.Parameters.AddWithValue("@Presentacion", LblPresentacion.Text)
                         commdetalleDesechosI.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commdetalleDesechosI.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
+                        commdetalleDesechosI.Parameters.AddWithValue("@Libras", CDec(TxtLbsDes.Text))
                         commdetalleDesechosI.ExecuteNonQuery()
+                        ConexionDetalleDesechosI.Close()
                         ' The grid row is added only after the insert has run. Column order is
                         ' folio, product, presentation, lot, pieces, pounds.
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
@@ -310,11 +320,13 @@ Partial Public Class SalidasPT
 
                         ' Each exit type lowers stock in its own source table with its own column
                         ' names: Piezas_Desecho, Reproceso, Piezas_Sobrantes and Reproceso_Pulpa.
-                        comm_detalleDesechosSelect = New SqlCommand("UPDATE Piezas_Desecho SET LibrasRestantes = " & libarasRestantes & ", Piezas_Restantes = " & piezasRestantesDesechos & " where Id_Desecho = " & folio & "", ConexionDesecho)
+                        comm_detalleDesechosSelect = New SqlCommand("UPDATE Piezas_Desecho SET LibrasRestantes = @LibrasRestantes, Piezas_Restantes = " & piezasRestantesDesechos & " where Id_Desecho = " & folio & "", ConexionDesecho)
+                        comm_detalleDesechosSelect.Parameters.AddWithValue("@LibrasRestantes", libarasRestantes)
                         comm_detalleDesechosSelect.ExecuteNonQuery()
 
                         ConexionDesecho.Close()
                     End If
+                    ConexionDetalleDesechosSelect.Close()
 
                 ElseIf BusquedaProducto = "SALIDA REPROCESO" Then
 
@@ -337,6 +349,7 @@ Partial Public Class SalidasPT
                         commDetalleReprocesoI.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commDetalleReprocesoI.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
                         commDetalleReprocesoI.ExecuteNonQuery()
+                        ConexionDetalleReprocesoInsert.Close()
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
 
                         'se hace el update en el encabezado de la existencia de reporceso
@@ -353,6 +366,7 @@ Partial Public Class SalidasPT
                         ConnexionReproceso.Close()
 
                     End If
+                    ConexionDetalleReproceso.Close()
 
                 ElseIf BusquedaProducto = "SALIDA PIEZAS SOBRANTES" Then
 
@@ -375,6 +389,7 @@ Partial Public Class SalidasPT
                         commDetalleSobrantesI.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commDetalleSobrantesI.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
                         commDetalleSobrantesI.ExecuteNonQuery()
+                        ConexionDetalleSobrantesInsert.Close()
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
                         'se hace el update en la tabla de piezas sobrantes
                         Dim ConexionSobrantes As SqlConnection
@@ -388,6 +403,7 @@ Partial Public Class SalidasPT
                         comm_detalleSobrantes.ExecuteNonQuery()
                         ConexionSobrantes.Close()
                     End If
+                    ConexionDetalleSobrantes.Close()
 
                 ElseIf BusquedaProducto = "SALIDA PULPA 100%" Then
 
@@ -413,6 +429,7 @@ Partial Public Class SalidasPT
                         commDV.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commDV.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
                         commDV.ExecuteNonQuery()
+                        CoexionDV.Close()
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
 
                         Dim ConexionPulpaUpdate As SqlConnection
@@ -426,6 +443,7 @@ Partial Public Class SalidasPT
                         comm_detallePulpa.ExecuteNonQuery()
                         ConexionPulpaUpdate.Close()
                     End If
+                    CoexionDetallePulpa.Close()
 
                 End If
                 ' Runs whether or not a line was inserted, including when the duplicate check
