@@ -34,7 +34,7 @@ Partial Public Class SalidasPT
                 ' nothing in the database, yet the grid row is still removed.
                 If TxtConcepto.Text = "SALIDA DESECHOPT" Then
                     '------------------------ACTUALIZAR PIEZAS_DESECHO---------------------------------------------------
-                    Dim comando As New SqlConnection
+                    Using comando As New SqlConnection
                     comando.ConnectionString = conection
                     comando.Open()
                     Dim cmdpiezas As New SqlCommand("SELECT * FROM Piezas_Desecho where Id_Desecho = @index", comando)
@@ -50,24 +50,25 @@ Partial Public Class SalidasPT
                         PiezasSobrantes = Pies(9)
                     End While
                     comando.Close()
+                    End Using
                     ' Adding back rather than overwriting. Example: 40.5 lb left plus 10 lb
                     ' removed gives 50.5 lb.
                     LibrasRestantes = LibrasRestantes + RestaLibras
                     PiezasSobrantes = PiezasSobrantes + ICantidad
 
-                    ' The read, update and delete use separate connections with no transaction. If
-                    ' the delete fails, the stock has already been credited.
-                    Dim comandoUpdate As New SqlConnection
+                    ' The read, update and delete use separate connections. The stock update is
+                    ' committed only after the delete succeeds.
+                    Using comandoUpdate As New SqlConnection
                     comandoUpdate.ConnectionString = conection
                     comandoUpdate.Open()
-                    Dim cmdupdate As New SqlCommand("UPDATE Piezas_Desecho  SET LibrasRestantes = @libras, Piezas_Restantes = @piezas where Id_Desecho = @index", comandoUpdate)
+                    Dim transaccion As SqlTransaction = comandoUpdate.BeginTransaction()
+                    Dim cmdupdate As New SqlCommand("UPDATE Piezas_Desecho  SET LibrasRestantes = @libras, Piezas_Restantes = @piezas where Id_Desecho = @index", comandoUpdate, transaccion)
                     cmdupdate.Parameters.AddWithValue("@libras", LibrasRestantes)
                     cmdupdate.Parameters.AddWithValue("@piezas", PiezasSobrantes)
                     cmdupdate.Parameters.AddWithValue("@index", index)
                     cmdupdate.ExecuteNonQuery()
-                    comandoUpdate.Close()
 
-                    Dim comando2 As New SqlConnection
+                    Using comando2 As New SqlConnection
                     comando2.ConnectionString = conection
                     comando2.Open()
                     ' The delete matches both the outbound reference and the source id, so only
@@ -77,11 +78,15 @@ Partial Public Class SalidasPT
                     cmddel.Parameters.AddWithValue("@index", index)
                     cmddel.ExecuteNonQuery()
                     comando2.Close()
+                    End Using
+                    transaccion.Commit()
+                    comandoUpdate.Close()
+                    End Using
 
                 ElseIf TxtConcepto.Text = "SALIDA REPROCESO" Then
 
                     '---------------------------------ACTUALIZAR REPROCESO------------------------------
-                    Dim comando As New SqlConnection
+                    Using comando As New SqlConnection
                     comando.ConnectionString = conection
                     comando.Open()
                     Dim cmdpiezas As New SqlCommand("SELECT * FROM Reproceso where Id_Reproceso = @index", comando)
@@ -93,21 +98,22 @@ Partial Public Class SalidasPT
                         PiezasSobrantes = Pies(14)
                     End While
                     comando.Close()
+                    End Using
                     LibrasRestantes = LibrasRestantes + RestaLibras
                     PiezasSobrantes = PiezasSobrantes + ICantidad
 
-                    Dim comandoUpdate As New SqlConnection
+                    Using comandoUpdate As New SqlConnection
                     comandoUpdate.ConnectionString = conection
                     comandoUpdate.Open()
-                    Dim cmdupdate As New SqlCommand("UPDATE Reproceso SET LibrasRestantes = @libras, Piezas_Faltantes = @piezas where Id_Reproceso = @index", comandoUpdate)
+                    Dim transaccion As SqlTransaction = comandoUpdate.BeginTransaction()
+                    Dim cmdupdate As New SqlCommand("UPDATE Reproceso SET LibrasRestantes = @libras, Piezas_Faltantes = @piezas where Id_Reproceso = @index", comandoUpdate, transaccion)
                     cmdupdate.Parameters.AddWithValue("@libras", LibrasRestantes)
                     cmdupdate.Parameters.AddWithValue("@piezas", PiezasSobrantes)
                     cmdupdate.Parameters.AddWithValue("@index", index)
                     cmdupdate.ExecuteNonQuery()
-                    comandoUpdate.Close()
 
                     '----------------------------------BORRAR REGISTRO SALIDA PT---------------------------------------
-                    Dim comando2 As New SqlConnection
+                    Using comando2 As New SqlConnection
                     comando2.ConnectionString = conection
                     comando2.Open()
                     Dim cmddel As New SqlCommand("DELETE FROM Detalle_SalidaPTReproceso where Id_SalidaPTReproceso = @referencia and  Id_PiezasReproceso  = @index", comando2)
@@ -115,10 +121,14 @@ Partial Public Class SalidasPT
                     cmddel.Parameters.AddWithValue("@index", index)
                     cmddel.ExecuteNonQuery()
                     comando2.Close()
+                    End Using
+                    transaccion.Commit()
+                    comandoUpdate.Close()
+                    End Using
 
                 ElseIf TxtConcepto.Text = "SALIDA PIEZAS SOBRANTES" Then
                     '------------------------ACTUALIZAR PIEZAS SOBRANTES-----------------------------------------------
-                    Dim comando As New SqlConnection
+                    Using comando As New SqlConnection
                     comando.ConnectionString = conection
                     comando.Open()
                     Dim cmdsobran As New SqlCommand("SELECT * FROM Piezas_Sobrantes where Id_PiezasSobrantes = @index", comando)
@@ -130,20 +140,21 @@ Partial Public Class SalidasPT
                         PiezasSobrantes = Pies(7)
                     End While
                     comando.Close()
+                    End Using
                     LibrasRestantes = LibrasRestantes + RestaLibras
                     PiezasSobrantes = PiezasSobrantes + ICantidad
 
-                    Dim comandoUpdate As New SqlConnection
+                    Using comandoUpdate As New SqlConnection
                     comandoUpdate.ConnectionString = conection
                     comandoUpdate.Open()
-                    Dim cmdupdate As New SqlCommand("UPDATE Piezas_Sobrantes SET Libras_Sobrantes = @libras, Piezas_Sobrantes = @piezas where Id_PiezasSobrantes = @index", comandoUpdate)
+                    Dim transaccion As SqlTransaction = comandoUpdate.BeginTransaction()
+                    Dim cmdupdate As New SqlCommand("UPDATE Piezas_Sobrantes SET Libras_Sobrantes = @libras, Piezas_Sobrantes = @piezas where Id_PiezasSobrantes = @index", comandoUpdate, transaccion)
                     cmdupdate.Parameters.AddWithValue("@libras", LibrasRestantes)
                     cmdupdate.Parameters.AddWithValue("@piezas", PiezasSobrantes)
                     cmdupdate.Parameters.AddWithValue("@index", index)
                     cmdupdate.ExecuteNonQuery()
-                    comandoUpdate.Close()
                     '-----------------------------BORRAR REGISTRO SALIDA PT------------------------------------------
-                    Dim comando2 As New SqlConnection
+                    Using comando2 As New SqlConnection
                     comando2.ConnectionString = conection
                     comando2.Open()
                     Dim cmddel As New SqlCommand("DELETE FROM Detalle_SalidaPT where Id_SalidaPT = @referencia and  Id_Piezassobrantes  = @index", comando2)
@@ -151,9 +162,13 @@ Partial Public Class SalidasPT
                     cmddel.Parameters.AddWithValue("@index", index)
                     cmddel.ExecuteNonQuery()
                     comando2.Close()
+                    End Using
+                    transaccion.Commit()
+                    comandoUpdate.Close()
+                    End Using
                 ElseIf TxtConcepto.Text = "SALIDA PULPA 100%" Then
                     '------------------------ACTUALIZAR PULPA RESTANTE-----------------------------------------------
-                    Dim comando As New SqlConnection
+                    Using comando As New SqlConnection
                     comando.ConnectionString = conection
                     comando.Open()
                     Dim cmdsobran As New SqlCommand("SELECT * FROM Reproceso_Pulpa where Id_PulpaReproceso = @index", comando)
@@ -165,20 +180,21 @@ Partial Public Class SalidasPT
                         PiezasSobrantes = Pies(5)
                     End While
                     comando.Close()
+                    End Using
                     LibrasRestantes = LibrasRestantes + RestaLibras
                     PiezasSobrantes = PiezasSobrantes + ICantidad
 
-                    Dim comandoUpdate As New SqlConnection
+                    Using comandoUpdate As New SqlConnection
                     comandoUpdate.ConnectionString = conection
                     comandoUpdate.Open()
-                    Dim cmdupdate As New SqlCommand("UPDATE Reproceso_Pulpa SET Libras_Restantes = @libras, Piezas_Restantes = @piezas where Id_PulpaReproceso = @index", comandoUpdate)
+                    Dim transaccion As SqlTransaction = comandoUpdate.BeginTransaction()
+                    Dim cmdupdate As New SqlCommand("UPDATE Reproceso_Pulpa SET Libras_Restantes = @libras, Piezas_Restantes = @piezas where Id_PulpaReproceso = @index", comandoUpdate, transaccion)
                     cmdupdate.Parameters.AddWithValue("@libras", LibrasRestantes)
                     cmdupdate.Parameters.AddWithValue("@piezas", PiezasSobrantes)
                     cmdupdate.Parameters.AddWithValue("@index", index)
                     cmdupdate.ExecuteNonQuery()
-                    comandoUpdate.Close()
                     '-----------------------------BORRAR REGISTRO SALIDA PT------------------------------------------
-                    Dim comando2 As New SqlConnection
+                    Using comando2 As New SqlConnection
                     comando2.ConnectionString = conection
                     comando2.Open()
                     Dim cmddel As New SqlCommand("DELETE FROM Detalle_SalidaPTPulpa where Id_SalidaPTPulpa = @referencia and  Id_PulpaReproceso  = @index", comando2)
@@ -186,6 +202,10 @@ Partial Public Class SalidasPT
                     cmddel.Parameters.AddWithValue("@index", index)
                     cmddel.ExecuteNonQuery()
                     comando2.Close()
+                    End Using
+                    transaccion.Commit()
+                    comandoUpdate.Close()
+                    End Using
                 End If
                 ' The row is removed only after the database steps finish; an exception above
                 ' leaves it in the grid.
@@ -206,11 +226,15 @@ Partial Public Class SalidasPT
     ''' </summary>
     Private Sub TxtPzasDes_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtPzasDes.TextChanged
         Dim libras As Decimal = 0
+        Dim piezas As Decimal = 0
         Dim presentacion As String = LblPresentacion.Text
         If TxtProducto.Text <> "" Then
             ' Setting the text raises this event again, and the second pass computes with "0".
             If TxtPzasDes.Text = "" Then
                 TxtPzasDes.Text = "0"
+            End If
+            If Not Decimal.TryParse(TxtPzasDes.Text, piezas) Then
+                Exit Sub
             End If
 
             If presentacion.Contains("LIBRAS") Then
