@@ -69,7 +69,7 @@ Partial Public Class SalidasPT
             objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(Row, 1), objHojas_de_trabajo.Cells(Row, 14)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             Row = Row + 2
             'LLamando  al folio de la salida pt desecho
-            Variable1 = TxtFolio.Text
+            objHojas_de_trabajo.Cells(Row, 14) = TxtFolio.Text
             objHojas_de_trabajo.Cells(Row, 13) = "FOLIO:"
             objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(Row, 13), objHojas_de_trabajo.Cells(Row, 13)).HorizontalAlignment = Excel.Constants.xlRight
             objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(Row, 14), objHojas_de_trabajo.Cells(Row, 14)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
@@ -92,9 +92,9 @@ Partial Public Class SalidasPT
             Dim Cn As New SqlConnection
             Cn.ConnectionString = conection
             Cn.Open()
-            ' The type is looked up by the exit date only, not by referenciaInteger, so on a day
-            ' with several exits it comes from whichever row the query meets first. TOP 1 without
-            ' ORDER BY does not fix which row that is. The left joins keep detail rows that cannot
+            ' The type is looked up by the exit date and by referenciaInteger, so it comes from the
+            ' exit being printed. TOP 1 without ORDER BY does not fix which detail row of that exit
+            ' it is. The left joins keep detail rows that cannot
             ' be traced to a reception, and isnull turns their missing Organico into 0.
             Dim cm As New SqlCommand("select top 1 isnull(Organico,'0') as 'organico'   " & _
                                     "from Detalle_SalidaPTDesecho DS " & _
@@ -113,10 +113,11 @@ Partial Public Class SalidasPT
                                    "left join Reciba R " & _
                                    "on r.Lote_REC = la.LoteUsado " & _
                                    "where " & _
-                                   " S.Fecha=@Fecha", Cn)
+                                   " S.Fecha=@Fecha and S.Id_SalidaPTDesecho = @Id", Cn)
             ' Only the date part of Fecha is sent, as year-month-day text, and the server converts
             ' it for the comparison with S.Fecha. Any time of day in Fecha is dropped.
             cm.Parameters.AddWithValue("@Fecha", Format(Fecha, "yyyy-MM-dd"))
+            cm.Parameters.AddWithValue("@Id", referenciaInteger)
             Dim dr As SqlDataReader
             dr = cm.ExecuteReader
             While dr.Read
@@ -182,9 +183,8 @@ Partial Public Class SalidasPT
             Cx.Open()
 
             Dim CmM As New SqlCommand("SELECT * FROM Detalle_SalidaPTDesecho where Id_SalidaPTDesecho = @Id", Cx)
-            ' referenciaInteger picks the exit whose detail is listed, while the type label above
-            ' was chosen by date. On days with several exits the two can come from different
-            ' exits.
+            ' referenciaInteger picks the exit whose detail is listed, the same exit the type label
+            ' above was chosen from.
             CmM.Parameters.AddWithValue("@Id", referenciaInteger)
             Dim resultadoP As SqlDataReader = CmM.ExecuteReader
             While resultadoP.Read = True
@@ -347,9 +347,9 @@ Partial Public Class SalidasPT
             Dim Cx As New SqlConnection
             Cx.ConnectionString = conection
             Cx.Open()
-            ' This is the same date-only lookup as in the waste layout, run over the
-            ' leftover-pieces tables. Without isnull, the value comes back as stored.
-            Dim Cm As New SqlCommand("select top 1 Organico   " & _
+            ' This is a date-only lookup, run over the
+            ' leftover-pieces tables. isnull turns a missing Organico into 0.
+            Dim Cm As New SqlCommand("select top 1 isnull(Organico,'0') as 'organico'   " & _
                                     "from Detalle_SalidaPT DS " & _
                                     "inner join SalidaPT S " & _
                                     "on DS.Id_SalidaPT = S.Id_SalidaPT " & _
@@ -485,14 +485,15 @@ Partial Public Class SalidasPT
             ' Row 13 is the first detail row here: 10 holds the type and date line, 11 and 12 the
             ' two-row header, then +2. After the loop Row points one past the last detail row, so
             ' Row - 1 is the last one. Three detail rows end with Row = 16 and merge rows 13 to
-            ' 15. With no detail rows Row - 1 is 12, and Excel takes the range as rows 12 to 13,
-            ' which reaches into the header.
-            objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(13, 14), objHojas_de_trabajo.Cells(Row - 1, 15)).Merge()
-            ' Columns 14 to 17 are never written in detail rows, so these tall merges hold no
-            ' values Excel would have to drop.
-            objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(13, 16), objHojas_de_trabajo.Cells(Row - 1, 17)).Merge()
-            objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(13, 14), objHojas_de_trabajo.Cells(Row - 1, 17)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
-            objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(13, 14), objHojas_de_trabajo.Cells(Row - 1, 17)).VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
+            ' 15. With no detail rows this block is skipped.
+            If Row > 13 Then
+                objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(13, 14), objHojas_de_trabajo.Cells(Row - 1, 15)).Merge()
+                ' Columns 14 to 17 are never written in detail rows, so these tall merges hold no
+                ' values Excel would have to drop.
+                objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(13, 16), objHojas_de_trabajo.Cells(Row - 1, 17)).Merge()
+                objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(13, 14), objHojas_de_trabajo.Cells(Row - 1, 17)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
+                objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(13, 14), objHojas_de_trabajo.Cells(Row - 1, 17)).VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
+            End If
 
             ' One blank row is left between the signature block and Observaciones, because Row
             ' already points past the last detail row.
@@ -778,7 +779,7 @@ Partial Public Class SalidasPT
             objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(Row, 1), objHojas_de_trabajo.Cells(Row, 14)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
             Row = Row + 2
             'LLamando  al folio de la salida pt desecho
-            Variable1 = TxtFolio.Text
+            objHojas_de_trabajo.Cells(Row, 14) = TxtFolio.Text
             objHojas_de_trabajo.Cells(Row, 13) = "FOLIO:"
             objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(Row, 13), objHojas_de_trabajo.Cells(Row, 13)).HorizontalAlignment = Excel.Constants.xlRight
             objHojas_de_trabajo.Range(objHojas_de_trabajo.Cells(Row, 14), objHojas_de_trabajo.Cells(Row, 14)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
