@@ -270,12 +270,12 @@ Partial Public Class SalidasPT
 
             Dim folio As New SqlConnection
             folio.ConnectionString = conection
-            folio.Open()
             Dim cmd_folio As New SqlCommand("UPDATE Folios SET Folio_SalidaPT = @folio", folio)
             ' This stores the folio on screen, so the next load shows it plus one. CInt throws if
             ' TxtFolio is empty or not numeric. The UPDATE has no WHERE, so every row of Folios
             ' gets the value.
             cmd_folio.Parameters.AddWithValue("@folio", CInt(TxtFolio.Text))
+            folio.Open()
             cmd_folio.ExecuteNonQuery()
             folio.Close()
 
@@ -283,9 +283,9 @@ Partial Public Class SalidasPT
 
             Dim folio As New SqlConnection
             folio.ConnectionString = conection
-            folio.Open()
             Dim cmd_folio As New SqlCommand("UPDATE Folios SET Folio_SalidaPTDesecho = @folio", folio)
             cmd_folio.Parameters.AddWithValue("@folio", CInt(TxtFolio.Text))
+            folio.Open()
             cmd_folio.ExecuteNonQuery()
             folio.Close()
 
@@ -293,9 +293,9 @@ Partial Public Class SalidasPT
 
             Dim folio As New SqlConnection
             folio.ConnectionString = conection
-            folio.Open()
             Dim cmd_folio As New SqlCommand("UPDATE Folios SET Folio_SalidaPTReproceso = @folio", folio)
             cmd_folio.Parameters.AddWithValue("@folio", CInt(TxtFolio.Text))
+            folio.Open()
             cmd_folio.ExecuteNonQuery()
             folio.Close()
 
@@ -303,9 +303,9 @@ Partial Public Class SalidasPT
 
             Dim folio As New SqlConnection
             folio.ConnectionString = conection
-            folio.Open()
             Dim cmd_folio As New SqlCommand("UPDATE Folios SET Folio_SalidaPTPulpa = @folio", folio)
             cmd_folio.Parameters.AddWithValue("@folio", CInt(TxtFolio.Text))
+            folio.Open()
             cmd_folio.ExecuteNonQuery()
             folio.Close()
 
@@ -347,9 +347,8 @@ Partial Public Class SalidasPT
             Label13.Text = "SALIDAS DE PULPA 100%"
         End If
 
-        ' The Text setter parses this string with the current culture, so a month-first culture
-        ' reads the day and month the other way round.
-        FechaSalida.Text = Date.Now.ToString("dd/MM/yyyy")
+        ' The date is set as a value, so no culture parsing is involved.
+        FechaSalida.Value = Date.Today
         ' consulta_Salidas must run while BusquedaProducto still holds the exit type, because the
         ' next line replaces it and consulta_Salidas picks its folio counter from it.
         consulta_Salidas()
