@@ -14,6 +14,7 @@ Partial Public Class Visitas_Actuales
                 ' connection busy until closed, so the worker and department lookups inside the
                 ' visit loop each need a connection of their own.
                 Dim cn, ct1, ct2 As New SqlConnection
+                Try
                 cn.ConnectionString = conection
                 cn.Open()
                 ct1.ConnectionString = conection
@@ -95,11 +96,14 @@ Partial Public Class Visitas_Actuales
                 Else
                     consultar_visitas()
                 End If
+                Finally
                 cn.Close()
                 ct1.Close()
                 ct2.Close()
+                End Try
             ElseIf op = 2 Then
                 Dim cn, ct1, ct2 As New SqlConnection
+                Try
                 cn.ConnectionString = conection
                 cn.Open()
                 ct1.ConnectionString = conection
@@ -167,9 +171,11 @@ Partial Public Class Visitas_Actuales
                 Else
                     consultar_visitas()
                 End If
+                Finally
                 cn.Close()
                 ct1.Close()
                 ct2.Close()
+                End Try
             End If
         Else
             consultar_visitas()
@@ -400,6 +406,7 @@ Partial Public Class Visitas_Actuales
     Private Sub consultar_visitasconcluidas()
         formato_visitasconsluidas()
         Dim cn, ct1, ct2 As New SqlConnection
+        Try
         cn.ConnectionString = conection
         cn.Open()
         ct1.ConnectionString = conection
@@ -482,9 +489,11 @@ Partial Public Class Visitas_Actuales
             lectura.Close()
             Visitas_Concluidas.ClearSelection()
         End If
+        Finally
         cn.Close()
         ct1.Close()
         ct2.Close()
+        End Try
     End Sub
 
     ''' <summary>
