@@ -552,10 +552,11 @@ Partial Public Class Visitas_Actuales
                 End If
             End While
 
-            Conl.Close()
         End If
         ' Closing Coni also closes dr_confir.
         Coni.Close()
+        Conl.Close()
+        Cono.Close()
 
     End Sub
 
