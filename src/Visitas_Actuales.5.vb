@@ -33,6 +33,7 @@ Partial Public Class Visitas_Actuales
             conectB.ConnectionString = conection
             conectB.Open()
 
+            Try
 
             Dim xlApp = New Microsoft.Office.Interop.Excel.Application ' Create Excel Application
             ' Excel is shown while the sheet is being filled, so the user sees rows appear.
@@ -165,17 +166,16 @@ Partial Public Class Visitas_Actuales
                         While readerC.Read()
                             Dim vFechAcce As Date = readerC(2)
                             Dim vFechaAccesTexto As String = Format(vFechAcce, "yyyy/MM/dd")
-                            ' Times are converted to text and back to Date. A NULL column gives an
-                            ' empty string, which cannot convert to Date and stops the export at
-                            ' that row.
-                            Dim vEntrada1 As Date = readerC(3).ToString()
+                            ' Times are converted to text and back to Date. A NULL column becomes
+                            ' Date.MinValue, and a pair with a NULL time counts as 0 hours.
+                            Dim vEntrada1 As Date = If(IsDBNull(readerC(3)), Date.MinValue, CDate(readerC(3).ToString()))
                             Dim vEntrada1Txto As String = Format(vEntrada1, "HH:mm")
-                            Dim vSalida1 As Date = readerC(4).ToString()
+                            Dim vSalida1 As Date = If(IsDBNull(readerC(4)), Date.MinValue, CDate(readerC(4).ToString()))
                             Dim vSalida1Txto As String = Format(vSalida1, "HH:mm")
 
-                            Dim vEntrada2 As Date = readerC(5).ToString()
+                            Dim vEntrada2 As Date = If(IsDBNull(readerC(5)), Date.MinValue, CDate(readerC(5).ToString()))
                             Dim vEntrada2Txto As String = Format(vEntrada2, "HH:mm")
-                            Dim vSalida2 As Date = readerC(6).ToString()
+                            Dim vSalida2 As Date = If(IsDBNull(readerC(6)), Date.MinValue, CDate(readerC(6).ToString()))
                             Dim vSalida2Txto As String = Format(vSalida2, "HH:mm")
 
                             Dim VHT11 As Decimal
@@ -189,11 +189,11 @@ Partial Public Class Visitas_Actuales
                             ' A pair whose exit is earlier than its entry counts as 0 hours
                             ' instead of subtracting from the day. This includes an exit after
                             ' midnight when only the time is stored.
-                            If VHT11 < 0 Then
+                            If VHT11 < 0 OrElse IsDBNull(readerC(3)) OrElse IsDBNull(readerC(4)) Then
                                 VHT11 = 0
                             End If
 
-                            If VHT22 < 0 Then
+                            If VHT22 < 0 OrElse IsDBNull(readerC(5)) OrElse IsDBNull(readerC(6)) Then
                                 VHT22 = 0
                             End If
 
@@ -239,9 +239,11 @@ Partial Public Class Visitas_Actuales
 
             ' AutoFit runs after all data is in place so column widths match the longest value.
             wkSheet.Range("A:Z").EntireColumn.AutoFit()
+            Finally
             conect1.Close()
             conectA.Close()
             conectB.Close()
+            End Try
 
         ElseIf oprpt = 2 Then
 
@@ -308,6 +310,7 @@ Partial Public Class Visitas_Actuales
             HORAS = 0
 
             Dim Vtrabajador As String = ""
+            Dim vIdPrev As Integer = 0
             Dim depa As Integer = 0
             Dim DepaDesc As String = ""
 
@@ -372,9 +375,24 @@ Partial Public Class Visitas_Actuales
                     ctrab02 = commando02.ExecuteScalar()
 
 
-                    ' When the worker id has no catalog entry, Vtrabajador and DepaDesc keep the
-                    ' previous worker's values. The row is then written and totalled under that
-                    ' previous name.
+                    ' A new group starts when the worker id changes. Vtrabajador and DepaDesc are
+                    ' cleared then, so a worker id with no catalog entry is listed with a blank
+                    ' name and department and totalled on its own.
+                    If vrow2 = 4 OrElse vtrabajad1 <> vIdPrev Then
+                        If vrow2 <> 4 Then
+                            wkSheet.Cells(vrow2 - 1, 11).NumberFormat = "[h]:mm"
+                            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32(HORAS Mod 1 * 60) & ":00")
+
+                        End If
+
+                        HORAS = 0
+                        i = 0
+                        wkSheet.Range(wkSheet.Cells(vrow, 1), wkSheet.Cells(vrow, 10)).Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlContinuous
+                        Vtrabajador = ""
+                        DepaDesc = ""
+                        vIdPrev = vtrabajad1
+                    End If
+
                     If ctrab02 <> 0 Then
 
                         commando02 = New SqlCommand("SELECT * FROM Catalogo_Trabajadores WHERE Id_Trabajador = @trabajador", conectB)
@@ -382,22 +400,6 @@ Partial Public Class Visitas_Actuales
                         Dim readerT As SqlDataReader
                         readerT = commando02.ExecuteReader()
                         While readerT.Read()
-                            ' A new group starts only when the name changes. Two consecutive
-                            ' workers with the same name share one total.
-                            If Vtrabajador = readerT(1).ToString() Then
-                            Else
-                                If vrow2 <> 4 Then
-                                    wkSheet.Cells(vrow2 - 1, 11).NumberFormat = "[h]:mm"
-                                    wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32(HORAS Mod 1 * 60) & ":00")
-
-                                End If
-
-                                HORAS = 0
-                                i = 0
-                                wkSheet.Range(wkSheet.Cells(vrow, 1), wkSheet.Cells(vrow, 10)).Borders(Excel.XlBordersIndex.xlEdgeTop).LineStyle = Excel.XlLineStyle.xlContinuous
-
-                            End If
-
                             Vtrabajador = readerT(1).ToString()
                             ' Column 7 of Catalogo_Trabajadores is read as the department id used
                             ' for the description lookup.
@@ -460,9 +462,10 @@ Partial Public Class Visitas_Actuales
                     End If
 
                     HORASF = VHT1 + VHT2
-                    ' Hours are added to the running total before the attendance flag is checked.
-                    ' An absent day still adds whatever its times yield.
-                    HORAS = HORASF + HORAS
+                    ' Only attended days add their hours to the running total.
+                    If vAsistio02 <> 0 Then
+                        HORAS = HORASF + HORAS
+                    End If
 
                     wkSheet.Cells(vrow2, 1) = Vtrabajador
                     wkSheet.Cells(vrow2, 2) = DepaDesc
@@ -501,7 +504,7 @@ Partial Public Class Visitas_Actuales
             End If
             wkSheet.Cells(vrow2 - 1, 11).NumberFormat = "[h]:mm"
             ' Writes the total for the last worker in the week, because the loop only writes a
-            ' total on a change of name.
+            ' total on a change of worker.
             wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32(HORAS Mod 1 * 60) & ":00")
 
             wkSheet.Range("A:Z").EntireColumn.AutoFit()
@@ -799,18 +802,20 @@ Partial Public Class Visitas_Actuales
                 Dim vdepa As Integer = 0
                 Dim fdepa As String = ""
 
-                ' This query has no date filter, so it lists every access row of ACTIVO workers
-                ' with Apoyo EMPAQUE, whatever the chosen range. SELECT * returns the
-                ' Catalogo_Trabajadores columns first, so index 0 is CT.Id_Trabajador. Ordering by
-                ' Nombre keeps each worker's rows together for the name-change grouping below.
-                commando01 = New SqlCommand("SELECT * FROM Catalogo_Trabajadores CT inner join Vig_AccesoTrabajador AT on ct.Id_Trabajador = at.Id_Trabajador  WHERE CT.Status = 'ACTIVO' and CT.Apoyo = 'EMPAQUE' order by Nombre", conectA)
+                ' This query lists the access rows within the chosen range of ACTIVO workers with
+                ' Apoyo EMPAQUE. Only the Vig_AccesoTrabajador columns are returned, so index 1 is
+                ' AT.Id_Trabajador. Ordering by Nombre keeps each worker's rows together for the
+                ' name-change grouping below.
+                commando01 = New SqlCommand("SELECT AT.* FROM Catalogo_Trabajadores CT inner join Vig_AccesoTrabajador AT on ct.Id_Trabajador = at.Id_Trabajador  WHERE AT.FECHA BETWEEN @fechaIni AND @fechaFin and CT.Status = 'ACTIVO' and CT.Apoyo = 'EMPAQUE' order by Nombre", conectA)
+                commando01.Parameters.AddWithValue("@fechaIni", vFechaIni)
+                commando01.Parameters.AddWithValue("@fechaFin", vFechaFin)
                 Dim reader01 As SqlDataReader
                 reader01 = commando01.ExecuteReader()
                 While reader01.Read()
 
                     Dim vIdTrabajador As Integer
 
-                    vIdTrabajador = reader01(0).ToString()
+                    vIdTrabajador = reader01(1).ToString()
 
                     Dim commando02 As New SqlCommand("SELECT COUNT(*) FROM Vig_AccesoTrabajador  WHERE Id_Trabajador = @trabajador", conectB)
                     commando02.Parameters.AddWithValue("@trabajador", vIdTrabajador)
@@ -879,8 +884,7 @@ Partial Public Class Visitas_Actuales
 
                     End If
 
-                    ' Indices 2 to 6 are positions in the joined row, counted from the start of
-                    ' the Catalogo_Trabajadores columns.
+                    ' Indices 2 to 6 are the Vig_AccesoTrabajador date and time columns.
                     Dim vFechAcce As Date = reader01(2)
                     Dim vFechaAccesTexto As String = Format(vFechAcce, "yyyy/MM/dd")
                     Dim vEntrada1 As Date = reader01(3).ToString()
