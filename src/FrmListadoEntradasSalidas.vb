@@ -165,8 +165,8 @@ Public Class FrmListadoEntradasSalidas
 
                     Dim readerpro As SqlDataReader = cmppro.ExecuteReader
 
-                    ' If no product matches, pdto keeps the previous line's name, since it is
-                    ' declared outside the loop.
+                    ' If no product matches, the line shows no name.
+                    pdto = ""
                     Do While readerpro.Read
                         pdto = Convert.ToString(readerpro.Item(1))
                     Loop
