@@ -396,6 +396,30 @@ Public Class BatchFormulasTests
         Assert.Contains(prod, hoja)
     End Sub
     <Fact>
+    Public Sub ReporteFormulas_ComponenteSinProductoEnElCatalogoNoRepiteElAnterior()
+        Dim prod = "CEBOLLA " & U
+        Dim idp = Producto(prod)
+        ' A component whose product was later removed from the catalog.
+        Dim borrado = Producto("CILANTRO " & U)
+        Ui.Exec("DELETE FROM Catalogo_Productos WHERE Id_Producto = @p0", borrado)
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, FechaEmision, FechaActualizacion, EstatusLiberacion) VALUES (@p0, 1002, @p1, @p2, @p2, 1)", "SALSA " & U, "S" & U, Today)
+        FormulasCompletas()
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) SELECT @p0, Id_Formula, 70 FROM Catalogo_Formulas WHERE Codigo_Interno = @p1", idp, "S" & U)
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) SELECT @p0, Id_Formula, 30 FROM Catalogo_Formulas WHERE Codigo_Interno = @p1", borrado, "S" & U)
+        Dim rf = F.FrmreporteFormulas
+        rf.Show()
+        Ui.Pump()
+        rf.BtnAceptar.PerformClick()
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPORTE")
+        Dim filas = hoja.Split(ChrW(10)).Select(Function(l) l.Split(ChrW(9))).ToList()
+        Dim i = filas.FindIndex(Function(c) c.Length > 4 AndAlso c(1) = prod)
+        Assert.Equal("70", filas(i)(4))
+        Assert.Equal("30", filas(i + 1)(4))
+        Assert.Equal("", filas(i + 1)(1))
+    End Sub
+
+    <Fact>
     Public Sub SalidaIngredientes_MermaDesdeElMenuYDevolucionesModalConLaVentanaAbierta()
         Dim prod = "PEREJIL " & U
         Dim id = Producto(prod)
