@@ -50,6 +50,23 @@ Public Class BatchFormulasTests
         If abierto IsNot Nothing Then elige(abierto)
     End Sub
 
+    ''' <summary>In the FrmConsultaProduccionDiaria that abrir opens modally, lists the day dia (Enter on the end date)
+    ''' and accepts the production folio.</summary>
+    Private Sub EligeDiaDeProduccion(abrir As Action, dia As Date, folio As Integer)
+        Ui.InDialog(Of GalbeRen.FrmConsultaProduccionDiaria)(abrir,
+                                                             Sub(d)
+                                                                 d.MaskFInicio.Text = Format(dia, "dd/MM/yyyy") : d.MaskFfin.Text = Format(dia, "dd/MM/yyyy")
+                                                                 GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+                                                                 d.Datos_Lotes.CurrentCell = d.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = folio).Cells(1)
+                                                                 d.BtnAceptar.PerformClick()
+                                                             End Sub)
+    End Sub
+
+    ''' <summary>The cells of the first sheet row whose cell at columna reads texto.</summary>
+    Private Shared Function FilaDeHoja(hoja As String, columna As Integer, texto As String) As String()
+        Return hoja.Split(ChrW(10)).Select(Function(l) l.TrimEnd(ChrW(13)).Split(ChrW(9))).First(Function(c) c.Length > columna AndAlso c(columna) = texto)
+    End Function
+
     <Fact>
     Public Sub EntradaDeAlmacen_AgregaYQuitaUnaLinea()
         Dim prod = "AJO " & U
@@ -417,6 +434,56 @@ Public Class BatchFormulasTests
         Assert.Equal("70", filas(i)(4))
         Assert.Equal("30", filas(i + 1)(4))
         Assert.Equal("", filas(i + 1)(1))
+    End Sub
+
+    <Fact>
+    Public Sub MaterialesIngredientesPorDia_SeccionesVaciasConservanEncabezadosYElReprocesoLlevaSuPresentacion()
+        ' A production day whose presentation has no pieces sent yet and one reprocess sent to the chambers, as
+        ' FrmMaterialReproceso writes it (Presentacion holds the code); no "REPROCESO 2" and no discarded pieces.
+        Dim dia = New Date(2001, 2, 14)
+        Dim folio = CInt(Date.Now.ToString("HHmmssf"))
+        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Estatus_Paletizado, Tipo_Proceso) VALUES (@p0, @p1, 'SIN PROCESAR', 'PRODUCCION')", folio, dia)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Formula, Codigo_Presentacion, Presentacion, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, 0, @p1, @p2, @p3, @p4, 500, @p5)", folio, "PICO " & U, "P" & U, "16 ONZAS " & U, "B" & U, dia)
+        Dim dpp = CInt(Ui.Scalar("SELECT MAX(Id_DetallePresentacionProduccion) FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", "B" & U))
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, Observaciones, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasDescargadas, LibrasRestantes, Fecha, Tipo_Reproceso, Piezas_Faltantes) VALUES (@p0, @p1, @p2, 20, 'MAL SELLADO', 'PRODUCCION', 5, 0, @p3, 0, 20, @p4, 'REPROCESO ENV. A CAMARAS', 5)", dpp, "B" & U, "P" & U, "CHAROLA " & U, dia)
+        GalbeRen.Modulo.Reporte = "INGREDIENTESPRODUCCIONXDIA"
+        Dim mi = F.FrmReporteMaterialesIngredientes
+        mi.Show()
+        Ui.Pump()
+        EligeDiaDeProduccion(AddressOf mi.BtnConsMaterial.PerformClick, dia, folio)
+        mi.BtnAceptar.PerformClick()
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("MATERIALES E INGREDIENTES")
+        Assert.DoesNotContain("#N/A", hoja)
+        Dim reproceso = FilaDeHoja(hoja, 8, "B" & U)
+        Assert.Equal("P" & U, reproceso(1))
+        Assert.Equal("16 ONZAS " & U, reproceso(3))
+    End Sub
+
+    <Fact>
+    Public Sub RegistroConsumoDeIngredientes_LoteDeDosPresentacionesSeCuentaUnaVez()
+        ' A run folio whose formula 7 batch number serves two presentations on two days, and whose formula 8
+        ' has nothing lotified yet.
+        Dim dia = New Date(2001, 2, 15)
+        Dim folio = CInt(Date.Now.ToString("HHmmssf"))
+        Ui.Exec("INSERT INTO Reciba (Id_Proveedor_REC, Lote_REC, Fecha_Reciba_REC) VALUES (0, @p0, @p1)", "R" & U, dia)
+        Dim reciba = CInt(Ui.Scalar("SELECT MAX(Id_Reciba) FROM Reciba WHERE Lote_REC = @p0", "R" & U))
+        Ui.Exec("INSERT INTO Detalle_CorridaLote (Folio_Corrida, Id_Lote, Lote) VALUES (@p0, @p1, @p2)", folio, reciba, "R" & U)
+        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Id_Reciba, Estatus_Paletizado, Tipo_Proceso) VALUES (@p0, @p1, @p0, 'SIN PROCESAR', 'PRODUCCION')", folio, dia)
+        For Each p In {New With {.Formula = 7, .Codigo = "P1" & U, .Dia = dia}, New With {.Formula = 7, .Codigo = "P2" & U, .Dia = dia.AddDays(1)}, New With {.Formula = 8, .Codigo = "P3" & U, .Dia = dia}}
+            Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Formula, Codigo_Presentacion, Presentacion, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, @p1, @p2, @p3, '16 ONZAS', @p4, 500, @p5)", folio, p.Formula, "PICO " & p.Formula & " " & U, p.Codigo, "B" & U, p.Dia)
+        Next
+        Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Lotificacion, Id_Formula, AdicionCantidad, AjusteLbs) VALUES (@p0, 0, 10, 10, 0, 'INGREDIENTE', @p1, @p2, 7, 'NO', 0)", "B" & U, "SAL " & U, folio)
+        GalbeRen.Modulo.Reporte = "BIT 71"
+        Ui.InDialog(Of GalbeRen.FrmReporteMaterialesIngredientes)(Sub() F.FrmReporteMaterialesIngredientes.ShowDialog(),
+                                                                  Sub(mi)
+                                                                      EligeDiaDeProduccion(AddressOf mi.BtnConsMaterial.PerformClick, dia, folio)
+                                                                      mi.BtnAceptar.PerformClick()
+                                                                  End Sub)
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("CONSUMO DE INGREDIENTES")
+        Assert.Equal("10", FilaDeHoja(hoja, 0, "SAL " & U)(9))
+        Assert.DoesNotContain("#N/A", hoja)
     End Sub
 
     <Fact>
