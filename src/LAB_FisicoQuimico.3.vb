@@ -403,9 +403,10 @@ Partial Public Class LAB_FisicoQuimico
     End Sub
 
     ''' <summary>
-    ''' Deletes by IdBaader alone, so it needs a selected row in dgvBaader.
+    ''' Deletes by IdBaader alone, so it needs a selected row in dgvBaader; with none it does nothing.
     ''' </summary>
     Private Sub btnEliminarBaader_Click(sender As Object, e As EventArgs) Handles btnEliminarBaader.Click
+        If dgvBaader.SelectedRows.Count = 0 Then Return
         Dim id As Integer = CType(dgvBaader.SelectedRows(0).Cells("IdBaader").Value, Integer)
         Dim conn = New SqlConnection
         conn.ConnectionString = conection
