@@ -222,6 +222,7 @@ Partial Public Class LAB_FisicoQuimico
 
 #Region "Eliminar"
     Private Sub btnEliminarDetalle_Click(sender As Object, e As EventArgs) Handles btnEliminarDetalle.Click
+        If DatosProduccion.SelectedRows.Count = 0 Then Return
         Dim conn As New SqlClient.SqlConnection()
         conn.ConnectionString = conection
         conn.Open()
@@ -230,7 +231,7 @@ Partial Public Class LAB_FisicoQuimico
         Dim cmd As New SqlClient.SqlCommand("UPDATE LAB_DetalleProduccion SET IsDisabled = 1 WHERE IdDetalleProduccion = @idDetalleProduccion", conn)
 
         cmd.CommandType = CommandType.Text
-        ' Needs a selected row. SelectedRows(0) throws when nothing is selected.
+        ' Needs a selected row; with none the button does nothing (checked above).
         cmd.Parameters.AddWithValue("@idDetalleProduccion", ConvertirAEntero(DatosProduccion.SelectedRows(0).Cells("IdDetalleProduccion").Value))
         cmd.ExecuteNonQuery()
 
