@@ -517,6 +517,35 @@ Public Class BatchFormulasTests
         End Try
     End Sub
 
+    ' In the warehouse returns sheet, a return whose product is no longer in the catalogue (renamed since) has no
+    ' unit of measure, not the unit of the return listed before it.
+    <Fact>
+    Public Sub SalidaIngredientes_DevolucionSinProductoEnCatalogoNoTomaLaUnidadDeLaAnterior()
+        Dim prod = "CILANTRO " & U
+        Dim id = Producto(prod)
+        Dim dia = New Date(1996, 4, 5)
+        Ui.Exec("INSERT INTO DevolucionesProduccion (Fecha_Devolucion, Id_Producto, Producto, Lote, Saco, Libras, IExistencia) VALUES (@p0, @p1, @p2, @p3, '1', 5, 0)", dia, id, prod, "D" & U)
+        Ui.Exec("INSERT INTO DevolucionesProduccion (Fecha_Devolucion, Id_Producto, Producto, Lote, Saco, Libras, IExistencia) VALUES (@p0, @p1, @p2, @p3, '2', 3, 0)", dia, id, "PEREJIL VIEJO " & U, "V" & U)
+        Dim m = F.FrmMenu2
+        m.Show()
+        Ui.Pump()
+        Try
+            Ui.InDialog(Of GalbeRen.FrmReporteSalidaIngredientes)(
+                AddressOf m.DevolucionesToolStripMenuItem1.PerformClick,
+                Sub(r)
+                    r.DTHInicio.Value = dia
+                    r.DTHFin.Value = dia
+                    r.BtnAceptar.PerformClick()
+                End Sub)
+        Finally
+            m.Hide()
+        End Try
+        Ui.Pump()
+        Dim filas = Ui.ExcelSheet("_Hoja2_").Split(CChar(vbLf))
+        Assert.Equal("LIBRAS", filas.First(Function(l) l.Contains(prod)).Split(CChar(vbTab))(11))
+        Assert.Equal("", filas.First(Function(l) l.Contains("PEREJIL VIEJO " & U)).Split(CChar(vbTab))(11))
+    End Sub
+
     <Fact>
     Public Sub Batch_LotesElegidosAntesDeDistribuirSeDescarganUnaVez()
         Dim idp = Producto("CHILE " & U)
