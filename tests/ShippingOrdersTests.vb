@@ -774,6 +774,27 @@ Public Class ShippingOrdersTests
             r.Close()
         End Try
     End Sub
+    ' The exit-of-product sheet shows the chosen period on its date row also for a period with no samples.
+    <Fact>
+    Public Sub SalidaProducto_PeriodoSinMuestrasLlevaSuFecha()
+        Ui.Watch()
+        Dim dia = New Date(1995, 2, 3)
+        Dim m = F().FrmMenu2
+        m.Show()
+        Try
+            Ui.InDialog(Of GalbeRen.FrmReporteSalidaProducto)(
+                AddressOf m.ReporteDeSalidaDeProductoToolStripMenuItem.PerformClick,
+                Sub(r)
+                    r.DTHInicio.Value = dia
+                    r.DTHFin.Value = dia
+                    r.BtnAceptar.PerformClick()
+                End Sub)
+        Finally
+            m.Hide()
+        End Try
+        Dim fecha = Ui.ExcelSheet("SALIDA DE REPROCESO").Split(CChar(vbLf)).First(Function(l) l.Contains("Fecha:"))
+        Assert.Contains("03/02/1995 AL 03/02/1995", fecha)
+    End Sub
     <Fact>
     Public Sub SalidaPorManifiesto_AgregaConPorcentajeYQuitarRevierteMovimientos()
         Ui.Watch(DialogResult.OK)
