@@ -292,6 +292,39 @@ Public Class PurchasingLabTests
             End Sub)
     End Sub
 
+    ''' <summary>Opens detail row fila of the day's grid as a double-click on it does.</summary>
+    Private Shared Sub AbreDetalle(lab As GalbeRen.LAB_FisicoQuimico, fila As Integer)
+        lab.DatosProduccion.CurrentCell = lab.DatosProduccion(1, fila)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lab.DatosProduccion, {New DataGridViewCellEventArgs(1, fila)})
+    End Sub
+
+    ' A detail with no end time, opened after one that has it, is saved with its own time, not the other's; a
+    ' sensory check saved on a detail is checked again when the detail is reopened.
+    <Fact>
+    Public Sub Laboratorio_DetalleSinHoraFinNoGuardaLaDelAnteriorYLosChecksVuelven()
+        DiaConDetalle(
+            Sub(lab, idDet)
+                lab.cmbPresentacion.SelectedValue = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "P" & U))
+                lab.txtLote.Text = "501302"
+                lab.txtRelacion.Text = "0"
+                lab.btnAgregarDetalle.PerformClick()
+                Dim idDet2 = CInt(Ui.Scalar("SELECT IdDetalleProduccion FROM LAB_DetalleProduccion WHERE IdProduccion = @p0 AND NoRegistro = 2", CInt(lab.lblIdProduccion.Text)))
+                AbreDetalle(lab, 0)
+                lab.chkApariencia.Checked = True
+                lab.dtpInicio.Value = Today.AddHours(6)
+                lab.dtpFin.Value = Today.AddHours(7.25)
+                lab.BtnGuardar.PerformClick()
+                Assert.True(CBool(Ui.Scalar("SELECT Apariencia FROM LAB_DetalleProduccion WHERE IdDetalleProduccion = @p0", idDet)))
+                AbreDetalle(lab, 1)
+                lab.BtnGuardar.PerformClick()
+                Dim fin = CDate(Ui.Scalar("SELECT HoraFinFQ FROM LAB_DetalleProduccion WHERE IdDetalleProduccion = @p0", idDet2))
+                Assert.True(Math.Abs((fin - Date.Now).TotalMinutes) < 5, "HoraFinFQ " & fin.ToString("s"))
+                AbreDetalle(lab, 0)
+                Assert.True(lab.chkApariencia.Checked)
+                Assert.Equal(Today.AddHours(7.25), lab.dtpFin.Value)
+            End Sub)
+    End Sub
+
     ' A day opened from its row of the listing shows its details coloured (a detail and the one it relates to are
     ' yellow), and once it is closed the listing shows the averages saved in it.
     <Fact>
@@ -318,6 +351,23 @@ Public Class PurchasingLabTests
             End Sub)
         Assert.Equal({Drawing.Color.LightYellow, Drawing.Color.LightYellow}, colores.ToArray())
         Assert.Equal(13.25D, CDec(g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = idProd).Cells(3).Value))
+    End Sub
+
+    ' A detail saved with its sensory checks failed stays pink when it relates to a detail listed after it.
+    <Fact>
+    Public Sub Laboratorio_DetalleIncumplidoSigueRosaAunqueSeRelacioneConUnoPosterior()
+        DiaConDetalle(
+            Sub(lab, idDet)
+                For Each relacion In {"3", "0"}
+                    lab.cmbPresentacion.SelectedValue = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "P" & U))
+                    lab.txtLote.Text = "501302"
+                    lab.txtRelacion.Text = relacion
+                    lab.btnAgregarDetalle.PerformClick()
+                Next
+                AbreDetalle(lab, 1)
+                lab.BtnGuardar.PerformClick()
+                Assert.Equal(Drawing.Color.LightPink, lab.DatosProduccion.Rows(1).DefaultCellStyle.BackColor)
+            End Sub)
     End Sub
 
     <Fact>
@@ -372,6 +422,21 @@ Public Class PurchasingLabTests
         Dim idDet = CInt(Ui.Scalar("SELECT D.IdDetalleProduccion FROM LAB_DetalleProduccion D INNER JOIN LAB_Produccion P ON P.IdProduccionLab = D.IdProduccion WHERE P.FechaProduccion = @p0 AND D.Lote = @p1", dia, lote))
         Assert.Equal(4.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'PH'", idDet)))
         Assert.Equal(1.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'SAL'", idDet)))
+    End Sub
+
+    ' The delete buttons of the reading grids and of the details do nothing while their grid has no row to delete
+    ' (a new day has none).
+    <Fact>
+    Public Sub Laboratorio_EliminarSinFilaNoFalla()
+        F.LAB_ListadoProduccion.Show()
+        Ui.InDialog(Of GalbeRen.LAB_FisicoQuimico)(
+            Sub() F.LAB_ListadoProduccion.BtnNuevo.PerformClick(),
+            Sub(lab)
+                For Each b In {lab.btnElinimarPh, lab.btnEliminarSal, lab.btnEliminarTrozo, lab.btnEliminarBaader, lab.btnEliminarDetalle}
+                    b.PerformClick()
+                Next
+                Assert.Equal(0, lab.DatosProduccion.Rows.Count)
+            End Sub)
     End Sub
 
     <Fact>
