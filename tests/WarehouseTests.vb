@@ -490,6 +490,25 @@ Public Class WarehouseTests
         Assert.Equal("250", hoja(11).Split(vbTab)(1))
     End Sub
     <Fact>
+    Public Sub ReportePorFecha_CodigoFueraDelCatalogoNoTomaElNombreDelLoteAnterior()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 90, 8, 5, 0, @p1)", "GUACAMOLE " & U, "G" & U)
+        ' The second batch's code is no longer in the catalog.
+        For Each codigo In {"G" & U, "X" & U}
+            Ui.Exec("INSERT INTO Lotificacion (Id_Batch, Id_Paquete, Fecha_Lotificacion, Cantidad_Batch, Id_Presentacion, Piezas) VALUES (@p0, 0, @p1, 250, @p2, 500)", U, fecha, codigo)
+        Next
+        Dim r = F.FrmReportePorFecha
+        r.Show()
+        r.FechaInicio.Value = fecha
+        r.FechaFin.Value = fecha
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None)
+        Assert.Equal("X" & U, hoja(8).Split(vbTab)(2))
+        Assert.Equal("", hoja(6).Split(vbTab).ElementAtOrDefault(2) & "")
+    End Sub
+    <Fact>
     Public Sub ReporteEstatusCaptura_MarcaLoQueFaltaCapturar()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
