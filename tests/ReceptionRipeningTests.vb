@@ -557,6 +557,21 @@ Public Class ReceptionRipeningTests
     End Sub
 
     <Fact>
+    Public Sub WashingReportOfALotWithNoBinsYetIsBuilt()
+        Dim r = NewReception()
+        Dim id = CInt(r.LblFolio.Text)
+        GalbeRen.Modulo.Reporte = "RECEPCIONYLAVADOFRUTA"
+        PickLot(id)
+        Dim rep = F.FrmReporteRecepcionYlavadoFruta
+        rep.Show()
+        rep.BtnConsMaterial.PerformClick()
+        Rethrow()
+        ' No bin washed yet: no minutes, and so no rate.
+        rep.BtnAceptar.PerformClick()
+        Assert.Contains("Ritmo e fruta lavada (LB/MIN):", Sheets())
+    End Sub
+
+    <Fact>
     Public Sub LotPickerAceptarOnARangeWithoutLotsKeepsThePickerOpen()
         GalbeRen.Modulo.Reporte = "RECEPCIONYLAVADOFRUTA"
         Dim rep = F.FrmReporteRecepcionYlavadoFruta
