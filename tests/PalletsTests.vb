@@ -457,6 +457,27 @@ Public Class PalletsTests
         End Try
     End Sub
 
+    ' Job: the pallet sheet of the packing report lists a pallet registered with no boxes yet, its box columns empty.
+    <Fact>
+    Public Sub ReportePaletizado_PalletSinCajas()
+        Dim fecha = New Date(2041, 1, 1).AddDays(CInt(DateTime.Now.Ticks Mod 3000))
+        Dim folio = CInt(DateTime.Now.ToString("HHmmssfff"))
+        Ui.Exec("INSERT INTO Pallets_Lote(No_Pallet, Fecha_Pallet, Estado_Pallet, Estado_Envio, Cajas_Combinadas, NoPalletInterno, Formula, Tarima) VALUES (@p0, @p1, 'INCOMPLETO', 'SIN ENVIAR', 'NO', @p2, '', 'TARIMA PRUEBA')", folio, fecha, "PI" & folio)
+        Dim frm As New FrmReportePaletizadoEmpaqueSecundario()
+        Ui.Watch()
+        frm.Show()
+        Try
+            frm.DTPFechaInicio.Value = fecha
+            frm.DTPFechaFin.Value = fecha
+            frm.BtnAceptar.PerformClick()
+            Ui.Pump()
+            Dim fila = Ui.ExcelSheet("PALETIZADO").Split({vbLf}, StringSplitOptions.None).First(Function(l) l.Contains(Format(fecha, "yyyy-MM-dd"))).Split(vbTab)
+            Assert.All(fila.Skip(2), Sub(c) Assert.Equal("", c))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     ' Guard: Aceptar without a picked day asks for one.
     <Fact>
     Public Sub ReporteProductoTerminado_SinDia_PideFecha()
