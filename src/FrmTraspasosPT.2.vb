@@ -300,7 +300,8 @@ Partial Public Class FrmTraspasosPT
                     cmd.ExecuteNonQuery()
 
 
-                    Dim cmd0001 As New SqlCommand("SELECT max(Id_DetalleTraspasoSobrantes) FROM Detalle_TraspasosSobrantesPT", cn)
+                    Dim cmd0001 As New SqlCommand("SELECT max(Id_DetalleTraspasoSobrantes) FROM Detalle_TraspasosSobrantesPT WHERE Id_Traspaso = @Id_Traspaso", cn)
+                    cmd0001.Parameters.AddWithValue("@Id_Traspaso", FolioTraspaso)
                     Dim dr0001 As SqlDataReader = cmd0001.ExecuteReader()
 
                     While dr0001.Read()
@@ -345,7 +346,8 @@ Partial Public Class FrmTraspasosPT
                     cmd.Parameters.AddWithValue("@Tipo", referencia)
                     cmd.ExecuteNonQuery()
 
-                    Dim cmd0001 As New SqlCommand("SELECT max(id_DetalleTraspasoPulpa) FROM Detalle_TraspasosPTPulpa", cn)
+                    Dim cmd0001 As New SqlCommand("SELECT max(id_DetalleTraspasoPulpa) FROM Detalle_TraspasosPTPulpa WHERE Id_Traspaso = @Id_Traspaso", cn)
+                    cmd0001.Parameters.AddWithValue("@Id_Traspaso", FolioTraspaso)
                     Dim dr0001 As SqlDataReader = cmd0001.ExecuteReader()
 
                     While dr0001.Read()
@@ -395,7 +397,8 @@ Partial Public Class FrmTraspasosPT
                         cmd.Parameters.AddWithValue("@Tipo", referencia)
                         cmd.ExecuteNonQuery()
 
-                        Dim cmd0001 As New SqlCommand("SELECT max(id_DetalleTraspaso) FROM Detalle_TraspasosPTReproceso2", cn)
+                        Dim cmd0001 As New SqlCommand("SELECT max(id_DetalleTraspaso) FROM Detalle_TraspasosPTReproceso2 WHERE Id_Traspaso = @Id_Traspaso", cn)
+                        cmd0001.Parameters.AddWithValue("@Id_Traspaso", FolioTraspaso)
                         Dim dr0001 As SqlDataReader = cmd0001.ExecuteReader()
 
                         While dr0001.Read()
