@@ -161,6 +161,7 @@ Partial Public Class FrmTraspasosPT
                         Conexion4.Open()
                         Dim comando3 As SqlCommand = New SqlCommand("SELECT count(*) FROM TraspasosPulpaPT", Conexion4)
                         Dim count3 As Integer = comando3.ExecuteScalar()
+                        Conexion4.Close()
 
                         Dim Conexion5 As SqlConnection = New SqlConnection
                         Conexion5.ConnectionString = conection
@@ -191,6 +192,7 @@ Partial Public Class FrmTraspasosPT
                         consulta_traspasos()
                         FrmListadoTraspasos.consulta_Traspasos()
                     Else
+                        Conexión2.Close()
                         MsgBox("No es posible eliminar este registro por que el documento tiene movimientos, favor de verificar")
                     End If
                 End If
@@ -228,6 +230,7 @@ Partial Public Class FrmTraspasosPT
                         Conexion4.Open()
                         Dim comando3 As SqlCommand = New SqlCommand("SELECT count(*) FROM TraspasosSobrantesPT", Conexion4)
                         Dim count3 As Integer = comando3.ExecuteScalar()
+                        Conexion4.Close()
 
                         Dim Conexion5 As SqlConnection = New SqlConnection
                         Conexion5.ConnectionString = conection
@@ -256,6 +259,7 @@ Partial Public Class FrmTraspasosPT
                         consulta_traspasos()
                         FrmListadoTraspasos.consulta_Traspasos()
                     Else
+                        Conexión2.Close()
                         MsgBox("No es posible eliminar este registro por que el documento tiene movimientos, favor de verificar")
                     End If
                 End If
@@ -293,6 +297,7 @@ Partial Public Class FrmTraspasosPT
                         Conexion4.Open()
                         Dim comando3 As SqlCommand = New SqlCommand("SELECT count(*) FROM TraspasosReproceso2PT", Conexion4)
                         Dim count3 As Integer = comando3.ExecuteScalar()
+                        Conexion4.Close()
                         Dim Conexion5 As SqlConnection = New SqlConnection
                         Conexion5.ConnectionString = conection
                         Conexion5.Open()
@@ -321,6 +326,7 @@ Partial Public Class FrmTraspasosPT
                         consulta_traspasos()
                         FrmListadoTraspasos.consulta_Traspasos()
                     Else
+                        Conexión2.Close()
                         MsgBox("No es posible eliminar este registro por que el documento tiene movimientos, favor de verificar")
                     End If
 
