@@ -245,14 +245,17 @@ Partial Public Class FrmTraspasosPT
     ''' </summary>
     Private Sub TxtPzasDes_TextChanged(sender As System.Object, e As System.EventArgs) Handles TxtPzasDes.TextChanged
         Dim Conver As Decimal = 0
+        Dim piezas As Decimal = 0
         Dim ResulConver As String = LblPresentacion.Text
 
         ' Nothing is computed until a product is loaded.
         If TxtProducto.Text <> "" Then
             If TxtPzasDes.Text = "" Then
-                ' Setting the text fires this handler again, and that call computes with 0. Text
-                ' that is not a number makes CDec or CInt throw.
+                ' Setting the text fires this handler again, and that call computes with 0.
                 TxtPzasDes.Text = "0"
+            End If
+            If Not Decimal.TryParse(TxtPzasDes.Text, piezas) Then
+                Exit Sub
             End If
             If ResulConver.Contains("LIBRAS") Then
                 ' For example, a label starting "10" with LIBRAS and 3 pieces gives 30 lbs.
