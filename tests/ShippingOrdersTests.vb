@@ -106,6 +106,25 @@ Public Class ShippingOrdersTests
     End Sub
 
     <Fact>
+    Public Sub SalidaPT_PiezasAMedioEscribirNoTruenanYLuegoCalculan()
+        Ui.Watch()
+        Dim s = NuevaSalidaDesecho()
+        Try
+            EligeStock(s, 0, "LP" & Unico(), 20, 5)
+            Assert.Equal("50", s.TxtLbsDes.Text)
+            ' A lone sign or a letter typed on the way: the pounds stay as they were.
+            s.TxtPzasDes.Text = "-"
+            s.TxtPzasDes.Text = "3a"
+            Assert.Equal("50", s.TxtLbsDes.Text)
+            s.TxtPzasDes.Text = "3"
+            Assert.Equal("30", s.TxtLbsDes.Text)
+        Finally
+            s.Close()
+            F.FrmListadoSalidaPT.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ListadoSalidaPT_ReabreCadaLineaConSuExistencia()
         Ui.Watch()
         Dim lote = "LR" & Unico()
