@@ -49,7 +49,7 @@ Public Class FrmCapturaEntrada
     End Sub
 
     Private Sub FrmCapturaEntrada_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        FechaEntrada.Text = Date.Now.ToString("dd/MM/yyyy")
+        FechaEntrada.Value = Date.Today
         consulta_Entradas()
         BusquedaProducto = "CAPTURAENTRADA"
     End Sub
