@@ -58,7 +58,7 @@ Public Class FrmCapturaSalida
 
     Private Sub FrmCapturaSalida_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' This date text is parsed back with the current culture in BtnGuardar and BtnAgregar.
-        FechaSalida.Text = Date.Now.ToString("dd/MM/yyyy")
+        FechaSalida.Value = Date.Today
 
         consulta_Salidas()
         BusquedaProducto = "CAPTURASALIDA"
