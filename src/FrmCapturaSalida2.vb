@@ -16,7 +16,7 @@ Public Class FrmCapturaSalida2
         Datos_CapturaSalida.Columns.Add("DESECHO", "DESECHO")
         Datos_CapturaSalida.Columns(0).Width = 280
         ' The next folio; when an exit is opened from the list, the list writes its own after this Load.
-        FechaSalida.Text = Date.Now.ToString("dd/MM/yyyy")
+        FechaSalida.Value = Date.Today
         Dim conn As New SqlConnection(conection)
         conn.Open()
         Dim command As New SqlCommand("SELECT ISNULL(MAX(Folio), 0) + 1 FROM Salidas_DOS", conn)
