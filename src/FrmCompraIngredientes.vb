@@ -18,7 +18,7 @@ Public Class FrmCompraIngredientes
         Datos_CapturaEntrada.Columns(0).Width = 250
         Datos_CapturaEntrada.Columns(5).Visible = False
         ' The next folio and this week; an entry opened from the list gets its own after Show.
-        FechaEntrada.Text = Date.Now.ToString("dd/MM/yyyy")
+        FechaEntrada.Value = Date.Today
         TxtSemana.Text = DatePart(DateInterval.WeekOfYear, Today, FirstDayOfWeek.Monday)
         Dim conn As New SqlConnection(conection)
         conn.Open()
