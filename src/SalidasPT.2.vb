@@ -134,7 +134,9 @@ Partial Public Class SalidasPT
                     ConexionEncabselecReferencia = New SqlConnection()
                     ConexionEncabselecReferencia.ConnectionString = conection
                     ConexionEncabselecReferencia.Open()
-                    Dim commReferenciaDesechos As New SqlCommand("SELECT max(Id_SalidaPTDesecho) FROM SalidaPTDesecho", ConexionEncabselecReferencia)
+                    Dim commReferenciaDesechos As New SqlCommand("SELECT max(Id_SalidaPTDesecho) FROM SalidaPTDesecho where Folio = @Folio and TipoSalida = @TipoSalida", ConexionEncabselecReferencia)
+                    commReferenciaDesechos.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                    commReferenciaDesechos.Parameters.AddWithValue("@TipoSalida", TxtConcepto.Text)
                     Dim readerdesechos As SqlDataReader = commReferenciaDesechos.ExecuteReader()
                     While readerdesechos.Read()
                         referenciaInteger = readerdesechos(0)
@@ -177,7 +179,9 @@ Partial Public Class SalidasPT
                     ConexionEncavSelectReferencia.ConnectionString = conection
                     ConexionEncavSelectReferencia.Open()
 
-                    Dim commReferenciaReproceso As New SqlCommand("SELECT max(Id_SalidaPTReproceso) FROM SalidaPTReproceso", ConexionEncavSelectReferencia)
+                    Dim commReferenciaReproceso As New SqlCommand("SELECT max(Id_SalidaPTReproceso) FROM SalidaPTReproceso where Folio = @Folio and TipoSalida = @TipoSalida", ConexionEncavSelectReferencia)
+                    commReferenciaReproceso.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                    commReferenciaReproceso.Parameters.AddWithValue("@TipoSalida", TxtConcepto.Text)
                     Dim readerreproceso As SqlDataReader = commReferenciaReproceso.ExecuteReader()
 
                     While readerreproceso.Read()
@@ -223,7 +227,9 @@ Partial Public Class SalidasPT
 
                     CoexionPulpa.Open()
 
-                    Dim commPulpa As New SqlCommand("SELECT max(Id_SalidaPTPulpa) FROM SalidaPTPulpa", CoexionPulpa)
+                    Dim commPulpa As New SqlCommand("SELECT max(Id_SalidaPTPulpa) FROM SalidaPTPulpa where Folio = @Folio and TipoSalida = @TipoSalida", CoexionPulpa)
+                    commPulpa.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                    commPulpa.Parameters.AddWithValue("@TipoSalida", TxtConcepto.Text)
                     Dim readerPulpa As SqlDataReader = commPulpa.ExecuteReader()
 
                     While readerPulpa.Read()
