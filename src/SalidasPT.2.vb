@@ -349,11 +349,12 @@ Partial Public Class SalidasPT
                         ConexionDetalleReprocesoInsert.ConnectionString = conection
                         ConexionDetalleReprocesoInsert.Open()
 
-                        Dim commDetalleReprocesoI As New SqlCommand("INSERT INTO Detalle_SalidaPTReproceso(Id_SalidaPTReproceso, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasReproceso) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, " & CDec(TxtLbsDes.Text) & ", " & folio & ")", ConexionDetalleReprocesoInsert)
+                        Dim commDetalleReprocesoI As New SqlCommand("INSERT INTO Detalle_SalidaPTReproceso(Id_SalidaPTReproceso, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasReproceso) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, @Libras, " & folio & ")", ConexionDetalleReprocesoInsert)
                         commDetalleReprocesoI.Parameters.AddWithValue("@Producto", codigopresentacion)
                         commDetalleReprocesoI.Parameters.AddWithValue("@Presentacion", LblPresentacion.Text)
                         commDetalleReprocesoI.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commDetalleReprocesoI.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
+                        commDetalleReprocesoI.Parameters.AddWithValue("@Libras", CDec(TxtLbsDes.Text))
                         commDetalleReprocesoI.ExecuteNonQuery()
                         ConexionDetalleReprocesoInsert.Close()
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
@@ -366,7 +367,8 @@ Partial Public Class SalidasPT
 
                         ' In Reproceso the remaining pieces go into Piezas_Faltantes, not a column
                         ' named Restantes.
-                        Dim commUpdateReproceso As New SqlCommand("UPDATE Reproceso SET LibrasRestantes = " & libarasRestantes & ", Piezas_Faltantes = " & piezasRestantesDesechos & "  where Id_Reproceso = " & folio & "", ConnexionReproceso)
+                        Dim commUpdateReproceso As New SqlCommand("UPDATE Reproceso SET LibrasRestantes = @LibrasRestantes, Piezas_Faltantes = " & piezasRestantesDesechos & "  where Id_Reproceso = " & folio & "", ConnexionReproceso)
+                        commUpdateReproceso.Parameters.AddWithValue("@LibrasRestantes", libarasRestantes)
                         commUpdateReproceso.ExecuteNonQuery()
 
                         ConnexionReproceso.Close()
@@ -389,11 +391,12 @@ Partial Public Class SalidasPT
                         ConexionDetalleSobrantesInsert.ConnectionString = conection
                         ConexionDetalleSobrantesInsert.Open()
 
-                        Dim commDetalleSobrantesI As New SqlCommand("INSERT INTO Detalle_SalidaPT(Id_SalidaPT, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasSobrantes) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, " & CDec(TxtLbsDes.Text) & ", " & folio & ")", ConexionDetalleSobrantesInsert)
+                        Dim commDetalleSobrantesI As New SqlCommand("INSERT INTO Detalle_SalidaPT(Id_SalidaPT, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasSobrantes) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, @Libras, " & folio & ")", ConexionDetalleSobrantesInsert)
                         commDetalleSobrantesI.Parameters.AddWithValue("@Producto", codigopresentacion)
                         commDetalleSobrantesI.Parameters.AddWithValue("@Presentacion", LblPresentacion.Text)
                         commDetalleSobrantesI.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commDetalleSobrantesI.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
+                        commDetalleSobrantesI.Parameters.AddWithValue("@Libras", CDec(TxtLbsDes.Text))
                         commDetalleSobrantesI.ExecuteNonQuery()
                         ConexionDetalleSobrantesInsert.Close()
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
@@ -405,7 +408,8 @@ Partial Public Class SalidasPT
 
                         ' In Piezas_Sobrantes, Libras_Sobrantes and Piezas_Sobrantes hold what is
                         ' left after this exit, not what was taken.
-                        comm_detalleSobrantes = New SqlCommand("UPDATE Piezas_Sobrantes SET Libras_Sobrantes = " & libarasRestantes & ", Piezas_Sobrantes = " & piezasRestantesDesechos & " where Id_PiezasSobrantes = " & folio & "", ConexionSobrantes)
+                        comm_detalleSobrantes = New SqlCommand("UPDATE Piezas_Sobrantes SET Libras_Sobrantes = @LibrasRestantes, Piezas_Sobrantes = " & piezasRestantesDesechos & " where Id_PiezasSobrantes = " & folio & "", ConexionSobrantes)
+                        comm_detalleSobrantes.Parameters.AddWithValue("@LibrasRestantes", libarasRestantes)
                         comm_detalleSobrantes.ExecuteNonQuery()
                         ConexionSobrantes.Close()
                     End If
@@ -429,11 +433,12 @@ Partial Public Class SalidasPT
                         CoexionDV.ConnectionString = conection
                         CoexionDV.Open()
 
-                        Dim commDV As New SqlCommand("INSERT INTO Detalle_SalidaPTPulpa(Id_SalidaPTPulpa, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PulpaReproceso) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, " & CDec(TxtLbsDes.Text) & ", " & folio & ")", CoexionDV)
+                        Dim commDV As New SqlCommand("INSERT INTO Detalle_SalidaPTPulpa(Id_SalidaPTPulpa, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PulpaReproceso) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, @Libras, " & folio & ")", CoexionDV)
                         commDV.Parameters.AddWithValue("@Producto", codigopresentacion)
                         commDV.Parameters.AddWithValue("@Presentacion", LblPresentacion.Text)
                         commDV.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commDV.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
+                        commDV.Parameters.AddWithValue("@Libras", CDec(TxtLbsDes.Text))
                         commDV.ExecuteNonQuery()
                         CoexionDV.Close()
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
@@ -445,7 +450,8 @@ Partial Public Class SalidasPT
 
                         ' Reproceso_Pulpa is keyed by Id_PulpaReproceso, the same value stored in
                         ' the detail row's Id_PulpaReproceso.
-                        comm_detallePulpa = New SqlCommand("UPDATE Reproceso_Pulpa SET Libras_Restantes = " & libarasRestantes & ", Piezas_Restantes = " & piezasRestantesDesechos & " where Id_PulpaReproceso = " & folio & "", ConexionPulpaUpdate)
+                        comm_detallePulpa = New SqlCommand("UPDATE Reproceso_Pulpa SET Libras_Restantes = @LibrasRestantes, Piezas_Restantes = " & piezasRestantesDesechos & " where Id_PulpaReproceso = " & folio & "", ConexionPulpaUpdate)
+                        comm_detallePulpa.Parameters.AddWithValue("@LibrasRestantes", libarasRestantes)
                         comm_detallePulpa.ExecuteNonQuery()
                         ConexionPulpaUpdate.Close()
                     End If
