@@ -347,7 +347,7 @@ Partial Public Class SalidasPT
             Dim Cx As New SqlConnection
             Cx.ConnectionString = conection
             Cx.Open()
-            ' This is a date-only lookup, run over the
+            ' This is the same lookup by date and exit as in the waste layout, run over the
             ' leftover-pieces tables. isnull turns a missing Organico into 0.
             Dim Cm As New SqlCommand("select top 1 isnull(Organico,'0') as 'organico'   " & _
                                     "from Detalle_SalidaPT DS " & _
@@ -366,8 +366,9 @@ Partial Public Class SalidasPT
                                    "left join Reciba R " & _
                                    "on r.Lote_REC = la.LoteUsado " & _
                                    "where " & _
-                                   " S.Fecha=@Fecha", Cx)
+                                   " S.Fecha=@Fecha and S.Id_SalidaPT = @Id", Cx)
             Cm.Parameters.AddWithValue("@Fecha", Format(Fecha, "yyyy-MM-dd"))
+            Cm.Parameters.AddWithValue("@Id", referenciaInteger)
             Dim dr As SqlDataReader
             dr = Cm.ExecuteReader
             While dr.Read
@@ -580,8 +581,9 @@ Partial Public Class SalidasPT
                                          " on La.id_DetallePresentacionProduccion = DPP2.Id_DetallePresentacionProduccion" & _
                                          " left join Reciba R" & _
                                          " on r.Lote_REC = la.LoteUsado" & _
-                                         " where  S.Fecha=@Fecha", Cx)
+                                         " where  S.Fecha=@Fecha and S.Id_SalidaPTReproceso = @Id", Cx)
             Cm.Parameters.AddWithValue("@Fecha", Format(Fecha, "yyyy-MM-dd"))
+            Cm.Parameters.AddWithValue("@Id", referenciaInteger)
             Dim dr As SqlDataReader
             dr = Cm.ExecuteReader
             While dr.Read
@@ -814,8 +816,9 @@ Partial Public Class SalidasPT
                         " on RP.Id_Produccion=P.Folio_Produccion" & _
                         " inner join Reciba as R" & _
                         " on P.Id_Reciba=R.Id_Reciba" & _
-                        " where SPTP.Fecha= @Fecha", Cx)
+                        " where SPTP.Fecha= @Fecha and SPTP.Id_SalidaPTPulpa = @Id", Cx)
             Cm.Parameters.AddWithValue("@Fecha", Format(Fecha, "yyyy-MM-dd"))
+            Cm.Parameters.AddWithValue("@Id", referenciaInteger)
 
             Dim dr As SqlDataReader
             dr = Cm.ExecuteReader
