@@ -480,7 +480,7 @@ Public Class FrmSalidaPorDesecho
         Dim TotalKG As Decimal = 0
         Dim Hecho As String = ""
 
-        If TxtFolio.Text <> "" And TxtFolio.Text <> 0 And CmbTSalida.Text <> "" Then  ' VALIDAR SI EXISTEN DATOS DE ENCABEZADO
+        If TxtFolio.Text <> "" AndAlso TxtFolio.Text <> 0 AndAlso CmbTSalida.Text <> "" Then  ' VALIDAR SI EXISTEN DATOS DE ENCABEZADO
 
             Dim fechasalida As Date = FechaLotificacion.Text
             Dim cn As New SqlClient.SqlConnection 'VALIDAR FOLIO PARA INSERTAR
