@@ -105,6 +105,60 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ' An emptied folio box asks for the missing data; more pieces than the stock holds are refused
+    ' even when their pounds fit.
+    <Fact>
+    Public Sub SalidaPT_FolioVacioYPiezasDeMasMuestranSuMensaje()
+        Ui.Watch()
+        Dim lote = "LP" & Unico()
+        Dim id = StockDesecho(lote, 3)
+        Dim s = NuevaSalidaDesecho()
+        Try
+            Dim folio = s.TxtFolio.Text
+            s.TxtFolio.Text = ""
+            s.BtnGuardar.PerformClick()
+            Assert.Equal(" Falta Informacion, favor de verificar", Ui.Messages.Last())
+
+            s.TxtFolio.Text = folio
+            s.BtnGuardar.PerformClick()
+            EligeStock(s, id, lote, 3, 5)
+            s.TxtLbsDes.Text = "20"
+            s.BtnAgregar.PerformClick()
+            Assert.Equal("La cantidad que intentas eliminar es mayor a la existencia, favor de verificar", Ui.Messages.Last())
+            Assert.Equal(3, CInt(Ui.Scalar("SELECT Piezas_Restantes FROM Piezas_Desecho where Id_Desecho = @p0", id)))
+        Finally
+            s.Close()
+            F.FrmListadoSalidaPT.Close()
+        End Try
+    End Sub
+
+    ' A folio that already exists saves no header, and leaves no way to add lines to the exit saved before.
+    <Fact>
+    Public Sub SalidaPT_FolioRepetidoNoAgregaLineasALaSalidaAnterior()
+        Ui.Watch()
+        Dim lote = "LF" & Unico()
+        Dim id = StockDesecho(lote, 10)
+        Dim s = NuevaSalidaDesecho()
+        Try
+            Dim folio = s.TxtFolio.Text
+            s.BtnGuardar.PerformClick()
+            Dim anterior = GalbeRen.Modulo.referenciaInteger
+            s.BtnNuevo.PerformClick()
+            s.TxtFolio.Text = folio
+            s.CmbDestino.Text = "OTROS"
+            s.BtnGuardar.PerformClick()
+            Assert.Equal("No Folio ya existe, favor de verificar", Ui.Messages.Last())
+
+            EligeStock(s, id, lote, 10, 2)
+            s.BtnAgregar.PerformClick()
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_SalidaPTDesecho where Id_SalidaPTDesecho = @p0", anterior)))
+            Assert.Equal(10, CInt(Ui.Scalar("SELECT Piezas_Restantes FROM Piezas_Desecho where Id_Desecho = @p0", id)))
+        Finally
+            s.Close()
+            F.FrmListadoSalidaPT.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SalidaPT_PiezasAMedioEscribirNoTruenanYLuegoCalculan()
         Ui.Watch()
