@@ -42,11 +42,11 @@ Public Class ShippingOrdersTests
         s.TxtPzasDes.Text = sacar
     End Sub
 
-    Private Shared Function NuevaSalidaDesecho() As GalbeRen.SalidasPT
-        GalbeRen.Modulo.BusquedaProducto = "SALIDA DESECHOPT"
+    Private Shared Function NuevaSalidaDesecho(Optional concepto As String = "SALIDA DESECHOPT") As GalbeRen.SalidasPT
+        GalbeRen.Modulo.BusquedaProducto = concepto
         F.FrmListadoSalidaPT.Show()
         Dim s = F.SalidasPT
-        s.TxtConcepto.Text = "SALIDA DESECHOPT"
+        s.TxtConcepto.Text = concepto
         s.Show()
         s.TxtFolio.Text = Unico()
         s.CmbDestino.Text = "LABORATORIO"
@@ -216,6 +216,67 @@ Public Class ShippingOrdersTests
             Ui.OnDialog = Nothing
             F.SalidasPT.Close()
             lista.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Prints the exit on screen and returns the sheet the Excel stand-in wrote for it.</summary>
+    Private Shared Function ImprimeSalida(s As GalbeRen.SalidasPT, hoja As String) As String
+        Ui.Pump(0)
+        s.BtnImprimir.PerformClick()
+        Ui.Pump()
+        Return Ui.ExcelSheet(hoja)
+    End Function
+
+    ' A waste exit of organic fruit, printed on a day that has a conventional exit before it: its
+    ' sheet carries its folio and its own type.
+    <Fact>
+    Public Sub SalidaPT_ImprimeDesechoConSuFolioYSuTipo()
+        Ui.Watch()
+        Dim u = Unico()
+        Dim convencional = StockDesecho("LC" & u, 5)
+        ' Stock packed from a mixer batch whose avocado lot came from an organic reception.
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion(Id_DetallePresentacionProduccion, Id_Produccion, Id_Formula, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, @p0, @p0, 'B1', 500, '2026-01-01')", u)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesPiezas(Id_PresentacionProduccion, PiezasEnviadas, Presentacion, Fecha) VALUES (@p0, 5, '10 LIBRAS', '2026-01-01')", u)
+        Ui.Exec("INSERT INTO LotesAguacateMezcladora(id_DetallePresentacionProduccion, Id_Bin, LoteUsado, Libras) VALUES (@p0, @p0, @p1, 500)", u, "LA" & u)
+        Ui.Exec("INSERT INTO Reciba(Id_Proveedor_REC, Lote_REC, Fecha_Reciba_REC, Organico) VALUES (0, @p0, '2026-01-01', 1)", "LA" & u)
+        Ui.Exec("INSERT INTO Envazado_Lotes(Id_PresentacionProduccion) VALUES (@p0)", u)
+        Dim organico = StockDesecho("LO" & u, 5)
+        Ui.Exec("UPDATE Piezas_Desecho SET Id_Envasado = (SELECT MAX(Id_Envasado) FROM Envazado_Lotes where Id_PresentacionProduccion = @p0) where Id_Desecho = @p1", u, organico)
+        Dim s = NuevaSalidaDesecho()
+        Try
+            s.BtnGuardar.PerformClick()
+            EligeStock(s, convencional, "LC" & u, 5, 1) : s.BtnAgregar.PerformClick()
+            s.BtnNuevo.PerformClick()
+            s.CmbDestino.Text = "OTROS"
+            s.BtnGuardar.PerformClick()
+            EligeStock(s, organico, "LO" & u, 5, 2) : s.BtnAgregar.PerformClick()
+            Dim hoja = ImprimeSalida(s, "SALIDA DE DESECHO")
+            Assert.Equal(CInt(s.TxtFolio.Text), CInt(Celdas(hoja, "FOLIO:")(13)))
+            ' The type goes in G of the row above the column headers (its label is lost in the merge).
+            Dim filas = hoja.Split(CChar(vbLf)).Select(Function(l) l.TrimEnd(CChar(vbCr)).Split(CChar(vbTab))).ToList()
+            Assert.Equal("Organico", filas(filas.FindIndex(Function(c) c.Contains("Fecha de Salida")) - 1)(6))
+        Finally
+            s.Close()
+            F.FrmListadoSalidaPT.Close()
+        End Try
+    End Sub
+
+    ' Leftover pieces put aside at palletizing, with no packing record to trace them to a reception.
+    <Fact>
+    Public Sub SalidaPT_ImprimeSobrantesSinRecepcionRastreable()
+        Ui.Watch()
+        Dim lote = "LS" & Unico()
+        Ui.Exec("INSERT INTO Piezas_Sobrantes(Codigo_Presentacion, Lote, Presentacion, Piezas, Libras, Piezas_Sobrantes, Libras_Sobrantes) VALUES ('F-PRUEBA', @p0, '10 LIBRAS', 6, 60, 6, 60)", lote)
+        Dim id = CInt(Ui.Scalar("SELECT MAX(Id_PiezasSobrantes) FROM Piezas_Sobrantes where Lote = @p0", lote))
+        Dim s = NuevaSalidaDesecho("SALIDA PIEZAS SOBRANTES")
+        Try
+            s.BtnGuardar.PerformClick()
+            EligeStock(s, id, lote, 6, 4) : s.BtnAgregar.PerformClick()
+            Dim fila = Celdas(ImprimeSalida(s, "SALIDA DE PIEZAS SOBRANTES"), lote)
+            Assert.Equal({"F-PRUEBA", "4", "40"}, {fila(0), fila(8), fila(9)})
+        Finally
+            s.Close()
+            F.FrmListadoSalidaPT.Close()
         End Try
     End Sub
 
