@@ -485,14 +485,14 @@ Partial Public Class Visitas_Actuales
                     dr_conf.Close()
                 End If
                 ' Only the HH:mm part of each time column is shown; the FECHA column does not go
-                ' into the grid.
-                dhori = dr1(3).ToString()
+                ' into the grid. A NULL time is shown as 00:00.
+                dhori = If(IsDBNull(dr1(3)), Date.MinValue, CDate(dr1(3).ToString()))
                 hent = Format(dhori, "HH:mm")
-                dhfil = dr1(4).ToString()
+                dhfil = If(IsDBNull(dr1(4)), Date.MinValue, CDate(dr1(4).ToString()))
                 hsal = Format(dhfil, "HH:mm")
-                dhec = dr1(5).ToString()
+                dhec = If(IsDBNull(dr1(5)), Date.MinValue, CDate(dr1(5).ToString()))
                 hentc = Format(dhec, "HH:mm")
-                dhsc = dr1(6).ToString()
+                dhsc = If(IsDBNull(dr1(6)), Date.MinValue, CDate(dr1(6).ToString()))
                 hsalc = Format(dhsc, "HH:mm")
                 ' dr1(0) goes to the hidden CLAVE column.
                 Datos_Reporte.Rows.Add(dr1(0), trabn, dtrabn, hent, hsal, hentc, hsalc)
