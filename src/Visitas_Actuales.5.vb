@@ -436,14 +436,14 @@ Partial Public Class Visitas_Actuales
 
                     Dim vFechAcce As Date = reader01(2)
                     Dim vFechaAccesTexto As String = Format(vFechAcce, "yyyy/MM/dd")
-                    Dim vEntrada1 As Date = reader01(3).ToString()
+                    Dim vEntrada1 As Date = If(IsDBNull(reader01(3)), Date.MinValue, CDate(reader01(3).ToString()))
                     Dim vEntrada1Txto As String = Format(vEntrada1, "HH:mm")
-                    Dim vSalida1 As Date = reader01(4).ToString()
+                    Dim vSalida1 As Date = If(IsDBNull(reader01(4)), Date.MinValue, CDate(reader01(4).ToString()))
                     Dim vSalida1Txto As String = Format(vSalida1, "HH:mm")
 
-                    Dim vEntrada2 As Date = reader01(5).ToString()
+                    Dim vEntrada2 As Date = If(IsDBNull(reader01(5)), Date.MinValue, CDate(reader01(5).ToString()))
                     Dim vEntrada2Txto As String = Format(vEntrada2, "HH:mm")
-                    Dim vSalida2 As Date = reader01(6).ToString()
+                    Dim vSalida2 As Date = If(IsDBNull(reader01(6)), Date.MinValue, CDate(reader01(6).ToString()))
                     Dim vSalida2Txto As String = Format(vSalida2, "HH:mm")
 
                     Dim VHT1 As Decimal
@@ -453,11 +453,11 @@ Partial Public Class Visitas_Actuales
                     VHT1 = DateDiff(DateInterval.Minute, vEntrada1, vSalida1) / 60
                     VHT2 = DateDiff(DateInterval.Minute, vEntrada2, vSalida2) / 60
 
-                    If VHT1 < 0 Then
+                    If VHT1 < 0 OrElse IsDBNull(reader01(3)) OrElse IsDBNull(reader01(4)) Then
                         VHT1 = 0
                     End If
 
-                    If VHT2 < 0 Then
+                    If VHT2 < 0 OrElse IsDBNull(reader01(5)) OrElse IsDBNull(reader01(6)) Then
                         VHT2 = 0
                     End If
 
@@ -652,14 +652,14 @@ Partial Public Class Visitas_Actuales
 
                     Dim vFechAcce As Date = reader01(2)
                     Dim vFechaAccesTexto As String = Format(vFechAcce, "yyyy/MM/dd")
-                    Dim vEntrada1 As Date = reader01(3).ToString()
+                    Dim vEntrada1 As Date = If(IsDBNull(reader01(3)), Date.MinValue, CDate(reader01(3).ToString()))
                     Dim vEntrada1Txto As String = Format(vEntrada1, "HH:mm")
-                    Dim vSalida1 As Date = reader01(4).ToString()
+                    Dim vSalida1 As Date = If(IsDBNull(reader01(4)), Date.MinValue, CDate(reader01(4).ToString()))
                     Dim vSalida1Txto As String = Format(vSalida1, "HH:mm")
 
-                    Dim vEntrada2 As Date = reader01(5).ToString()
+                    Dim vEntrada2 As Date = If(IsDBNull(reader01(5)), Date.MinValue, CDate(reader01(5).ToString()))
                     Dim vEntrada2Txto As String = Format(vEntrada2, "HH:mm")
-                    Dim vSalida2 As Date = reader01(6).ToString()
+                    Dim vSalida2 As Date = If(IsDBNull(reader01(6)), Date.MinValue, CDate(reader01(6).ToString()))
                     Dim vSalida2Txto As String = Format(vSalida2, "HH:mm")
 
                     Dim VHT1 As Decimal
@@ -671,11 +671,11 @@ Partial Public Class Visitas_Actuales
                     VHT1 = DateDiff(DateInterval.Minute, vEntrada1, vSalida1) / 60
                     VHT2 = DateDiff(DateInterval.Minute, vEntrada2, vSalida2) / 60
 
-                    If VHT1 < 0 Then
+                    If VHT1 < 0 OrElse IsDBNull(reader01(3)) OrElse IsDBNull(reader01(4)) Then
                         VHT1 = 0
                     End If
 
-                    If VHT2 < 0 Then
+                    If VHT2 < 0 OrElse IsDBNull(reader01(5)) OrElse IsDBNull(reader01(6)) Then
                         VHT2 = 0
                     End If
 
@@ -887,14 +887,14 @@ Partial Public Class Visitas_Actuales
                     ' Indices 2 to 6 are the Vig_AccesoTrabajador date and time columns.
                     Dim vFechAcce As Date = reader01(2)
                     Dim vFechaAccesTexto As String = Format(vFechAcce, "yyyy/MM/dd")
-                    Dim vEntrada1 As Date = reader01(3).ToString()
+                    Dim vEntrada1 As Date = If(IsDBNull(reader01(3)), Date.MinValue, CDate(reader01(3).ToString()))
                     Dim vEntrada1Txto As String = Format(vEntrada1, "HH:mm")
-                    Dim vSalida1 As Date = reader01(4).ToString()
+                    Dim vSalida1 As Date = If(IsDBNull(reader01(4)), Date.MinValue, CDate(reader01(4).ToString()))
                     Dim vSalida1Txto As String = Format(vSalida1, "HH:mm")
 
-                    Dim vEntrada2 As Date = reader01(5).ToString()
+                    Dim vEntrada2 As Date = If(IsDBNull(reader01(5)), Date.MinValue, CDate(reader01(5).ToString()))
                     Dim vEntrada2Txto As String = Format(vEntrada2, "HH:mm")
-                    Dim vSalida2 As Date = reader01(6).ToString()
+                    Dim vSalida2 As Date = If(IsDBNull(reader01(6)), Date.MinValue, CDate(reader01(6).ToString()))
                     Dim vSalida2Txto As String = Format(vSalida2, "HH:mm")
 
                     Dim VHT1 As Decimal
@@ -904,11 +904,11 @@ Partial Public Class Visitas_Actuales
                     VHT1 = DateDiff(DateInterval.Minute, vEntrada1, vSalida1) / 60
                     VHT2 = DateDiff(DateInterval.Minute, vEntrada2, vSalida2) / 60
 
-                    If VHT1 < 0 Then
+                    If VHT1 < 0 OrElse IsDBNull(reader01(3)) OrElse IsDBNull(reader01(4)) Then
                         VHT1 = 0
                     End If
 
-                    If VHT2 < 0 Then
+                    If VHT2 < 0 OrElse IsDBNull(reader01(5)) OrElse IsDBNull(reader01(6)) Then
                         VHT2 = 0
                     End If
 
