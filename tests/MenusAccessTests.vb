@@ -236,6 +236,65 @@ Public Class MenusAccessTests
         End Try
     End Sub
 
+    ''' <summary>The exported ACCESO sheet, one array of cells a line.</summary>
+    Private Shared Function HojaAcceso() As String()()
+        Return Ui.ExcelSheet("ACCESO").Split({vbLf}, StringSplitOptions.None).Select(Function(l) l.Split(vbTab)).ToArray()
+    End Function
+
+    ' The week's report totals only the days worked, and lists an access row whose worker is not
+    ' in the catalog under no name, with its own total.
+    <Fact>
+    Public Sub Acceso_ReporteSemanalTotalizaSoloLosDiasAsistidosDeCadaTrabajador()
+        Ui.Watch()
+        Dim n = "SEM " & Unico()
+        Dim id = NuevoTrabajador(n, "%S" & Unico())
+        Ui.Exec("INSERT INTO Vig_AccesoTrabajador (Id_Trabajador, Fecha, Entrada, Salida, Entrada_D, Salida_D, Status, Entrada3, Salida3) VALUES (@p0, @p1, '07:00', '15:00', '00:00', '00:00', 0, '00:00', '00:00')", id, Today)
+        Ui.Exec("INSERT INTO Vig_AccesoTrabajador (Id_Trabajador, Fecha, Entrada, Salida, Entrada_D, Salida_D, Status, Entrada3, Salida3) VALUES (@p0, @p1, '06:17', '14:43', '00:00', '00:00', 1, '00:00', '00:00')", id + 500000, Today)
+        Dim v As New GalbeRen.Visitas_Actuales
+        v.Show()
+        Try
+            v.Btn3Rep.PerformClick()
+            v.OpReporte2.PerformClick()
+            v.BtnExpExcel.PerformClick()
+            Ui.Pump(300)
+            Dim filas = HojaAcceso()
+            Dim ausente = filas.First(Function(c) c(0) = n)
+            Assert.Equal({"AUSENTE", "0:0:00"}, {ausente(9), ausente(10)})
+            Dim sinCatalogo = filas.First(Function(c) c.Length > 4 AndAlso c(3) = "06:17" AndAlso c(4) = "14:43")
+            Assert.Equal({"", "", "8:26:00"}, {sinCatalogo(0), sinCatalogo(1), sinCatalogo(10)})
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
+    ' The department's report takes a second shift with no times stored as 0 hours.
+    <Fact>
+    Public Sub Acceso_ReportePorDepartamentoConSegundoTurnoSinHoras()
+        Ui.Watch()
+        Dim n = "DEP " & Unico()
+        Dim id = NuevoTrabajador(n, "%D" & Unico())
+        Ui.Exec("INSERT INTO Vig_AccesoTrabajador (Id_Trabajador, Fecha, Entrada, Salida, Status) VALUES (@p0, @p1, '07:00', '11:30', 1)", id, Today)
+        Ui.OnDialog = Sub(d)
+                          Dim c = DirectCast(d, GalbeRen.FrmConsultaDepartamento)
+                          Elige(c.Datos_Trabajadores, 1, "INOCUIDAD")
+                          GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.Datos_Trabajadores, {EventArgs.Empty})
+                      End Sub
+        Dim v = F.Visitas_Actuales
+        v.Show()
+        Try
+            v.Btn3Rep.PerformClick()
+            v.OpReporte1.PerformClick()
+            v.BtnConsDepartamento.PerformClick()
+            Assert.Equal("INOCUIDAD", v.TxtDepartamento.Text)
+            v.BtnExpExcel.PerformClick()
+            Ui.Pump(300)
+            Dim fila = HojaAcceso().First(Function(c) c(0) = n)
+            Assert.Equal({"07:00", "11:30", "00:00", "00:00", "4:30:00"}, {fila(3), fila(4), fila(5), fila(6), fila(9)})
+        Finally
+            v.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub VisitasFrecuentes_AceptarCreaLaVisitaDeHoyYNoNoInserta()
         Dim nombre = "VISITANTE " & Unico()
