@@ -519,6 +519,92 @@ Public Class PalletsTests
         Assert.True(frm2.IsDisposed OrElse Not frm2.Visible)
     End Sub
 
+    ''' <summary>Runs the reprocess report titled nombre (as FrmMenu2 titles it) for the production process
+    ''' on one day and returns the sheet hoja it writes.</summary>
+    Private Shared Function ReporteReproceso(nombre As String, dia As Date, hoja As String) As String
+        Dim frm As New FrmReporteReproceso()
+        frm.LblNombre.Text = nombre
+        Ui.Watch()
+        frm.Show()
+        Try
+            frm.DTHInicio.Value = dia
+            frm.DTHFin.Value = dia
+            frm.radioBtnProduccion.Checked = True
+            frm.BtnAceptar.PerformClick()
+            Ui.Pump()
+            Return Ui.ExcelSheet(hoja)
+        Finally
+            frm.Close()
+        End Try
+    End Function
+
+    ''' <summary>A production run of process tipo on dia, with one mixer presentation of formula; returns
+    ''' {its folio, the presentation's Id_DetallePresentacionProduccion}.</summary>
+    Private Shared Function Produccion(tipo As String, dia As Date, formula As String) As Integer()
+        Dim folio = CInt(Ui.Scalar("SELECT COALESCE(MAX(Folio_Produccion), 0) + 1000 FROM Produccion"))
+        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Lote_Aguacate, Estatus_Paletizado, Tipo_Proceso) VALUES (@p0, @p1, @p2, 'SIN PROCESAR', @p3)", folio, dia, "A" & folio, tipo)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Formula, No_Batch, Libras_Batch, ReprocesoUtilizadoLB, Fecha_Produccion) VALUES (@p0, 1, @p1, @p2, 1000, 50, @p3)", folio, formula, "B" & folio, dia)
+        Return {folio, CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE Id_Produccion = @p0", folio))}
+    End Function
+
+    ' Faults of the cold-storage reprocess report: a pulp reprocess (its id a production folio) took the
+    ' product name of the record before it, and pulp sent to the chambers from an I+D run was listed under
+    ' production.
+    <Fact>
+    Public Sub ReporteReproceso_Camaras_PulpaSinProductoAnteriorYSoloDelTipo()
+        Dim u = DateTime.Now.ToString("HHmmssfff")
+        Dim dia = New Date(2060, 1, 1).AddDays(CInt(u) Mod 3000)
+        Dim prod = Produccion("PRODUCCION", dia, "MEZCLA " & u)
+        Dim imd = Produccion("I+D", dia, "PRUEBA " & u)
+        For Each r In {New Object() {prod(1), "A" & u}, New Object() {prod(0), "B" & u}}
+            Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, Observaciones, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasDescargadas, LibrasRestantes, Fecha, Tipo_Reproceso, Piezas_Faltantes, No_Canasto) VALUES (@p0, @p1, '12 ONZAS', 30, 'RESELLADO', 'PRODUCCION', 40, 0, 'GUACAMOLE', 0, 30, @p2, 'REPROCESO ENV. A CAMARAS', 0, 1)", r(0), r(1), dia)
+        Next
+        For Each r In {New Object() {prod(0), "P" & u}, New Object() {imd(0), "Q" & u}}
+            Ui.Exec("INSERT INTO Reproceso_Pulpa (Libras, Piezas, Id_Produccion, Libras_Restantes, Piezas_Restantes, Origen, Id_producto, Producto, Fecha, Tipo_Reproceso, Motivo, Lote) VALUES (20, 2, @p0, 20, 2, 'PRODUCCION', 0, 'PULPA', @p1, 'PULPA ENV. A CAMARAS', 'RESELLADO', @p2)", r(0), dia, r(1))
+        Next
+        Dim lineas = ReporteReproceso("Reproceso enviado a camaras", dia, "REPROCESO ENV").Split({vbLf}, StringSplitOptions.None)
+        Assert.Contains(vbTab & vbTab & "MEZCLA " & u & vbTab, lineas.Single(Function(l) l.Contains("A" & u)))
+        Assert.DoesNotContain("MEZCLA " & u, lineas.Single(Function(l) l.Contains("B" & u)))
+        Assert.Single(lineas.Where(Function(l) l.Contains("P" & u)))
+        Assert.Empty(lineas.Where(Function(l) l.Contains("Q" & u)))
+    End Sub
+
+    ' Faults of the reprocess-2 addition form: its "En proceso" title and its C/O instruction were written
+    ' outside their merged boxes and lost; an added reprocess whose source is no mixer presentation (pulp,
+    ' a production folio) stopped the report; and a line whose source has no fruit data was marked organic.
+    <Fact>
+    Public Sub ReporteReproceso_Adicion2_TitulosOrigenDePulpaYSinTipoDeFruta()
+        Dim u = DateTime.Now.ToString("HHmmssfff")
+        Dim dia = New Date(2060, 1, 1).AddDays(CInt(u) Mod 3000)
+        Dim prod = Produccion("PRODUCCION", dia, "MEZCLA " & u)
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, Observaciones, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasDescargadas, LibrasRestantes, Fecha, Tipo_Reproceso, Piezas_Faltantes) VALUES (@p0, @p1, 'PULPA 100%', 10, 'RESELLADO', 'PRODUCCION', 5, 0, 'PULPA', 10, 0, @p2, 'REPROCESO 2', 0)", prod(0), "R" & u, dia)
+        Dim reproceso = CInt(Ui.Scalar("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "R" & u))
+        Ui.Exec("INSERT INTO Reproceso_Agregado (Id_Reproceso, Id_PresentacionProduccion, Libras, Piezas, OrigenReproceso) VALUES (@p0, @p1, 10, 5, 'PRODUCCION')", reproceso, prod(1))
+        Ui.Exec("INSERT INTO Detalle_TraspasosPTReproceso2 (Id_Traspaso, Formula, Presentacion, Lote, Piezas, Libras, Id_Reproceso2) VALUES (0, @p0, 'PULPA 100%', @p1, 3, 6, @p2)", "TERMINADO " & u, "R" & u, reproceso)
+        Dim detalle = CInt(Ui.Scalar("SELECT Id_DetalleTraspaso FROM Detalle_TraspasosPTReproceso2 WHERE Formula = @p0", "TERMINADO " & u))
+        Ui.Exec("INSERT INTO Reproceso_AgregadoReproceso2 (Id_Detalletraspaso, Id_FolioProduccion, Libras, Piezas, OrigenReproceso, No_Lote) VALUES (@p0, @p1, 6, 3, 'PRODUCCION', @p2)", detalle, prod(0), "B" & prod(0))
+        Dim hoja = ReporteReproceso("Adicion de Reproceso 2", dia, "ADICIÓN DE REPROCESO 2")
+        Assert.Contains("En proceso", hoja)
+        Assert.Contains("Marca con una X el tipo de producto procesado", hoja)
+        Dim lineas = hoja.Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.Contains("R" & u)).ToArray()
+        Assert.Equal(2, lineas.Length)
+        Assert.StartsWith(vbTab, lineas(0))
+        Assert.StartsWith("TERMINADO " & u, lineas(1))
+        Assert.DoesNotContain("X", lineas(1).Split(CChar(vbTab)).Skip(15))
+    End Sub
+
+    ' Fault: in the ingredients-used report an ingredient lot used in production with no entry recorded
+    ' stopped the report; it is listed with no initial stock.
+    <Fact>
+    Public Sub ReporteReproceso_Ingredientes_LoteSinEntradas()
+        Dim u = DateTime.Now.ToString("HHmmssfff")
+        Dim dia = New Date(2060, 1, 1).AddDays(CInt(u) Mod 3000)
+        Dim prod = Produccion("PRODUCCION", dia, "MEZCLA " & u)
+        Ui.Exec("INSERT INTO Detalle_LotificacionProductos (Id_Batch, Id_Producto, Id_Lote, Libras_descargadas, Producto, Id_Lotificacion) VALUES (@p0, 0, @p1, 30, @p2, @p3)", "B" & prod(0), "I" & u, "SAL " & u, prod(0))
+        Dim linea = ReporteReproceso("Reporte de Ingredientes Utilizados", dia, "REPORTE").Split({vbLf}, StringSplitOptions.None).Single(Function(l) l.Contains("I" & u)).Split(CChar(vbTab))
+        Assert.Equal({"", "0", "", "", "SAL " & u, "", "", "I" & u, "", "30", "", "-30"}, linea.Take(12))
+    End Sub
+
     ' Load selects the combos by position (the motive list from FrmMaterialReproceso) and
     ' registering a pallet is refused without a lot or without a pallet material.
     <Fact>
