@@ -593,6 +593,34 @@ Public Class PalletsTests
         Assert.DoesNotContain("X", lineas(1).Split(CChar(vbTab)).Skip(15))
     End Sub
 
+    ' Fault of the reprocess addition form: a presentation whose fruit type is not found took the C/O mark
+    ' of the presentation before it, in each of its three sources.
+    <Fact>
+    Public Sub ReporteReproceso_Adicion1_SinTipoDeFrutaNoTomaLaMarcaAnterior()
+        Dim u = DateTime.Now.ToString("HHmmssfff")
+        Dim dia = New Date(2060, 1, 1).AddDays(CInt(u) Mod 3000)
+        Ui.Exec("INSERT INTO Reciba (Id_Proveedor_REC, Lote_REC, Fecha_Reciba_REC, Organico) VALUES (0, @p0, @p1, 1)", "RC" & u, dia)
+        Dim reciba = CInt(Ui.Scalar("SELECT Id_Reciba FROM Reciba WHERE Lote_REC = @p0", "RC" & u))
+        Ui.Exec("INSERT INTO Detalle_CorridaLote (Folio_Corrida, Id_Lote, Lote) VALUES (@p0, @p1, @p2)", -reciba, reciba, "RC" & u)
+        ' an organic presentation (its run's lot), then two with no run behind them
+        Dim organica = Produccion("PRODUCCION", dia, "ORGANICA " & u)
+        Ui.Exec("UPDATE Produccion SET Id_Reciba = @p0 WHERE Folio_Produccion = @p1", -reciba, organica(0))
+        Ui.Exec("UPDATE Detalle_PresentacionesProduccion SET Tipo_Fruta_Mezcladoras = 1 WHERE Id_DetallePresentacionProduccion = @p0", organica(1))
+        Dim sobrantes = Produccion("PRODUCCION", dia, "SOBRANTES " & u)
+        Dim camaras = Produccion("PRODUCCION", dia, "CAMARAS " & u)
+        For Each p In {organica, camaras}
+            Ui.Exec("INSERT INTO Detalle_TraspasosPT (Id_Traspaso, Formula, Presentacion, Lote, Piezas, Libras, Id_Reproceso) VALUES (0, 'PT', '12 ONZAS', @p0, 4, 8, 0)", "L" & p(0))
+            Ui.Exec("INSERT INTO Reproceso_AgregadodeCamaras (Id_DetalleTraspaso, Id_PresentacionProduccion, Libras, Piezas) VALUES ((SELECT MAX(Id_DetalleTraspaso) FROM Detalle_TraspasosPT), @p0, 8, 4)", p(1))
+        Next
+        Ui.Exec("INSERT INTO Detalle_TraspasosSobrantesPT (Id_Traspaso, Formula, Presentacion, Lote, Piezas, Libras, Id_PiezasSobrantes) VALUES (0, 'PT', '12 ONZAS', @p0, 4, 8, 0)", "L" & sobrantes(0))
+        Ui.Exec("INSERT INTO Reproceso_AgregadoPzasSobrantes (Id_DetalleTraspaso, Id_PresentacionProduccion, Libras, Piezas) VALUES ((SELECT MAX(Id_DetalleTraspasoSobrantes) FROM Detalle_TraspasosSobrantesPT), @p0, 8, 4)", sobrantes(1))
+        Dim lineas = ReporteReproceso("Adicion de Reproceso", dia, "ADICIÓN DE REPROCESO 1").Split({vbLf}, StringSplitOptions.None)
+        Dim marcas = Function(p As Integer()) lineas.Single(Function(l) l.Contains("L" & p(0))).Split(CChar(vbTab)).Skip(14).Take(2).ToArray()
+        Assert.Equal({"", "X"}, marcas(organica))
+        Assert.Equal({"", ""}, marcas(sobrantes))
+        Assert.Equal({"", ""}, marcas(camaras))
+    End Sub
+
     ' Fault: in the ingredients-used report an ingredient lot used in production with no entry recorded
     ' stopped the report; it is listed with no initial stock.
     <Fact>
