@@ -140,7 +140,7 @@ Partial Public Class Visitas_Actuales
                             ' rounds to 20, giving "8:20:00". Minutes are not zero-padded, so 8 h
                             ' 5 min gives "8:5:00". "[h]:mm" lets totals above 24 hours show in
                             ' full instead of wrapping.
-                            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32(HORAS Mod 1 * 60) & ":00")
+                            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32((HORAS Mod 1) * 60) & ":00")
 
                         End If
 
@@ -211,7 +211,7 @@ Partial Public Class Visitas_Actuales
                             wkSheet.Cells(vrow2, 7) = vSalida2Txto
 
                             wkSheet.Cells(vrow2, 10).NumberFormat = "[h]:mm"
-                            wkSheet.Cells(vrow2, 10) = ("" & Math.Truncate(HORASF) & ":" & Convert.ToInt32(HORASF Mod 1 * 60) & ":00")
+                            wkSheet.Cells(vrow2, 10) = ("" & Math.Truncate(HORASF) & ":" & Convert.ToInt32((HORASF Mod 1) * 60) & ":00")
 
                             vrow2 = vrow2 + 1
                             vrow = vrow + 1
@@ -233,7 +233,7 @@ Partial Public Class Visitas_Actuales
             ' worker starts. With no data rows, vrow2 is still 4, so 0:0:00 lands in row 3 beside
             ' the headings.
             wkSheet.Cells(vrow2 - 1, 11).NumberFormat = "[h]:mm"
-            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32(HORAS Mod 1 * 60) & ":00")
+            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32((HORAS Mod 1) * 60) & ":00")
 
             wkSheet.Cells(3, 10) = "TOTAL"
 
@@ -381,7 +381,7 @@ Partial Public Class Visitas_Actuales
                     If vrow2 = 4 OrElse vtrabajad1 <> vIdPrev Then
                         If vrow2 <> 4 Then
                             wkSheet.Cells(vrow2 - 1, 11).NumberFormat = "[h]:mm"
-                            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32(HORAS Mod 1 * 60) & ":00")
+                            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32((HORAS Mod 1) * 60) & ":00")
 
                         End If
 
@@ -482,7 +482,7 @@ Partial Public Class Visitas_Actuales
                         wkSheet.Cells(vrow2, 7) = vSalida2Txto
 
                         wkSheet.Cells(vrow2, 10).NumberFormat = "[h]:mm"
-                        wkSheet.Cells(vrow2, 10) = ("" & Math.Truncate(HORASF) & ":" & Convert.ToInt32(HORASF Mod 1 * 60) & ":00")
+                        wkSheet.Cells(vrow2, 10) = ("" & Math.Truncate(HORASF) & ":" & Convert.ToInt32((HORASF Mod 1) * 60) & ":00")
 
                     Else
                         wkSheet.Cells(vrow2, 10) = "AUSENTE"
@@ -505,7 +505,7 @@ Partial Public Class Visitas_Actuales
             wkSheet.Cells(vrow2 - 1, 11).NumberFormat = "[h]:mm"
             ' Writes the total for the last worker in the week, because the loop only writes a
             ' total on a change of worker.
-            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32(HORAS Mod 1 * 60) & ":00")
+            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32((HORAS Mod 1) * 60) & ":00")
 
             wkSheet.Range("A:Z").EntireColumn.AutoFit()
             ' In this report and the next two, TOTAL is written after AutoFit, so column J's width
@@ -693,7 +693,7 @@ Partial Public Class Visitas_Actuales
                     wkSheet.Cells(vrow2, 8).NumberFormat = "[h]:mm"
                     ' This report writes daily hours in column 8 under HORAS. The single grand
                     ' total goes in column 10 of the last row.
-                    wkSheet.Cells(vrow2, 8) = ("" & Math.Truncate(HORASF) & ":" & Convert.ToInt32(HORASF Mod 1 * 60) & ":00")
+                    wkSheet.Cells(vrow2, 8) = ("" & Math.Truncate(HORASF) & ":" & Convert.ToInt32((HORASF Mod 1) * 60) & ":00")
 
                     ' vrow is not advanced in this report because no group borders are drawn.
                     vrow2 = vrow2 + 1
@@ -703,7 +703,7 @@ Partial Public Class Visitas_Actuales
                 reader01.Close()
 
                 wkSheet.Cells(vrow2 - 1, 10).NumberFormat = "[h]:mm"
-                wkSheet.Cells(vrow2 - 1, 10) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32(HORAS Mod 1 * 60) & ":00")
+                wkSheet.Cells(vrow2 - 1, 10) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32((HORAS Mod 1) * 60) & ":00")
 
 
             End If
@@ -840,7 +840,7 @@ Partial Public Class Visitas_Actuales
                             Else
                                 If vrow2 <> 4 Then
                                     wkSheet.Cells(vrow2 - 1, 11).NumberFormat = "[h]:mm"
-                                    wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32(HORAS Mod 1 * 60) & ":00")
+                                    wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32((HORAS Mod 1) * 60) & ":00")
 
                                 End If
 
@@ -924,7 +924,7 @@ Partial Public Class Visitas_Actuales
                     wkSheet.Cells(vrow2, 7) = vSalida2Txto
 
                     wkSheet.Cells(vrow2, 10).NumberFormat = "[h]:mm"
-                    wkSheet.Cells(vrow2, 10) = ("" & Math.Truncate(HORASF) & ":" & Convert.ToInt32(HORASF Mod 1 * 60) & ":00")
+                    wkSheet.Cells(vrow2, 10) = ("" & Math.Truncate(HORASF) & ":" & Convert.ToInt32((HORASF Mod 1) * 60) & ":00")
 
                     vrow2 = vrow2 + 1
                     vrow = vrow + 1
@@ -936,7 +936,7 @@ Partial Public Class Visitas_Actuales
             wkSheet.Cells(vrow2 - 1, 11).NumberFormat = "[h]:mm"
             ' Writes the total for the last worker listed. With no rows it falls in row 3 beside
             ' the headings.
-            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32(HORAS Mod 1 * 60) & ":00")
+            wkSheet.Cells(vrow2 - 1, 11) = ("" & Math.Truncate(HORAS) & ":" & Convert.ToInt32((HORAS Mod 1) * 60) & ":00")
             wkSheet.Range("A:Z").EntireColumn.AutoFit()
             wkSheet.Cells(3, 10) = "TOTAL"
             conectA.Close()
