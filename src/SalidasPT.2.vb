@@ -47,8 +47,9 @@ Partial Public Class SalidasPT
     ''' </summary>
     Private Sub BtnGuardar_Click(sender As System.Object, e As System.EventArgs) Handles BtnGuardar.Click
         Dim ConexionEncab As System.Data.SqlClient.SqlConnection
+        Dim guardado As Boolean = False
 
-        If TxtFolio.Text <> "" And TxtFolio.Text <> 0 And TxtConcepto.Text <> "" And CmbDestino.Text <> "" Then
+        If TxtFolio.Text <> "" AndAlso TxtFolio.Text <> 0 AndAlso TxtConcepto.Text <> "" AndAlso CmbDestino.Text <> "" Then
             If BusquedaProducto = "SALIDA PIEZAS SOBRANTES" Then
                 ' FechaSalida.Text is parsed as a Date using the machine's culture. It is then
                 ' sent as a "yyyy/MM/dd" string, so the stored order is year, month, day whatever
@@ -87,13 +88,16 @@ Partial Public Class SalidasPT
                     ' Read right after the insert and taken as the id of the header just written.
                     ' The detail inserts key on this value, so the insert must come before this
                     ' query.
-                    Dim comm_referenciaSalidasSobrantes As New SqlCommand("SELECT max(Id_SalidaPT) FROM SalidaPT", ConexionEncabselectReferencia)
+                    Dim comm_referenciaSalidasSobrantes As New SqlCommand("SELECT max(Id_SalidaPT) FROM SalidaPT where Folio = @Folio and TipoSalida = @TipoSalida", ConexionEncabselectReferencia)
+                    comm_referenciaSalidasSobrantes.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                    comm_referenciaSalidasSobrantes.Parameters.AddWithValue("@TipoSalida", TxtConcepto.Text)
                     Dim reader1 As SqlDataReader = comm_referenciaSalidasSobrantes.ExecuteReader()
 
                     While reader1.Read()
                         referenciaInteger = reader1(0)
                     End While
                     ConexionEncabselectReferencia.Close()
+                    guardado = True
                 Else
                     ' When the folio is rejected, no header is written and referenciaInteger keeps
                     ' whatever value it held before.
@@ -130,12 +134,15 @@ Partial Public Class SalidasPT
                     ConexionEncabselecReferencia = New SqlConnection()
                     ConexionEncabselecReferencia.ConnectionString = conection
                     ConexionEncabselecReferencia.Open()
-                    Dim commReferenciaDesechos As New SqlCommand("SELECT max(Id_SalidaPTDesecho) FROM SalidaPTDesecho", ConexionEncabselecReferencia)
+                    Dim commReferenciaDesechos As New SqlCommand("SELECT max(Id_SalidaPTDesecho) FROM SalidaPTDesecho where Folio = @Folio and TipoSalida = @TipoSalida", ConexionEncabselecReferencia)
+                    commReferenciaDesechos.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                    commReferenciaDesechos.Parameters.AddWithValue("@TipoSalida", TxtConcepto.Text)
                     Dim readerdesechos As SqlDataReader = commReferenciaDesechos.ExecuteReader()
                     While readerdesechos.Read()
                         referenciaInteger = readerdesechos(0)
                     End While
                     ConexionEncabselecReferencia.Close()
+                    guardado = True
                 Else
                     MsgBox("No Folio ya existe, favor de verificar", MsgBoxStyle.Critical)
                 End If
@@ -172,13 +179,16 @@ Partial Public Class SalidasPT
                     ConexionEncavSelectReferencia.ConnectionString = conection
                     ConexionEncavSelectReferencia.Open()
 
-                    Dim commReferenciaReproceso As New SqlCommand("SELECT max(Id_SalidaPTReproceso) FROM SalidaPTReproceso", ConexionEncavSelectReferencia)
+                    Dim commReferenciaReproceso As New SqlCommand("SELECT max(Id_SalidaPTReproceso) FROM SalidaPTReproceso where Folio = @Folio and TipoSalida = @TipoSalida", ConexionEncavSelectReferencia)
+                    commReferenciaReproceso.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                    commReferenciaReproceso.Parameters.AddWithValue("@TipoSalida", TxtConcepto.Text)
                     Dim readerreproceso As SqlDataReader = commReferenciaReproceso.ExecuteReader()
 
                     While readerreproceso.Read()
                         referenciaInteger = readerreproceso(0)
                     End While
                     ConexionEncavSelectReferencia.Close()
+                    guardado = True
                 Else
                     MsgBox("No Folio ya existe, favor de verificar", MsgBoxStyle.Critical)
                 End If
@@ -217,7 +227,9 @@ Partial Public Class SalidasPT
 
                     CoexionPulpa.Open()
 
-                    Dim commPulpa As New SqlCommand("SELECT max(Id_SalidaPTPulpa) FROM SalidaPTPulpa", CoexionPulpa)
+                    Dim commPulpa As New SqlCommand("SELECT max(Id_SalidaPTPulpa) FROM SalidaPTPulpa where Folio = @Folio and TipoSalida = @TipoSalida", CoexionPulpa)
+                    commPulpa.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                    commPulpa.Parameters.AddWithValue("@TipoSalida", TxtConcepto.Text)
                     Dim readerPulpa As SqlDataReader = commPulpa.ExecuteReader()
 
                     While readerPulpa.Read()
@@ -225,6 +237,7 @@ Partial Public Class SalidasPT
                     End While
 
                     CoexionPulpa.Close()
+                    guardado = True
                 Else
                     MsgBox("No Folio ya existe, favor de verificar", MsgBoxStyle.Critical)
                 End If
@@ -233,12 +246,14 @@ Partial Public Class SalidasPT
             End If
             ' Header and body are swapped here: the header fields are locked, the line fields
             ' unlocked, and Guardar disabled, so lines can only be added after this step.
-            actualiza_folio()
-            BtnGuardar.Enabled = False
-            desbloquear_cuerpo()
-            bloquear_encabezado()
-            ' Reloads the exit listing so the new header shows there.
-            FrmListadoSalidaPT.consulta_Salidas()
+            If guardado Then
+                actualiza_folio()
+                BtnGuardar.Enabled = False
+                desbloquear_cuerpo()
+                bloquear_encabezado()
+                ' Reloads the exit listing so the new header shows there.
+                FrmListadoSalidaPT.consulta_Salidas()
+            End If
         Else
             MsgBox(" Falta Informacion, favor de verificar")
 
@@ -268,9 +283,8 @@ Partial Public Class SalidasPT
 
         If TxtProducto.Text <> "" And TxtLbsDes.Text <> "" And txtlote.Text <> "" And TxtProducto.Text <> "" And TxtPzasDes.Text <> "" Then
             Dim libarasRestantes As Decimal = 0
-            ' Only pounds are limited by the existence. Pieces are subtracted without a
-            ' comparison.
-            If CDec(TxtLbsDes.Text) <= CDec(TxtLbsExistencia.Text) Then
+            ' Pounds and pieces are both limited by the existence.
+            If CDec(TxtLbsDes.Text) <= CDec(TxtLbsExistencia.Text) AndAlso CInt(TxtPzasDes.Text) <= CInt(TxtPzasExistencia.Text) Then
                 Dim piezasRestantesDesechos As Integer = 0
                 ' Remaining stock is worked out here from the on-screen existence, not from the
                 ' database. For example, 120 pieces and 450.5 lb on screen, taking 20 pieces and
@@ -293,12 +307,14 @@ Partial Public Class SalidasPT
                         ConexionDetalleDesechosI.ConnectionString = conection
                         ConexionDetalleDesechosI.Open()
 
-                        Dim commdetalleDesechosI As New SqlCommand("INSERT INTO Detalle_SalidaPTDesecho(Id_SalidaPTDesecho, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasDesecho) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, " & CDec(TxtLbsDes.Text) & ", " & folio & ")", ConexionDetalleDesechosI)
+                        Dim commdetalleDesechosI As New SqlCommand("INSERT INTO Detalle_SalidaPTDesecho(Id_SalidaPTDesecho, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasDesecho) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, @Libras, " & folio & ")", ConexionDetalleDesechosI)
                         commdetalleDesechosI.Parameters.AddWithValue("@Producto", codigopresentacion)
                         commdetalleDesechosI.Parameters.AddWithValue("@Presentacion", LblPresentacion.Text)
                         commdetalleDesechosI.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commdetalleDesechosI.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
+                        commdetalleDesechosI.Parameters.AddWithValue("@Libras", CDec(TxtLbsDes.Text))
                         commdetalleDesechosI.ExecuteNonQuery()
+                        ConexionDetalleDesechosI.Close()
                         ' The grid row is added only after the insert has run. Column order is
                         ' folio, product, presentation, lot, pieces, pounds.
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
@@ -310,11 +326,13 @@ Partial Public Class SalidasPT
 
                         ' Each exit type lowers stock in its own source table with its own column
                         ' names: Piezas_Desecho, Reproceso, Piezas_Sobrantes and Reproceso_Pulpa.
-                        comm_detalleDesechosSelect = New SqlCommand("UPDATE Piezas_Desecho SET LibrasRestantes = " & libarasRestantes & ", Piezas_Restantes = " & piezasRestantesDesechos & " where Id_Desecho = " & folio & "", ConexionDesecho)
+                        comm_detalleDesechosSelect = New SqlCommand("UPDATE Piezas_Desecho SET LibrasRestantes = @LibrasRestantes, Piezas_Restantes = " & piezasRestantesDesechos & " where Id_Desecho = " & folio & "", ConexionDesecho)
+                        comm_detalleDesechosSelect.Parameters.AddWithValue("@LibrasRestantes", libarasRestantes)
                         comm_detalleDesechosSelect.ExecuteNonQuery()
 
                         ConexionDesecho.Close()
                     End If
+                    ConexionDetalleDesechosSelect.Close()
 
                 ElseIf BusquedaProducto = "SALIDA REPROCESO" Then
 
@@ -331,12 +349,14 @@ Partial Public Class SalidasPT
                         ConexionDetalleReprocesoInsert.ConnectionString = conection
                         ConexionDetalleReprocesoInsert.Open()
 
-                        Dim commDetalleReprocesoI As New SqlCommand("INSERT INTO Detalle_SalidaPTReproceso(Id_SalidaPTReproceso, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasReproceso) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, " & CDec(TxtLbsDes.Text) & ", " & folio & ")", ConexionDetalleReprocesoInsert)
+                        Dim commDetalleReprocesoI As New SqlCommand("INSERT INTO Detalle_SalidaPTReproceso(Id_SalidaPTReproceso, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasReproceso) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, @Libras, " & folio & ")", ConexionDetalleReprocesoInsert)
                         commDetalleReprocesoI.Parameters.AddWithValue("@Producto", codigopresentacion)
                         commDetalleReprocesoI.Parameters.AddWithValue("@Presentacion", LblPresentacion.Text)
                         commDetalleReprocesoI.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commDetalleReprocesoI.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
+                        commDetalleReprocesoI.Parameters.AddWithValue("@Libras", CDec(TxtLbsDes.Text))
                         commDetalleReprocesoI.ExecuteNonQuery()
+                        ConexionDetalleReprocesoInsert.Close()
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
 
                         'se hace el update en el encabezado de la existencia de reporceso
@@ -347,12 +367,14 @@ Partial Public Class SalidasPT
 
                         ' In Reproceso the remaining pieces go into Piezas_Faltantes, not a column
                         ' named Restantes.
-                        Dim commUpdateReproceso As New SqlCommand("UPDATE Reproceso SET LibrasRestantes = " & libarasRestantes & ", Piezas_Faltantes = " & piezasRestantesDesechos & "  where Id_Reproceso = " & folio & "", ConnexionReproceso)
+                        Dim commUpdateReproceso As New SqlCommand("UPDATE Reproceso SET LibrasRestantes = @LibrasRestantes, Piezas_Faltantes = " & piezasRestantesDesechos & "  where Id_Reproceso = " & folio & "", ConnexionReproceso)
+                        commUpdateReproceso.Parameters.AddWithValue("@LibrasRestantes", libarasRestantes)
                         commUpdateReproceso.ExecuteNonQuery()
 
                         ConnexionReproceso.Close()
 
                     End If
+                    ConexionDetalleReproceso.Close()
 
                 ElseIf BusquedaProducto = "SALIDA PIEZAS SOBRANTES" Then
 
@@ -369,12 +391,14 @@ Partial Public Class SalidasPT
                         ConexionDetalleSobrantesInsert.ConnectionString = conection
                         ConexionDetalleSobrantesInsert.Open()
 
-                        Dim commDetalleSobrantesI As New SqlCommand("INSERT INTO Detalle_SalidaPT(Id_SalidaPT, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasSobrantes) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, " & CDec(TxtLbsDes.Text) & ", " & folio & ")", ConexionDetalleSobrantesInsert)
+                        Dim commDetalleSobrantesI As New SqlCommand("INSERT INTO Detalle_SalidaPT(Id_SalidaPT, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PiezasSobrantes) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, @Libras, " & folio & ")", ConexionDetalleSobrantesInsert)
                         commDetalleSobrantesI.Parameters.AddWithValue("@Producto", codigopresentacion)
                         commDetalleSobrantesI.Parameters.AddWithValue("@Presentacion", LblPresentacion.Text)
                         commDetalleSobrantesI.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commDetalleSobrantesI.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
+                        commDetalleSobrantesI.Parameters.AddWithValue("@Libras", CDec(TxtLbsDes.Text))
                         commDetalleSobrantesI.ExecuteNonQuery()
+                        ConexionDetalleSobrantesInsert.Close()
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
                         'se hace el update en la tabla de piezas sobrantes
                         Dim ConexionSobrantes As SqlConnection
@@ -384,10 +408,12 @@ Partial Public Class SalidasPT
 
                         ' In Piezas_Sobrantes, Libras_Sobrantes and Piezas_Sobrantes hold what is
                         ' left after this exit, not what was taken.
-                        comm_detalleSobrantes = New SqlCommand("UPDATE Piezas_Sobrantes SET Libras_Sobrantes = " & libarasRestantes & ", Piezas_Sobrantes = " & piezasRestantesDesechos & " where Id_PiezasSobrantes = " & folio & "", ConexionSobrantes)
+                        comm_detalleSobrantes = New SqlCommand("UPDATE Piezas_Sobrantes SET Libras_Sobrantes = @LibrasRestantes, Piezas_Sobrantes = " & piezasRestantesDesechos & " where Id_PiezasSobrantes = " & folio & "", ConexionSobrantes)
+                        comm_detalleSobrantes.Parameters.AddWithValue("@LibrasRestantes", libarasRestantes)
                         comm_detalleSobrantes.ExecuteNonQuery()
                         ConexionSobrantes.Close()
                     End If
+                    ConexionDetalleSobrantes.Close()
 
                 ElseIf BusquedaProducto = "SALIDA PULPA 100%" Then
 
@@ -407,12 +433,14 @@ Partial Public Class SalidasPT
                         CoexionDV.ConnectionString = conection
                         CoexionDV.Open()
 
-                        Dim commDV As New SqlCommand("INSERT INTO Detalle_SalidaPTPulpa(Id_SalidaPTPulpa, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PulpaReproceso) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, " & CDec(TxtLbsDes.Text) & ", " & folio & ")", CoexionDV)
+                        Dim commDV As New SqlCommand("INSERT INTO Detalle_SalidaPTPulpa(Id_SalidaPTPulpa, Producto, Presentacion,  Lote,  Piezas, Libras, Id_PulpaReproceso) VALUES (" & referenciaInteger & ", @Producto, @Presentacion, @Lote, @Piezas, @Libras, " & folio & ")", CoexionDV)
                         commDV.Parameters.AddWithValue("@Producto", codigopresentacion)
                         commDV.Parameters.AddWithValue("@Presentacion", LblPresentacion.Text)
                         commDV.Parameters.AddWithValue("@Lote", txtlote.Text)
                         commDV.Parameters.AddWithValue("@Piezas", TxtPzasDes.Text)
+                        commDV.Parameters.AddWithValue("@Libras", CDec(TxtLbsDes.Text))
                         commDV.ExecuteNonQuery()
+                        CoexionDV.Close()
                         Datos_CapturaSalida.Rows.Add(folio, TxtProducto.Text, LblPresentacion.Text, txtlote.Text, TxtPzasDes.Text, TxtLbsDes.Text)
 
                         Dim ConexionPulpaUpdate As SqlConnection
@@ -422,10 +450,12 @@ Partial Public Class SalidasPT
 
                         ' Reproceso_Pulpa is keyed by Id_PulpaReproceso, the same value stored in
                         ' the detail row's Id_PulpaReproceso.
-                        comm_detallePulpa = New SqlCommand("UPDATE Reproceso_Pulpa SET Libras_Restantes = " & libarasRestantes & ", Piezas_Restantes = " & piezasRestantesDesechos & " where Id_PulpaReproceso = " & folio & "", ConexionPulpaUpdate)
+                        comm_detallePulpa = New SqlCommand("UPDATE Reproceso_Pulpa SET Libras_Restantes = @LibrasRestantes, Piezas_Restantes = " & piezasRestantesDesechos & " where Id_PulpaReproceso = " & folio & "", ConexionPulpaUpdate)
+                        comm_detallePulpa.Parameters.AddWithValue("@LibrasRestantes", libarasRestantes)
                         comm_detallePulpa.ExecuteNonQuery()
                         ConexionPulpaUpdate.Close()
                     End If
+                    CoexionDetallePulpa.Close()
 
                 End If
                 ' Runs whether or not a line was inserted, including when the duplicate check
