@@ -8,14 +8,6 @@ Partial Public Class LAB_FisicoQuimico
     ''' tipo still runs the query but binds nothing.
     ''' </summary>
     Public Sub SeedFQData(tipo As String)
-        Dim filter As Integer
-        ' When the detail is linked to another one, filter holds the relation number; the query
-        ' matches linked details through @idRelacion, so they read one shared set of readings.
-        If Me.idRelacion <> 0 Then
-            filter = Me.idRelacion
-        Else
-            filter = Me.idDetalleProduccion
-        End If
         Dim conn = New SqlConnection
         conn.ConnectionString = conection
         conn.Open()
