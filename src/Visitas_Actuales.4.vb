@@ -486,13 +486,13 @@ Partial Public Class Visitas_Actuales
                 End If
                 ' Only the HH:mm part of each time column is shown; the FECHA column does not go
                 ' into the grid. A NULL time is shown as 00:00.
-                dhori = If(IsDBNull(dr1(3)), Date.MinValue, CDate(dr1(3).ToString()))
+                dhori = HoraDeAcceso(dr1(3))
                 hent = Format(dhori, "HH:mm")
-                dhfil = If(IsDBNull(dr1(4)), Date.MinValue, CDate(dr1(4).ToString()))
+                dhfil = HoraDeAcceso(dr1(4))
                 hsal = Format(dhfil, "HH:mm")
-                dhec = If(IsDBNull(dr1(5)), Date.MinValue, CDate(dr1(5).ToString()))
+                dhec = HoraDeAcceso(dr1(5))
                 hentc = Format(dhec, "HH:mm")
-                dhsc = If(IsDBNull(dr1(6)), Date.MinValue, CDate(dr1(6).ToString()))
+                dhsc = HoraDeAcceso(dr1(6))
                 hsalc = Format(dhsc, "HH:mm")
                 ' dr1(0) goes to the hidden CLAVE column.
                 Datos_Reporte.Rows.Add(dr1(0), trabn, dtrabn, hent, hsal, hentc, hsalc)

@@ -6,6 +6,11 @@ Imports System.Math
 Partial Public Class Visitas_Actuales
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>An access time read as text and back to Date; a NULL time is Date.MinValue (00:00).</summary>
+    Private Shared Function HoraDeAcceso(valor As Object) As Date
+        Return If(IsDBNull(valor), Date.MinValue, CDate(valor.ToString()))
+    End Function
+
     ''' <summary>
     ''' Builds an Excel attendance sheet for the report chosen by oprpt: 1 by department (folio), 2
     ''' for the current week, 3 for one worker (PbISelTRabajador), 4 for active packing staff. Every
@@ -168,14 +173,14 @@ Partial Public Class Visitas_Actuales
                             Dim vFechaAccesTexto As String = Format(vFechAcce, "yyyy/MM/dd")
                             ' Times are converted to text and back to Date. A NULL column becomes
                             ' Date.MinValue, and a pair with a NULL time counts as 0 hours.
-                            Dim vEntrada1 As Date = If(IsDBNull(readerC(3)), Date.MinValue, CDate(readerC(3).ToString()))
+                            Dim vEntrada1 As Date = HoraDeAcceso(readerC(3))
                             Dim vEntrada1Txto As String = Format(vEntrada1, "HH:mm")
-                            Dim vSalida1 As Date = If(IsDBNull(readerC(4)), Date.MinValue, CDate(readerC(4).ToString()))
+                            Dim vSalida1 As Date = HoraDeAcceso(readerC(4))
                             Dim vSalida1Txto As String = Format(vSalida1, "HH:mm")
 
-                            Dim vEntrada2 As Date = If(IsDBNull(readerC(5)), Date.MinValue, CDate(readerC(5).ToString()))
+                            Dim vEntrada2 As Date = HoraDeAcceso(readerC(5))
                             Dim vEntrada2Txto As String = Format(vEntrada2, "HH:mm")
-                            Dim vSalida2 As Date = If(IsDBNull(readerC(6)), Date.MinValue, CDate(readerC(6).ToString()))
+                            Dim vSalida2 As Date = HoraDeAcceso(readerC(6))
                             Dim vSalida2Txto As String = Format(vSalida2, "HH:mm")
 
                             Dim VHT11 As Decimal
@@ -436,14 +441,14 @@ Partial Public Class Visitas_Actuales
 
                     Dim vFechAcce As Date = reader01(2)
                     Dim vFechaAccesTexto As String = Format(vFechAcce, "yyyy/MM/dd")
-                    Dim vEntrada1 As Date = If(IsDBNull(reader01(3)), Date.MinValue, CDate(reader01(3).ToString()))
+                    Dim vEntrada1 As Date = HoraDeAcceso(reader01(3))
                     Dim vEntrada1Txto As String = Format(vEntrada1, "HH:mm")
-                    Dim vSalida1 As Date = If(IsDBNull(reader01(4)), Date.MinValue, CDate(reader01(4).ToString()))
+                    Dim vSalida1 As Date = HoraDeAcceso(reader01(4))
                     Dim vSalida1Txto As String = Format(vSalida1, "HH:mm")
 
-                    Dim vEntrada2 As Date = If(IsDBNull(reader01(5)), Date.MinValue, CDate(reader01(5).ToString()))
+                    Dim vEntrada2 As Date = HoraDeAcceso(reader01(5))
                     Dim vEntrada2Txto As String = Format(vEntrada2, "HH:mm")
-                    Dim vSalida2 As Date = If(IsDBNull(reader01(6)), Date.MinValue, CDate(reader01(6).ToString()))
+                    Dim vSalida2 As Date = HoraDeAcceso(reader01(6))
                     Dim vSalida2Txto As String = Format(vSalida2, "HH:mm")
 
                     Dim VHT1 As Decimal
@@ -652,14 +657,14 @@ Partial Public Class Visitas_Actuales
 
                     Dim vFechAcce As Date = reader01(2)
                     Dim vFechaAccesTexto As String = Format(vFechAcce, "yyyy/MM/dd")
-                    Dim vEntrada1 As Date = If(IsDBNull(reader01(3)), Date.MinValue, CDate(reader01(3).ToString()))
+                    Dim vEntrada1 As Date = HoraDeAcceso(reader01(3))
                     Dim vEntrada1Txto As String = Format(vEntrada1, "HH:mm")
-                    Dim vSalida1 As Date = If(IsDBNull(reader01(4)), Date.MinValue, CDate(reader01(4).ToString()))
+                    Dim vSalida1 As Date = HoraDeAcceso(reader01(4))
                     Dim vSalida1Txto As String = Format(vSalida1, "HH:mm")
 
-                    Dim vEntrada2 As Date = If(IsDBNull(reader01(5)), Date.MinValue, CDate(reader01(5).ToString()))
+                    Dim vEntrada2 As Date = HoraDeAcceso(reader01(5))
                     Dim vEntrada2Txto As String = Format(vEntrada2, "HH:mm")
-                    Dim vSalida2 As Date = If(IsDBNull(reader01(6)), Date.MinValue, CDate(reader01(6).ToString()))
+                    Dim vSalida2 As Date = HoraDeAcceso(reader01(6))
                     Dim vSalida2Txto As String = Format(vSalida2, "HH:mm")
 
                     Dim VHT1 As Decimal
@@ -887,14 +892,14 @@ Partial Public Class Visitas_Actuales
                     ' Indices 2 to 6 are the Vig_AccesoTrabajador date and time columns.
                     Dim vFechAcce As Date = reader01(2)
                     Dim vFechaAccesTexto As String = Format(vFechAcce, "yyyy/MM/dd")
-                    Dim vEntrada1 As Date = If(IsDBNull(reader01(3)), Date.MinValue, CDate(reader01(3).ToString()))
+                    Dim vEntrada1 As Date = HoraDeAcceso(reader01(3))
                     Dim vEntrada1Txto As String = Format(vEntrada1, "HH:mm")
-                    Dim vSalida1 As Date = If(IsDBNull(reader01(4)), Date.MinValue, CDate(reader01(4).ToString()))
+                    Dim vSalida1 As Date = HoraDeAcceso(reader01(4))
                     Dim vSalida1Txto As String = Format(vSalida1, "HH:mm")
 
-                    Dim vEntrada2 As Date = If(IsDBNull(reader01(5)), Date.MinValue, CDate(reader01(5).ToString()))
+                    Dim vEntrada2 As Date = HoraDeAcceso(reader01(5))
                     Dim vEntrada2Txto As String = Format(vEntrada2, "HH:mm")
-                    Dim vSalida2 As Date = If(IsDBNull(reader01(6)), Date.MinValue, CDate(reader01(6).ToString()))
+                    Dim vSalida2 As Date = HoraDeAcceso(reader01(6))
                     Dim vSalida2Txto As String = Format(vSalida2, "HH:mm")
 
                     Dim VHT1 As Decimal
