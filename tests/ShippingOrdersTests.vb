@@ -908,6 +908,7 @@ Public Class ShippingOrdersTests
             r.Close()
         End Try
     End Sub
+
     ' The exit-of-product sheet shows the chosen period on its date row also for a period with no samples.
     <Fact>
     Public Sub SalidaProducto_PeriodoSinMuestrasLlevaSuFecha()
@@ -929,6 +930,7 @@ Public Class ShippingOrdersTests
         Dim fecha = Ui.ExcelSheet("SALIDA DE REPROCESO").Split(CChar(vbLf)).First(Function(l) l.Contains("Fecha:"))
         Assert.Contains("03/02/1995 AL 03/02/1995", fecha)
     End Sub
+
     <Fact>
     Public Sub SalidaPorManifiesto_AgregaConPorcentajeYQuitarRevierteMovimientos()
         Ui.Watch(DialogResult.OK)
@@ -984,6 +986,7 @@ Public Class ShippingOrdersTests
             lista.Close()
         End Try
     End Sub
+
     <Fact>
     Public Sub Pedidos_AgregaYQuitaLineaConTotales()
         Ui.Watch(DialogResult.OK)
