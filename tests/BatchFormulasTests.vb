@@ -1,4 +1,4 @@
-' Batches, formulas and ingredient reports (part g4): the ingredient entry capture, the formula
+' Batches, formulas and ingredient reports: the ingredient entry capture, the formula
 ' catalog, the old-model batch screen and the production waste list, driven through the real forms.
 Imports System.Reflection
 

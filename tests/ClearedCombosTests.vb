@@ -1,4 +1,4 @@
-' Combos cleared with Text = "" (issue 27): under Mono that keeps their selection, so picking the same
+' Combos cleared with Text = "": under Mono that keeps their selection, so picking the same
 ' item again for the next record changed nothing and the record was saved blank.
 
 Public Class ClearedCombosTests

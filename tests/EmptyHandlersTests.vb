@@ -1,4 +1,4 @@
-' Issue 22: the empty bodies a user meets (asset report, visits, listings' buttons), the badge
+' The empty bodies a user meets (asset report, visits, listings' buttons), the badge
 ' reader after a refused scan and the rounds report without a route.
 Imports System.Reflection
 
@@ -157,7 +157,7 @@ Public Class EmptyHandlersTests
         Assert.StartsWith(u & " - ", m.TxtLote.Text)
         m.Close()
 
-        ' The list reads the entry's third column as its date (issue 21), so Concepto holds one.
+        ' The list reads the entry's third column as its date, so Concepto holds one.
         ' The entry is of another day of this month than today, which the preparation's Load sets.
         Dim dia = If(Today.Day = 1, Today.AddDays(1), Today.AddDays(-1))
         Ui.Exec("INSERT INTO Entradas (Folio_Entrada, Fecha, Concepto, Proveedor, Estatus, Tipo_Proveedor) VALUES (1, @p0, @p1, @p2, 0, 'INGREDIENTES FRESCOS')", dia, Format(dia, "dd/MM/yyyy"), "PROV" & u)

@@ -1,4 +1,4 @@
-' Formulas, batches, carriers and the fruit requirement (issue 23): a refused formula edit, the lots
+' Formulas, batches, carriers and the fruit requirement: a refused formula edit, the lots
 ' a batch's undone distribution gives back, a new carrier and its trucks, and a requirement's lines.
 Public Class FormulasManifestsTests
     Implements IDisposable

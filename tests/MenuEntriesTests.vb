@@ -1,4 +1,4 @@
-' The main window's late entries (issue 21): the screens joined to FrmMenu2, its visible toolbar, the fresh
+' The main window's entries: the screens joined to FrmMenu2, its visible toolbar, the fresh
 ' ingredient entry listed for preparation, and the LINQ context built into the program.
 Public Class MenuEntriesTests
     Implements IDisposable

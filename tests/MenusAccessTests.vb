@@ -1,4 +1,4 @@
-' Part g1: the main menu, worker access and visits, the worker catalog, fixed assets, guard
+' The main menu, worker access and visits, the worker catalog, fixed assets, guard
 ' routes and the small catalogs the menus open, driven through the real forms against the SQL
 ' Server stand-in.
 Imports System.Reflection

@@ -1,4 +1,4 @@
-' Faults of Windows Forms under Mono (issue 17): each test shows the form as its caller does and raises the
+' Faults of Windows Forms under Mono: each test shows the form as its caller does and raises the
 ' control's own event (OnDoubleClick, OnKeyDown, OnClick...), as a user's mouse or key would.
 Imports System.Reflection
 
@@ -47,7 +47,7 @@ Public Class MonoControlsTests
         If falla IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(falla).Throw()
     End Sub
 
-    ' Item 1: a stored formula with a component is reopened by double-click (Rows.Add had one value too many).
+    ' A stored formula with a component is reopened by double-click (Rows.Add had one value too many).
     <Fact>
     Public Sub Formulas_DobleClicAbreFormulaConComponentes()
         Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'INGREDIENTES', 'INGREDIENTES', 1002, 'ACTIVO', @p1)", "SAL " & U, "C" & U)
@@ -62,7 +62,7 @@ Public Class MonoControlsTests
         Assert.Equal("SAL " & U, CStr(fm.Datos_Combo(1, 0).Value))
     End Sub
 
-    ' Item 3: the packed-lot list opens FrmPalletsLote, and the lab listing opens its day, from the dd/MM/yy grid date.
+    ' The packed-lot list opens FrmPalletsLote, and the lab listing opens its day, from the dd/MM/yy grid date.
     <Fact>
     Public Sub Fechas_DobleClicAbrePalletsLoteYElDiaDeLaboratorio()
         Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Lote_Aguacate, Estatus_Paletizado, Tipo_Proceso) VALUES (97017, @p0, @p1, 'SIN PROCESAR', 'ENVASADO')", Today, "A" & U)
@@ -114,7 +114,7 @@ Public Class MonoControlsTests
                                                       End Sub)
         Assert.Contains("Fecha no válida", Ui.Messages)
     End Sub
-    ' Items 2 and 7: the lot list takes the double-clicked row's lot, and a second pick refills its grid.
+    ' The lot list takes the double-clicked row's lot, and a second pick refills its grid.
     <Fact>
     Public Sub Existencias_TomaElLoteDelRenglonYSeReabre()
         Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'INGREDIENTES', 'INGREDIENTES', 1002, 'ACTIVO', @p1)", "ANIS " & U, "C" & U)
@@ -132,7 +132,7 @@ Public Class MonoControlsTests
             Assert.Equal("L" & (fila + 1) & U, cs.TxtLote.Text)
         Next
     End Sub
-    ' Item 2: the manifest list rebuilds its columns while a cell is current (the DEMORADO tick, the way back to manifests).
+    ' The manifest list rebuilds its columns while a cell is current (the DEMORADO tick, the way back to manifests).
     <Fact>
     Public Sub Manifiestos_DemoraYVueltaALaListaRehacenLaRejilla()
         Dim folio = CInt(Ui.Scalar("SELECT ISNULL(MAX(Id_Manifiesto), 0) + 1 FROM Manifiestos"))
@@ -177,7 +177,7 @@ Public Class MonoControlsTests
         Return sf
     End Function
 
-    ' Item 2: a Planeado typed into the week's grid and ended with Enter is saved and the grid rebuilt.
+    ' A Planeado typed into the week's grid and ended with Enter is saved and the grid rebuilt.
     <Fact>
     Public Sub SolicitudFruta_PlaneadoTecleadoReconstruyeLaSemana()
         Dim p = Semana(New Date(2025, 6, 25)).DatosPedidos, id = CInt(p(0, 2).Value)
@@ -189,7 +189,7 @@ Public Class MonoControlsTests
         Assert.Equal("6.50", CStr(p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Cells(2).Value))
     End Sub
 
-    ' Item 4: the visit screen's tab buttons swap its pages while the clicked button has the focus.
+    ' The visit screen's tab buttons swap its pages while the clicked button has the focus.
     <Fact>
     Public Sub Visitas_LosBotonesCambianDePestana()
         Dim paginas As New List(Of String)
@@ -206,7 +206,7 @@ Public Class MonoControlsTests
         Assert.Equal({"TbVisConcluidas", "TbVisReportes", "TbVisPendientes", "TbVisAcceso"}, paginas.ToArray())
     End Sub
 
-    ' Item 5: Cancelar of the product disposition closes the dialog and gives the main window back.
+    ' Cancelar of the product disposition closes the dialog and gives the main window back.
     <Fact>
     Public Sub DisposicionProducto_CancelarDevuelveElMenu()
         Dim m = F.FrmMenu2
@@ -215,7 +215,7 @@ Public Class MonoControlsTests
         Assert.True(m.Enabled)
     End Sub
 
-    ' Item 6: a double-clicked material brings its status and description into the fields Editar writes.
+    ' A double-clicked material brings its status and description into the fields Editar writes.
     <Fact>
     Public Sub Materiales_DobleClicCargaEstatusYDescripcion()
         Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, Descripcion_Producto, CodigoInterno) VALUES (@p0, 'INGREDIENTES', 'INGREDIENTES', 1002, 'INACTIVO', 'SACO 25 KG', @p1)", "COMINO " & U, "C" & U)
@@ -234,7 +234,7 @@ Public Class MonoControlsTests
         Assert.Equal("True SACO 25 KG", estado)
     End Sub
 
-    ' Item 8: Esc typed in the reception closes it.
+    ' Esc typed in the reception closes it.
     <Fact>
     Public Sub Reciba_EscLaCierra()
         Dim lr = F.FrmListadoRecepcion, cerrada = False
@@ -251,7 +251,7 @@ Public Class MonoControlsTests
         Assert.True(cerrada)
     End Sub
 
-    ' Item 9: the three database radios of the exits report sit side by side, each wide enough for its text.
+    ' The three database radios of the exits report sit side by side, each wide enough for its text.
     <Fact>
     Public Sub MaterialIngredienteSalida_LasBasesNoSeEncimen()
         Dim m = F.FrmMenu2, cajas As New List(Of Drawing.Rectangle), anchos As New List(Of Boolean)

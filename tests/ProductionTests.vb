@@ -1,4 +1,4 @@
-' Packing production (part g3): a run, its mixer batches, packed baskets and their materials,
+' Packing production: a run, its mixer batches, packed baskets and their materials,
 ' and the dialogs FrmProduccionEnvasado opens, driven through the real forms.
 Imports System.Reflection
 

@@ -1,4 +1,4 @@
-' Purchasing, fruit requirement, lab and maintenance (part g8): the forms are driven as their
+' Purchasing, fruit requirement, lab and maintenance: the forms are driven as their
 ' callers open them, and the results are read back from the database, the grids or the sheets.
 Imports System.Reflection
 

@@ -1,4 +1,4 @@
-' Wrong results in reception, ripening and packing production (issue 20), driven through the
+' Wrong results in reception, ripening and packing production, driven through the
 ' real forms as the program joins them.
 Imports System.Reflection
 

@@ -1,4 +1,4 @@
-' Fruit reception and ripening runs (part g2): a reception header, its tickets, bins and trips
+' Fruit reception and ripening runs: a reception header, its tickets, bins and trips
 ' in FrmReciba2, its listing, a ripening run in FormDestupado, and the reports built on them,
 ' driven through the real forms.
 Imports System.Reflection

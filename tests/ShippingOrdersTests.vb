@@ -1,4 +1,4 @@
-' Part g6: orders, manifests, finished-goods exits, carriers and the shipping reports, driven
+' Orders, manifests, finished-goods exits, carriers and the shipping reports, driven
 ' through the real forms against the SQL Server stand-in.
 Imports System.Reflection
 

@@ -1,4 +1,4 @@
-' Issue 17, item 2: the week's grid of FrmSolicitudFruta is rebuilt by its delivery dialog while the
+' The week's grid of FrmSolicitudFruta is rebuilt by its delivery dialog while the
 ' grid's button cell is current.
 Imports System.Reflection
 

@@ -1,4 +1,4 @@
-' Warehouse (issue 19): entries and exits made through the capture screens, read back by the
+' Warehouse: entries and exits made through the capture screens, read back by the
 ' kardex, the exit lines, the direct exit's stock pick and the inventory and requisition sheets.
 Public Class WarehouseFixesTests
     Implements IDisposable

@@ -1,4 +1,4 @@
-' Warehouse follow-up (issue 19): a PT entry made on the entry screen, taken out by a direct exit
+' Warehouse: a PT entry made on the entry screen, taken out by a direct exit
 ' whose lot is picked by a double-click in the stock list.
 Public Class WarehouseFollowUpTests
     Implements IDisposable

@@ -1,4 +1,4 @@
-' Warehouse (part g7): exit and entry documents, the lot pick-list, the materials catalog and
+' Warehouse: exit and entry documents, the lot pick-list, the materials catalog and
 ' the checks of the materials reports, driven through the real forms.
 Imports System.Reflection
 
