@@ -1,6 +1,6 @@
 ' Warehouse: a PT entry made on the entry screen, taken out by a direct exit
 ' whose lot is picked by a double-click in the stock list.
-Public Class WarehouseFollowUpTests
+Public Class WarehousePtExitTests
     Implements IDisposable
 
     Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms

@@ -1,6 +1,6 @@
 ' Warehouse: entries and exits made through the capture screens, read back by the
 ' kardex, the exit lines, the direct exit's stock pick and the inventory and requisition sheets.
-Public Class WarehouseFixesTests
+Public Class WarehouseStockTests
     Implements IDisposable
 
     Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms

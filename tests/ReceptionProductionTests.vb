@@ -2,7 +2,7 @@
 ' real forms as the program joins them.
 Imports System.Reflection
 
-Public Class ReceptionProductionFixesTests
+Public Class ReceptionProductionTests
     Implements IDisposable
 
     Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms
