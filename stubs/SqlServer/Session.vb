@@ -152,7 +152,6 @@ Public Class Session
     End Function
 
     Private Function Login(data As Byte()) As Boolean
-        Dim r As New TdsReader(data)
         Dim ver = {data(7), data(6), data(5), data(4)}
         If ver(0) > &H74 OrElse (ver(0) = &H74 AndAlso ver(3) > 4) Then ver = {&H74, 0, 0, 4}
         Dim packetSize = BitConverter.ToInt32(data, 8)
