@@ -989,8 +989,7 @@ Public Class Executor
     Private Function LoadTableType(dt As DataTypeReference) As TableDefinition
         If Not (TypeOf dt Is UserDataTypeReference) Then Return Nothing
         Dim n = dt.Name
-        Dim r = TryCast(LoadRoutine(If(n.DatabaseIdentifier?.Value, Database), n.BaseIdentifier.Value), CreateTypeTableStatement)
-        Return r?.Definition
+        Return TryCast(LoadRoutine(If(n.DatabaseIdentifier?.Value, Database), n.BaseIdentifier.Value), CreateTypeTableStatement)?.Definition
     End Function
 
     ''' <summary>Calls a stored procedure: binds arguments, runs its body, returns its return status;
@@ -1103,8 +1102,7 @@ Public Class Executor
                                                                      .Type = If(TypeOf a.ParameterValue Is VariableReference, Var(DirectCast(a.ParameterValue, VariableReference).Name).Type, Nothing)}).ToList()
         Dim status As Integer
         If name.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase) Then
-            Dim rest = args.Skip(2).ToList()
-            ExecuteSql(CStr(args(0).Value), If(args.Count > 1, CStr(args(1).Value), ""), rest)
+            ExecuteSql(CStr(args(0).Value), If(args.Count > 1, CStr(args(1).Value), ""), args.Skip(2).ToList())
         Else
             status = CallProc(name, args)
         End If

@@ -163,8 +163,7 @@ Public Class Session
         If loginDb = "" Then loginDb = "master"
         tw.Clear()
         Try
-            Dim conn = OpenMaria(loginDb)
-            X = New Executor(conn, loginDb, Me) With {.Spid = pk.Spid}
+            X = New Executor(OpenMaria(loginDb), loginDb, Me) With {.Spid = pk.Spid}
         Catch ex As MySqlException
             Console.Error.WriteLine("login to '" & loginDb & "' failed: " & ex.Message)
             tw.Message(True, 4060, 1, 11, "Cannot open database """ & loginDb & """ requested by the login. The login failed.", "", 1)
@@ -270,7 +269,6 @@ Public Class Session
         If Executor.Verbose Then Console.Error.WriteLine("rpc> " & name & " " & String.Join(", ", args.Select(Function(a) a.Name & "=" & Convert.ToString(If(a.Value, "NULL"), Inv))))
         inRpc = True : failed = False
         Dim status = 0
-        Dim outArgs As List(Of ProcArg) = args
         Dim handle = 0
         Guard(Sub()
                   Select Case name.ToLowerInvariant()
@@ -293,8 +291,8 @@ Public Class Session
               End Sub)
         FlushPending(True)
         tw.ReturnStatus(status)
-        For i = 0 To outArgs.Count - 1
-            Dim a = outArgs(i)
+        For i = 0 To args.Count - 1
+            Dim a = args(i)
             If a.IsOutput Then tw.ReturnValue(i, If(a.Name, ""), If(a.Type, TypeOfValue(a.Value)), a.Value)
         Next
         tw.Done(TokDoneProc, If(failed, DONE_ERROR, 0), &HE0, 0)

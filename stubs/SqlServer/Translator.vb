@@ -877,8 +877,7 @@ Public Class Translator
             End If
             Dim db = If(n.SchemaObject.DatabaseIdentifier Is Nothing, Nothing, n.SchemaObject.DatabaseIdentifier.Value)
             Dim cols = X.Columns(db, n.SchemaObject.BaseIdentifier.Value)
-            Dim c = cols?.FirstOrDefault(Function(ci) String.Equals(ci.Name, col, StringComparison.OrdinalIgnoreCase))
-            Return c?.Type
+            Return cols?.FirstOrDefault(Function(ci) String.Equals(ci.Name, col, StringComparison.OrdinalIgnoreCase))?.Type
         End If
         If TypeOf src Is VariableTableReference Then
             Dim cols = X.Columns(Nothing, X.TableVar(DirectCast(src, VariableTableReference).Variable.Name))
