@@ -266,7 +266,7 @@ Public Class TdsTypeInfo
             Case &H1F : Return Nothing
             Case &H30 : Return CByte(r.U8())
             Case &H32 : Return r.U8() <> 0
-            Case &H34 : Return CShort(BitConverter.ToInt16(r.Bytes(2), 0))
+            Case &H34 : Return BitConverter.ToInt16(r.Bytes(2), 0)
             Case &H38 : Return r.I32()
             Case &H7F : Return r.I64()
             Case &H3B : Return BitConverter.ToSingle(r.Bytes(4), 0)
