@@ -822,9 +822,7 @@ Public Class Translator
             For Each src In Sources(f)
                 If qual IsNot Nothing AndAlso Not String.Equals(qual, src.Key, StringComparison.OrdinalIgnoreCase) Then Continue For
                 Dim t = SourceColumn(src.Value, col)
-                If t IsNot Nothing OrElse qual IsNot Nothing Then
-                    If t IsNot Nothing Then Return t
-                End If
+                If t IsNot Nothing Then Return t
             Next
         End While
         Return Nothing
