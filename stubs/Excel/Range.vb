@@ -680,8 +680,7 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>A rule that formats the cells whose value equals Formula1 (xlCellValue, xlEqual).</summary>
         Public Function Add(Type As XlFormatConditionType, Optional [Operator] As Object = Nothing, Optional Formula1 As Object = Nothing, Optional Formula2 As Object = Nothing) As FormatCondition
             If Type <> XlFormatConditionType.xlCellValue OrElse CInt([Operator]) <> XlFormatConditionOperator.xlEqual Then Throw New NotSupportedException("Only xlCellValue/xlEqual rules are supported")
-            Dim s = Cells.AddConditionalFormat().WhenEquals(CStr(Formula1))
-            Return New FormatCondition(s)
+            Return New FormatCondition(Cells.AddConditionalFormat().WhenEquals(CStr(Formula1)))
         End Function
     End Class
 
