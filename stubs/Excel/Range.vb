@@ -305,10 +305,10 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
 
         Private Shared ReadOnly HAligns As New Dictionary(Of Integer, XLAlignmentHorizontalValues) From {
-            {-4108, XLAlignmentHorizontalValues.Center}, {-4131, XLAlignmentHorizontalValues.Left},
-            {-4152, XLAlignmentHorizontalValues.Right}, {1, XLAlignmentHorizontalValues.General}}
+            {XlHAlign.xlHAlignCenter, XLAlignmentHorizontalValues.Center}, {XlHAlign.xlHAlignLeft, XLAlignmentHorizontalValues.Left},
+            {XlHAlign.xlHAlignRight, XLAlignmentHorizontalValues.Right}, {1, XLAlignmentHorizontalValues.General}}
         Private Shared ReadOnly VAligns As New Dictionary(Of Integer, XLAlignmentVerticalValues) From {
-            {-4108, XLAlignmentVerticalValues.Center}, {-4160, XLAlignmentVerticalValues.Top},
+            {XlVAlign.xlVAlignCenter, XLAlignmentVerticalValues.Center}, {XlVAlign.xlVAlignTop, XLAlignmentVerticalValues.Top},
             {-4107, XLAlignmentVerticalValues.Bottom}}
 
         ''' <summary>xlCenter, xlLeft, xlRight (XlHAlign or Constants).</summary>
