@@ -451,11 +451,11 @@ Partial Public Class FrmProduccionEnvasado
         If saldereproceso = MsgBoxResult.Yes Then
             referencia = "REPROCESO2"
             With FrmLotesReproceso2
-                .LblID.Text = CStr(LblIDMezcladora.Text)
+                .LblID.Text = LblIDMezcladora.Text
                 ' The shared folio is set from LblFolio before the dialog opens, and CInt throws
                 ' if the label is not numeric.
                 folio = CInt(LblFolio.Text)
-                .LblBatch.Text = CStr(LblLoteEnvasado.Text)
+                .LblBatch.Text = LblLoteEnvasado.Text
                 .LblLibrasBatchEnvasado.Text = LblLibrasBatchEnvasado.Text
                 .TxtLibrasPiezas.Text = Me.TxtLibrasPiezas.Text
                 .LblLibrasRemove.Text = Me.TxtReprocesoRemove.Text
@@ -498,8 +498,8 @@ Partial Public Class FrmProduccionEnvasado
             ' referencia is cleared before the dialog opens, while the other buttons set it to a
             ' mode value.
             referencia = ""
-            .LblID.Text = CStr(LblIDMezcladora.Text)
-            .LblPresentacion.Text = CStr(LblFormulaEnvasado.Text)
+            .LblID.Text = LblIDMezcladora.Text
+            .LblPresentacion.Text = LblFormulaEnvasado.Text
             .LblBtachEnvasado.Text = LblLoteEnvasado.Text
             .LblLibrasBatchEnvasado.Text = LblLibrasBatchEnvasado.Text
             .TxtLibrasPiezas.Text = TxtLibrasPiezas.Text

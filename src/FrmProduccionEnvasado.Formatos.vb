@@ -104,7 +104,7 @@ Partial Public Class FrmProduccionEnvasado
         Dim dtPrimerDia As Date = DateSerial(Year(dtFecha), 1, 1)
         'Con la función DateDiff obtenemos los días de diferencia entre las dos fechas
         '1 se lo sumamos para obtener el día juliano
-        Return DateDiff(DateInterval.Day, dtPrimerDia, CDate(dtFecha)) + 1
+        Return DateDiff(DateInterval.Day, dtPrimerDia, dtFecha) + 1
     End Function
     ''' <summary>
     ''' Numeric boxes are reset to "0", not to empty text, because distribucion converts
