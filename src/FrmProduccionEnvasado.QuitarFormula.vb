@@ -269,7 +269,7 @@ Partial Public Class FrmProduccionEnvasado
                             formato_Ingredientes()
                             formato_materiales()
                             TabControl1.Enabled = True
-                            MsgBox("Registro eliminado correctamente", 0)
+                            MsgBox("Registro eliminado correctamente", MsgBoxStyle.OkOnly)
                             BtnFormula.Focus()
                             Call limpiacajascuerpo()
                             consulta_Estatus_Mezcladora()
@@ -348,8 +348,7 @@ Partial Public Class FrmProduccionEnvasado
 
         If DatosPresentaciones.Columns(e.ColumnIndex).Name = "ADDREPROCESO" Then
             Dim respuesta As MsgBoxResult = MsgBox("¿Deseas agregar Reproceso?", MsgBoxStyle.YesNo)
-            ' 6 is the value of MsgBoxResult.Yes.
-            If respuesta = 6 Then
+            If respuesta = MsgBoxResult.Yes Then
                 With FrmLotesReproceso2
                     ' This global is also read by the pound calculation, which only handles LIBRAS
                     ' and ONZAS. After this dialog opens, packed pounds compute as 0 until
