@@ -227,7 +227,7 @@ Public Class FrmPiezasDesecho
             cmd_consulta9.Parameters.AddWithValue("@Libras", CDec(TxtLibrasProducto.Text))
             ' The remaining pounds and pieces start equal to the amounts entered.
             cmd_consulta9.Parameters.AddWithValue("@LibrasRestantes", CDec(TxtLibrasProducto.Text))
-            cmd_consulta9.Parameters.AddWithValue("@Fecha", Format(CDate(Fecha), "yyyy-MM-dd"))
+            cmd_consulta9.Parameters.AddWithValue("@Fecha", Format(Fecha, "yyyy-MM-dd"))
             cmd_consulta9.Parameters.AddWithValue("@PiezasRestantes", CDec(TxtCantidadProducto.Text))
             cmd_consulta9.Parameters.AddWithValue("@IdProducto", FolioDespiece)
             cmd_consulta9.Parameters.AddWithValue("@Producto", ComboMaterial.Text)
