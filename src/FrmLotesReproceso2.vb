@@ -421,7 +421,7 @@ Partial Public Class FrmLotesReproceso2
                     ' Used pounds are the pieces' pounds minus the removed pounds plus all rework
                     ' added. For example, 500 − 20 + 35 gives 515.00. "#.00" drops the leading
                     ' zero below one, so 0.5 shows as ".50", and CDec still reads that back.
-                    TxtLibrasUtilizadas.Text = Format((TxtLibrasPiezas.Text) - CDec(LblLibrasRemove.Text) + CDec(PesoTotal2), "#.00")
+                    TxtLibrasUtilizadas.Text = Format((TxtLibrasPiezas.Text) - CDec(LblLibrasRemove.Text) + PesoTotal2, "#.00")
 
                     ' Waste is the packaged batch pounds minus used pounds. For example, 530 − 515
                     ' gives 15.00. A negative result means more pounds were used than the batch
