@@ -452,7 +452,7 @@ Public Class FrmLotesReproceso
                     ' plus the reprocess now added. For example, 500 - 40 + 60 gives "520.00". The
                     ' "#.00" format drops the leading zero, so 0.5 becomes ".50" and zero becomes
                     ' ".00", and CDec still reads both back.
-                    TxtLibrasUtilizadas.Text = Format(CDbl(TxtLibrasPiezas.Text) - CDec(LblLibrasT.Text) + CDec(lblTotallbs), "#.00")
+                    TxtLibrasUtilizadas.Text = Format(CDbl(TxtLibrasPiezas.Text) - CDec(LblLibrasT.Text) + lblTotallbs, "#.00")
                     ' Waste is the batch pounds minus the product total. For example, 550 - 520
                     ' gives "30.00". A negative result is written to the database as it stands.
                     LblMerma.Text = Format(CDbl(LblLibrasBatchEnvasado.Text) - CDec(TxtLibrasUtilizadas.Text), "#.00")
@@ -598,7 +598,7 @@ Public Class FrmLotesReproceso
                 lblTotallbs = Datos_ReprocesoAgregado.Item(3, r.Index).Value + lblTotallbs
             Next
             TxtLibras.Text = lblTotallbs
-            TxtLibrasUtilizadas.Text = Format(CDbl(TxtLibrasPiezas.Text) - CDec(LblLibrasT.Text) + CDec(lblTotallbs), "#.00")
+            TxtLibrasUtilizadas.Text = Format(CDbl(TxtLibrasPiezas.Text) - CDec(LblLibrasT.Text) + lblTotallbs, "#.00")
             LblMerma.Text = Format(CDbl(LblLibrasBatchEnvasado.Text) - CDec(TxtLibrasUtilizadas.Text), "#.00")
             Dim miconexion7 As New SqlConnection
             miconexion7.ConnectionString = conection
