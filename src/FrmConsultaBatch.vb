@@ -38,7 +38,7 @@ Public Class FrmConsultaBatch
         Dim cuentacolores As Integer = 1
         Dim seleccionOrganico As String = ""
         Dim Productoproducir As Integer = 0
-        Dim TxtProductoMezcladora As String = ""
+        Dim ProductoMezcladora As String = ""
 
         ' Excel starts only once a lot is picked; otherwise the branch below just warns.
         If TxtLote.Text <> "" Then
@@ -129,7 +129,7 @@ Public Class FrmConsultaBatch
                     Folioproduccion = rdproducto1(2)
                     Loteproduccion = rdproducto1(6)
                     codigo = rdproducto1(3)
-                    TxtProductoMezcladora = rdproducto1(3)
+                    ProductoMezcladora = rdproducto1(3)
                     Cantidadproducto = rdproducto1(7)
                     TiempoBatchtotal = rdproducto1(20)
                 End While
@@ -191,7 +191,7 @@ Public Class FrmConsultaBatch
                 ' The cell's NumberFormat then controls how it prints.
                 XlSheet.Cells(f, 1).Value = "Fecha:" : XlSheet.Cells(f, 2).NumberFormat = "dd-mmmm-yyy" : XlSheet.Cells(f, 2).Value = Format(Modulo.Fecha, "yyyy-MM-dd") : XlSheet.Range(XlSheet.Cells(f, 2), XlSheet.Cells(f, 3)).Merge()
                 XlSheet.Range(XlSheet.Cells(f, 2), XlSheet.Cells(f, 3)).HorizontalAlignment = Microsoft.Office.Interop.Excel.XlHAlign.xlHAlignLeft : XlSheet.Range(XlSheet.Cells(f, 1), XlSheet.Cells(f, 1)).Interior.Color = colorsubtitulo
-                XlSheet.Cells(f, 4).Value = "Producto:" : XlSheet.Cells(f, 5).Value = TxtProductoMezcladora : XlSheet.Range(XlSheet.Cells(f, 5), XlSheet.Cells(f, 9)).Merge()
+                XlSheet.Cells(f, 4).Value = "Producto:" : XlSheet.Cells(f, 5).Value = ProductoMezcladora : XlSheet.Range(XlSheet.Cells(f, 5), XlSheet.Cells(f, 9)).Merge()
                 XlSheet.Range(XlSheet.Cells(f, 4), XlSheet.Cells(f, 4)).Interior.Color = colorsubtitulo
                 XlSheet.Cells(f, 10).Value = "Código:" : XlSheet.Range(XlSheet.Cells(f, 10), XlSheet.Cells(f, 10)).Interior.Color = colorsubtitulo : XlSheet.Cells(f, 11).Value = Modulo.codigopresentacion
                 XlSheet.Range(XlSheet.Cells(f, 11), XlSheet.Cells(f, 12)).Merge()
@@ -398,7 +398,7 @@ Public Class FrmConsultaBatch
                 XlSheet.Range(XlSheet.Cells(f, 1), XlSheet.Cells(f, 16)).WrapText = True
                 XlSheet.Range(XlSheet.Cells(f, 1), XlSheet.Cells(f, 16)).IndentLevel = 1
                 Modulo.codigopresentacion = ""
-                TxtProductoMezcladora = ""
+                ProductoMezcladora = ""
                 cuentacolores = cuentacolores + 1
                 fila1 = 0
                 Dim consultar As New SqlConnection
@@ -452,12 +452,11 @@ Public Class FrmConsultaBatch
 
                     Representaprimary2 = comando4.ExecuteReader()
                     While Representaprimary2.Read = True
-                        ' TxtProductoMezcladora is a local String here. Presentations P1 then P2
-                        ' give "P2, P1, ".
-                        TxtProductoMezcladora = Representaprimary2("presentacion") & ", " & TxtProductoMezcladora
+                        ' Presentations P1 then P2 give "P2, P1, ".
+                        ProductoMezcladora = Representaprimary2("presentacion") & ", " & ProductoMezcladora
                     End While
                     presentacion.Close()
-                    XlSheet.Cells(f, 12).Value = TxtProductoMezcladora
+                    XlSheet.Cells(f, 12).Value = ProductoMezcladora
                     f = f + 2
 
                     ' The title rows are filled across 18 columns, wider than the 16-column
