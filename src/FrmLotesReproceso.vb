@@ -442,17 +442,17 @@ Public Class FrmLotesReproceso
                     ' reflects exactly what Reproceso_Batch returns for this presentation. An
                     ' empty grid gives 0.
                     consulta_reprocesoAGREGADO()
-                    Dim lblTotallbs As Decimal = 0
+                    Dim Totallbs As Decimal = 0
                     For Each r As DataGridViewRow In Me.Datos_ReprocesoAgregado.Rows
-                        lblTotallbs = Datos_ReprocesoAgregado.Item(3, r.Index).Value + lblTotallbs
+                        Totallbs = Datos_ReprocesoAgregado.Item(3, r.Index).Value + Totallbs
                     Next
-                    TxtLibras.Text = lblTotallbs
+                    TxtLibras.Text = Totallbs
 
                     ' Product total is finished pounds minus the pounds already sent to reprocess
                     ' plus the reprocess now added. For example, 500 - 40 + 60 gives "520.00". The
                     ' "#.00" format drops the leading zero, so 0.5 becomes ".50" and zero becomes
                     ' ".00", and CDec still reads both back.
-                    TxtLibrasUtilizadas.Text = Format(CDbl(TxtLibrasPiezas.Text) - CDec(LblLibrasT.Text) + lblTotallbs, "#.00")
+                    TxtLibrasUtilizadas.Text = Format(CDbl(TxtLibrasPiezas.Text) - CDec(LblLibrasT.Text) + Totallbs, "#.00")
                     ' Waste is the batch pounds minus the product total. For example, 550 - 520
                     ' gives "30.00". A negative result is written to the database as it stands.
                     LblMerma.Text = Format(CDbl(LblLibrasBatchEnvasado.Text) - CDec(TxtLibrasUtilizadas.Text), "#.00")
@@ -466,7 +466,7 @@ Public Class FrmLotesReproceso
                     ' second one throws, the batch totals written by the first one stay saved.
                     sql7 = "UPDATE Detalle_PresentacionesProduccion SET ReprocesoUtilizadoLB  = @ReprocesoUtilizado, ProductoTotalLb = @ProductoTotal, Merma = @Merma where Id_DetallePresentacionProduccion = @IdPresentacion"
                     Dim cmd7 As New SqlCommand(sql7, miconexion7)
-                    cmd7.Parameters.AddWithValue("@ReprocesoUtilizado", lblTotallbs)
+                    cmd7.Parameters.AddWithValue("@ReprocesoUtilizado", Totallbs)
                     cmd7.Parameters.AddWithValue("@ProductoTotal", CDec(TxtLibrasUtilizadas.Text))
                     cmd7.Parameters.AddWithValue("@Merma", CDec(LblMerma.Text))
                     cmd7.Parameters.AddWithValue("@IdPresentacion", CInt(LblID.Text))
@@ -593,12 +593,12 @@ Public Class FrmLotesReproceso
             consulta_reproceso()
             consulta_reprocesoAGREGADO()
 
-            Dim lblTotallbs As Decimal = 0
+            Dim Totallbs As Decimal = 0
             For Each r As DataGridViewRow In Me.Datos_ReprocesoAgregado.Rows
-                lblTotallbs = Datos_ReprocesoAgregado.Item(3, r.Index).Value + lblTotallbs
+                Totallbs = Datos_ReprocesoAgregado.Item(3, r.Index).Value + Totallbs
             Next
-            TxtLibras.Text = lblTotallbs
-            TxtLibrasUtilizadas.Text = Format(CDbl(TxtLibrasPiezas.Text) - CDec(LblLibrasT.Text) + lblTotallbs, "#.00")
+            TxtLibras.Text = Totallbs
+            TxtLibrasUtilizadas.Text = Format(CDbl(TxtLibrasPiezas.Text) - CDec(LblLibrasT.Text) + Totallbs, "#.00")
             LblMerma.Text = Format(CDbl(LblLibrasBatchEnvasado.Text) - CDec(TxtLibrasUtilizadas.Text), "#.00")
             Dim miconexion7 As New SqlConnection
             miconexion7.ConnectionString = conection
@@ -608,7 +608,7 @@ Public Class FrmLotesReproceso
             miconexion7.Open()
             sql7 = "UPDATE Detalle_PresentacionesProduccion SET ReprocesoUtilizadoLB  = @ReprocesoUtilizado, ProductoTotalLb = @ProductoTotal, Merma = @Merma where Id_DetallePresentacionProduccion = @IdPresentacion"
             Dim cmd7 As New SqlCommand(sql7, miconexion7)
-            cmd7.Parameters.AddWithValue("@ReprocesoUtilizado", lblTotallbs)
+            cmd7.Parameters.AddWithValue("@ReprocesoUtilizado", Totallbs)
             cmd7.Parameters.AddWithValue("@ProductoTotal", CDec(TxtLibrasUtilizadas.Text))
             cmd7.Parameters.AddWithValue("@Merma", CDec(LblMerma.Text))
             cmd7.Parameters.AddWithValue("@IdPresentacion", CInt(LblID.Text))
