@@ -236,8 +236,7 @@ Public Class ConsExpActivoFijo
             Dim seleccionar = From cons In conexion.Catalogo_ClasificacionActivos Where cons.Clasificacion = CmbClasificacion.Text Select cons Take 1
             If seleccionar.Count <> 0 Then
                 Dim reg = seleccionar.Single
-                ' The Id goes through ToString and is converted back to Integer on assignment.
-                IClasificacion = reg.Id_Clasificacion.ToString
+                IClasificacion = reg.Id_Clasificacion
             End If
         End If
     End Sub
@@ -247,7 +246,7 @@ Public Class ConsExpActivoFijo
             Dim seleccionar = From cons In conexion.Catalogo_ClasificacionActivos Where cons.Clasificacion = CmbClasificacion.Text Select cons Take 1
             If seleccionar.Count <> 0 Then
                 Dim reg = seleccionar.Single
-                IClasificacion = reg.Id_Clasificacion.ToString
+                IClasificacion = reg.Id_Clasificacion
             End If
         End If
     End Sub
