@@ -84,14 +84,14 @@ Public Class ConsRepActivoFijo
             ' Single throws when no row or more than one row has this name, so classification
             ' names must be unique.
             Dim listaClas As Catalogo_ClasificacionActivos = (From cons In conexion.Catalogo_ClasificacionActivos Where cons.Clasificacion = CmbClasificacion.Text Select cons).Single
-            IClasificacion = listaClas.Id_Clasificacion.ToString
+            IClasificacion = listaClas.Id_Clasificacion
         End If
     End Sub
 
     Private Sub CmbClasificacion_TextChanged(sender As System.Object, e As System.EventArgs) Handles CmbClasificacion.TextChanged
         If CmbClasificacion.Text <> "" Then
             Dim listaClas As Catalogo_ClasificacionActivos = (From cons In conexion.Catalogo_ClasificacionActivos Where cons.Clasificacion = CmbClasificacion.Text Select cons).Single
-            IClasificacion = listaClas.Id_Clasificacion.ToString
+            IClasificacion = listaClas.Id_Clasificacion
         End If
 
     End Sub
