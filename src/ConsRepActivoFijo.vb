@@ -14,9 +14,8 @@ Public Class ConsRepActivoFijo
 
     Private Sub consultar_clasificacion()
         'SELECT
-        Dim res4 = (From cons In conexion.Catalogo_ClasificacionActivos Select cons.Id_Clasificacion).Count
         ' A nonzero count reads as True, so an empty catalog leaves the combo as it was.
-        If res4 Then
+        If (From cons In conexion.Catalogo_ClasificacionActivos Select cons.Id_Clasificacion).Count Then
             CmbClasificacion.Items.Clear()
             Dim lista_clasificacion As List(Of Catalogo_ClasificacionActivos) = (From cons In conexion.Catalogo_ClasificacionActivos Select cons).ToList()
             CmbClasificacion.Items.Clear()
@@ -29,8 +28,7 @@ Public Class ConsRepActivoFijo
 
     Private Sub ConsRepActivoFijo_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         'SELECT
-        Dim res2 = (From cons In conexion.Registro Select cons.Id_Registro).Count
-        If res2 Then
+        If (From cons In conexion.Registro Select cons.Id_Registro).Count Then
             Dim lista_registro As List(Of Registro) = (From cons In conexion.Registro Select cons).ToList()
             For Each registro As Registro In lista_registro
             Next
