@@ -96,9 +96,8 @@ Public Class Consultar_ProveedorActivos
             If op = 1 Then
                 formato_proveedores()
                 Dim cProveedorActivo = From cons In conexion.Catalogo_ProveedoresActivos Where cons.Razon_Social.StartsWith(TxtConsulta.Text) Select cons.Id_ProveedorAct
-                Dim eventos = cProveedorActivo.Count
                 ' If no prefix matches, the full list is shown instead of an empty grid.
-                If eventos <> 0 Then
+                If cProveedorActivo.Count <> 0 Then
                     Dim MostrarProveedorAct = From cons In conexion.Catalogo_ProveedoresActivos Where cons.Razon_Social.StartsWith(TxtConsulta.Text) Select cons
                     For Each p As Catalogo_ProveedoresActivos In MostrarProveedorAct
                         Datos_Proveedores.Rows.Add(p.Id_ProveedorAct, p.Razon_Social, p.Contacto)
@@ -112,8 +111,7 @@ Public Class Consultar_ProveedorActivos
             ElseIf op = 2 Then
                 formato_proveedores()
                 Dim cProveedorActivo = From cons In conexion.Catalogo_ProveedoresActivos Where cons.Contacto.StartsWith(TxtConsulta.Text) Select cons.Id_ProveedorAct
-                Dim eventos = cProveedorActivo.Count
-                If eventos <> 0 Then
+                If cProveedorActivo.Count <> 0 Then
                     Dim MostrarProveedorAct = From cons In conexion.Catalogo_ProveedoresActivos Where cons.Contacto.StartsWith(TxtConsulta.Text) Select cons
                     For Each p As Catalogo_ProveedoresActivos In MostrarProveedorAct
                         Datos_Proveedores.Rows.Add(p.Id_ProveedorAct, p.Razon_Social, p.Contacto)
