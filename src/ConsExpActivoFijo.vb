@@ -19,14 +19,14 @@ Public Class ConsExpActivoFijo
     Dim IClasificacion As Integer = 0
 
     Private Sub consultar_clasificacion()
-        Dim nogeneral = From cons In conexion.Catalogo_ClasificacionActivos Select cons.Id_Clasificacion
-        Dim NumeroFilas = nogeneral.Count
+        Dim idsClasificacion = From cons In conexion.Catalogo_ClasificacionActivos Select cons.Id_Clasificacion
+        Dim NumeroFilas = idsClasificacion.Count
         ' An empty classification table leaves the combo untouched instead of clearing it.
         If NumeroFilas <> 0 Then
             CmbClasificacion.Items.Clear()
-            Dim nogenerales = (From cons In conexion.Catalogo_ClasificacionActivos Select cons).ToList
+            Dim clasificaciones = (From cons In conexion.Catalogo_ClasificacionActivos Select cons).ToList
             CmbClasificacion.Items.Clear()
-            For Each cons In nogenerales
+            For Each cons In clasificaciones
                 ' Only the text is stored, so the Id is found again by matching this text; with
                 ' duplicate texts, whichever row the query returns first wins.
                 CmbClasificacion.Items.Add(cons.Clasificacion)
@@ -35,11 +35,11 @@ Public Class ConsExpActivoFijo
     End Sub
 
     Private Sub ConsExpActivoFijo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim nogeneral = From cons In conexion.Registro Select cons.Id_Registro
-        Dim NumeroFilas = nogeneral.Count
+        Dim idsRegistro = From cons In conexion.Registro Select cons.Id_Registro
+        Dim NumeroFilas = idsRegistro.Count
         If NumeroFilas <> 0 Then
-            Dim nogenerales = (From cons In conexion.Registro Select cons).ToList
-            For Each cons In nogenerales
+            Dim registros = (From cons In conexion.Registro Select cons).ToList
+            For Each cons In registros
             Next
         End If
 
@@ -100,11 +100,11 @@ Public Class ConsExpActivoFijo
             Dim fila As Integer = 4
             Dim iProveedor As Integer = 0, iClasificacionAct As Integer = 0
 
-            Dim nogeneral = From cons In conexion.Catalogo_ActivoF Select cons.Id_AFijo
-            Dim NumeroFilas = nogeneral.Count
+            Dim idsActivos = From cons In conexion.Catalogo_ActivoF Select cons.Id_AFijo
+            Dim NumeroFilas = idsActivos.Count
             If NumeroFilas <> 0 Then
-                Dim nogenerales = (From cons In conexion.Catalogo_ActivoF Select cons).ToList
-                For Each cons In nogenerales
+                Dim activos = (From cons In conexion.Catalogo_ActivoF Select cons).ToList
+                For Each cons In activos
                     hojaExcel.Cells(fila, 1) = cons.Codigo
                     hojaExcel.Cells(fila, 2) = cons.Fecha
                     hojaExcel.Cells(fila, 3) = cons.Factura
@@ -114,20 +114,20 @@ Public Class ConsExpActivoFijo
                     hojaExcel.Cells(fila, 7) = cons.Monto_Original
 
                     iProveedor = cons.Id_Proveedor
-                    Dim nogeneralp = From consp In conexion.Catalogo_ProveedoresActivos Where consp.Id_ProveedorAct = iProveedor Select consp.Id_ProveedorAct
-                    Dim NumeroFilasp = nogeneralp.Count
+                    Dim idsProveedor = From consp In conexion.Catalogo_ProveedoresActivos Where consp.Id_ProveedorAct = iProveedor Select consp.Id_ProveedorAct
+                    Dim NumeroFilasp = idsProveedor.Count
                     ' An asset whose supplier Id has no match leaves the PROVEEDOR cell empty.
                     If NumeroFilasp <> 0 Then
-                        Dim consp1 = From consp In conexion.Catalogo_ProveedoresActivos Where consp.Id_ProveedorAct = iProveedor Select consp
-                        hojaExcel.Cells(fila, 8) = consp1.First.Razon_Social
+                        Dim proveedores = From consp In conexion.Catalogo_ProveedoresActivos Where consp.Id_ProveedorAct = iProveedor Select consp
+                        hojaExcel.Cells(fila, 8) = proveedores.First.Razon_Social
                     End If
                     iClasificacionAct = cons.Id_Clasificacion
-                    Dim consp2 = From consp In conexion.Catalogo_ClasificacionActivos Where consp.Id_Clasificacion = iClasificacionAct Select consp.Id_Clasificacion
-                    Dim NumeroFilasp2 = consp2.Count
+                    Dim idsClasificacion = From consp In conexion.Catalogo_ClasificacionActivos Where consp.Id_Clasificacion = iClasificacionAct Select consp.Id_Clasificacion
+                    Dim NumeroFilasp2 = idsClasificacion.Count
                     ' An unmatched classification Id leaves the CLASIFICACION cell empty.
                     If NumeroFilasp2 <> 0 Then
-                        Dim consp3 = From consp In conexion.Catalogo_ClasificacionActivos Where consp.Id_Clasificacion = iClasificacionAct Select consp
-                        hojaExcel.Cells(fila, 9) = consp3.First.Clasificacion
+                        Dim clasificaciones = From consp In conexion.Catalogo_ClasificacionActivos Where consp.Id_Clasificacion = iClasificacionAct Select consp
+                        hojaExcel.Cells(fila, 9) = clasificaciones.First.Clasificacion
                     End If
                     fila += 1
                 Next
@@ -180,11 +180,11 @@ Public Class ConsExpActivoFijo
 
             ' IClasificacion is read at click time, so the last matched combo text decides the
             ' filter.
-            Dim nogeneral = From cons In conexion.Catalogo_ActivoF Where cons.Id_Clasificacion = Me.IClasificacion Select cons.Id_AFijo
-            Dim NumeroFilas = nogeneral.Count
+            Dim idsActivos = From cons In conexion.Catalogo_ActivoF Where cons.Id_Clasificacion = Me.IClasificacion Select cons.Id_AFijo
+            Dim NumeroFilas = idsActivos.Count
             If NumeroFilas <> 0 Then
-                Dim nogenerales = (From cons In conexion.Catalogo_ActivoF Where cons.Id_Clasificacion = Me.IClasificacion Select cons).ToList
-                For Each cons In nogenerales
+                Dim activos = (From cons In conexion.Catalogo_ActivoF Where cons.Id_Clasificacion = Me.IClasificacion Select cons).ToList
+                For Each cons In activos
                     hojaExcel.Cells(fila, 1) = cons.Codigo
                     hojaExcel.Cells(fila, 2) = cons.Fecha
                     hojaExcel.Cells(fila, 3) = cons.Factura
@@ -194,18 +194,18 @@ Public Class ConsExpActivoFijo
                     hojaExcel.Cells(fila, 7) = cons.Monto_Original
 
                     iProveedor = cons.Id_Proveedor
-                    Dim nogeneralp = From consp In conexion.Catalogo_ProveedoresActivos Where consp.Id_ProveedorAct = iProveedor Select consp.Id_ProveedorAct
-                    Dim NumeroFilasp = nogeneralp.Count
+                    Dim idsProveedor = From consp In conexion.Catalogo_ProveedoresActivos Where consp.Id_ProveedorAct = iProveedor Select consp.Id_ProveedorAct
+                    Dim NumeroFilasp = idsProveedor.Count
                     If NumeroFilasp <> 0 Then
-                        Dim consp1 = From consp In conexion.Catalogo_ProveedoresActivos Where consp.Id_ProveedorAct = iProveedor Select consp
-                        hojaExcel.Cells(fila, 8) = consp1.First.Razon_Social
+                        Dim proveedores = From consp In conexion.Catalogo_ProveedoresActivos Where consp.Id_ProveedorAct = iProveedor Select consp
+                        hojaExcel.Cells(fila, 8) = proveedores.First.Razon_Social
                     End If
                     iClasificacionAct = cons.Id_Clasificacion
-                    Dim consp2 = From consp In conexion.Catalogo_ClasificacionActivos Where consp.Id_Clasificacion = iClasificacionAct Select consp.Id_Clasificacion
-                    Dim NumeroFilasp2 = consp2.Count
+                    Dim idsClasificacion = From consp In conexion.Catalogo_ClasificacionActivos Where consp.Id_Clasificacion = iClasificacionAct Select consp.Id_Clasificacion
+                    Dim NumeroFilasp2 = idsClasificacion.Count
                     If NumeroFilasp2 <> 0 Then
-                        Dim consp3 = From consp In conexion.Catalogo_ClasificacionActivos Where consp.Id_Clasificacion = iClasificacionAct Select consp
-                        hojaExcel.Cells(fila, 9) = consp3.First.Clasificacion
+                        Dim clasificaciones = From consp In conexion.Catalogo_ClasificacionActivos Where consp.Id_Clasificacion = iClasificacionAct Select consp
+                        hojaExcel.Cells(fila, 9) = clasificaciones.First.Clasificacion
                     End If
                     fila += 1
                 Next
