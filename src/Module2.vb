@@ -5,7 +5,7 @@ Module Module2
     ''' "CONEXION ESTABLECIDA" only when fAbreEmpresa returns 0.
     ''' </summary>
     Public Function iniciarSistemasComerciales(ByVal sistema As String, ByVal ruta As String) 'Abre la ddbb y manda a llamar la empresa en cual se va a trabajar
-        Dim conxonfirm As String = ""
+        Dim estadoConexion As String = ""
         If sistema = "CONTPAQ I COMERCIAL" Then
             Dim lError As Integer
 
@@ -25,16 +25,16 @@ Module Module2
             If lError <> 0 Then
                 GalbeRen.SDKCommer.rError(lError)
             Else
-                conxonfirm = "CONEXION ESTABLECIDA"
+                estadoConexion = "CONEXION ESTABLECIDA"
             End If
         Else
             Dim lError As Integer
             'CONEXION CON SDK
             GalbeRen.SDKCommer.SetCurrentDirectory(ruta)
             GalbeRen.SDKCommer.fSetNombrePAQ(sistema)
-            conxonfirm = "CONEXION ESTABLECIDA"
+            estadoConexion = "CONEXION ESTABLECIDA"
         End If
-        Return conxonfirm
+        Return estadoConexion
     End Function
     '----------------------------------------------------------------------------------------------------------------------
 
@@ -42,7 +42,7 @@ Module Module2
     Public Function ConexionComercial(ByVal ruta As String, ByVal empresa As String) As Object
         ' Returns "CONEXION ESTABLECIDA" only when fSetNombrePAQ and fAbreEmpresa both return 0.
         ' Otherwise rError is called and the result is an empty string.
-        Dim conxonfirm As String = ""
+        Dim estadoConexion As String = ""
         Dim lError As Integer
         Dim ListaUsuarios As String
 
@@ -70,25 +70,25 @@ Module Module2
             If lError <> 0 Then
                 GalbeRen.SDKCommer.rError(lError)
             Else
-                conxonfirm = "CONEXION ESTABLECIDA"
+                estadoConexion = "CONEXION ESTABLECIDA"
             End If
         End If
-        Return conxonfirm
+        Return estadoConexion
     End Function
     '----------------------------------------------------------------------------------------------------------------------
     Public Function cerrarSesion(ByVal sistemas As String) 'Cierra la sesion activa del programa
         ' Every value of sistemas ends the SDK the same way and returns "CONEXION CERRADA".
-        Dim conxonfirm As String = ""
+        Dim estadoConexion As String = ""
         'CERRAR SESION
         If sistemas = "CONTPAQ I COMERCIAL" Then
             GalbeRen.SDKCommer.fTerminaSDK()
-            conxonfirm = "CONEXION CERRADA"
+            estadoConexion = "CONEXION CERRADA"
         Else
             'FORMA SOLO PARA EL CASO DE CERRAR SESION
             GalbeRen.SDKCommer.fTerminaSDK()
-            conxonfirm = "CONEXION CERRADA"
+            estadoConexion = "CONEXION CERRADA"
         End If
-        Return conxonfirm
+        Return estadoConexion
     End Function
     '----------------------------------------------------------------------------------------------------------------------
 End Module
