@@ -673,7 +673,7 @@ Partial Public Class MnuPrincipal
     ''' </summary>
     Private Sub SubMnuUsuaLCFG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SubMnuUsuaLCFG.Click
         ' Clear detaches whatever screen was docked there, so only one screen fills the content
-        ' area. Clicking again removes FrmUsuarios and adds it back, so it never appears twice.
+        ' area. Clicking again removes FrmCatalogo_Usuarios and adds it back, so it never appears twice.
         ' Clear does not dispose the controls it removes.
         If PanelContenedor.Controls.Count > 0 Then
             PanelContenedor.Controls.Clear()
