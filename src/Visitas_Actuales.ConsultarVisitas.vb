@@ -194,14 +194,13 @@ Partial Public Class Visitas_Actuales
     End Sub
 
     Private Sub Visitas_Actuales_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
-        ' Key code 114 is F3 and 115 is F4, and both open the same window. Setting Handled stops
-        ' further handling of the key.
-        If e.KeyValue = 114 Then 'ABRIR LAS ULTIMAS VISITAS FRECUENTES F3
+        ' F3 and F4 both open the same window. Setting Handled stops further handling of the key.
+        If e.KeyValue = Keys.F3 Then 'ABRIR LAS ULTIMAS VISITAS FRECUENTES F3
             ConsultarVFrecuentes.ShowDialog()
             ConsultarVFrecuentes.Dispose()
             e.Handled = True
         End If
-        If e.KeyValue = 115 Then
+        If e.KeyValue = Keys.F4 Then
             ConsultarVFrecuentes.ShowDialog()
             ConsultarVFrecuentes.Dispose()
             e.Handled = True
