@@ -87,7 +87,7 @@ Partial Public Class Visitas_Actuales
 
         ' Grid columns 1 to 6 (the ones the rows below copy) name sheet columns 1 to 6 in row 1.
         For i As Integer = 1 To 6
-            Hoja_trabajo.Cells.Item(1, i) = Acceso_Trabajadores.Columns(i).Name.ToString
+            Hoja_trabajo.Cells.Item(1, i) = Acceso_Trabajadores.Columns(i).Name
         Next
         ' Grid row r - 1 goes to sheet row r + 1, below the header; the first grid row lands on
         ' row 2. Each row copies grid cells 1 to 6 into sheet columns 1 to 6, so the grid needs at
