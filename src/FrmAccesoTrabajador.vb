@@ -34,14 +34,14 @@ Public Class FrmAccesoTrabajador
                 Try
                     ' Column 10 holds an image path; a missing or unreadable file falls back to
                     ' the mono resource.
-                    PicActivo.Image = Image.FromFile(CStr(SQLleer(10).ToString))
+                    PicActivo.Image = Image.FromFile(SQLleer(10).ToString)
                 Catch ex As Exception
                     PicActivo.Image = CType(My.Resources.ResourceManager.GetObject("mono"), Image)
                 End Try
                 ' Columns are read by position, so reordering Catalogo_Trabajadores changes what
                 ' is shown.
-                LTrabajador.Text = CStr(SQLleer(1).ToString)
-                LDepartamento.Text = CStr(SQLleer(8).ToString)
+                LTrabajador.Text = SQLleer(1).ToString
+                LDepartamento.Text = SQLleer(8).ToString
                 LHora.Text = Format((Hoy), "hh:mm tt")
             End While
             SQLleer.Close()
