@@ -90,7 +90,7 @@ Public Class FrmBuscarRuta
     End Sub
 
     Private Sub TxtUbicacion_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TxtUbicacion.KeyPress
-        If e.KeyChar = CChar(ChrW(Keys.Enter)) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             e.Handled = True
             ' Enter moves focus to the next control instead of being typed.
             SendKeys.Send("{TAB}")
