@@ -19,17 +19,17 @@ Public Class FrmAccesoTrabajador
 
         Dim Hoy As DateTime = Now
         Dim Today As DateTime = DateAndTime.Today
-        Dim SQLPrecio As SqlCommand = New SqlCommand("SELECT COUNT(*) FROM Catalogo_Trabajadores WHERE Id_Trabajador = @Id", Conexion)
-        SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-        Dim retorno As Integer = CInt(SQLPrecio.ExecuteScalar.ToString)
+        Dim SQLComando As SqlCommand = New SqlCommand("SELECT COUNT(*) FROM Catalogo_Trabajadores WHERE Id_Trabajador = @Id", Conexion)
+        SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+        Dim retorno As Integer = CInt(SQLComando.ExecuteScalar.ToString)
         ' For an unknown id nothing is shown or recorded, and the labels keep their designer text.
         If retorno = 0 Then
 
         Else
 
-            SQLPrecio = New SqlCommand("SELECT * FROM Catalogo_Trabajadores WHERE Id_Trabajador = @Id ", Conexion)
-            SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-            Dim SQLleer As SqlDataReader = SQLPrecio.ExecuteReader
+            SQLComando = New SqlCommand("SELECT * FROM Catalogo_Trabajadores WHERE Id_Trabajador = @Id ", Conexion)
+            SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+            Dim SQLleer As SqlDataReader = SQLComando.ExecuteReader
             While SQLleer.Read
                 Try
                     ' Column 10 holds an image path; a missing or unreadable file falls back to
@@ -47,33 +47,33 @@ Public Class FrmAccesoTrabajador
             SQLleer.Close()
 
 
-            SQLPrecio = New SqlCommand("SELECT COUNT(*) FROM Checadas WHERE  Id_Trabajador = @Id", Conexion)
-            SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-            retorno = CInt(SQLPrecio.ExecuteScalar.ToString)
+            SQLComando = New SqlCommand("SELECT COUNT(*) FROM Checadas WHERE  Id_Trabajador = @Id", Conexion)
+            SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+            retorno = CInt(SQLComando.ExecuteScalar.ToString)
 
             ' On the first punch ever, a time strictly between 00:00 and 07:00 gets status 2; any
             ' other time, midnight included, gets status 1.
             If retorno = 0 Then
                 If Hoy.TimeOfDay > TimeSpan.Parse("0:00") And Hoy.TimeOfDay < TimeSpan.Parse("07:00") Then
-                    SQLPrecio = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,2) ", Conexion)
-                    SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-                    SQLPrecio.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
+                    SQLComando = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,2) ", Conexion)
+                    SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+                    SQLComando.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
                     ' Hora is stored to the minute in 24-hour form, so seconds are dropped.
-                    SQLPrecio.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
-                    SQLPrecio.ExecuteNonQuery()
+                    SQLComando.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
+                    SQLComando.ExecuteNonQuery()
                 Else
-                    SQLPrecio = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,1) ", Conexion)
-                    SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-                    SQLPrecio.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
-                    SQLPrecio.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
-                    SQLPrecio.ExecuteNonQuery()
+                    SQLComando = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,1) ", Conexion)
+                    SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+                    SQLComando.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
+                    SQLComando.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
+                    SQLComando.ExecuteNonQuery()
                 End If
 
             Else
                 ' The latest punch is the row with the highest id_acceso, not the latest Hora.
-                SQLPrecio = New SqlCommand("SELECT * FROM Checadas  where Id_Trabajador = @Id and id_acceso = (SELECT max(id_acceso) FROM Checadas where Id_Trabajador = @Id)", Conexion)
-                SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-                SQLleer = SQLPrecio.ExecuteReader
+                SQLComando = New SqlCommand("SELECT * FROM Checadas  where Id_Trabajador = @Id and id_acceso = (SELECT max(id_acceso) FROM Checadas where Id_Trabajador = @Id)", Conexion)
+                SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+                SQLleer = SQLComando.ExecuteReader
                 While SQLleer.Read
 
 
@@ -103,18 +103,18 @@ Public Class FrmAccesoTrabajador
                             ' status 1; any other time gets status 2.
                             If Hoy.TimeOfDay > TimeSpan.Parse("13:00:00") And Hoy.TimeOfDay < TimeSpan.Parse("20:00:00") Then
 
-                                SQLPrecio = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,1) ", Conexion2)
-                                SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-                                SQLPrecio.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
-                                SQLPrecio.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
-                                SQLPrecio.ExecuteNonQuery()
+                                SQLComando = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,1) ", Conexion2)
+                                SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+                                SQLComando.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
+                                SQLComando.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
+                                SQLComando.ExecuteNonQuery()
                             Else
 
-                                SQLPrecio = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,2) ", Conexion2)
-                                SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-                                SQLPrecio.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
-                                SQLPrecio.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
-                                SQLPrecio.ExecuteNonQuery()
+                                SQLComando = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,2) ", Conexion2)
+                                SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+                                SQLComando.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
+                                SQLComando.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
+                                SQLComando.ExecuteNonQuery()
                             End If
 
                         End If
@@ -122,32 +122,32 @@ Public Class FrmAccesoTrabajador
                         ' A punch on the next day follows the same 13:00–20:00 rule with no gap
                         ' check.
                         If Hoy.TimeOfDay > TimeSpan.Parse("13:00:00") And Hoy.TimeOfDay < TimeSpan.Parse("20:00:00") Then
-                            SQLPrecio = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,1) ", Conexion2)
-                            SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-                            SQLPrecio.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
-                            SQLPrecio.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
-                            SQLPrecio.ExecuteNonQuery()
+                            SQLComando = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,1) ", Conexion2)
+                            SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+                            SQLComando.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
+                            SQLComando.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
+                            SQLComando.ExecuteNonQuery()
                         Else
-                            SQLPrecio = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,2) ", Conexion2)
-                            SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-                            SQLPrecio.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
-                            SQLPrecio.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
-                            SQLPrecio.ExecuteNonQuery()
+                            SQLComando = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,2) ", Conexion2)
+                            SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+                            SQLComando.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
+                            SQLComando.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
+                            SQLComando.ExecuteNonQuery()
                         End If
                     Else
                         ' Older or future-dated last punches land here and follow the same rule.
                         If Hoy.TimeOfDay > TimeSpan.Parse("13:00:00") And Hoy.TimeOfDay < TimeSpan.Parse("20:00:00") Then
-                            SQLPrecio = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,1) ", Conexion2)
-                            SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-                            SQLPrecio.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
-                            SQLPrecio.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
-                            SQLPrecio.ExecuteNonQuery()
+                            SQLComando = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,1) ", Conexion2)
+                            SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+                            SQLComando.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
+                            SQLComando.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
+                            SQLComando.ExecuteNonQuery()
                         Else
-                            SQLPrecio = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,2) ", Conexion2)
-                            SQLPrecio.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
-                            SQLPrecio.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
-                            SQLPrecio.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
-                            SQLPrecio.ExecuteNonQuery()
+                            SQLComando = New SqlCommand("INSERT INTO Checadas(Id_Trabajador, Fecha, Hora,Status) VALUES (@Id, @Fecha, @Hora,2) ", Conexion2)
+                            SQLComando.Parameters.AddWithValue("@Id", PIDAccesoTrabajador)
+                            SQLComando.Parameters.AddWithValue("@Fecha", Format(Today, "yyyy/MM/dd"))
+                            SQLComando.Parameters.AddWithValue("@Hora", Format(Hoy, "yyyy/MM/dd HH:mm"))
+                            SQLComando.ExecuteNonQuery()
                         End If
                     End If
                 End While
