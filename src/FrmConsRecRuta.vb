@@ -19,12 +19,10 @@ Public Class FrmConsRecRuta
             CmdDt = New SqlCommand("SELECT * FROM Rec_Rutas ", cnDt)
             Dt = CmdDt.ExecuteReader()
 
-            Dim cve As String
             While Dt.Read()
-                cve = Dt(1).ToString()
                 ' SELECT * relies on column order: the first column is stored as the key, the
                 ' second as the route name.
-                Datos_Rutas.Rows.Add(Dt(0), cve)
+                Datos_Rutas.Rows.Add(Dt(0), Dt(1).ToString())
             End While
 
             Dt.Close()
@@ -138,11 +136,8 @@ Public Class FrmConsRecRuta
             CmdDt.Parameters.AddWithValue("@Cta", Cta)
             Dt = CmdDt.ExecuteReader()
 
-            Dim cve As String
             While Dt.Read()
-                cve = Dt(1).ToString()
-
-                Datos_Rutas.Rows.Add(Dt(0), cve)
+                Datos_Rutas.Rows.Add(Dt(0), Dt(1).ToString())
             End While
 
             Dt.Close()
