@@ -103,8 +103,7 @@ Public Class FrmConsRecVigilante
             SendKeys.Send("{TAB}")
         End If
 
-        Dim caracter As System.Windows.Forms.KeyPressEventArgs = e
-        Dim numeros As Short = Asc(caracter.KeyChar)
+        Dim numeros As Short = Asc(e.KeyChar)
 
         numeros = LetrasNumeros(numeros)
 
