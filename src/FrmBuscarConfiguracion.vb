@@ -66,12 +66,10 @@ Public Class FrmBuscarConfiguracion
         Dim Nombre_Ruta As String = TxtRuta.Text
         Dim consultar As SqlCommand = New SqlCommand("SELECT COUNT(*) FROM Rec_Rutas WHERE Nombre_Ruta LIKE @Nombre_Ruta + '%'", conexion)
         consultar.Parameters.AddWithValue("@Nombre_Ruta", Nombre_Ruta)
-        Dim BuscarRegistros As String
         Dim resultados As Integer
 
         ' The count comes back as an object and is converted to Integer through its string form.
-        BuscarRegistros = consultar.ExecuteScalar.ToString
-        resultados = BuscarRegistros
+        resultados = consultar.ExecuteScalar.ToString
 
         Call formato_configuraciones()
         'Sino hay resultados, no busca
