@@ -44,8 +44,8 @@ Public Class FrmConsultarTrabajador
                 Dim DEPARTAMENTO As Integer = rs.Item(7)
                 Dim DESCRIPCION = ""
                 Dim comando2 As SqlCommand = New SqlCommand("SELECT COUNT(*) FROM Catalogo_Departamentos WHERE Id_Departamento = " & DEPARTAMENTO & "", Conexion2)
-                Dim suu As Integer = comando2.ExecuteScalar()
-                If suu <> 0 Then
+                Dim numDepartamentos As Integer = comando2.ExecuteScalar()
+                If numDepartamentos <> 0 Then
                     comando2 = New SqlCommand("SELECT * FROM Catalogo_Departamentos WHERE Id_Departamento = " & DEPARTAMENTO & "", Conexion2)
                     Dim rs2 As SqlDataReader = comando2.ExecuteReader()
                     ' If several departments share the id, the last description read wins. If none
