@@ -41,31 +41,31 @@ Partial Public Class Visitas_Actuales
                     While (lectura.Read())
                         ' Column 11 holds the host worker's id. It goes through text into an
                         ' Integer, so a null there throws.
-                        Dim k1 As Integer = lectura(11).ToString
-                        Dim d1 As Integer = 0
-                        Dim T1 As String = ""
-                        Dim D2 As String = ""
-                        Dim comando2 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & k1 & "", ct1)
+                        Dim idtrabajador As Integer = lectura(11).ToString
+                        Dim iddepartamento As Integer = 0
+                        Dim trabajador As String = ""
+                        Dim departamento As String = ""
+                        Dim comando2 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & idtrabajador & "", ct1)
                         Dim num2 As Integer = comando2.ExecuteScalar
-                        ' If the worker is not in the catalogue, T1 and D2 stay empty and the
-                        ' visit row is still added.
+                        ' If the worker is not in the catalogue, trabajador and departamento stay empty
+                        ' and the visit row is still added.
                         If num2 <> 0 Then
-                            comando2 = New SqlCommand("SELECT * FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & k1 & "", ct1)
+                            comando2 = New SqlCommand("SELECT * FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & idtrabajador & "", ct1)
                             Dim lectura2 As SqlDataReader = comando2.ExecuteReader
                             While lectura2.Read
                                 ' Worker column 7 is the department id and column 1 the name. If
                                 ' several rows come back, the last one wins.
-                                d1 = lectura2(7).ToString
-                                T1 = lectura2(1).ToString
+                                iddepartamento = lectura2(7).ToString
+                                trabajador = lectura2(1).ToString
 
-                                Dim comando3 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Departamentos WHERE Id_Departamento = " & d1 & "", ct2)
+                                Dim comando3 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Departamentos WHERE Id_Departamento = " & iddepartamento & "", ct2)
                                 Dim num3 As Integer = comando3.ExecuteScalar
-                                ' A missing department leaves D2 empty.
+                                ' A missing department leaves departamento empty.
                                 If num3 <> 0 Then
-                                    comando3 = New SqlCommand("SELECT * FROM Catalogo_Departamentos WHERE Id_Departamento = " & d1 & "", ct2)
+                                    comando3 = New SqlCommand("SELECT * FROM Catalogo_Departamentos WHERE Id_Departamento = " & iddepartamento & "", ct2)
                                     Dim lectura3 As SqlDataReader = comando3.ExecuteReader
                                     While lectura3.Read
-                                        D2 = lectura3(1).ToString
+                                        departamento = lectura3(1).ToString
                                     End While
                                     lectura3.Close()
                                 End If
@@ -89,7 +89,7 @@ Partial Public Class Visitas_Actuales
                         Dim format3 As String = Format(fech3, "HH:mm")
 
                         ' The argument order must match the column order built by formato_visitas.
-                        Datos_Visitas.Rows.Add(lectura(0), format1, lectura(1).ToString, lectura(2).ToString, lectura(10).ToString, lectura(9).ToString, format2, format3, T1, D2)
+                        Datos_Visitas.Rows.Add(lectura(0), format1, lectura(1).ToString, lectura(2).ToString, lectura(10).ToString, lectura(9).ToString, format2, format3, trabajador, departamento)
                     End While
                     lectura.Close()
                     Datos_Visitas.ClearSelection()
@@ -125,26 +125,26 @@ Partial Public Class Visitas_Actuales
                     comando.Parameters.AddWithValue("@busca", v1 & "%")
                     Dim lectura As SqlDataReader = comando.ExecuteReader
                     While (lectura.Read())
-                        Dim k1 As Integer = lectura(11).ToString
-                        Dim d1 As Integer = 0
-                        Dim T1 As String = ""
-                        Dim D2 As String = ""
-                        Dim comando2 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & k1 & "", ct1)
+                        Dim idtrabajador As Integer = lectura(11).ToString
+                        Dim iddepartamento As Integer = 0
+                        Dim trabajador As String = ""
+                        Dim departamento As String = ""
+                        Dim comando2 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & idtrabajador & "", ct1)
                         Dim num2 As Integer = comando2.ExecuteScalar
                         If num2 <> 0 Then
-                            comando2 = New SqlCommand("SELECT * FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & k1 & "", ct1)
+                            comando2 = New SqlCommand("SELECT * FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & idtrabajador & "", ct1)
                             Dim lectura2 As SqlDataReader = comando2.ExecuteReader
                             While lectura2.Read
-                                d1 = lectura2(7).ToString
-                                T1 = lectura2(1).ToString
+                                iddepartamento = lectura2(7).ToString
+                                trabajador = lectura2(1).ToString
 
-                                Dim comando3 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Departamentos WHERE Id_Departamento = " & d1 & "", ct2)
+                                Dim comando3 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Departamentos WHERE Id_Departamento = " & iddepartamento & "", ct2)
                                 Dim num3 As Integer = comando3.ExecuteScalar
                                 If num3 <> 0 Then
-                                    comando3 = New SqlCommand("SELECT * FROM Catalogo_Departamentos WHERE Id_Departamento = " & d1 & "", ct2)
+                                    comando3 = New SqlCommand("SELECT * FROM Catalogo_Departamentos WHERE Id_Departamento = " & iddepartamento & "", ct2)
                                     Dim lectura3 As SqlDataReader = comando3.ExecuteReader
                                     While lectura3.Read
-                                        D2 = lectura3(1).ToString
+                                        departamento = lectura3(1).ToString
                                     End While
                                     lectura3.Close()
                                 End If
@@ -164,7 +164,7 @@ Partial Public Class Visitas_Actuales
                         Dim fech3 As Date = lectura(8).ToString
                         Dim format3 As String = Format(fech3, "HH:mm")
 
-                        Datos_Visitas.Rows.Add(lectura(0), format1, lectura(1).ToString, lectura(2).ToString, lectura(10).ToString, lectura(9).ToString, format2, format3, T1, D2)
+                        Datos_Visitas.Rows.Add(lectura(0), format1, lectura(1).ToString, lectura(2).ToString, lectura(10).ToString, lectura(9).ToString, format2, format3, trabajador, departamento)
                     End While
                     lectura.Close()
                     Datos_Visitas.ClearSelection()
@@ -429,26 +429,26 @@ Partial Public Class Visitas_Actuales
             comando = New SqlCommand("SELECT * FROM Visitas_Empaque WHERE FECHA = '" & tdh & "' and Status = 2", cn)
             Dim lectura As SqlDataReader = comando.ExecuteReader
             While (lectura.Read())
-                Dim k1 As Integer = lectura(11).ToString
-                Dim d1 As Integer = 0
-                Dim T1 As String = ""
-                Dim D2 As String = ""
-                Dim comando2 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & k1 & "", ct1)
+                Dim idtrabajador As Integer = lectura(11).ToString
+                Dim iddepartamento As Integer = 0
+                Dim trabajador As String = ""
+                Dim departamento As String = ""
+                Dim comando2 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & idtrabajador & "", ct1)
                 Dim num2 As Integer = comando2.ExecuteScalar
                 If num2 <> 0 Then
-                    comando2 = New SqlCommand("SELECT * FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & k1 & "", ct1)
+                    comando2 = New SqlCommand("SELECT * FROM Catalogo_Trabajadores WHERE Id_Trabajador = " & idtrabajador & "", ct1)
                     Dim lectura2 As SqlDataReader = comando2.ExecuteReader
                     While lectura2.Read
-                        d1 = lectura2(7).ToString
-                        T1 = lectura2(1).ToString
+                        iddepartamento = lectura2(7).ToString
+                        trabajador = lectura2(1).ToString
 
-                        Dim comando3 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Departamentos WHERE Id_Departamento = " & d1 & "", ct2)
+                        Dim comando3 As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Departamentos WHERE Id_Departamento = " & iddepartamento & "", ct2)
                         Dim num3 As Integer = comando3.ExecuteScalar
                         If num3 <> 0 Then
-                            comando3 = New SqlCommand("SELECT * FROM Catalogo_Departamentos WHERE Id_Departamento = " & d1 & "", ct2)
+                            comando3 = New SqlCommand("SELECT * FROM Catalogo_Departamentos WHERE Id_Departamento = " & iddepartamento & "", ct2)
                             Dim lectura3 As SqlDataReader = comando3.ExecuteReader
                             While lectura3.Read
-                                D2 = lectura3(1).ToString
+                                departamento = lectura3(1).ToString
                             End While
                             lectura3.Close()
                         End If
@@ -469,7 +469,7 @@ Partial Public Class Visitas_Actuales
                 Dim format3 As String = Format(fech3, "HH:mm")
 
                 ' Visit column 10 goes under GAFETE and column 9 under PLACAS.
-                Visitas_Concluidas.Rows.Add(lectura(0), format1, lectura(1).ToString, lectura(2).ToString, lectura(10).ToString, lectura(9).ToString, format2, format3, T1, D2)
+                Visitas_Concluidas.Rows.Add(lectura(0), format1, lectura(1).ToString, lectura(2).ToString, lectura(10).ToString, lectura(9).ToString, format2, format3, trabajador, departamento)
 
                 ' Column 0 is left unshaded because it is hidden.
                 If CInt(lectura(14)) = 2 Then

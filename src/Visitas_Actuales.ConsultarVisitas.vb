@@ -85,7 +85,7 @@ Partial Public Class Visitas_Actuales
                 ' Column 11 of the visit row holds the host worker's id. Column 7 of the worker
                 ' row holds that worker's department id.
                 idtrabajador = reader.Item(11).ToString()
-                Dim idtraba As Integer = 0
+                Dim iddepartamento As Integer = 0
                 ' These are reset for each visit, so a worker or department that is not found
                 ' shows as blank instead of the previous row's value.
                 trabajador = ""
@@ -104,17 +104,17 @@ Partial Public Class Visitas_Actuales
                     Dim readerT As SqlDataReader
                     readerT = ordentrabajador.ExecuteReader
                     While readerT.Read
-                        idtraba = readerT.Item(7).ToString()
+                        iddepartamento = readerT.Item(7).ToString()
                         trabajador = readerT.Item(1).ToString()
 
                         Dim num3 As Integer
                         Dim ordendepartamentos As New SqlCommand("SELECT COUNT(*) FROM Catalogo_Departamentos WHERE Id_Departamento = @iddepartamento", consultadepartamentos)
-                        ordendepartamentos.Parameters.AddWithValue("@iddepartamento", idtraba)
+                        ordendepartamentos.Parameters.AddWithValue("@iddepartamento", iddepartamento)
                         num3 = ordendepartamentos.ExecuteScalar()
                         If num3 = 0 Then
                         Else
                             ordendepartamentos = New SqlCommand("SELECT * FROM Catalogo_Departamentos WHERE Id_Departamento = @iddepartamento", consultadepartamentos)
-                            ordendepartamentos.Parameters.AddWithValue("@iddepartamento", idtraba)
+                            ordendepartamentos.Parameters.AddWithValue("@iddepartamento", iddepartamento)
                             Dim readerD As SqlDataReader
                             readerD = ordendepartamentos.ExecuteReader
                             While readerD.Read
