@@ -231,20 +231,20 @@ Partial Public Class FrmPalletsLote
         Ienvazado = CInt(LblIDEnvazado.Text)
 
         formato_Muestras()
-        Dim CONECTAR_Sobrante As New SqlConnection
-        CONECTAR_Sobrante.ConnectionString = conection
-        CONECTAR_Sobrante.Open()
+        Dim CONECTAR_Muestra As New SqlConnection
+        CONECTAR_Muestra.ConnectionString = conection
+        CONECTAR_Muestra.Open()
 
-        Dim CMD_Sobrante As New SqlCommand("SELECT * FROM Piezas_Muestra where Id_Envasado = @Id_Envasado", CONECTAR_Sobrante)
-        CMD_Sobrante.Parameters.AddWithValue("@Id_Envasado", Ienvazado)
-        Dim LECTOR_Sobrante As SqlDataReader = CMD_Sobrante.ExecuteReader
+        Dim CMD_Muestra As New SqlCommand("SELECT * FROM Piezas_Muestra where Id_Envasado = @Id_Envasado", CONECTAR_Muestra)
+        CMD_Muestra.Parameters.AddWithValue("@Id_Envasado", Ienvazado)
+        Dim LECTOR_Muestra As SqlDataReader = CMD_Muestra.ExecuteReader
 
-        While LECTOR_Sobrante.Read
-            Datos_Muestra.Rows.Add(LECTOR_Sobrante(0), Format(LECTOR_Sobrante(4), "dd/MM/yyyy"), LECTOR_Sobrante(5), LECTOR_Sobrante(6), LECTOR_Sobrante(7))
-            PzasMuestras = LECTOR_Sobrante(5) + PzasMuestras
-            LibrasMuestras = LECTOR_Sobrante(6) + LibrasMuestras
+        While LECTOR_Muestra.Read
+            Datos_Muestra.Rows.Add(LECTOR_Muestra(0), Format(LECTOR_Muestra(4), "dd/MM/yyyy"), LECTOR_Muestra(5), LECTOR_Muestra(6), LECTOR_Muestra(7))
+            PzasMuestras = LECTOR_Muestra(5) + PzasMuestras
+            LibrasMuestras = LECTOR_Muestra(6) + LibrasMuestras
         End While
-        CONECTAR_Sobrante.Close()
+        CONECTAR_Muestra.Close()
 
         LblPzasMuestra.Text = PzasMuestras
         LblLibrasMuestra.Text = LibrasMuestras
@@ -259,20 +259,20 @@ Partial Public Class FrmPalletsLote
             Ienvazado = CInt(LblIDEnvazado.Text)
 
             formato_IQF()
-            Dim CONECTAR_Sobrante As New SqlConnection
-            CONECTAR_Sobrante.ConnectionString = conection
-            CONECTAR_Sobrante.Open()
+            Dim CONECTAR_IQF As New SqlConnection
+            CONECTAR_IQF.ConnectionString = conection
+            CONECTAR_IQF.Open()
 
-            Dim CMD_Sobrante As New SqlCommand("SELECT * FROM Piezas_IQF where Id_Envasado = @Id_Envasado", CONECTAR_Sobrante)
-            CMD_Sobrante.Parameters.AddWithValue("@Id_Envasado", Ienvazado)
-            Dim LECTOR_Sobrante As SqlDataReader = CMD_Sobrante.ExecuteReader
+            Dim CMD_IQF As New SqlCommand("SELECT * FROM Piezas_IQF where Id_Envasado = @Id_Envasado", CONECTAR_IQF)
+            CMD_IQF.Parameters.AddWithValue("@Id_Envasado", Ienvazado)
+            Dim LECTOR_IQF As SqlDataReader = CMD_IQF.ExecuteReader
 
-            While LECTOR_Sobrante.Read
-                Datos_IQF.Rows.Add(LECTOR_Sobrante(0), Format(LECTOR_Sobrante(4), "dd/MM/yyyy"), LECTOR_Sobrante(5), LECTOR_Sobrante(6), LECTOR_Sobrante(7), LECTOR_Sobrante(8), LECTOR_Sobrante(9), Format(LECTOR_Sobrante(10), "HH:mm"), Format(LECTOR_Sobrante(11), "HH:mm"), Format(LECTOR_Sobrante(12), "HH:mm"), LECTOR_Sobrante(13))
-                PzasIQF = LECTOR_Sobrante(5) + PzasIQF
-                LibrasIQF = LECTOR_Sobrante(6) + LibrasIQF
+            While LECTOR_IQF.Read
+                Datos_IQF.Rows.Add(LECTOR_IQF(0), Format(LECTOR_IQF(4), "dd/MM/yyyy"), LECTOR_IQF(5), LECTOR_IQF(6), LECTOR_IQF(7), LECTOR_IQF(8), LECTOR_IQF(9), Format(LECTOR_IQF(10), "HH:mm"), Format(LECTOR_IQF(11), "HH:mm"), Format(LECTOR_IQF(12), "HH:mm"), LECTOR_IQF(13))
+                PzasIQF = LECTOR_IQF(5) + PzasIQF
+                LibrasIQF = LECTOR_IQF(6) + LibrasIQF
             End While
-            CONECTAR_Sobrante.Close()
+            CONECTAR_IQF.Close()
 
             LblPzasIQF.Text = PzasIQF
             LblLibrasIQF.Text = LibrasIQF
