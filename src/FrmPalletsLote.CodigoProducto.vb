@@ -15,7 +15,7 @@ Partial Public Class FrmPalletsLote
         Dim Pallet As Integer = 0
         Dim Batch As String = ""
         Dim IDIQF As Integer = 0
-        Dim libraspupuesto As Decimal = 0.0
+        Dim LibrasIQF As Decimal = 0.0
 
         ' The method needs a lot id in LblIDEnvazado and at least one IQF row. Otherwise the click
         ' does nothing.
@@ -31,7 +31,7 @@ Partial Public Class FrmPalletsLote
                     IDIQF = Datos_IQF.Item(0, Datos_IQF.CurrentRow.Index).Value
                     codigopresentacion = LblFormula.Text
                     Piezas = Datos_IQF.Item(2, Datos_IQF.CurrentRow.Index).Value 'Piezas del código de producto que se va eleiminar
-                    libraspupuesto = Datos_IQF.Item(3, Datos_IQF.CurrentRow.Index).Value
+                    LibrasIQF = Datos_IQF.Item(3, Datos_IQF.CurrentRow.Index).Value
                     Batch = LblBatch2.Text
 
 
@@ -502,11 +502,11 @@ Partial Public Class FrmPalletsLote
                 Dim _validacion__ As New SqlCommand("SELECT count(*) FROM Detalle_Envasado where Codigo_Presentacion = @Codigo_Presentacion and id_envasado = @id_envasado", conexion3)
                 _validacion__.Parameters.AddWithValue("@Codigo_Presentacion", codigopresentacion)
                 _validacion__.Parameters.AddWithValue("@id_envasado", LblIDEnvazado.Text)
-                Dim cant__Train As Integer = _validacion__.ExecuteScalar()
+                Dim CodigosEnLote As Integer = _validacion__.ExecuteScalar()
 
                 ' A zero count means this code is not yet in this lot. Any other count blocks the
                 ' insert so a code appears only once per lot.
-                If cant__Train = 0 Then
+                If CodigosEnLote = 0 Then
 
 
                     Ienvazado = CInt(LblIDEnvazado.Text)

@@ -27,7 +27,7 @@ Partial Public Class FrmPalletsLote
 
         ' PEDIDOS
 
-        Dim RECEP_MATERIAP As Date
+        Dim FechaLimite As Date
         Dim inicio As String
         Dim TERMINO As String
         Dim fecha As String
@@ -35,19 +35,19 @@ Partial Public Class FrmPalletsLote
         ' The window starts on the first day of the previous month. A January run rolls back to
         ' December 1 of the prior year, so Month + 11 is always 12.
         If Date.Now.Month > 1 Then
-            RECEP_MATERIAP = New Date(Date.Now.Year, Date.Now.Month - 1, 1)
-            inicio = Format(RECEP_MATERIAP, "yyyy-MM-dd")
+            FechaLimite = New Date(Date.Now.Year, Date.Now.Month - 1, 1)
+            inicio = Format(FechaLimite, "yyyy-MM-dd")
         Else
-            RECEP_MATERIAP = New Date(Date.Now.Year - 1, Date.Now.Month + 11, 1)
-            inicio = Format(RECEP_MATERIAP, "yyyy-MM-dd")
+            FechaLimite = New Date(Date.Now.Year - 1, Date.Now.Month + 11, 1)
+            inicio = Format(FechaLimite, "yyyy-MM-dd")
         End If
 
-        RECEP_MATERIAP = New Date(Date.Now.Year, Date.Now.Month, Date.Now.Day)
+        FechaLimite = New Date(Date.Now.Year, Date.Now.Month, Date.Now.Day)
         fecha = Date.Now.ToLongDateString
 
 
-        RECEP_MATERIAP = RECEP_MATERIAP.AddDays(14)
-        TERMINO = Format(RECEP_MATERIAP, "yyyy-MM-dd")
+        FechaLimite = FechaLimite.AddDays(14)
+        TERMINO = Format(FechaLimite, "yyyy-MM-dd")
 
         Dim cnn As New SqlConnection
         cnn.ConnectionString = conection
