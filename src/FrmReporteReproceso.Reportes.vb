@@ -1286,54 +1286,54 @@ Partial Public Class FrmReporteReproceso
                 End While
                 cone1.Close()
 
-                Dim Conegefine As New SqlConnection
-                Conegefine.ConnectionString = conection
-                Conegefine.Open()
+                Dim coneReproceso2 As New SqlConnection
+                coneReproceso2.ConnectionString = conection
+                coneReproceso2.Open()
                 ' Second source for the same day and process type, read from
                 ' Reproceso_AgregadoReproceso2. Its lines follow the first source directly,
                 ' with no separating row and no page-break counting.
-                Dim CmdGefine1 As New SqlCommand(" select DT.Formula,R.Presentacion,R.Lote,RA.Libras,RA.Piezas,R.OrigenReproceso,R.Observaciones,Formula,RA.No_Lote,R.Id_PresentacionProduccion " _
+                Dim cmdReproceso2 As New SqlCommand(" select DT.Formula,R.Presentacion,R.Lote,RA.Libras,RA.Piezas,R.OrigenReproceso,R.Observaciones,Formula,RA.No_Lote,R.Id_PresentacionProduccion " _
                                                  + " from Produccion P inner join Reproceso_AgregadoReproceso2 RA on P.Folio_Produccion=RA.Id_FolioProduccion " _
                                                  + " INNER JOIN Detalle_TraspasosPTReproceso2 DT on DT.Id_DetalleTraspaso=RA.Id_Detalletraspaso " _
                                                  + " inner join Reproceso R ON R.Id_Reproceso=DT.Id_Reproceso2 " _
-                                                 + " WHERE P.Fecha_Produccion = @FechaInicio AND P.Tipo_Proceso=@TipoProceso", Conegefine)
-                CmdGefine1.Parameters.AddWithValue("@FechaInicio", Format(FechaInicio, "yyyy-MM-dd"))
-                CmdGefine1.Parameters.AddWithValue("@TipoProceso", TipoProceso)
-                Dim dr3x As SqlDataReader
-                Dim motivox As String = ""
+                                                 + " WHERE P.Fecha_Produccion = @FechaInicio AND P.Tipo_Proceso=@TipoProceso", coneReproceso2)
+                cmdReproceso2.Parameters.AddWithValue("@FechaInicio", Format(FechaInicio, "yyyy-MM-dd"))
+                cmdReproceso2.Parameters.AddWithValue("@TipoProceso", TipoProceso)
+                Dim drReproceso2 As SqlDataReader
+                Dim FormulaTraspaso As String = ""
                 Dim ID_formula As String = ""
                 Dim ID_Lote As String = ""
-                dr3x = CmdGefine1.ExecuteReader
-                While dr3x.Read = True
+                drReproceso2 = cmdReproceso2.ExecuteReader
+                While drReproceso2.Read = True
 
                     Dim MotivoReproceso As String = ""
                     Dim Lote2x As String = ""
                     Dim TipoFruta As String = ""
 
-                    ' motivox holds DT.Formula and fills the Producto column. The reason for
+                    ' FormulaTraspaso holds DT.Formula and fills the Producto column. The reason for
                     ' the reprocess comes from column 6 into MotivoReproceso.
-                    motivox = CStr(dr3x(0))
+                    FormulaTraspaso = CStr(drReproceso2(0))
                     sheetx.Range(sheetx.Cells(letra, 1), sheetx.Cells(letra, 3)).Merge()
-                    Presentacion2 = CStr(dr3x(1))
-                    LoteReprocesado = CStr(dr3x(2))
-                    Piezas = CDec(dr3x(4))
-                    Libras = CDec(dr3x(3))
-                    Origen = CStr(dr3x(5))
-                    MotivoReproceso = CStr(dr3x(6))
+                    Presentacion2 = CStr(drReproceso2(1))
+                    LoteReprocesado = CStr(drReproceso2(2))
+                    Piezas = CDec(drReproceso2(4))
+                    Libras = CDec(drReproceso2(3))
+                    Origen = CStr(drReproceso2(5))
+                    MotivoReproceso = CStr(drReproceso2(6))
                     ' Column 7 is the unqualified Formula of the select. Both Formula2 and
                     ' formula get it, and only formula reaches the sheet, under Nombre del
                     ' producto.
-                    Formula2 = CStr(dr3x(7))
-                    formula = CStr(dr3x(7))
+                    Formula2 = CStr(drReproceso2(7))
+                    formula = CStr(drReproceso2(7))
 
-                    lote = CStr(dr3x(8))
+                    lote = CStr(drReproceso2(8))
                     ' ID_Lote holds R.Id_PresentacionProduccion, the presentation the
                     ' reprocess came from. The C/O mark in this loop therefore follows the
                     ' reprocess origin, whereas the loop above looks up the product in
                     ' process.
-                    ID_Lote = CStr(dr3x(9))
+                    ID_Lote = CStr(drReproceso2(9))
 
-                    sheetx.Cells(letra, 1) = motivox
+                    sheetx.Cells(letra, 1) = FormulaTraspaso
                     sheetx.Range(sheetx.Cells(letra, 1), sheetx.Cells(letra, 3)).Merge()
                     sheetx.Cells(letra, 4) = Presentacion2
                     sheetx.Cells(letra, 5) = "'" & LoteReprocesado
@@ -1359,24 +1359,24 @@ Partial Public Class FrmReporteReproceso
                     sheetx.Range(sheetx.Cells(letra, 12), sheetx.Cells(letra, 14)).Merge()
                     sheetx.Cells(letra, 15) = "'" & lote
 
-                    Dim Conere4e As New SqlConnection
-                    Conere4e.ConnectionString = conection
-                    Conere4e.Open()
+                    Dim cone4 As New SqlConnection
+                    cone4.ConnectionString = conection
+                    cone4.Open()
                     ' DISTINCT removes repeated pairs from several joined lots. If several
                     ' pairs remain, the last one read decides the mark.
-                    Dim Cme4 As New SqlCommand(" select distinct R.Organico,dpp.Tipo_Fruta_Mezcladoras from Produccion as P " _
+                    Dim cmd4 As New SqlCommand(" select distinct R.Organico,dpp.Tipo_Fruta_Mezcladoras from Produccion as P " _
                                                + " inner join Detalle_PresentacionesProduccion as DPP on DPP.Id_Produccion=P.Folio_Produccion  " _
                                                + " inner join Detalle_CorridaLote as DCL on DCL.Folio_Corrida  = P.Id_Reciba " _
                                                + " inner join reciba as R on R.Id_Reciba = DCL.Id_Lote " _
-                                               + " where Id_DetallePresentacionProduccion =  @IdLote ", Conere4e)
-                    Cme4.Parameters.AddWithValue("@IdLote", ID_Lote)
-                    Dim dre4 As SqlDataReader
-                    dre4 = Cme4.ExecuteReader
+                                               + " where Id_DetallePresentacionProduccion =  @IdLote ", cone4)
+                    cmd4.Parameters.AddWithValue("@IdLote", ID_Lote)
+                    Dim dr4 As SqlDataReader
+                    dr4 = cmd4.ExecuteReader
 
-                    While dre4.Read = True
-                        TipoFruta = (dre4("Tipo_Fruta_Mezcladoras"))
+                    While dr4.Read = True
+                        TipoFruta = (dr4("Tipo_Fruta_Mezcladoras"))
                     End While
-                    Conere4e.Close()
+                    cone4.Close()
 
                     ' Only "0" and "1" mark a box here, as in the other loops of this method.
                     ' An empty TipoFruta, when the lookup finds no row, leaves both blank.
@@ -1399,7 +1399,7 @@ Partial Public Class FrmReporteReproceso
                     letra += 1
 
                 End While
-                Conegefine.Close()
+                coneReproceso2.Close()
 
                 ' The signature line sits three rows below the last line of both sources.
                 letra += 3
