@@ -28,10 +28,10 @@ Partial Public Class FrmPalletsLote
                 Try
                     Dim piezasCapturadas As Integer = CInt(TxtPiezasDescargar.Text)
                 Catch ex As InvalidCastException
-                    MsgBox("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", 0 + 16)
+                    MsgBox("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
                     Exit Sub
                 Catch ex As OverflowException
-                    MsgBox("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", 0 + 16)
+                    MsgBox("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
                     Exit Sub
                 End Try
                 Ienvazado = LblIDEnvazado.Text
@@ -255,13 +255,13 @@ Partial Public Class FrmPalletsLote
 
 
                     If CajaCombinada = "SI" Then
-                        MsgBox("LA CANTIDAD DE PIEZAS ES MAYOR DE:  " & piezasPorCaja, 0 + 16)
+                        MsgBox("LA CANTIDAD DE PIEZAS ES MAYOR DE:  " & piezasPorCaja, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
                     ElseIf CajaCombinada = "MIX" Then
-                        MsgBox("LA CAJA SE HA MARCADO COMO COMPLETA, FAVOR DE VERIFICAR", 0 + 16)
+                        MsgBox("LA CAJA SE HA MARCADO COMO COMPLETA, FAVOR DE VERIFICAR", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
                     End If
                 End If
             Else
-                MsgBox("ESTA NO ES UNA CAJA COMBINADA, FAVOR DE VERIFICAR ", 0 + 16)
+                MsgBox("ESTA NO ES UNA CAJA COMBINADA, FAVOR DE VERIFICAR ", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
 
 
             End If
@@ -417,7 +417,7 @@ Partial Public Class FrmPalletsLote
                     Next
 
                 Else
-                    MsgBox("No se Ha seleccionado lote", 0 + 16)
+                    MsgBox("No se Ha seleccionado lote", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
 
                 End If
             End If
