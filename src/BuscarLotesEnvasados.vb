@@ -108,8 +108,8 @@ Public Class BuscarLotesEnvasados
             Dim Fechaini As Date = New Date(Date.Now.Year, Date.Now.Month, 1)
             MaskFInicio.Text = Format(Fechaini, "dd/MM/yyyy")
         End If
-        Dim y As Date = New Date(Date.Now.Year, Date.Now.Month, Date.Now.Day)
-        MaskFfin.Text = Format(y, "dd/MM/yyyy")
+        Dim Fechafin As Date = New Date(Date.Now.Year, Date.Now.Month, Date.Now.Day)
+        MaskFfin.Text = Format(Fechafin, "dd/MM/yyyy")
         consulta_lotes()
     End Sub
 
