@@ -31,7 +31,7 @@ Public Class FrmReporteRecepcionPiezasEnvasadas
         Dim prezurizadas As Integer
         Dim total As Integer
         Dim termino As Integer
-        Dim it_ As String
+        Dim codigo As String
         Dim presentaciones As String = ""
         objX = New Excel.Application
         objX.Visible = True
@@ -156,10 +156,10 @@ Public Class FrmReporteRecepcionPiezasEnvasadas
             DTE.Parameters.AddWithValue("@idEnvasado", lectorEnva(0).ToString())
             lectorDTE = DTE.ExecuteReader
             While lectorDTE.Read
-                it_ = lectorDTE(3).ToString()
+                codigo = lectorDTE(3).ToString()
                 ' The fourth column of each Detalle_Envasado row is added after " ' ", so the cell
                 ' always starts with the separator. For example, two rows A and B give " ' A ' B".
-                presentaciones = presentaciones & " ' " & it_
+                presentaciones = presentaciones & " ' " & codigo
             End While
             lectorDTE.Close()
             CB2.Close()
