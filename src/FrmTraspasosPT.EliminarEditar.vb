@@ -440,7 +440,7 @@ Partial Public Class FrmTraspasosPT
         ' starts with "202", lot "3120" gives year 2023 and day 120. A digit above the current
         ' year's last digit resolves to a later year in the same decade, so DiasDiferencia comes
         ' out negative.
-        YearconFechaJuliana = CInt(NumeroAño & CInt(NumeroLote2))
+        YearconFechaJuliana = CInt(NumeroAño & NumeroLote2)
         ' Day and month are both 1, so this text parses the same under day-first and month-first
         ' cultures.
         FechaJuliana = CDate("1/1/" & YearconFechaJuliana)
