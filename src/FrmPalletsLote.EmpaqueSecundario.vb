@@ -405,7 +405,7 @@ Partial Public Class FrmPalletsLote
 
     Private Sub Datos_PalletsTerminados_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Datos_PalletsTerminados.CellContentClick
         ' Only the BtnCheck column acts; clicks on other cells are ignored.
-        If Datos_PalletsTerminados.Columns(e.ColumnIndex).Name.ToString = "BtnCheck" Then
+        If Datos_PalletsTerminados.Columns(e.ColumnIndex).Name = "BtnCheck" Then
 
             Dim RESGR As MsgBoxResult = MsgBox("¿Desea Regresar este Pallet a Paletizado?", MsgBoxStyle.YesNo)
             If RESGR = MsgBoxResult.Yes Then

@@ -8,7 +8,7 @@ Partial Public Class FrmPalletsLote
     ''' refresh the pieces grid. Column 5 holds the box type and column 0 holds the box id.
     ''' </summary>
     Private Sub Datos_Cajas_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Cajas.CellClick
-        If Datos_Cajas.Columns(e.ColumnIndex).Name.ToString = "BtnCheck" Then
+        If Datos_Cajas.Columns(e.ColumnIndex).Name = "BtnCheck" Then
             ' Only rows whose column 5 reads exactly "MIX" can be completed. Every other box type
             ' gets an error message and no database change.
             If Datos_Cajas.Item(5, e.RowIndex).Value = "MIX" Then

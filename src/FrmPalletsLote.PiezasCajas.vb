@@ -431,7 +431,7 @@ Partial Public Class FrmPalletsLote
     Private Sub Datos_Pallets_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Pallets.CellClick
         ' Only the BtnCheck column asks to close the pallet. The grid reloads after this If run on
         ' every cell click.
-        If e.ColumnIndex >= 0 AndAlso Datos_Pallets.Columns(e.ColumnIndex).Name.ToString = "BtnCheck" Then
+        If e.ColumnIndex >= 0 AndAlso Datos_Pallets.Columns(e.ColumnIndex).Name = "BtnCheck" Then
             Dim respuesta1 As MsgBoxResult = MsgBox("¿Este Pallet ha sido completado?", MsgBoxStyle.YesNo)
             If respuesta1 = MsgBoxResult.Yes Then
                 Ipallet = Datos_Pallets.Item(0, Datos_Pallets.CurrentRow.Index).Value
