@@ -11,8 +11,7 @@ Partial Public Class FrmPalletsLote
 
         Dim noPiezasCombinadas, IAnterior As Integer
 
-        Dim BtnEliminarDet As MsgBoxResult = MsgBox("¿Desea quitar este registro?", MsgBoxStyle.YesNo)
-        If BtnEliminarDet = MsgBoxResult.Yes Then
+        If MsgBox("¿Desea quitar este registro?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
             If Datos_Cajas.RowCount > 0 Then 'If Para verificar la cantidad de Filas
                 IAnterior = 0

@@ -407,8 +407,7 @@ Partial Public Class FrmPalletsLote
         ' Only the BtnCheck column acts; clicks on other cells are ignored.
         If Datos_PalletsTerminados.Columns(e.ColumnIndex).Name = "BtnCheck" Then
 
-            Dim RESGR As MsgBoxResult = MsgBox("¿Desea Regresar este Pallet a Paletizado?", MsgBoxStyle.YesNo)
-            If RESGR = MsgBoxResult.Yes Then
+            If MsgBox("¿Desea Regresar este Pallet a Paletizado?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 TIpallet = CInt(Datos_PalletsTerminados.Item(0, Datos_PalletsTerminados.CurrentRow.Index).Value)
                 Dim Conexion7 As New SqlConnection
                 Conexion7.ConnectionString = conection
