@@ -173,7 +173,7 @@ Partial Public Class FormDestupado
                     coneccion3.Open()
                     ' Resets the bin's status, weights, percentage and sample flag to 0 so it
                     ' counts as unprocessed again.
-                    Dim qry4 As New SqlCommand("UPDATE Detalle_RecibaBinsProceso SET Estatus = " & CInt(0) & ", Kgs_Maduros = " & CInt(0) & ", Kgs_Deshidratacion = " & CInt(0) & ", Porcen_Deshidratacion = " & CInt(0) & ", Muestra = " & CInt(0) & " where Id_Reciba=" & Id_RecibaD & " and Id_BinProceso = @Id_BinProceso", coneccion3)
+                    Dim qry4 As New SqlCommand("UPDATE Detalle_RecibaBinsProceso SET Estatus = 0, Kgs_Maduros = 0, Kgs_Deshidratacion = 0, Porcen_Deshidratacion = 0, Muestra = 0 where Id_Reciba=" & Id_RecibaD & " and Id_BinProceso = @Id_BinProceso", coneccion3)
                     qry4.Parameters.AddWithValue("@Id_BinProceso", Id_BinProcesoD)
                     qry4.ExecuteNonQuery()
                     ' Removes the bin from this run's bin list.
@@ -325,7 +325,7 @@ Partial Public Class FormDestupado
                 coneccion1.ConnectionString = conection
                 coneccion1.Open()
                 '************************************************************************************
-                Dim qry1 As New SqlCommand("SELECT count(*) FROM Detalle_BinCorrida where Id_Corrida = @Folio and Id_Lote = " & CInt(id_lote) & "", coneccion1)
+                Dim qry1 As New SqlCommand("SELECT count(*) FROM Detalle_BinCorrida where Id_Corrida = @Folio and Id_Lote = " & id_lote & "", coneccion1)
                 qry1.Parameters.AddWithValue("@Folio", LblFolio.Text)
                 Dim reader1 As Integer
                 reader1 = qry1.ExecuteScalar
@@ -338,7 +338,7 @@ Partial Public Class FormDestupado
                     Dim coneccion2 As New SqlConnection
                     coneccion2.ConnectionString = conection
                     coneccion2.Open()
-                    Dim qry2 As New SqlCommand("DELETE FROM Detalle_CorridaLote where Id_Lote = " & CInt(id_lote) & " and Folio_Corrida = @Folio ", coneccion2)
+                    Dim qry2 As New SqlCommand("DELETE FROM Detalle_CorridaLote where Id_Lote = " & id_lote & " and Folio_Corrida = @Folio ", coneccion2)
                     qry2.Parameters.AddWithValue("@Folio", LblFolio.Text)
                     qry2.ExecuteNonQuery()
                     coneccion2.Close()
