@@ -62,7 +62,7 @@ Public Class FrmListadoLoteAguacates
             ' Pads the receipt number to four digits: 7 becomes "0007".
             folio = (String.Format("{0:0000}", Ireciba))
             ' The values must follow the column order set in formato_lotesAguacate.
-            DatosRecibaAvo.Rows.Add(Format(CDate(fecha), "dd/MM/yyyy"), folio, lote, SProveedor, desecho, Tproceso)
+            DatosRecibaAvo.Rows.Add(Format(fecha, "dd/MM/yyyy"), folio, lote, SProveedor, desecho, Tproceso)
         End While
         conn.Close()
         End Using
@@ -93,8 +93,8 @@ Public Class FrmListadoLoteAguacates
         ' Going forward one month and back one day gives the month's last day: in a 30-day month,
         ' day 1 becomes day 30.
         Dim fin As Date = currentDate.AddMonths(1).AddDays(-1)
-        MaskFInicio.Text = Format(CDate(inicio), "dd/MM/yyyy")
-        MaskFfin.Text = Format(CDate(fin), "dd/MM/yyyy")
+        MaskFInicio.Text = Format(inicio, "dd/MM/yyyy")
+        MaskFfin.Text = Format(fin, "dd/MM/yyyy")
         consulta_lotesAguacate()
     End Sub
 
