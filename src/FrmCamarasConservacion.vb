@@ -138,9 +138,8 @@ Public Class FrmCamarasConservacion
     ''' </summary>
     Public Function DevolverDiaJuliano(ByVal dtFecha As DateTime) As Integer
         Dim dtInicial As DateTime = DateSerial(Year(dtFecha), 1, 1) 'Debe ser la fecha del 1ro de Enero del AÑo
-        Dim dtActual As DateTime = dtFecha 'Ingresamos la Fecha
 
-        DevolverDiaJuliano = DateDiff(DateInterval.Day, dtInicial, dtActual) + 1
+        DevolverDiaJuliano = DateDiff(DateInterval.Day, dtInicial, dtFecha) + 1
     End Function
 
     Sub formato_reproceso()
