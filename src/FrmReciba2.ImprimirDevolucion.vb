@@ -112,8 +112,7 @@ Partial Public Class FrmReciba2
         ' Reads the first column of the selected grid row and keeps the text before the first "-",
         ' so "12 - A" gives "12". A value without "-" makes Substring throw.
         cadena = DatosBinsProceso.Item(0, DatosBinsProceso.CurrentRow.Index).Value
-        Dim letra As String = cadena.Substring(0, cadena.IndexOf("-")).Trim
-        cadena = letra
+        cadena = cadena.Substring(0, cadena.IndexOf("-")).Trim
         Dim LtBinProceso As New SqlConnection
         LtBinProceso.ConnectionString = conection
         LtBinProceso.Open()

@@ -132,8 +132,7 @@ Partial Public Class FrmReciba2
             Dim dr As SqlClient.SqlDataReader
             Dim cmd
 
-            Dim vacio As String = sbin
-            If vacio <> "" Then
+            If sbin <> "" Then
                 ' Single-bin mode filters by bin id only, without checking folio or return status.
                 cmd = New SqlClient.SqlCommand("SELECT * FROM Detalle_RecibaBinsProceso WHERE Id_BinProceso  = @bin ", cn)
                 cmd.Parameters.AddWithValue("@bin", sbin)
