@@ -30,9 +30,9 @@ Public Class FrmReporteMuestrasRetencion
         ColorEncabezado = Color.FromArgb(0, 217, 217, 217)
         misExcel = New Excel.Application() ' Creamos la aplicación de excel
         misExcel.Visible = True
-        misExcel.WindowState = -4140 'xlMinimized
-        misExcel.WindowState = -4137  'xlMaximized
-        misExcel.Cursor = 2 'Microsoft.Office.Interop.Excel.XlMousePointer.xlWait
+        misExcel.WindowState = Excel.XlWindowState.xlMinimized
+        misExcel.WindowState = Excel.XlWindowState.xlMaximized
+        misExcel.Cursor = Excel.XlMousePointer.xlWait
         ' This blocks user input while the cells are filled. It must be set back to True before
         ' the print dialog is sent.
         misExcel.Interactive = False
@@ -56,7 +56,7 @@ Public Class FrmReporteMuestrasRetencion
         ObjetoHoja.Cells(i, 2).Interior.Color = ColorEncabezado
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 3), ObjetoHoja.Cells(i, 4)).Merge()
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i, 4)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
-        ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i, 4)).Borders.LineStyle = 1
+        ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i, 4)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i, 4)).WrapText = True
         ObjetoHoja.Cells(i, 2).Font.Bold = True
         ObjetoHoja.Cells(i, 3) = Format(Me.DTPFechaInicial.Value, "yyyy-MM-dd")
@@ -65,7 +65,7 @@ Public Class FrmReporteMuestrasRetencion
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 6), ObjetoHoja.Cells(i, 7)).Merge()
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 8), ObjetoHoja.Cells(i, 9)).Merge()
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 6), ObjetoHoja.Cells(i, 9)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
-        ObjetoHoja.Range(ObjetoHoja.Cells(i, 6), ObjetoHoja.Cells(i, 9)).Borders.LineStyle = 1
+        ObjetoHoja.Range(ObjetoHoja.Cells(i, 6), ObjetoHoja.Cells(i, 9)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 6), ObjetoHoja.Cells(i, 9)).WrapText = True
         ObjetoHoja.Cells(i, 6).Font.Bold = True
         ObjetoHoja.Cells(i, 8) = Format(Me.DTPFechaFinal.Value, "yyyy-MM-dd")
@@ -73,7 +73,7 @@ Public Class FrmReporteMuestrasRetencion
         ObjetoHoja.Cells(i, 11).Interior.Color = ColorEncabezado
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 12), ObjetoHoja.Cells(i, 13)).Merge()
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 11), ObjetoHoja.Cells(i, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
-        ObjetoHoja.Range(ObjetoHoja.Cells(i, 11), ObjetoHoja.Cells(i, 13)).Borders.LineStyle = 1
+        ObjetoHoja.Range(ObjetoHoja.Cells(i, 11), ObjetoHoja.Cells(i, 13)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 11), ObjetoHoja.Cells(i, 13)).WrapText = True
         ObjetoHoja.Cells(i, 11).Font.Bold = True
         ObjetoHoja.Cells(i, 12) = Format(Today, "yyyy-MM-dd")
@@ -92,7 +92,7 @@ Public Class FrmReporteMuestrasRetencion
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 10), ObjetoHoja.Cells(i + 1, 11)).Merge()
         ObjetoHoja.Cells(i, 12) = "Descripción"
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 12), ObjetoHoja.Cells(i + 1, 13)).Merge()
-        ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i + 1, 13)).Borders.LineStyle = 1
+        ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i + 1, 13)).Borders.LineStyle = Excel.XlLineStyle.xlContinuous
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i + 1, 13)).Interior.Color = ColorEncabezado
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i + 1, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
         ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i + 1, 13)).VerticalAlignment = Excel.XlHAlign.xlHAlignCenter
@@ -134,7 +134,7 @@ Public Class FrmReporteMuestrasRetencion
                             ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i, 3)).Merge()
                             ObjetoHoja.Range(ObjetoHoja.Cells(i, 5), ObjetoHoja.Cells(i, 8)).Merge()
                             ObjetoHoja.Range(ObjetoHoja.Cells(i, 12), ObjetoHoja.Cells(i, 13)).Merge()
-                            ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i, 13)).HorizontalAlignment = -4108
+                            ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
                             i += 1
                             regLeidos += 1
                             ' After 46 data rows, the page is closed with a signature block and a
@@ -214,7 +214,7 @@ Public Class FrmReporteMuestrasRetencion
         End If
         ' Ajustar ancho de las columnas
         ObjetoHoja.Range("K:L").ColumnWidth = 11.5
-        ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i, 13)).HorizontalAlignment = -4108 'centrar texto o números
+        ObjetoHoja.Range(ObjetoHoja.Cells(i, 2), ObjetoHoja.Cells(i, 13)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter 'centrar texto o números
         ' Configurar impresión
         ObjetoHoja.PageSetup.Orientation = Excel.XlPageOrientation.xlPortrait            ' Establecer orientación a vertical
         ObjetoHoja.PageSetup.LeftMargin = misExcel.CentimetersToPoints(0.64)            ' Establecer márgenes a 0.64 cm
