@@ -626,8 +626,8 @@ Public Class FrmListadoPedidos
                         .Range(.Cells(filaInsert, 15), .Cells(fila, 16)).Merge
 
                         .Rows($"{filaInsert}:{fila}").AutoFit()
-                        .Range(.Cells(fila, 2), .Cells(fila, 16)).VerticalAlignment = -4108
-                        .Range(.Cells(fila, 2), .Cells(fila, 16)).HorizontalAlignment = -4108
+                        .Range(.Cells(fila, 2), .Cells(fila, 16)).VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
+                        .Range(.Cells(fila, 2), .Cells(fila, 16)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
                         fila += 1
                     End If
                 End While
@@ -731,8 +731,8 @@ Public Class FrmListadoPedidos
                     sheetDisplay.Range(sheetDisplay.Cells(filaInsert, 13), sheetDisplay.Cells(DFila, 14)).Merge
                     sheetDisplay.Range(sheetDisplay.Cells(filaInsert, 15), sheetDisplay.Cells(DFila, 16)).Merge
                     sheetDisplay.Rows($"{filaInsert}:{DFila}").AutoFit()
-                    sheetDisplay.Range(sheetDisplay.Cells(DFila, 2), sheetDisplay.Cells(DFila, 16)).VerticalAlignment = -4108
-                    sheetDisplay.Range(sheetDisplay.Cells(DFila, 2), sheetDisplay.Cells(DFila, 16)).HorizontalAlignment = -4108
+                    sheetDisplay.Range(sheetDisplay.Cells(DFila, 2), sheetDisplay.Cells(DFila, 16)).VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
+                    sheetDisplay.Range(sheetDisplay.Cells(DFila, 2), sheetDisplay.Cells(DFila, 16)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
                     DFila = DFila + 1
                 Next
                 ' Dejamos una fila de separación
