@@ -248,7 +248,7 @@ Partial Public Class SalidasPT
                 libras = CDec(Mid(presentacion, 1, 2))
                 ' CInt rounds a fractional piece count to a whole number. The pounds branch keeps
                 ' the fraction with CDec.
-                TxtLbsDes.Text = Format(CDec(libras / 16) * CInt(TxtPzasDes.Text), "#.####")
+                TxtLbsDes.Text = Format(libras / 16 * CInt(TxtPzasDes.Text), "#.####")
             End If
         End If
     End Sub
