@@ -376,7 +376,7 @@ Public Class FrmSalidaPorManifiesto
                         ' as 0. Referencia takes the invoice as an integer, so the invoice text
                         ' must parse as one.
                         Dim comando7 As New SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen, Codigo_Presentacion) VALUES (@fecha,'SALIDAMANIFIESTO', @referencia, @idproducto, @producto, @cantidad, @existencia, 0, 0, 'SALIDAXMANIFIESTO','NA','ACTIVO','PT', @codigo)", cn7)
-                        comando7.Parameters.AddWithValue("@fecha", Format(CDate(Dfecha), "yyyy/MM/dd"))
+                        comando7.Parameters.AddWithValue("@fecha", Format(Dfecha, "yyyy/MM/dd"))
                         comando7.Parameters.AddWithValue("@referencia", CInt(TxtFolio.Text))
                         comando7.Parameters.AddWithValue("@idproducto", IProducto)
                         comando7.Parameters.AddWithValue("@producto", If(Producto, ""))
@@ -473,7 +473,7 @@ Public Class FrmSalidaPorManifiesto
                     ' Here Cantidad and Existencia hold kilos, while CantidadLBS and ExistenciaLBS
                     ' hold pounds.
                     Dim cmdS2 As New SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen, Codigo_Presentacion) VALUES (@fecha,'SALIDAMANIFIESTO', @referencia, @idproducto, @producto, @cantidad, @existencia, @cantidadlbs, @existencialbs, 'SALIDAXMANIFIESTO', 'NA','ACTIVO','PT', @codigo)", cnS2)
-                    cmdS2.Parameters.AddWithValue("@fecha", Format(CDate(Dfecha), "yyyy/MM/dd"))
+                    cmdS2.Parameters.AddWithValue("@fecha", Format(Dfecha, "yyyy/MM/dd"))
                     cmdS2.Parameters.AddWithValue("@referencia", CInt(TxtFolio.Text))
                     cmdS2.Parameters.AddWithValue("@idproducto", IProducto)
                     cmdS2.Parameters.AddWithValue("@producto", If(Producto, ""))
@@ -524,7 +524,7 @@ Public Class FrmSalidaPorManifiesto
                 cn3.Open()
                 Dim cmd3 As New SqlCommand("INSERT INTO SalidaPorManifiesto(No_Factura, Fecha, No_Pedido, No_pallets, Cliente) VALUES (@factura, @fecha, @pedido, @pallets, @cliente)", cn3)
                 cmd3.Parameters.AddWithValue("@factura", TxtFolio.Text)
-                cmd3.Parameters.AddWithValue("@fecha", Format(CDate(Dfecha), "yyyy/MM/dd"))
+                cmd3.Parameters.AddWithValue("@fecha", Format(Dfecha, "yyyy/MM/dd"))
                 cmd3.Parameters.AddWithValue("@pedido", TxtNPedido.Text)
                 cmd3.Parameters.AddWithValue("@pallets", TxtNPallets.Text)
                 cmd3.Parameters.AddWithValue("@cliente", TxtCliente.Text)
