@@ -537,7 +537,7 @@ Partial Public Class FrmReporteManifiesto
     End Sub
 
     Private Function ParametrosPedidos(cmd As SqlCommand) As String
-        Dim valores() As String = Convert.ToString(referencia).Split(","c)
+        Dim valores() As String = referencia.Split(","c)
         Dim nombres(valores.Length - 1) As String
         For i As Integer = 0 To valores.Length - 1
             nombres(i) = "@Id_Pedido" & i
