@@ -256,7 +256,7 @@ Public Class FrmListadoPedidos
                 End If
                 .Show()
                 .FechaPedido.Text = CType(Datos_Entradas(3, Datos_Entradas.CurrentRow.Index).Value, String)
-                .LblFolio.Text = String.Format("{0:000}", CType(Datos_Entradas(4, Datos_Entradas.CurrentRow.Index).Value, Object))
+                .LblFolio.Text = String.Format("{0:000}", Datos_Entradas(4, Datos_Entradas.CurrentRow.Index).Value)
                 .txtNumPedido.Text = CType(Datos_Entradas(5, Datos_Entradas.CurrentRow.Index).Value, String)
                 .TxtCliente.Text = CType(Datos_Entradas(6, Datos_Entradas.CurrentRow.Index).Value, String)
                 .FechaEmbarque.Text = CType(Datos_Entradas(7, Datos_Entradas.CurrentRow.Index).Value, String)
@@ -426,7 +426,7 @@ Public Class FrmListadoPedidos
 
         With hoja
             ' Ajustar posiciones del logo
-            Dim logo As Microsoft.Office.Interop.Excel.Shape = CType(hoja.Shapes.Item("LogoEmpresa"), Microsoft.Office.Interop.Excel.Shape)
+            Dim logo As Microsoft.Office.Interop.Excel.Shape = hoja.Shapes.Item("LogoEmpresa")
             logo.Left = 185
             logo.Top = 30
 
