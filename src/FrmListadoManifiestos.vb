@@ -202,9 +202,9 @@ Public Class FrmListadoManifiestos
                 Seleccion = "EDITAR"
                 Dim _NumBatea As Integer = 0
 
-                Dim _isafow As String = ""
+                Dim _NoEconomico As String = ""
                 Dim NumBatea As Integer = 0
-                Dim isafow As String = ""
+                Dim NoEconomico As String = ""
                 Dim nombreChofer = "", idChofer As Integer = 0
 
 
@@ -256,7 +256,7 @@ Public Class FrmListadoManifiestos
                             .TxtCapacidadCajas.Text = rr_EditarManifiesto(24)
                             .CmbPais.Text = rr_EditarManifiesto(25)
                             .TxtObservaciones.Text = rr_EditarManifiesto(26)
-                            isafow = rr_EditarManifiesto(23)
+                            NoEconomico = rr_EditarManifiesto(23)
                             .TxtNoCandado.Text = rr_EditarManifiesto(30)
                             If rr_EditarManifiesto(31) = True Then
                                 .LblDemora.Text = "CON DEMORA"
@@ -285,7 +285,7 @@ Public Class FrmListadoManifiestos
                         End While
                         conn_choferes.Close()
 
-                        .CmbNoEconomico.Text = isafow
+                        .CmbNoEconomico.Text = NoEconomico
                         .CmbChofer.Text = nombreChofer
                         FrmManifiestos.desbloquear_manifiesto()
 
