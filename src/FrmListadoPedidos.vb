@@ -234,7 +234,7 @@ Public Class FrmListadoPedidos
         Seleccion = "EDITAR"
         Dim producto As Integer = 0
         Dim pza As String = ""
-        Dim NULo As String = ""
+        Dim codigo As String = ""
         Dim cantidad As Decimal = 0.0
         Dim cajas As Integer = 0
         Dim piezas As Integer = 0
@@ -314,7 +314,7 @@ Public Class FrmListadoPedidos
                     Dim reader_producto As SqlDataReader = sql_producto.ExecuteReader()
                     While reader_producto.Read()
                         pza = reader_producto(1)
-                        NULo = reader_producto(9)
+                        codigo = reader_producto(9)
                         ' Treats the detail quantity as pounds; for ONZAS it is first converted to
                         ' ounces. Example: 10 lb of an 8 oz presentation gives 10 × 16 / 8 = 20
                         ' pieces. With 12 per box, 20 / 12 = 1.67, which is stored in an Integer
@@ -332,7 +332,7 @@ Public Class FrmListadoPedidos
                     conect_producto.Close()
                     ' Adds one Datos_Combo row per detail line; its boxes and pieces are also
                     ' added to the totals shown below.
-                    .Datos_Combo.Rows.Add(cantidad, tcajas, tpiezas, NULo, pza)
+                    .Datos_Combo.Rows.Add(cantidad, tcajas, tpiezas, codigo, pza)
                 End While
                 conect_DetallePedido.Close()
                 .BtnGuardar.Enabled = False
