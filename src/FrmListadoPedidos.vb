@@ -247,9 +247,9 @@ Public Class FrmListadoPedidos
             ' and nothing opens.
             If .Datos_Combo.RowCount < 1 AndAlso Datos_Entradas.CurrentRow IsNot Nothing Then
                 'valida que la primer columna sea visible o activa y no cargue nada, para mantenerla solo en modo lectura "visible"
-                Dim rowVisibility As Boolean = CType(Datos_Entradas(0, Datos_Entradas.CurrentRow.Index).Value, Boolean)
+                Dim esGrupo As Boolean = CType(Datos_Entradas(0, Datos_Entradas.CurrentRow.Index).Value, Boolean)
                 'si la primer columna esta activa, no abre la edición del registro
-                If rowVisibility = True Then
+                If esGrupo = True Then
                     ' Column 0 is the hidden grupo flag, so date header rows never open the
                     ' editor.
                     Exit Sub
