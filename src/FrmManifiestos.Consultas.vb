@@ -419,7 +419,7 @@ Partial Public Class FrmManifiestos
         End If
     End Sub
 
-    Private Sub TxtTermografo1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtNoContenedor.KeyPress
+    Private Sub TxtNoContenedor_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtNoContenedor.KeyPress
         If e.KeyChar = Chr(13) Then e.Handled = True : SendKeys.Send("{TAB}")
         Dim keyascii As Int16 = Asc(e.KeyChar)
         keyascii = LetrasNumeros(keyascii)
