@@ -1049,9 +1049,9 @@ Public Class FrmSalidaPorDesecho
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
-        Dim STL As Short = Asc(e.KeyChar)
-        STL = LetrasNumeros(STL)
-        If STL = 0 Then
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        KeyAscii = LetrasNumeros(KeyAscii)
+        If KeyAscii = 0 Then
 
             e.Handled = True
         End If
@@ -1062,9 +1062,9 @@ Public Class FrmSalidaPorDesecho
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
-        Dim STL As Short = Asc(e.KeyChar)
-        STL = Numeros(STL)
-        If STL = 0 Then
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        KeyAscii = Numeros(KeyAscii)
+        If KeyAscii = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -1096,9 +1096,9 @@ Public Class FrmSalidaPorDesecho
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
-        Dim STL As Short = Asc(e.KeyChar)
-        STL = NumerosDecimales(STL)
-        If STL = 0 Then
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        KeyAscii = NumerosDecimales(KeyAscii)
+        If KeyAscii = 0 Then
             e.Handled = True
         End If
     End Sub
@@ -1112,9 +1112,9 @@ Public Class FrmSalidaPorDesecho
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
-        Dim STL As Short = Asc(e.KeyChar)
-        STL = Numeros(STL)
-        If STL = 0 Then
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        KeyAscii = Numeros(KeyAscii)
+        If KeyAscii = 0 Then
             e.Handled = True
         End If
 
@@ -1129,9 +1129,9 @@ Public Class FrmSalidaPorDesecho
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
-        Dim STL As Short = Asc(e.KeyChar)
-        STL = LetrasCorreo(STL)
-        If STL = 0 Then
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        KeyAscii = LetrasCorreo(KeyAscii)
+        If KeyAscii = 0 Then
             e.Handled = True
         End If
 
@@ -1146,9 +1146,9 @@ Public Class FrmSalidaPorDesecho
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
-        Dim STL As Short = Asc(e.KeyChar)
-        STL = Numeros(STL)
-        If STL = 0 Then
+        Dim KeyAscii As Short = Asc(e.KeyChar)
+        KeyAscii = Numeros(KeyAscii)
+        If KeyAscii = 0 Then
 
             e.Handled = True
         End If
