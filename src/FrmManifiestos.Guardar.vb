@@ -217,10 +217,10 @@ Partial Public Class FrmManifiestos
 
                 ' The delete is scoped to this folio, so the same pallet on another manifest is
                 ' not touched.
-                Dim guardar236 As New SqlCommand("DELETE FROM Detalle_Manifiesto where Id_Manifiesto = @Folio and  Id_Pallet = @IdPallet", Cns)
-                guardar236.Parameters.AddWithValue("@Folio", LblFolio.Text)
-                guardar236.Parameters.AddWithValue("@IdPallet", IPallet)
-                guardar236.ExecuteNonQuery()
+                Dim cmddel As New SqlCommand("DELETE FROM Detalle_Manifiesto where Id_Manifiesto = @Folio and  Id_Pallet = @IdPallet", Cns)
+                cmddel.Parameters.AddWithValue("@Folio", LblFolio.Text)
+                cmddel.Parameters.AddWithValue("@IdPallet", IPallet)
+                cmddel.ExecuteNonQuery()
 
                 Cns.Close()
 
