@@ -268,8 +268,8 @@ Partial Public Class FrmMantenimientoCorrectivo
 
         If Me.TxtIDMantenimiento.Text <> 0 Then
             Confirmar = (MsgBox("¿Desea editar esta orden de mantenimiento?", vbOKCancel))
-            ' 1 is the value MsgBox returns for OK. Cancel leaves the order unchanged.
-            If Confirmar = 1 Then
+            ' Cancel leaves the order unchanged.
+            If Confirmar = MsgBoxResult.Ok Then
 
                 'Obtener id de departamento
                 Dim C_IdDepartamento As New SqlConnection 'Declarar conexion
@@ -364,7 +364,7 @@ Partial Public Class FrmMantenimientoCorrectivo
         ' Delete needs a saved order, identified by a nonzero id.
         If Me.TxtIDMantenimiento.Text <> 0 Then
             Confirmar = (MsgBox("¿Desea eliminar esta orden de mantenimiento?", vbOKCancel))
-            If Confirmar = 1 Then
+            If Confirmar = MsgBoxResult.Ok Then
 
                 Dim CnsExistePedido As New SqlConnection 'Declarar conexion
                 CnsExistePedido.ConnectionString = conection 'Direccion de conexion
