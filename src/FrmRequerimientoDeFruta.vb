@@ -12,7 +12,7 @@ Public Class FrmRequerimientoDeFruta
     Dim Descripcion As String = ""
     Dim NumeroCaja As String = ""
     ''' <summary>
-    ''' Holds the MsgBox result. 1 is OK.
+    ''' Holds the MsgBox result.
     ''' </summary>
     Dim Confirmar As Integer = 0
     ''' <summary>
@@ -784,7 +784,7 @@ Public Class FrmRequerimientoDeFruta
         Confirmar = MsgBox("¿Desea editar la información de este folio?", MsgBoxStyle.OkCancel)
 
         ' Only the date and the order numbers are updated.
-        If Confirmar = 1 Then
+        If Confirmar = MsgBoxResult.Ok Then
 
             Dim SqlConexion12 As New SqlConnection
             SqlConexion12.ConnectionString = conection
@@ -825,7 +825,7 @@ Public Class FrmRequerimientoDeFruta
         ' The count runs before the confirmation is checked. A folio with any detail row cannot be
         ' deleted.
         If contador = 0 Then
-            If Confirmar = 1 Then
+            If Confirmar = MsgBoxResult.Ok Then
 
                 Dim SqlConexion As New SqlConnection
                 SqlConexion.ConnectionString = conection
@@ -1044,7 +1044,7 @@ Public Class FrmRequerimientoDeFruta
 
         ' Blocked while the detail still has boxes.
         If contador = 0 Then
-            If Confirmar = 1 And Id_DetalleRequerimientoFruta <> "" Then
+            If Confirmar = MsgBoxResult.Ok And Id_DetalleRequerimientoFruta <> "" Then
 
                 Dim SqlConexion As New SqlConnection
                 SqlConexion.ConnectionString = conection
@@ -1135,7 +1135,7 @@ Public Class FrmRequerimientoDeFruta
         Confirmar = MsgBox("¿Desea eliminar este registro?", MsgBoxStyle.OkCancel)
 
         ' Id_Caja keeps the last clicked box cell's ID. Clicks on other columns do not clear it.
-        If Confirmar = 1 And Id_Caja <> "" Then
+        If Confirmar = MsgBoxResult.Ok And Id_Caja <> "" Then
 
             Dim SqlConexion As New SqlConnection
             SqlConexion.ConnectionString = conection
