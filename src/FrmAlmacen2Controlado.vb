@@ -276,13 +276,13 @@ Public Class FrmAlmacen2Controlado
                             LibrasNecesarias = lineaR7.Item(3)
                             ' Only the exact text "SI" applies the adjustment.
                             If AdicionCantidad = "SI" Then
-                                LibrasOriginal = CDec(CDec(LibrasNecesarias) - CDec(AjusteLbs))
+                                LibrasOriginal = LibrasNecesarias - AjusteLbs
                                 ' With LibrasNecesarias 55 and AjusteLbs 5, LibrasOriginal is 50.
                                 ' If 50 lb are needed, CalcularLibras = 50 * 5 / 50 = 5. When
                                 ' LibrasNecesarias equals AjusteLbs, LibrasOriginal is zero and
                                 ' the Decimal division throws.
-                                CalcularLibras = (CDec(IngredienteNecesarioLB) * CDec(AjusteLbs)) / CDec(LibrasOriginal)
-                                SumarAjusteLibras = CDec(CalcularLibras)
+                                CalcularLibras = (IngredienteNecesarioLB * AjusteLbs) / LibrasOriginal
+                                SumarAjusteLibras = CalcularLibras
                                 IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                             End If
                         End While
@@ -493,9 +493,9 @@ Public Class FrmAlmacen2Controlado
                                 AjusteLbs = lineaR12.Item(11)
                                 LibrasNecesarias = lineaR12.Item(3)
                                 If AdicionCantidad = "SI" Then
-                                    LibrasOriginal = CDec(CDec(LibrasNecesarias) - CDec(AjusteLbs))
-                                    CalcularLibras = (CDec(IngredienteNecesarioLB) * CDec(AjusteLbs)) / CDec(LibrasOriginal)
-                                    SumarAjusteLibras = CDec(CalcularLibras)
+                                    LibrasOriginal = LibrasNecesarias - AjusteLbs
+                                    CalcularLibras = (IngredienteNecesarioLB * AjusteLbs) / LibrasOriginal
+                                    SumarAjusteLibras = CalcularLibras
                                     IngredienteNecesarioLB = IngredienteNecesarioLB + SumarAjusteLibras
                                 End If
                             End While
