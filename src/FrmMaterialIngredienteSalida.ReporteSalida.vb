@@ -1254,15 +1254,15 @@ Partial Public Class FrmMaterialIngredienteSalida
                                             ' Pulp exits take the piece count from the pulp row
                                             ' itself. With 360 pieces and "2 ONZAS", the film
                                             ' charge is 360 * 0.93 / 18 = 18.6.
-                                            MaterialNecesario = (CDec(PiezasMuestras) * 0.93 / 18)
+                                            MaterialNecesario = (PiezasMuestras * 0.93 / 18)
                                         Else
-                                            MaterialNecesario = (CDec(PiezasMuestras) * 0.93 / 12)
+                                            MaterialNecesario = (PiezasMuestras * 0.93 / 12)
                                         End If
                                     Else
                                         ' For pulp exits, a non-film material is charged at the
                                         ' catalog quantity per piece instead of one per piece. For
                                         ' example, 100 pieces with CantidadMaterial 2 add 200.
-                                        MaterialNecesario = (CDec(PiezasMuestras) * CantidadMaterial)
+                                        MaterialNecesario = (PiezasMuestras * CantidadMaterial)
                                     End If
                                     'SE BUSCA SI YA SE REGISTRO EL MATERIAL
                                     Dim Existe As Boolean
