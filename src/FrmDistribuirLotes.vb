@@ -449,7 +449,7 @@ Public Class FrmDistribuirLotes
         Next
         ' The difference is TxtTotal minus the sum of column 2. For example, a total of 10 split
         ' as 3.33, 3.33 and 3.33 shows 0.01.
-        LblDiferencia.Text = CDbl(TxtTotal.Text) - CDbl(sume)
+        LblDiferencia.Text = CDbl(TxtTotal.Text) - sume
         con.Close()
         con1.Close()
     End Sub
