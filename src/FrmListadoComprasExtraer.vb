@@ -154,7 +154,7 @@ Public Class FrmListadoComprasExtraer
                     If existe_registro_Proveedor = 0 Then
                         cmd = New SqlCommand("INSERT INTO Catalogo_Proveedores(Nombre_Proveedor, RFC, Id_Fiscal, Tipo_Proveedor,Calle, Municipio, Estado, Codigo_Postal, Telefono, Email) VALUES (@proveedor,'XAXX-010101-000'," & 0 & ",@concepto,'NA','NA','NA', " & 0 & "," & 0 & ",'NA')", consulta)
                         cmd.Parameters.AddWithValue("@proveedor", Convert.ToString(proveedor))
-                        cmd.Parameters.AddWithValue("@concepto", Convert.ToString(concepto))
+                        cmd.Parameters.AddWithValue("@concepto", concepto)
                         cmd.ExecuteNonQuery()
                     End If
 
@@ -172,9 +172,9 @@ Public Class FrmListadoComprasExtraer
                     consulta.Open()
 
                     cmd = New SqlCommand("INSERT INTO Compras(Fecha, Tipo_Compra, Serie, Folio,Id_proveedor, Proveedor, Neto) VALUES ('" & Format(fecha, "yyyy-MM-dd") & "',@concepto,@serie,@folio," & calcular_proveedor & ",@proveedor,@total)", consulta)
-                    cmd.Parameters.AddWithValue("@concepto", Convert.ToString(concepto))
-                    cmd.Parameters.AddWithValue("@serie", Convert.ToString(serie))
-                    cmd.Parameters.AddWithValue("@folio", Convert.ToString(folio))
+                    cmd.Parameters.AddWithValue("@concepto", concepto)
+                    cmd.Parameters.AddWithValue("@serie", serie)
+                    cmd.Parameters.AddWithValue("@folio", folio)
                     cmd.Parameters.AddWithValue("@proveedor", Convert.ToString(proveedor))
                     cmd.Parameters.AddWithValue("@total", Convert.ToString(total))
                     cmd.ExecuteNonQuery()
@@ -187,8 +187,8 @@ Public Class FrmListadoComprasExtraer
                     ' Takes the highest id_compra among the headers with this Serie and Folio as
                     ' the header just inserted.
                     Dim cmd_compra As New SqlCommand("SELECT max(id_compra) from compras where Serie = @serie and Folio = @folio", consulta_id)
-                    cmd_compra.Parameters.AddWithValue("@serie", Convert.ToString(serie))
-                    cmd_compra.Parameters.AddWithValue("@folio", Convert.ToString(folio))
+                    cmd_compra.Parameters.AddWithValue("@serie", serie)
+                    cmd_compra.Parameters.AddWithValue("@folio", folio)
                     Dim rd_compra As SqlDataReader = cmd_compra.ExecuteReader()
                     While (rd_compra.Read())
                         id_compra = rd_compra(0)
