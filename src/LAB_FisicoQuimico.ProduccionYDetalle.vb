@@ -481,7 +481,7 @@ Partial Public Class LAB_FisicoQuimico
             Dim str As String = row("Id_Presentacion").ToString
 
             Dim primeraPosicion As String = ""
-            Dim jpgario As String = ""
+            Dim juliano As String = ""
             Dim Consecutivo As String = "01"
             Dim idRM As String = ""
             Dim noRegistro As Integer = 0
@@ -539,19 +539,19 @@ Partial Public Class LAB_FisicoQuimico
             ' The 4th character of the current year, e.g. "5" for 2025. This comes from today's
             ' date, while the day of the year comes from the production date.
             primeraPosicion = Mid(anioactual, 4, 1)
-            jpgario = DevolverDiaJuliano(FechaProduccion)
+            juliano = DevolverDiaJuliano(FechaProduccion)
 
-            If Len(jpgario) = 1 Then
-                jpgario = "00" & jpgario
-            ElseIf Len(jpgario) = 2 Then
-                jpgario = "0" & jpgario
+            If Len(juliano) = 1 Then
+                juliano = "00" & juliano
+            ElseIf Len(juliano) = 2 Then
+                juliano = "0" & juliano
             Else
                 'son 3
             End If
 
             ' Lot = year digit + 3-digit day + 2-digit consecutive. For example, 1 February 2025
             ' with no prior lot gives "5" + "032" + "01" = "503201".
-            Dim lote As String = primeraPosicion & jpgario & Consecutivo
+            Dim lote As String = primeraPosicion & juliano & Consecutivo
             txtLote.Text = lote
 
         End If
