@@ -551,8 +551,7 @@ Partial Public Class LAB_FisicoQuimico
 
             ' Lot = year digit + 3-digit day + 2-digit consecutive. For example, 1 February 2025
             ' with no prior lot gives "5" + "032" + "01" = "503201".
-            Dim lote As String = primeraPosicion & juliano & Consecutivo
-            txtLote.Text = lote
+            txtLote.Text = primeraPosicion & juliano & Consecutivo
 
         End If
     End Sub
