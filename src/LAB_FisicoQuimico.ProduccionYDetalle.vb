@@ -462,10 +462,9 @@ Partial Public Class LAB_FisicoQuimico
     End Sub
     Function DevolverDiaJuliano(ByVal dtFecha As Date) As Integer
         Dim dtFecha1 As Date = DateSerial(Year(dtFecha), 1, 1)
-        Dim dtFecha2 As Date = dtFecha
         ' Day of the year, counting 1 January as 1. So 1 February gives 32 and 31 December gives
         ' 366 in a leap year. The week arguments have no effect on a day count.
-        Return CInt(DateDiff(DateInterval.Day, dtFecha1, dtFecha2, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)) + 1
+        Return CInt(DateDiff(DateInterval.Day, dtFecha1, dtFecha, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)) + 1
     End Function
 
 
