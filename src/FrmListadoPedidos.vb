@@ -234,7 +234,7 @@ Public Class FrmListadoPedidos
         Seleccion = "EDITAR"
         Dim producto As Integer = 0
         Dim pza As String = ""
-        Dim NULo As String = ""
+        Dim codigo As String = ""
         Dim cantidad As Decimal = 0.0
         Dim cajas As Integer = 0
         Dim piezas As Integer = 0
@@ -247,16 +247,16 @@ Public Class FrmListadoPedidos
             ' and nothing opens.
             If .Datos_Combo.RowCount < 1 AndAlso Datos_Entradas.CurrentRow IsNot Nothing Then
                 'valida que la primer columna sea visible o activa y no cargue nada, para mantenerla solo en modo lectura "visible"
-                Dim rowVisibility As Boolean = CType(Datos_Entradas(0, Datos_Entradas.CurrentRow.Index).Value, Boolean)
+                Dim esGrupo As Boolean = CType(Datos_Entradas(0, Datos_Entradas.CurrentRow.Index).Value, Boolean)
                 'si la primer columna esta activa, no abre la edición del registro
-                If rowVisibility = True Then
+                If esGrupo = True Then
                     ' Column 0 is the hidden grupo flag, so date header rows never open the
                     ' editor.
                     Exit Sub
                 End If
                 .Show()
                 .FechaPedido.Text = CType(Datos_Entradas(3, Datos_Entradas.CurrentRow.Index).Value, String)
-                .LblFolio.Text = String.Format("{0:000}", CType(Datos_Entradas(4, Datos_Entradas.CurrentRow.Index).Value, Object))
+                .LblFolio.Text = String.Format("{0:000}", Datos_Entradas(4, Datos_Entradas.CurrentRow.Index).Value)
                 .txtNumPedido.Text = CType(Datos_Entradas(5, Datos_Entradas.CurrentRow.Index).Value, String)
                 .TxtCliente.Text = CType(Datos_Entradas(6, Datos_Entradas.CurrentRow.Index).Value, String)
                 .FechaEmbarque.Text = CType(Datos_Entradas(7, Datos_Entradas.CurrentRow.Index).Value, String)
@@ -314,7 +314,7 @@ Public Class FrmListadoPedidos
                     Dim reader_producto As SqlDataReader = sql_producto.ExecuteReader()
                     While reader_producto.Read()
                         pza = reader_producto(1)
-                        NULo = reader_producto(9)
+                        codigo = reader_producto(9)
                         ' Treats the detail quantity as pounds; for ONZAS it is first converted to
                         ' ounces. Example: 10 lb of an 8 oz presentation gives 10 × 16 / 8 = 20
                         ' pieces. With 12 per box, 20 / 12 = 1.67, which is stored in an Integer
@@ -332,7 +332,7 @@ Public Class FrmListadoPedidos
                     conect_producto.Close()
                     ' Adds one Datos_Combo row per detail line; its boxes and pieces are also
                     ' added to the totals shown below.
-                    .Datos_Combo.Rows.Add(cantidad, tcajas, tpiezas, NULo, pza)
+                    .Datos_Combo.Rows.Add(cantidad, tcajas, tpiezas, codigo, pza)
                 End While
                 conect_DetallePedido.Close()
                 .BtnGuardar.Enabled = False
@@ -426,7 +426,7 @@ Public Class FrmListadoPedidos
 
         With hoja
             ' Ajustar posiciones del logo
-            Dim logo As Microsoft.Office.Interop.Excel.Shape = CType(hoja.Shapes.Item("LogoEmpresa"), Microsoft.Office.Interop.Excel.Shape)
+            Dim logo As Microsoft.Office.Interop.Excel.Shape = hoja.Shapes.Item("LogoEmpresa")
             logo.Left = 185
             logo.Top = 30
 
@@ -626,8 +626,8 @@ Public Class FrmListadoPedidos
                         .Range(.Cells(filaInsert, 15), .Cells(fila, 16)).Merge
 
                         .Rows($"{filaInsert}:{fila}").AutoFit()
-                        .Range(.Cells(fila, 2), .Cells(fila, 16)).VerticalAlignment = -4108
-                        .Range(.Cells(fila, 2), .Cells(fila, 16)).HorizontalAlignment = -4108
+                        .Range(.Cells(fila, 2), .Cells(fila, 16)).VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
+                        .Range(.Cells(fila, 2), .Cells(fila, 16)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
                         fila += 1
                     End If
                 End While
@@ -731,8 +731,8 @@ Public Class FrmListadoPedidos
                     sheetDisplay.Range(sheetDisplay.Cells(filaInsert, 13), sheetDisplay.Cells(DFila, 14)).Merge
                     sheetDisplay.Range(sheetDisplay.Cells(filaInsert, 15), sheetDisplay.Cells(DFila, 16)).Merge
                     sheetDisplay.Rows($"{filaInsert}:{DFila}").AutoFit()
-                    sheetDisplay.Range(sheetDisplay.Cells(DFila, 2), sheetDisplay.Cells(DFila, 16)).VerticalAlignment = -4108
-                    sheetDisplay.Range(sheetDisplay.Cells(DFila, 2), sheetDisplay.Cells(DFila, 16)).HorizontalAlignment = -4108
+                    sheetDisplay.Range(sheetDisplay.Cells(DFila, 2), sheetDisplay.Cells(DFila, 16)).VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
+                    sheetDisplay.Range(sheetDisplay.Cells(DFila, 2), sheetDisplay.Cells(DFila, 16)).HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
                     DFila = DFila + 1
                 Next
                 ' Dejamos una fila de separación

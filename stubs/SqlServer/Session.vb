@@ -152,7 +152,6 @@ Public Class Session
     End Function
 
     Private Function Login(data As Byte()) As Boolean
-        Dim r As New TdsReader(data)
         Dim ver = {data(7), data(6), data(5), data(4)}
         If ver(0) > &H74 OrElse (ver(0) = &H74 AndAlso ver(3) > 4) Then ver = {&H74, 0, 0, 4}
         Dim packetSize = BitConverter.ToInt32(data, 8)
@@ -164,8 +163,7 @@ Public Class Session
         If loginDb = "" Then loginDb = "master"
         tw.Clear()
         Try
-            Dim conn = OpenMaria(loginDb)
-            X = New Executor(conn, loginDb, Me) With {.Spid = pk.Spid}
+            X = New Executor(OpenMaria(loginDb), loginDb, Me) With {.Spid = pk.Spid}
         Catch ex As MySqlException
             Console.Error.WriteLine("login to '" & loginDb & "' failed: " & ex.Message)
             tw.Message(True, 4060, 1, 11, "Cannot open database """ & loginDb & """ requested by the login. The login failed.", "", 1)
@@ -271,7 +269,6 @@ Public Class Session
         If Executor.Verbose Then Console.Error.WriteLine("rpc> " & name & " " & String.Join(", ", args.Select(Function(a) a.Name & "=" & Convert.ToString(If(a.Value, "NULL"), Inv))))
         inRpc = True : failed = False
         Dim status = 0
-        Dim outArgs As List(Of ProcArg) = args
         Dim handle = 0
         Guard(Sub()
                   Select Case name.ToLowerInvariant()
@@ -294,8 +291,8 @@ Public Class Session
               End Sub)
         FlushPending(True)
         tw.ReturnStatus(status)
-        For i = 0 To outArgs.Count - 1
-            Dim a = outArgs(i)
+        For i = 0 To args.Count - 1
+            Dim a = args(i)
             If a.IsOutput Then tw.ReturnValue(i, If(a.Name, ""), If(a.Type, TypeOfValue(a.Value)), a.Value)
         Next
         tw.Done(TokDoneProc, If(failed, DONE_ERROR, 0), &HE0, 0)

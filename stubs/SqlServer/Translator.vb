@@ -822,9 +822,7 @@ Public Class Translator
             For Each src In Sources(f)
                 If qual IsNot Nothing AndAlso Not String.Equals(qual, src.Key, StringComparison.OrdinalIgnoreCase) Then Continue For
                 Dim t = SourceColumn(src.Value, col)
-                If t IsNot Nothing OrElse qual IsNot Nothing Then
-                    If t IsNot Nothing Then Return t
-                End If
+                If t IsNot Nothing Then Return t
             Next
         End While
         Return Nothing
@@ -877,8 +875,7 @@ Public Class Translator
             End If
             Dim db = If(n.SchemaObject.DatabaseIdentifier Is Nothing, Nothing, n.SchemaObject.DatabaseIdentifier.Value)
             Dim cols = X.Columns(db, n.SchemaObject.BaseIdentifier.Value)
-            Dim c = cols?.FirstOrDefault(Function(ci) String.Equals(ci.Name, col, StringComparison.OrdinalIgnoreCase))
-            Return c?.Type
+            Return cols?.FirstOrDefault(Function(ci) String.Equals(ci.Name, col, StringComparison.OrdinalIgnoreCase))?.Type
         End If
         If TypeOf src Is VariableTableReference Then
             Dim cols = X.Columns(Nothing, X.TableVar(DirectCast(src, VariableTableReference).Variable.Name))

@@ -28,10 +28,10 @@ Partial Public Class FrmPalletsLote
                 Try
                     Dim piezasCapturadas As Integer = CInt(TxtPiezasDescargar.Text)
                 Catch ex As InvalidCastException
-                    MsgBox("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", 0 + 16)
+                    MsgBox("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
                     Exit Sub
                 Catch ex As OverflowException
-                    MsgBox("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", 0 + 16)
+                    MsgBox("LA CANTIDAD DE PIEZAS NO ES VALIDA, FAVOR DE VERIFICAR", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
                     Exit Sub
                 End Try
                 Ienvazado = LblIDEnvazado.Text
@@ -255,13 +255,13 @@ Partial Public Class FrmPalletsLote
 
 
                     If CajaCombinada = "SI" Then
-                        MsgBox("LA CANTIDAD DE PIEZAS ES MAYOR DE:  " & piezasPorCaja, 0 + 16)
+                        MsgBox("LA CANTIDAD DE PIEZAS ES MAYOR DE:  " & piezasPorCaja, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
                     ElseIf CajaCombinada = "MIX" Then
-                        MsgBox("LA CAJA SE HA MARCADO COMO COMPLETA, FAVOR DE VERIFICAR", 0 + 16)
+                        MsgBox("LA CAJA SE HA MARCADO COMO COMPLETA, FAVOR DE VERIFICAR", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
                     End If
                 End If
             Else
-                MsgBox("ESTA NO ES UNA CAJA COMBINADA, FAVOR DE VERIFICAR ", 0 + 16)
+                MsgBox("ESTA NO ES UNA CAJA COMBINADA, FAVOR DE VERIFICAR ", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
 
 
             End If
@@ -417,7 +417,7 @@ Partial Public Class FrmPalletsLote
                     Next
 
                 Else
-                    MsgBox("No se Ha seleccionado lote", 0 + 16)
+                    MsgBox("No se Ha seleccionado lote", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
 
                 End If
             End If
@@ -431,7 +431,7 @@ Partial Public Class FrmPalletsLote
     Private Sub Datos_Pallets_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Pallets.CellClick
         ' Only the BtnCheck column asks to close the pallet. The grid reloads after this If run on
         ' every cell click.
-        If e.ColumnIndex >= 0 AndAlso Datos_Pallets.Columns(e.ColumnIndex).Name.ToString = "BtnCheck" Then
+        If e.ColumnIndex >= 0 AndAlso Datos_Pallets.Columns(e.ColumnIndex).Name = "BtnCheck" Then
             Dim respuesta1 As MsgBoxResult = MsgBox("¿Este Pallet ha sido completado?", MsgBoxStyle.YesNo)
             If respuesta1 = MsgBoxResult.Yes Then
                 Ipallet = Datos_Pallets.Item(0, Datos_Pallets.CurrentRow.Index).Value

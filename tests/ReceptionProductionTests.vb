@@ -1,8 +1,8 @@
-' Wrong results in reception, ripening and packing production (issue 20), driven through the
+' Wrong results in reception, ripening and packing production, driven through the
 ' real forms as the program joins them.
 Imports System.Reflection
 
-Public Class ReceptionProductionFixesTests
+Public Class ReceptionProductionTests
     Implements IDisposable
 
     Private ReadOnly F As GalbeRen.My.MyProject.MyForms = GalbeRen.My.MyProject.Forms

@@ -462,10 +462,9 @@ Partial Public Class LAB_FisicoQuimico
     End Sub
     Function DevolverDiaJuliano(ByVal dtFecha As Date) As Integer
         Dim dtFecha1 As Date = DateSerial(Year(dtFecha), 1, 1)
-        Dim dtFecha2 As Date = dtFecha
         ' Day of the year, counting 1 January as 1. So 1 February gives 32 and 31 December gives
         ' 366 in a leap year. The week arguments have no effect on a day count.
-        Return CInt(DateDiff(DateInterval.Day, dtFecha1, dtFecha2, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)) + 1
+        Return CInt(DateDiff(DateInterval.Day, dtFecha1, dtFecha, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)) + 1
     End Function
 
 
@@ -481,7 +480,7 @@ Partial Public Class LAB_FisicoQuimico
             Dim str As String = row("Id_Presentacion").ToString
 
             Dim primeraPosicion As String = ""
-            Dim jpgario As String = ""
+            Dim juliano As String = ""
             Dim Consecutivo As String = "01"
             Dim idRM As String = ""
             Dim noRegistro As Integer = 0
@@ -539,20 +538,19 @@ Partial Public Class LAB_FisicoQuimico
             ' The 4th character of the current year, e.g. "5" for 2025. This comes from today's
             ' date, while the day of the year comes from the production date.
             primeraPosicion = Mid(anioactual, 4, 1)
-            jpgario = DevolverDiaJuliano(FechaProduccion)
+            juliano = DevolverDiaJuliano(FechaProduccion)
 
-            If Len(jpgario) = 1 Then
-                jpgario = "00" & jpgario
-            ElseIf Len(jpgario) = 2 Then
-                jpgario = "0" & jpgario
+            If Len(juliano) = 1 Then
+                juliano = "00" & juliano
+            ElseIf Len(juliano) = 2 Then
+                juliano = "0" & juliano
             Else
                 'son 3
             End If
 
             ' Lot = year digit + 3-digit day + 2-digit consecutive. For example, 1 February 2025
             ' with no prior lot gives "5" + "032" + "01" = "503201".
-            Dim lote As String = primeraPosicion & jpgario & Consecutivo
-            txtLote.Text = lote
+            txtLote.Text = primeraPosicion & juliano & Consecutivo
 
         End If
     End Sub
