@@ -206,6 +206,8 @@ Public Class FrmListadoSalidas
     End Sub
 
     Private Sub BtnExcel_Click(sender As Object, e As EventArgs) Handles BtnExcel.Click
+        ' With no row selected there is no exit to export, and no workbook is opened.
+        If DatosCombo.CurrentRow Is Nothing Then Exit Sub
         Dim Renglon As Integer = 6
         Dim contador As Integer = 0
         Dim ColFecha As Integer = 0

@@ -70,6 +70,19 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
+    Public Sub SalidaDeAlmacen_ExportarConLaListaVaciaNoFalla()
+        Ui.Watch()
+        Dim lista = F.FrmListadoSalidas
+        lista.Show()
+        lista.MaskFInicio.Text = "01/01/1990"
+        lista.MaskFfin.Text = "14/01/1990"
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+        Assert.Equal(0, lista.DatosCombo.RowCount)
+        lista.BtnExcel.PerformClick()
+        Assert.True(lista.Visible)
+    End Sub
+
+    <Fact>
     Public Sub SalidaDirecta_GuardaLineaYLaListaLaReabre()
         Ui.Watch()
         Dim prod = "PULPA " & U
