@@ -114,6 +114,8 @@ Public Class FrmListadoTraspasosProduccion
     End Sub
 
     Private Sub Datos_Traspasos_DoubleClick(sender As Object, e As EventArgs) Handles Datos_Traspasos.DoubleClick
+        ' CurrentRow is Nothing when the list is empty, for example after an incomplete date.
+        If Datos_Traspasos.CurrentRow Is Nothing Then Exit Sub
 
         Dim ID As Integer = 0
 

@@ -291,6 +291,28 @@ Public Class PalletJobsTests
             r.Close()
         End Try
     End Sub
+    ' Enter in the I+D transfer list's end-date box with the date half typed leaves the list empty,
+    ' and a double-click on the empty list opens nothing.
+    <Fact>
+    Public Sub TraspasosID_FechaIncompletaVaciaLaListaYElDobleClicNoAbreNada()
+        Ui.Watch()
+        Dim listado = F.FrmListadoTraspasosProduccion
+        listado.Show()
+        Try
+            listado.MaskFfin.Text = "15"
+            Raise(listado.MaskFfin, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal(0, listado.Datos_Traspasos.RowCount)
+            Dim abiertas = 0
+            Ui.OnDialog = Sub(d)
+                              abiertas += 1
+                              d.Close()
+                          End Sub
+            Raise(listado.Datos_Traspasos, "OnDoubleClick", EventArgs.Empty)
+            Assert.Equal(0, abiertas)
+        Finally
+            listado.Close()
+        End Try
+    End Sub
     ' Slip: reprocess stock of type REPROCESO 2, entered in FrmPalletsLote, is listed by the REPROCESO 2
     ' transfer's search, also when its lot is typed.
     <Fact>
