@@ -486,6 +486,10 @@ Public Class FrmListadoManifiestos
         Next
         Datos_Manifiesto.Columns("demora").ReadOnly = False
         Datos_Manifiesto.Columns("motivo").ReadOnly = False
+        ' Mono creates the form's BindingContext when a MOTIVO cell first opens its list, and that
+        ' commits the cell inside its BeginEdit: the reload in CellValueChanged then ends the grid.
+        ' It is created here, while no cell is being edited.
+        Datos_Manifiesto.BindingContext = BindingContext
     End Sub
     ''' <summary>
     ''' The flag changes only after the reload returns.

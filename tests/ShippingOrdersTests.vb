@@ -585,6 +585,38 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ' A reason picked in the shipments layout is saved when its cell is left, and the list is rebuilt.
+    <Fact>
+    Public Sub Manifiestos_MotivoElegidoEnEmbarquesSeGuarda()
+        Ui.Watch()
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Manifiestos(Id_Manifiesto, Fecha_Embarque, Fecha_Llegada, No_Contenedor) VALUES (@p0, @p1, @p1, @p2)", u, Today, "C" & u)
+        Dim lista = F.FrmListadoManifiestos
+        lista.Show()
+        Try
+            Dim g = lista.Datos_Manifiesto
+            lista.BtnVerEmbarques.PerformClick()
+            Dim fila = Function() g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "C" & u)
+            ' Clicks on the MOTIVO cell (the second opens its list), then one on the row's date.
+            Dim clic = Sub(columna As Integer)
+                           Dim c = g.GetCellDisplayRectangle(columna, fila().Index, False)
+                           Dim m As New MouseEventArgs(MouseButtons.Left, 1, c.X + 5, c.Y + 5, 0)
+                           GetType(DataGridView).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {m})
+                           GetType(DataGridView).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {m})
+                           Ui.Pump()
+                       End Sub
+            clic(6)
+            clic(6)
+            DirectCast(g.EditingControl, ComboBox).SelectedItem = "Fuera de Horario"
+            clic(1)
+            Assert.Equal("Fuera de Horario", Ui.Scalar("SELECT Motivo FROM Manifiestos where Id_Manifiesto = @p0", u))
+            Assert.Equal("Fuera de Horario", CStr(fila().Cells(6).Value))
+        Finally
+            lista.Close()
+            Ui.Exec("DELETE FROM Manifiestos WHERE Id_Manifiesto = @p0", u)
+        End Try
+    End Sub
+
     ''' <summary>A complete pallet, not yet shipped, of a new order P+u; returns its number.</summary>
     Private Shared Function PalletDePedido(u As Integer) As Integer
         Dim pallet = 90000 + u Mod 9999
