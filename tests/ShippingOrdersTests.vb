@@ -671,6 +671,25 @@ Public Class ShippingOrdersTests
         Next
     End Sub
 
+    ' A product and lot in plain boxes and in two mixed boxes prints once in the packing list.
+    <Fact>
+    Public Sub ListaDeEmpaque_LoteEnDosCajasCombinadasSeImprimeUnaVez()
+        Ui.Watch()
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion) VALUES (@p0, 12, 50, 10, 1002, @p1)", "GUACAMOLE " & u, "C" & u)
+        CajaConPiezas(u, 2, "K" & u, "C" & u, "NO")
+        For Each caja In {1, 2}
+            CajaConPiezas(u, 1, "K" & u, "C" & u, "SI", "K" & u, "C" & u, 6)
+        Next
+        ManifiestoConPallets(u, u)
+        Ui.Exec("UPDATE Manifiestos SET No_Pedido = @p1 WHERE Id_Manifiesto = @p0", u, "P" & u)
+        Dim hoja = ImprimeReporte("LISTA DE EMPAQUE", u, "LISTA DE EMPAQUE")
+        ' Two plain boxes of 12 pieces and 6 pieces in each mixed box: 36 pieces in 4 boxes.
+        Assert.Single(hoja.Split(CChar(vbLf)), Function(l) l.Contains("K" & u & vbTab))
+        Assert.Matches("K" & u & "\t+36\t+4\b", hoja)
+        Assert.Matches("Totales:\t+36\t+4\b", hoja)
+    End Sub
+
     ' The printed manifest: a MIX box's count goes in "# de Cajas" (H) and its rows keep "NO" in
     ' "Caja Combinada" (M); a lot in two combined boxes is marked SI.
     <Fact>
