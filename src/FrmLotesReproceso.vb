@@ -88,7 +88,7 @@ Public Class FrmLotesReproceso
                 PRESENTACION = dr2(1)
             End While
             Miconexion2.Close()
-            Datos_Reproceso.Rows.Add(dr(0), dr(2), dr(3), PRESENTACION, dr(11), dr(14), dr(6), dr(9))
+            Datos_Reproceso.Rows.Add(dr(0), Format(dr(12), "dd/MM/yyyy"), dr(2), dr(3), PRESENTACION, dr(11), dr(14), dr(6), dr(9))
         End While
         Miconexion.Close()
 
@@ -422,7 +422,7 @@ Public Class FrmLotesReproceso
                     Dim miconexion As New SqlConnection
                     miconexion.ConnectionString = conection
                     Dim sql As String
-                    sql = "INSERT INTO Reproceso_Batch (Id_Reproceso, Id_Batch, Codigo_Presentacion, Id_BatchReprocesado, Codigo_PresentacionReprocesado, Libras, Id_PresentacionProduccion, Piezas) VALUES (@IdReproceso, @IdBatch, @CodigoPresentacion, @IdBatchReprocesado, @CodigoPresentacionReprocesado, @Libras, @IdPresentacionProduccion, @Piezas)"
+                    sql = "INSERT INTO " & If(referencia = "REPROCESO2", "Reproceso2_Batch", "Reproceso_Batch") & " (Id_Reproceso, Id_Batch, Codigo_Presentacion, Id_BatchReprocesado, Codigo_PresentacionReprocesado, Libras, Id_PresentacionProduccion, Piezas) VALUES (@IdReproceso, @IdBatch, @CodigoPresentacion, @IdBatchReprocesado, @CodigoPresentacionReprocesado, @Libras, @IdPresentacionProduccion, @Piezas)"
                     miconexion.Open()
                     Dim cmd As New SqlCommand(sql, miconexion)
                     cmd.Parameters.AddWithValue("@IdReproceso", IDREPROCESODETALLE)
@@ -439,9 +439,9 @@ Public Class FrmLotesReproceso
                     miconexion.Close()
 
                     ' The total is rebuilt from the reloaded grid rather than added to, so it
-                    ' reflects exactly what Reproceso_Batch returns for this presentation. An
-                    ' empty grid gives 0.
-                    consulta_reprocesoAGREGADO()
+                    ' reflects exactly what Reproceso_Batch (Reproceso2_Batch in the second mode)
+                    ' returns for this presentation. An empty grid gives 0.
+                    If referencia = "REPROCESO2" Then consulta_reprocesoAGREGADO2() Else consulta_reprocesoAGREGADO()
                     Dim Totallbs As Decimal = 0
                     For Each r As DataGridViewRow In Me.Datos_ReprocesoAgregado.Rows
                         Totallbs = Datos_ReprocesoAgregado.Item(3, r.Index).Value + Totallbs
@@ -472,12 +472,12 @@ Public Class FrmLotesReproceso
                     cmd7.Parameters.AddWithValue("@IdPresentacion", CInt(LblID.Text))
                     cmd7.ExecuteNonQuery()
 
-                    sql7 = "UPDATE Detalle_TraspasosPT SET PiezasFaltantes  = @PiezasFaltantes, LibrasFaltantes  = @LibrasFaltantes where Id_DetalleTraspaso = @IdDetalleTraspaso"
+                    sql7 = If(referencia = "REPROCESO2", "UPDATE Reproceso SET Piezas_Faltantes  = @PiezasFaltantes, LibrasRestantes  = @LibrasFaltantes where Id_Reproceso = @IdDetalleTraspaso", "UPDATE Detalle_TraspasosPT SET PiezasFaltantes  = @PiezasFaltantes, LibrasFaltantes  = @LibrasFaltantes where Id_DetalleTraspaso = @IdDetalleTraspaso")
                     cmd7 = New SqlCommand(sql7, miconexion7)
                     cmd7.Parameters.AddWithValue("@PiezasFaltantes", RESTANTEPZASREPROCESO)
                     cmd7.Parameters.AddWithValue("@LibrasFaltantes", RESTANTELBSREPRO)
                     ' IDREPROCESODETALLE comes from grid column 0, which is the transfer detail id
-                    ' in consulta_reproceso's layout.
+                    ' in consulta_reproceso's layout and the reprocess id in consulta_reproceso2's.
                     cmd7.Parameters.AddWithValue("@IdDetalleTraspaso", IDREPROCESODETALLE)
                     cmd7.ExecuteNonQuery()
 
@@ -485,8 +485,8 @@ Public Class FrmLotesReproceso
 
 
                     ' Reloading drops lines that reached zero pounds, because the query keeps only
-                    ' LibrasFaltantes > 0.
-                    consulta_reproceso()
+                    ' LibrasFaltantes (LibrasRestantes in the second mode) > 0.
+                    If referencia = "REPROCESO2" Then consulta_reproceso2() Else consulta_reproceso()
                     ' Refreshes the production form's lists so they show the new totals and stock.
                     FrmProduccionEnvasado.consulta_presentaciones()
                     FrmProduccionEnvasado.consultamateriales()
@@ -502,8 +502,8 @@ Public Class FrmLotesReproceso
     End Sub
 
     ''' <summary>
-    ''' Reverses one addition. It returns the entry's pounds and pieces to its transfer line,
-    ''' deletes the batch row, then recomputes and saves the batch totals.
+    ''' Reverses one addition. It returns the entry's pounds and pieces to its transfer line (its
+    ''' reprocess in the second mode), deletes the batch row, then recomputes and saves the batch totals.
     ''' </summary>
     Private Sub BtnQuitar_Click(sender As Object, e As EventArgs) Handles BtnQuitar.Click
         If Datos_ReprocesoAgregado.RowCount > 0 Then
@@ -533,8 +533,8 @@ Public Class FrmLotesReproceso
             CODIGOBATCH = Datos_ReprocesoAgregado.Item(2, Datos_ReprocesoAgregado.CurrentRow.Index).Value
             LBSREPROCESOLOTE = CDec(Datos_ReprocesoAgregado.Item(3, Datos_ReprocesoAgregado.CurrentRow.Index).Value)
             PZASREPROCESOLOTE = CInt(Datos_ReprocesoAgregado.Item(4, Datos_ReprocesoAgregado.CurrentRow.Index).Value)
-            ' Column 0 of the added grid is used as the Detalle_TraspasosPT id for both the lookup
-            ' and the update.
+            ' Column 0 of the added grid is used as the Detalle_TraspasosPT id (the Reproceso id in
+            ' the second mode) for both the lookup and the update.
             IDBATCHREPROCESO = CInt(Datos_ReprocesoAgregado.Item(0, Datos_ReprocesoAgregado.CurrentRow.Index).Value)
 
 
@@ -542,7 +542,7 @@ Public Class FrmLotesReproceso
             miconexion2.ConnectionString = conection
             Dim sql2 As String
             miconexion2.Open()
-            sql2 = "SELECT * FROM Detalle_traspasosPT where Id_DetalleTraspaso = @IdDetalleTraspaso"
+            sql2 = If(referencia = "REPROCESO2", "SELECT * FROM Reproceso where Id_Reproceso = @IdDetalleTraspaso", "SELECT * FROM Detalle_traspasosPT where Id_DetalleTraspaso = @IdDetalleTraspaso")
             Dim cmd2 As New SqlCommand(sql2, miconexion2)
             cmd2.Parameters.AddWithValue("@IdDetalleTraspaso", IDBATCHREPROCESO)
             Dim dr2 As SqlDataReader
@@ -553,8 +553,8 @@ Public Class FrmLotesReproceso
                 ' and 20 pcs remaining, with a 50 lb and 10 pcs entry removed, gives 120.5 lb and
                 ' 30 pcs. If the line is not found, the UPDATE below matches no row, since it uses
                 ' the same id.
-                LBSREPRO = dr2(9) + LBSREPROCESOLOTE
-                RESTANTEPZASREPROCESO = dr2(10) + PZASREPROCESOLOTE
+                LBSREPRO = dr2(If(referencia = "REPROCESO2", 11, 9)) + LBSREPROCESOLOTE
+                RESTANTEPZASREPROCESO = dr2(If(referencia = "REPROCESO2", 14, 10)) + PZASREPROCESOLOTE
 
             End While
             miconexion2.Close()
@@ -564,7 +564,7 @@ Public Class FrmLotesReproceso
             Dim sql As String
 
             miconexion.Open()
-            sql = "UPDATE  Detalle_traspasosPT SET PiezasFaltantes = @PiezasFaltantes,   LibrasFaltantes = @LibrasFaltantes  where Id_DetalleTraspaso = @IdDetalleTraspaso"
+            sql = If(referencia = "REPROCESO2", "UPDATE Reproceso SET Piezas_Faltantes = @PiezasFaltantes, LibrasRestantes = @LibrasFaltantes where Id_Reproceso = @IdDetalleTraspaso", "UPDATE  Detalle_traspasosPT SET PiezasFaltantes = @PiezasFaltantes,   LibrasFaltantes = @LibrasFaltantes  where Id_DetalleTraspaso = @IdDetalleTraspaso")
             Dim cmd3 As New SqlCommand(sql, miconexion)
             cmd3.Parameters.AddWithValue("@PiezasFaltantes", RESTANTEPZASREPROCESO)
             cmd3.Parameters.AddWithValue("@LibrasFaltantes", LBSREPRO)
@@ -577,7 +577,7 @@ Public Class FrmLotesReproceso
             miconexion4.ConnectionString = conection
             Dim sql4 As String
             miconexion4.Open()
-            sql4 = "DELETE TOP (1) FROM  Reproceso_Batch WHERE Id_PresentacionProduccion = @IdPresentacion and Id_BatchReprocesado = @IdBatchReprocesado and Codigo_presentacionReprocesado = @CodigoReprocesado and Id_Reproceso = @IdReproceso and Libras = @Libras and Piezas = @Piezas"
+            sql4 = "DELETE TOP (1) FROM  " & If(referencia = "REPROCESO2", "Reproceso2_Batch", "Reproceso_Batch") & " WHERE Id_PresentacionProduccion = @IdPresentacion and Id_BatchReprocesado = @IdBatchReprocesado and Codigo_presentacionReprocesado = @CodigoReprocesado and Id_Reproceso = @IdReproceso and Libras = @Libras and Piezas = @Piezas"
 
             Dim cmd4 As New SqlCommand(sql4, miconexion4)
             cmd4.Parameters.AddWithValue("@IdPresentacion", CInt(LblID.Text))
@@ -590,8 +590,8 @@ Public Class FrmLotesReproceso
             miconexion4.Close()
 
             ' Both grids are reloaded before totalling, so the removed entry is no longer counted.
-            consulta_reproceso()
-            consulta_reprocesoAGREGADO()
+            If referencia = "REPROCESO2" Then consulta_reproceso2() Else consulta_reproceso()
+            If referencia = "REPROCESO2" Then consulta_reprocesoAGREGADO2() Else consulta_reprocesoAGREGADO()
 
             Dim Totallbs As Decimal = 0
             For Each r As DataGridViewRow In Me.Datos_ReprocesoAgregado.Rows

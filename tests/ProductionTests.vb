@@ -23,6 +23,7 @@ Public Class ProductionTests
         F.FrmLotesReproceso2 = Nothing
         F.FrmLotesReproceso = Nothing
         F.FrmAdicionReproceso2 = Nothing
+        F.FrmBatch = Nothing
         GalbeRen.Modulo.referencia = ""
     End Sub
 
@@ -787,6 +788,39 @@ Public Class ProductionTests
                                     End Sub)
         Run(pe, "BtnReproceso2_Click")
         Assert.Equal(0.5D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
+    End Sub
+
+    <Fact>
+    Public Sub ReprocessTwoAddedThroughTheLotsDialogComesOffThatReprocessAndGoesBackOnRemoval()
+        Catalogs()
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        SendReprocessTwo(pe, "2")
+        Dim reproceso = Id("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "B" & U)
+        AddBatch(pe, "C" & U)
+        SelectBatch(pe)
+        ' The labels as the run's pulp-reprocess button fills them; BtnReproceso2 leaves referencia
+        ' at the second mode, in which FrmBatch's Agregar opens the dialog.
+        F.FrmLotesReproceso.LblCodigo.Text = "P" & U
+        F.FrmLotesReproceso.LblBatch.Text = "C" & U
+        F.FrmLotesReproceso.LblID.Text = pe.LblFolio.Text
+        GalbeRen.Modulo.referencia = "REPROCESO2"
+        Ui.InDialog(Of GalbeRen.FrmLotesReproceso)(Sub() Run(F.FrmBatch, "BtnAgregar_Click"),
+                                                  Sub(l)
+                                                      l.Datos_Reproceso.CurrentCell = l.Datos_Reproceso.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = reproceso).Cells(1)
+                                                      l.txtcantidad.Text = "1.5"
+                                                      l.txtpzas.Text = "1"
+                                                      l.BtnAgregar.PerformClick()
+                                                      Assert.Equal(1.5D, CDec(l.Datos_ReprocesoAgregado(3, 0).Value))
+                                                      Assert.Equal(0.5D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
+                                                      Assert.Equal(1, Id("SELECT Piezas_Faltantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso))
+                                                      l.Datos_ReprocesoAgregado.CurrentCell = l.Datos_ReprocesoAgregado(1, 0)
+                                                      l.BtnQuitar.PerformClick()
+                                                  End Sub)
+        Assert.Equal(2D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
+        Assert.Equal(2, Id("SELECT Piezas_Faltantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso))
+        Assert.Equal(0, Id("SELECT count(*) FROM Reproceso2_Batch WHERE Id_Reproceso = @p0", reproceso))
     End Sub
 
     <Fact>
