@@ -95,7 +95,7 @@ Public Class FrmLotesReproceso
     End Sub
     ''' <summary>
     ''' Fills the added grid from Reproceso_Batch for the presentation in LblID. Reader columns
-    ''' 1, 4, 5, 6 and 8 map in order onto the grid's five columns.
+    ''' 0, 3, 4, 5 and 7 map in order onto the grid's five columns.
     ''' </summary>
     Public Sub consulta_reprocesoAGREGADO()
         Dim PORCENTAJERestante As Decimal = 0
@@ -118,7 +118,7 @@ Public Class FrmLotesReproceso
         dr = cmd.ExecuteReader()
         'mostramos los datos de la tabla
         While dr.Read()
-            Datos_ReprocesoAgregado.Rows.Add(dr(1), dr(4), dr(5), dr(6), dr(8))
+            Datos_ReprocesoAgregado.Rows.Add(dr(0), dr(3), dr(4), dr(5), dr(7))
         End While
         Miconexion.Close()
 

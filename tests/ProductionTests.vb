@@ -824,6 +824,21 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
+    Public Sub LotsDialogListsTheReprocessAddedToThePresentation()
+        Dim pe = NewRun()
+        ' A transfer line added to the presentation, as the dialog's Agregar writes it in its first mode.
+        Ui.Exec("INSERT INTO Reproceso_Batch (Id_Reproceso, Id_Batch, Codigo_Presentacion, Id_BatchReprocesado, Codigo_PresentacionReprocesado, Libras, Id_PresentacionProduccion, Piezas) VALUES (7, @p0, @p1, @p2, @p1, 3.5, @p3, 2)", "C" & U, "P" & U, "B" & U, CInt(pe.LblFolio.Text))
+        F.FrmLotesReproceso.LblID.Text = pe.LblFolio.Text
+        GalbeRen.Modulo.referencia = "REPROCESO1"
+        Ui.InDialog(Of GalbeRen.FrmLotesReproceso)(Sub() Run(F.FrmBatch, "BtnAgregar_Click"),
+                                                  Sub(l)
+                                                      Assert.Equal("B" & U, l.Datos_ReprocesoAgregado(1, 0).Value)
+                                                      Assert.Equal(3.5D, CDec(l.Datos_ReprocesoAgregado(3, 0).Value))
+                                                      Assert.Equal(2, CInt(l.Datos_ReprocesoAgregado(4, 0).Value))
+                                                  End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AdditionOfReprocessTwoAssignsATransferLineToABatchLot()
         Catalogs()
         Dim pe = NewRun()
