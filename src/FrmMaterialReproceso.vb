@@ -547,7 +547,7 @@ Public Class FrmMaterialReproceso
                 ' A new entry starts with nothing discharged: LibrasDescargadas is 0,
                 ' LibrasRestantes equals the pounds sent and Piezas_Faltantes equals the pieces
                 ' sent. Only this type stores the basket.
-                Dim sql3 As New SqlClient.SqlCommand("INSERT INTO Reproceso(Id_PresentacionProduccion, Lote,  Presentacion, LibrasTotal, Observaciones, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasDescargadas, LibrasRestantes, Fecha, Tipo_Reproceso, Piezas_Faltantes, No_Canasto) VALUES (@id, @lote, @presentacion, @libras, @motivo, 'PRODUCCION', @piezas, @idproducto, @producto, " & 0 & ", @librasrestantes, @fecha, @tipo, @piezasfaltantes, @canasto)", cnn5)
+                Dim sql3 As New SqlClient.SqlCommand("INSERT INTO Reproceso(Id_PresentacionProduccion, Lote,  Presentacion, LibrasTotal, Observaciones, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasDescargadas, LibrasRestantes, Fecha, Tipo_Reproceso, Piezas_Faltantes, No_Canasto) VALUES (@id, @lote, @presentacion, @libras, @motivo, 'PRODUCCION', @piezas, @idproducto, @producto, " & 0 & ", @librasrestantes, @fecha, @tipo, @piezasfaltantes, @canasto) SELECT SCOPE_IDENTITY()", cnn5)
                 sql3.Parameters.AddWithValue("@id", LblID.Text)
                 sql3.Parameters.AddWithValue("@lote", LblBtachEnvasado.Text)
                 sql3.Parameters.AddWithValue("@presentacion", LblCodigoEnvasado.Text)
@@ -561,23 +561,10 @@ Public Class FrmMaterialReproceso
                 sql3.Parameters.AddWithValue("@tipo", cmbTReproceso.Text)
                 sql3.Parameters.AddWithValue("@piezasfaltantes", CInt(TxtCantidadProducto.Text))
                 sql3.Parameters.AddWithValue("@canasto", CmbCanasto.Text)
-                sql3.ExecuteNonQuery()
+                ' SCOPE_IDENTITY returns the id of the row just inserted; that id goes into hidden
+                ' grid column 4 and is what the remove button deletes by.
+                idreproceso = sql3.ExecuteScalar()
                 cnn5.Close()
-
-                Dim cnn11 As New SqlClient.SqlConnection
-                cnn11.ConnectionString = conection
-                cnn11.Open()
-                ' Takes the highest Id_Reproceso in the whole table as the id of the row just
-                ' inserted; that id goes into hidden grid column 4 and is what the remove button
-                ' deletes by.
-                Dim sql11 As New SqlClient.SqlCommand("SELECT Top 1 *  FROM Reproceso order by Id_Reproceso DESC", cnn11)
-                Dim lectura11 As SqlClient.SqlDataReader
-                lectura11 = sql11.ExecuteReader
-
-                While lectura11.Read
-                    idreproceso = lectura11(0)
-                End While
-                cnn11.Close()
 
                 DatosReproceso.Rows.Add(ComboMaterial.Text, TxtCantidadProducto.Text, TxtLibrasProducto.Text, CmbMotivoRepro.Text, idreproceso, cmbTReproceso.Text, CmbCanasto.Text)
                 LibrasT = 0
@@ -635,7 +622,7 @@ Public Class FrmMaterialReproceso
                 cnn51222.ConnectionString = conection
                 cnn51222.Open()
 
-                Dim sql4 As New SqlClient.SqlCommand("INSERT INTO Reproceso(Id_PresentacionProduccion, Lote,  Presentacion, LibrasTotal, Observaciones, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasDescargadas, LibrasRestantes, Fecha, Tipo_Reproceso, Piezas_Faltantes) VALUES (@id, @lote, @presentacion, @libras, @motivo, 'PRODUCCION', @piezas, @idproducto, @producto, " & 0 & ", @librasrestantes, @fecha, @tipo, @piezasfaltantes)", cnn51222)
+                Dim sql4 As New SqlClient.SqlCommand("INSERT INTO Reproceso(Id_PresentacionProduccion, Lote,  Presentacion, LibrasTotal, Observaciones, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasDescargadas, LibrasRestantes, Fecha, Tipo_Reproceso, Piezas_Faltantes) VALUES (@id, @lote, @presentacion, @libras, @motivo, 'PRODUCCION', @piezas, @idproducto, @producto, " & 0 & ", @librasrestantes, @fecha, @tipo, @piezasfaltantes) SELECT SCOPE_IDENTITY()", cnn51222)
                 sql4.Parameters.AddWithValue("@id", LblID.Text)
                 sql4.Parameters.AddWithValue("@lote", LblBtachEnvasado.Text)
                 sql4.Parameters.AddWithValue("@presentacion", LblCodigoEnvasado.Text)
@@ -648,22 +635,8 @@ Public Class FrmMaterialReproceso
                 sql4.Parameters.AddWithValue("@fecha", Format(fecha1, "yyyy-MM-dd"))
                 sql4.Parameters.AddWithValue("@tipo", cmbTReproceso.Text)
                 sql4.Parameters.AddWithValue("@piezasfaltantes", CInt(TxtCantidadProducto.Text))
-                sql4.ExecuteNonQuery()
+                idreproceso = sql4.ExecuteScalar()
                 cnn51222.Close()
-
-                Dim cnn11 As New SqlClient.SqlConnection
-                cnn11.ConnectionString = conection
-                cnn11.Open()
-                Dim sql11 As New SqlClient.SqlCommand("SELECT Max(id_Reproceso) FROM Reproceso", cnn11)
-                Dim lectura11 As SqlClient.SqlDataReader
-                lectura11 = sql11.ExecuteReader
-
-                While lectura11.Read
-                    idreproceso = lectura11(0)
-
-
-                End While
-                cnn11.Close()
                 DatosReproceso.Rows.Add(ComboMaterial.Text, TxtCantidadProducto.Text, TxtLibrasProducto.Text, CmbMotivoRepro.Text, idreproceso, cmbTReproceso.Text)
                 LibrasT = 0
                 IPiezasT = 0
@@ -714,7 +687,7 @@ Public Class FrmMaterialReproceso
 
                 ' Pulp entries go to Reproceso_Pulpa, with remaining pounds and pieces equal to
                 ' the amounts sent.
-                Dim sql3 As New SqlClient.SqlCommand("INSERT INTO Reproceso_Pulpa(Libras, Piezas,  Id_Produccion, Libras_Restantes, Piezas_Restantes, Origen, Id_producto, Producto, Fecha, Tipo_Reproceso, Motivo, Lote) VALUES (@libras, @piezas, @id, @librasrestantes, @piezasrestantes, 'PRODUCCION', @idproducto, @producto, @fecha, @tipo, @motivo, @lote)", cnn5)
+                Dim sql3 As New SqlClient.SqlCommand("INSERT INTO Reproceso_Pulpa(Libras, Piezas,  Id_Produccion, Libras_Restantes, Piezas_Restantes, Origen, Id_producto, Producto, Fecha, Tipo_Reproceso, Motivo, Lote) VALUES (@libras, @piezas, @id, @librasrestantes, @piezasrestantes, 'PRODUCCION', @idproducto, @producto, @fecha, @tipo, @motivo, @lote) SELECT SCOPE_IDENTITY()", cnn5)
                 sql3.Parameters.AddWithValue("@libras", CDec(TxtLibrasProducto.Text))
                 sql3.Parameters.AddWithValue("@piezas", CInt(TxtCantidadProducto.Text))
                 sql3.Parameters.AddWithValue("@id", LblID.Text)
@@ -726,21 +699,8 @@ Public Class FrmMaterialReproceso
                 sql3.Parameters.AddWithValue("@tipo", cmbTReproceso.Text)
                 sql3.Parameters.AddWithValue("@motivo", CmbMotivoRepro.Text)
                 sql3.Parameters.AddWithValue("@lote", LblBtachEnvasado.Text)
-                sql3.ExecuteNonQuery()
+                idreproceso = sql3.ExecuteScalar()
                 cnn5.Close()
-                Dim cnn6 As New SqlClient.SqlConnection
-                cnn6.ConnectionString = conection
-                cnn6.Open()
-                Dim sql1 As New SqlClient.SqlCommand("SELECT Max(id_PulpaReproceso) FROM Reproceso_Pulpa", cnn6)
-                Dim lectura1 As SqlClient.SqlDataReader
-                lectura1 = sql1.ExecuteReader
-
-                While lectura1.Read
-                    idreproceso = lectura1(0)
-
-
-                End While
-                cnn6.Close()
                 DatosReproceso.Rows.Add(ComboMaterial.Text, TxtCantidadProducto.Text, TxtLibrasProducto.Text, CmbMotivoRepro.Text, idreproceso, cmbTReproceso.Text)
                 LibrasT = 0
                 IPiezasT = 0

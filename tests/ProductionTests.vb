@@ -732,6 +732,38 @@ Public Class ProductionTests
         Run(pe, "btnenvrepro2_Click")
     End Sub
 
+    <Fact>
+    Public Sub ReprocessSentKeepsItsOwnIdWhileOtherWorkstationsSend()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        AddPieces(pe, "10")
+        ' Other workstations keep sending reprocess of their own batches while this one sends.
+        Dim alto = False, enviado = 0
+        Dim otras = Enumerable.Range(0, 4).Select(Function(i) New Threading.Thread(Sub()
+                                                                                      Do Until alto
+                                                                                          Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso, Tipo_Reproceso) VALUES (0, @p0, 'PRODUCCION', 'REPROCESO 2')", "X" & U)
+                                                                                      Loop
+                                                                                  End Sub)).ToList()
+        OnEachDialog(Sub(d)
+                         Dim m = DirectCast(d, GalbeRen.FrmMaterialReproceso)
+                         otras.ForEach(Sub(t) t.Start())
+                         Threading.Thread.Sleep(100)
+                         Try
+                             Send(m, "2")
+                         Finally
+                             alto = True
+                             otras.ForEach(Sub(t) t.Join())
+                         End Try
+                         enviado = CInt(m.DatosReproceso(4, 0).Value)
+                         d.Close()
+                     End Sub)
+        pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas(1, 0)
+        Run(pe, "btnenvrepro2_Click")
+        Assert.Equal(mezcladora, Id("SELECT Id_PresentacionProduccion FROM Reproceso WHERE Id_Reproceso = @p0", enviado))
+    End Sub
+
     ''' <summary>The FrmLotesReproceso2 that the run's BtnReproceso2 opens next picks the reprocess and hands
     ''' itself to agrega, then closes.</summary>
     Private Sub TakeReprocessTwo(reproceso As Integer, agrega As Action(Of GalbeRen.FrmLotesReproceso2))
