@@ -59,6 +59,7 @@ Public Class FrmMateriales
                 sqlConnection2.Open()
                 Dim sqlcomand2 As New SqlCommand("SELECT * FROM Catalogo_UnidadMedida where Id_UnidadMedida = " & iunidadmedida & "", sqlConnection2)
                 Dim sqlresult2 As SqlDataReader = sqlcomand2.ExecuteReader()
+                sUnidad = ""
                 While sqlresult2.Read
                     sUnidad = sqlresult2.Item(1)
                 End While
@@ -88,6 +89,7 @@ Public Class FrmMateriales
                 sqlConnection2.Open()
                 Dim sqlcomand2 As New SqlCommand("SELECT * FROM Catalogo_UnidadMedida where Id_UnidadMedida = " & iunidadmedida & "", sqlConnection2)
                 Dim sqlresult2 As SqlDataReader = sqlcomand2.ExecuteReader()
+                sUnidad = ""
                 While sqlresult2.Read
                     sUnidad = sqlresult2.Item(1)
                 End While

@@ -39,4 +39,21 @@ Public Class ClearedCombosTests
             Assert.Equal(unidad, CStr(Ui.Scalar("SELECT U.Unidad_Medida FROM Catalogo_Productos P JOIN Catalogo_UnidadMedida U ON U.Id_UnidadMedida = P.Id_UnidadMedida WHERE P.CodigoInterno = @p0", "M" & n & U)))
         Next
     End Sub
+
+    ' Catálogos › Materiales: a product stored with no unit (unit id 0, as Guardar stores it without one) lists no
+    ' unit, not the unit of the product listed above it.
+    <Fact>
+    Public Sub Materiales_ProductoSinUnidadNoMuestraLaDelAnterior()
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1002, 'ACTIVO', @p1), (@p2, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 0, 'ACTIVO', @p3)", "CAJA A" & U, "A" & U, "CAJA B" & U, "B" & U)
+        Dim unidades As String() = Nothing
+        GalbeRen.Modulo.FamiliaAlmacen = "EMPAQUE Y EMBALAJE"
+        Ui.InDialog(Of GalbeRen.FrmMateriales)(AddressOf F.FrmMateriales.ShowDialog,
+                    Sub(m)
+                        ' Enter in the search box lists the products that match its text.
+                        m.TextBox1.Text = U
+                        m.TextBox1.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m.TextBox1, {New KeyEventArgs(Keys.Enter)})
+                        unidades = m.Datos_Productos.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(5).Value)).ToArray()
+                    End Sub)
+        Assert.Equal({"LIBRAS", ""}, unidades)
+    End Sub
 End Class
