@@ -30,6 +30,7 @@ Public Class FrmTransportistas
             ' order has to match the order built in formato_transportista.
             Datos_Transportistas.Rows.Add(ListaRegistros.Item(0).ToString, ListaRegistros.Item(1).ToString, ListaRegistros.Item(2).ToString, ListaRegistros.Item(3).ToString, ListaRegistros.Item(4).ToString, ListaRegistros.Item(5).ToString, ListaRegistros.Item(6).ToString, ListaRegistros.Item(7).ToString, ListaRegistros.Item(8).ToString, ListaRegistros.Item(9).ToString, ListaRegistros.Item(10).ToString)
         End While
+        conec1.Close()
 
     End Sub
 
@@ -51,6 +52,7 @@ Public Class FrmTransportistas
         While (ListaRegistros.Read = True)
             Datos_Choferes.Rows.Add(ListaRegistros.Item(0).ToString, ListaRegistros.Item(1).ToString, ListaRegistros.Item(2).ToString, ListaRegistros.Item(3).ToString)
         End While
+        conec1.Close()
 
     End Sub
 
@@ -74,6 +76,7 @@ Public Class FrmTransportistas
             LblFolio.Text = String.Format("{0:000}", (I))
             Datos_Transportes.Rows.Add(ListaRegistros.Item(0).ToString, ListaRegistros.Item(1).ToString, ListaRegistros.Item(2).ToString, ListaRegistros.Item(3).ToString)
         End While
+        conec1.Close()
 
     End Sub
 

@@ -98,6 +98,35 @@ Public Class FormulasManifestsTests
         Assert.Equal("", tr.TxtEmpresa.Text & tr.TxtContacto.Text & tr.TxtDomicilio.Text & tr.TxtCiudad.Text)
     End Sub
 
+    ' Listing the carriers, and a carrier's drivers and trucks, gives the connection back to the pool: the next
+    ' connection opened is that same one (the screen's own pool here, so that no other test's connection is handed out).
+    <Fact>
+    Public Sub Transportistas_ListasDevuelvenSuConexion()
+        Ui.Exec("INSERT INTO Catalogo_Transportistas (Empresa, Nombre, Ciudad, Estado) VALUES (@p0, 'ANA', 'URUAPAN', 'MICHOACAN')", "FLETES " & U)
+        Dim conexion = GalbeRen.Modulo.conection
+        GalbeRen.Modulo.conection = conexion & ";Application Name=Transportistas " & U
+        Try
+            Dim sesion = Function()
+                             Using cn As New SqlConnection(GalbeRen.Modulo.conection), cmd As New SqlCommand("SELECT @@SPID", cn)
+                                 cn.Open()
+                                 Return CInt(cmd.ExecuteScalar())
+                             End Using
+                         End Function
+            Dim primera = sesion()
+            Dim tr = F.FrmTransportistas
+            tr.Show()
+            Ui.Pump()
+            Assert.Equal(primera, sesion())
+            Dim g = tr.Datos_Transportistas
+            Dim fila = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "FLETES " & U).Index
+            g.CurrentCell = g(1, fila)
+            g.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(1, fila)})
+            Assert.Equal(primera, sesion())
+        Finally
+            GalbeRen.Modulo.conection = conexion
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Requerimiento_LineaSinCajasNoTomaElPlanDeOtra()
         Dim idf = Formula(Producto())
