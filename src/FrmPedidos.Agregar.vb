@@ -235,10 +235,12 @@ Partial Public Class FrmPedidos
                         Finally
                         cn10.Close()
                         End Try
-                        ' The material amount per unit is scaled by this line's boxes or pieces.
-                        ' For example, 2 per box on a 10-box line stores 20. An unknown unit keeps
-                        ' the per-unit amount.
+                        ' The material amount per unit is scaled by this line's pallets (boxes over
+                        ' boxes per pallet, rounded up, as the printed order counts them), boxes or
+                        ' pieces. For example, 2 per box on a 10-box line stores 20. An unknown unit
+                        ' keeps the per-unit amount.
                         If unidadproducto = "PALLET" Then
+                            CantidadCajasI = Math.Ceiling((Cantidad_Cajap / fileserial))
                             cantidad *= CantidadCajasI
                         ElseIf unidadproducto = "CAJA" Then
                             cantidad *= Cantidad_Cajap
