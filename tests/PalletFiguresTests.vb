@@ -26,4 +26,46 @@ Public Class PalletFiguresTests
             Assert.Equal(18D, CDec(Ui.Scalar("SELECT Libras FROM Cajas_Pallet WHERE Id_Pallet = @p0", folio)))
         End Using
     End Sub
+
+    ' Slip: each mixer batch stores its own pulp (batch pounds plus adjustment), not the running total
+    ' left by the batch saved before it: 500 lb, then 300 lb with a 20 lb adjustment, store 500 and 320.
+    <Fact>
+    Public Sub Mezcladoras_CadaUnaGuardaSuPulpa()
+        Dim F = GalbeRen.My.MyProject.Forms
+        Dim u = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "FORMULA " & u)
+        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "FORMULA " & u))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (1, @p0, 100)", formula)
+        F.FrmProduccionEnvasado = Nothing
+        F.FrmListadoBatchxDIa.Show()
+        Try
+            Ui.InDialog(Of FrmProduccionEnvasado)(AddressOf F.FrmListadoBatchxDIa.BtnNuevo.PerformClick,
+                        Sub(pe)
+                            pe.LblFoliodestupado.Text = "001"
+                            pe.LblTotalLbs.Text = "1000"
+                            pe.RadioButtonProduccion.Checked = True
+                            Ui.Run(pe, "BtnGuardar_Click")
+                            For Each b In New String()() {New String() {"A", "500", "0"}, New String() {"B", "300", "20"}}
+                                Modulo.referenciaInteger = formula
+                                pe.TxtFormula.Text = "FORMULA " & u
+                                pe.TxtCodigo.Text = "C" & u
+                                pe.LblPresentacion.Text = "12 ONZAS"
+                                pe.LblBatch.Text = b(0) & u
+                                pe.TxtlibrasBatch.Text = b(1)
+                                pe.TxtAjusteAguacate.Text = b(2)
+                                pe.TxtNPiezasenvasado.Text = "1"
+                                pe.TxtTMezclado.Text = "15"
+                                pe.Dtinillenado.Value = Today.AddHours(10)
+                                pe.DTFinllenado.Value = Today.AddHours(10).AddMinutes(5)
+                                Ui.Run(pe, "BtnAgregarPresentacion_Click")
+                            Next
+                        End Sub)
+        Finally
+            F.FrmListadoBatchxDIa = Nothing
+            F.FrmProduccionEnvasado = Nothing
+        End Try
+        Dim pulpa = Function(lote As String) CDec(Ui.Scalar("SELECT PulpaObtenidaLB FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0 AND Id_Formula = @p1", lote & u, formula))
+        Assert.Equal({500D, 320D}, {pulpa("A"), pulpa("B")})
+    End Sub
 End Class
