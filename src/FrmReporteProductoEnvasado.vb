@@ -259,9 +259,10 @@ Public Class FrmReporteProductoEnvasado
             cnx3.ConnectionString = conection
             cnx3.Open()
 
-            ' Yields one row per presentation and batch. When no pack times are recorded, both
-            ' times fall back to midnight, so the duration shows 0 min.
-            Dim cmd4 As New SqlCommand("SELECT DPP.Id_DetallePresentacionProduccion, dpp.No_Batch, dpp.formula, dp.presentacion, isnull(min(dp.HoraIniEnvasado),'12:00:00 a. m.'), isnull(max(dp.horafinenvasado),'12:00:00 a. m.'), sum(piezasenviadas),sum(librasenviadas)" _
+            ' Yields one row per presentation and batch. The 12-hour texts ("01:00:00 p. m.") are
+            ' compared as times, not as text. When no pack times are recorded, both times fall
+            ' back to midnight, so the duration shows 0 min.
+            Dim cmd4 As New SqlCommand("SELECT DPP.Id_DetallePresentacionProduccion, dpp.No_Batch, dpp.formula, dp.presentacion, isnull(min(convert(datetime, replace(replace(dp.HoraIniEnvasado, 'a. m.', 'AM'), 'p. m.', 'PM'))),'12:00:00 AM'), isnull(max(convert(datetime, replace(replace(dp.horafinenvasado, 'a. m.', 'AM'), 'p. m.', 'PM'))),'12:00:00 AM'), sum(piezasenviadas),sum(librasenviadas)" _
             & "FROM Detalle_Presentacionespiezas DP inner join Detalle_Presentacionesproduccion DpP on DP.Id_presentacionproduccion =dpp.id_detallepresentacionproduccion " _
             & " inner join produccion P on dpp.Id_Produccion = p.Folio_Produccion where p.Folio_Produccion = @corridaproduccion and p.Tipo_Proceso = 'PRODUCCION' group by dp.presentacion, dpp.no_batch, dpp.Formula, dpp.Id_DetallePresentacionProduccion " _
             & "", cnx3)

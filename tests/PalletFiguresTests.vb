@@ -68,4 +68,43 @@ Public Class PalletFiguresTests
         Dim pulpa = Function(lote As String) CDec(Ui.Scalar("SELECT PulpaObtenidaLB FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0 AND Id_Formula = @p1", lote & u, formula))
         Assert.Equal({500D, 320D}, {pulpa("A"), pulpa("B")})
     End Sub
+
+    ' Slip: the packed-product report takes a presentation's first and last pack times as times, not as text:
+    ' baskets packed 09:00 to 11:30 a. m. and 01:00 to 02:30 p. m. (the 12-hour text the packing screen stores)
+    ' show 09:00, 14:30 and 330 min.
+    <Fact>
+    Public Sub ReporteProductoEnvasado_HorasDeMananaYTarde()
+        Dim F = GalbeRen.My.MyProject.Forms
+        Dim u = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+        Dim dia = New Date(2001, 3, 14)
+        Dim folio = CInt(Date.Now.ToString("HHmmssf"))
+        Ui.Watch()
+        Ui.Exec("INSERT INTO Produccion (Folio_Produccion, Fecha_Produccion, Estatus_Paletizado, Tipo_Proceso) VALUES (@p0, @p1, 'SIN PROCESAR', 'PRODUCCION')", folio, dia)
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Formula, Codigo_Presentacion, Presentacion, No_Batch, Libras_Batch, Fecha_Produccion) VALUES (@p0, 0, @p1, @p2, '12 ONZAS', @p3, 500, @p4)", folio, "FORMULA " & u, "C" & u, "B" & u, dia)
+        Dim dpp = CInt(Ui.Scalar("SELECT MAX(Id_DetallePresentacionProduccion) FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", "B" & u))
+        Dim hora = Function(h As Double) CStr(CDate(Today.AddHours(h).ToLongTimeString))
+        For Each c In New Double()() {New Double() {1, 9, 11.5}, New Double() {2, 13, 14.5}}
+            Ui.Exec("INSERT INTO Detalle_PresentacionesPiezas (Id_PresentacionProduccion, PiezasEnviadas, No_Canasto, Presentacion, Fecha, LibrasEnviadas, HoraIniEnvasado, HoraFinEnvasado) VALUES (@p0, 48, @p1, '12 ONZAS', @p2, 36, @p3, @p4)", dpp, CInt(c(0)), dia, hora(c(1)), hora(c(2)))
+        Next
+        Modulo.Reporte = "PRODUCTOENVASADO"
+        Try
+            Ui.InDialog(Of FrmReporteProductoEnvasado)(Sub() F.FrmReporteProductoEnvasado.ShowDialog(),
+                        Sub(r)
+                            Ui.InDialog(Of FrmConsultaProduccionDiaria)(AddressOf r.BtnConsMaterial.PerformClick,
+                                        Sub(d)
+                                            d.MaskFInicio.Text = Format(dia, "dd/MM/yyyy") : d.MaskFfin.Text = Format(dia, "dd/MM/yyyy")
+                                            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+                                            d.Datos_Lotes.CurrentCell = d.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = folio).Cells(1)
+                                            d.BtnAceptar.PerformClick()
+                                        End Sub)
+                            r.BtnAceptar.PerformClick()
+                        End Sub)
+        Finally
+            F.FrmReporteProductoEnvasado = Nothing
+            F.FrmConsultaProduccionDiaria = Nothing
+        End Try
+        Ui.Pump()
+        Dim fila = Ui.ExcelSheet("PRODUCTO ENVASADO").Split(ChrW(10)).Select(Function(l) l.TrimEnd(ChrW(13)).Split(ChrW(9))).First(Function(x) x(0) = "B" & u)
+        Assert.Equal({"09:00", "14:30", "330 min"}, fila.Skip(7).Take(3).ToArray())
+    End Sub
 End Class
