@@ -122,7 +122,8 @@ Partial Public Class LAB_FisicoQuimico
                                 Dim ajustado As Boolean? = (ajustadoRaw IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(ajustadoRaw.ToString()))
 
                                 ' Agregar fila al DataTable
-                                dt.Rows.Add(fecha, presentacion, lote, horaFQInicio, ph, sal, trozo, viscosidad, materiaSeca, aceite, esCarga, esMix, esMixAgregado, esSalsa, tupo, cascara, semilla, horaFQFin, ajustado)
+                                ' A sensory check passes when its cell reads "OK", as the day's grid shows it.
+                                dt.Rows.Add(fecha, presentacion, lote, horaFQInicio, ph, sal, trozo, viscosidad, materiaSeca, aceite, CStr(apariencia) = "OK", CStr(olor) = "OK", CStr(sabor) = "OK", esSalsa, tupo, cascara, semilla, horaFQFin, ajustado)
 
                             Else
                                 ' Stops this sheet at the first blank column 22 cell. Rows already

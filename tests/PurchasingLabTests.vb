@@ -372,6 +372,24 @@ Public Class PurchasingLabTests
 
     <Fact>
     Public Sub Laboratorio_ImportarExcelCreaDiaDetalleYLecturas()
+        Dim idDet = ImportaHoja(Nothing)
+        Assert.Equal(4.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'PH'", idDet)))
+        Assert.Equal(1.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'SAL'", idDet)))
+    End Sub
+
+    ' Slip: the sensory checks are read from their cells ("OK" as the day's grid shows a pass, blank otherwise).
+    <Fact>
+    Public Sub Laboratorio_ImportarExcelLeeLasCeldasSensoriales()
+        Dim idDet = ImportaHoja(Sub(ws)
+                                    ws.Cells(7, 23).Value = "OK"
+                                    ws.Cells(7, 25).Value = "OK"
+                                End Sub)
+        Assert.Equal({True, False, True}, {"Apariencia", "Olor", "Sabor"}.Select(Function(c) CBool(Ui.Scalar("SELECT " & c & " FROM LAB_DetalleProduccion WHERE IdDetalleProduccion = @p0", idDet))).ToArray())
+    End Sub
+
+    ''' <summary>Imports, through the lab form's (hidden) import button, a lab workbook with one row read (sheet row
+    ''' 7) that celdas may add to; returns the id of the detail it created.</summary>
+    Private Function ImportaHoja(celdas As Action(Of Object)) As Integer
         Formula()
         Dim dia = New Date(2024, 1, 1).AddDays(New Random().Next(0, 3000))
         Dim lote = New Random().Next(100000, 999999)
@@ -389,6 +407,7 @@ Public Class PurchasingLabTests
         ws.Cells(7, 14).Value = 0.012
         ws.Cells(7, 22).Value = lote
         ws.Cells(7, 29).Value = 0.55
+        celdas?.Invoke(ws)
         wb.SaveAs(archivo)
         ' In the lab form (modal), the file dialog is answered with the workbook, after the watcher's tick (so that
         ' it answers the boxes the dialog may open); the dialog is closed whatever happens.
@@ -419,10 +438,8 @@ Public Class PurchasingLabTests
                 Run(lab, "Button1_Click")   ' the button is hidden in the designer
             End Sub)
         If fallo IsNot Nothing Then Throw New Exception("In the file dialog: " & fallo.ToString())
-        Dim idDet = CInt(Ui.Scalar("SELECT D.IdDetalleProduccion FROM LAB_DetalleProduccion D INNER JOIN LAB_Produccion P ON P.IdProduccionLab = D.IdProduccion WHERE P.FechaProduccion = @p0 AND D.Lote = @p1", dia, lote))
-        Assert.Equal(4.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'PH'", idDet)))
-        Assert.Equal(1.2D, CDec(Ui.Scalar("SELECT Valor FROM LAB_FisicoQuimico WHERE Id_DetallePresentacionProduccion = @p0 AND Tipo = 'SAL'", idDet)))
-    End Sub
+        Return CInt(Ui.Scalar("SELECT D.IdDetalleProduccion FROM LAB_DetalleProduccion D INNER JOIN LAB_Produccion P ON P.IdProduccionLab = D.IdProduccion WHERE P.FechaProduccion = @p0 AND D.Lote = @p1", dia, lote))
+    End Function
 
     ' The delete buttons of the reading grids and of the details do nothing while their grid has no row to delete
     ' (a new day has none).
