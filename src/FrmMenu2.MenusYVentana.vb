@@ -65,10 +65,10 @@ Partial Public Class FrmMenu2
     Private Sub RegistroConsumoDeIngredientesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegistroConsumoDeIngredientesToolStripMenuItem.Click
 
 
-        Reporte = "BIT 71"
         ' The same form is opened modelessly by the per-day entry; a window still open is closed
-        ' first, since ShowDialog on a visible form throws.
+        ' first, since ShowDialog on a visible form throws, and its closing clears Reporte.
         If FrmReporteMaterialesIngredientes.Visible Then FrmReporteMaterialesIngredientes.Close()
+        Reporte = "BIT 71"
         FrmReporteMaterialesIngredientes.ShowDialog()
     End Sub
 

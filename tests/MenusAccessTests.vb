@@ -77,6 +77,24 @@ Public Class MenusAccessTests
     End Sub
 
     <Fact>
+    Public Sub Menu_RegistroDeConsumoConElReportePorDiaAbiertoAbreElRegistro()
+        Ui.Watch()
+        Dim m = F.FrmMenu2
+        m.Show()
+        Try
+            m.ReporteDeIngredientesYMaterialesPorDiaToolStripMenuItem.PerformClick()
+            Ui.Pump(100)
+            Assert.True(F.FrmReporteMaterialesIngredientes.Visible)
+            Dim titulo = ""
+            Ui.InDialog(Of GalbeRen.FrmReporteMaterialesIngredientes)(Sub() m.RegistroConsumoDeIngredientesToolStripMenuItem.PerformClick(),
+                                                                      Sub(r) titulo = r.Text)
+            Assert.Equal("Registro Consumo de Ingredientes", titulo)
+        Finally
+            m.Hide()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Menu_BordeCambiaElCursorYElCentroNiMueveNiRedimensiona()
         Dim m = F.FrmMenu2
         m.Show()
