@@ -265,6 +265,18 @@ Public Class FrmInventarioActualGeneral
             Else
                 'Select de productos individuales
 
+                ' One line per lot: the headings of row 10 (two rows up) move right to make room for
+                ' lot and bag, over the columns the lines below write.
+                Hoja.Cells(xpaso - 2, 5) = "LOTE"
+                Hoja.Cells(xpaso - 2, 7) = "SACO"
+                Hoja.Cells(xpaso - 2, 9) = "EXISTENCIA KGS / PZAS"
+                Hoja.Cells(xpaso - 2, 11) = "EXISTENCIA LIBRA"
+                Hoja.Cells(xpaso - 2, 11).Interior.ColorIndex = 43
+                Hoja.Range(Hoja.Cells(xpaso - 2, 11), Hoja.Cells(xpaso - 2, 12)).Merge()
+                Hoja.Cells(xpaso - 2, 13) = "ALMACEN"
+                Hoja.Cells(xpaso - 2, 13).Interior.ColorIndex = 43
+                Hoja.Range(Hoja.Cells(xpaso - 2, 13), Hoja.Cells(xpaso - 2, 14)).Merge()
+
                 Dim conexionB1 As New SqlConnection
                 conexionB1.ConnectionString = conection
                 conexionB1.Open()

@@ -102,4 +102,22 @@ Public Class WarehouseStockTests
         Assert.Single(filas)
         Assert.Equal({"30", "66.138", "INGREDIENTES"}, {filas(0).Split(vbTab)(4), filas(0).Split(vbTab)(6), filas(0).Split(vbTab)(8)})
     End Sub
+
+    <Fact>
+    Public Sub InventarioPorProducto_UnSoloProductoTitulaCadaColumnaDeSusLotes()
+        Ui.Watch()
+        Dim prod = Entrada("INGREDIENTES", "22.046")
+        Dim inv = F.FrmInventarioActualGeneral
+        inv.Show()
+        GalbeRen.Modulo.Reporte = "PRODUCTO"
+        inv.Opcion2.Checked = True
+        inv.TxtProducto.Text = prod
+        Run(inv, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None)
+        Dim titulos = hoja.First(Function(l) l.StartsWith("PRODUCTO" & vbTab)).Split(vbTab)
+        Dim fila = hoja.First(Function(l) l.StartsWith(prod & vbTab)).Split(vbTab)
+        Assert.Equal({"LOTE", "L0" & U, "EXISTENCIA KGS / PZAS", "10", "EXISTENCIA LIBRA", "22.046", "ALMACEN", "INGREDIENTES"},
+                     {titulos(4), fila(4), titulos(8), fila(8), titulos(10), fila(10), titulos(12), fila(12)})
+    End Sub
 End Class
