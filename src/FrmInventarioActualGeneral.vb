@@ -455,7 +455,7 @@ Public Class FrmInventarioActualGeneral
             Hoja.Cells(xpaso, 7).Interior.ColorIndex = 43
             Hoja.Range(Hoja.Cells(xpaso, 7), Hoja.Cells(xpaso, 8)).Merge()
 
-            Hoja.Cells(xpaso, 9) = "EXISTENCIA LIBRA"
+            Hoja.Cells(xpaso, 9) = "EXISTENCIA KGS / PZAS"
             Hoja.Cells(xpaso, 9).Interior.ColorIndex = 43
             Hoja.Range(Hoja.Cells(xpaso, 9), Hoja.Cells(xpaso, 10)).Merge()
 
@@ -523,15 +523,15 @@ Public Class FrmInventarioActualGeneral
                             Hoja.Cells.Item(xpaso, 5) = lote
                             Hoja.Range(Hoja.Cells(xpaso, 5), Hoja.Cells(xpaso, 6)).Merge()
 
-                            ' In this branch, column 9 gets Existencia and column 11 gets
-                            ' ExistenciaKGS.
+                            ' Column 9 gets ExistenciaKGS and column 11 gets Existencia, as in the
+                            ' single-product branch.
                             Hoja.Cells.Item(xpaso, 7) = "    " & LectorB.Item(4)
                             Hoja.Range(Hoja.Cells(xpaso, 7), Hoja.Cells(xpaso, 8)).Merge()
 
-                            Hoja.Cells.Item(xpaso, 9) = sumaExistenciasTotal
+                            Hoja.Cells.Item(xpaso, 9) = sumaExistenciasKGS
                             Hoja.Range(Hoja.Cells(xpaso, 9), Hoja.Cells(xpaso, 10)).Merge()
 
-                            Hoja.Cells.Item(xpaso, 11) = sumaExistenciasKGS
+                            Hoja.Cells.Item(xpaso, 11) = sumaExistenciasTotal
                             Hoja.Range(Hoja.Cells(xpaso, 11), Hoja.Cells(xpaso, 12)).Merge()
 
                             Hoja.Cells.Item(xpaso, 13) = cadenaAlamacen
@@ -593,8 +593,8 @@ Public Class FrmInventarioActualGeneral
                         conexionB.Open()
 
                         ' Same query as the single-product branch of the product report. Here
-                        ' column 9 gets ExistenciaKGS and column 11 gets Existencia, the reverse
-                        ' of the all-products branch above.
+                        ' column 9 gets ExistenciaKGS and column 11 gets Existencia, as in the
+                        ' all-products branch above.
                         Dim sqlB As New SqlCommand("SELECT Existencia, ExistenciaKGS, Lote, almacen, Id_Documento, NoSaco  FROM Existencias where Id_Producto  =  " & IProducto & " and existencia > " & 0 & " order by Id_Existencia", conexionB)
                         Dim LectorB As SqlDataReader = sqlB.ExecuteReader
 

@@ -120,4 +120,20 @@ Public Class WarehouseStockTests
         Assert.Equal({"LOTE", "L0" & U, "EXISTENCIA KGS / PZAS", "10", "EXISTENCIA LIBRA", "22.046", "ALMACEN", "INGREDIENTES"},
                      {titulos(4), fila(4), titulos(8), fila(8), titulos(10), fila(10), titulos(12), fila(12)})
     End Sub
+
+    <Fact>
+    Public Sub InventarioPorLoteYSaco_KilosYLibrasBajoSusTitulos()
+        Ui.Watch()
+        Dim prod = Entrada("INGREDIENTES", "22.046")
+        Dim inv = F.FrmInventarioActualGeneral
+        inv.Show()
+        GalbeRen.Modulo.Reporte = "LOTEYSACO"
+        inv.Opcion1.Checked = True
+        Run(inv, "BtnAceptar_Click")
+        Ui.Pump()
+        Dim hoja = Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None)
+        Dim titulos = hoja.First(Function(l) l.StartsWith("PRODUCTO" & vbTab)).Split(vbTab)
+        Dim fila = hoja.First(Function(l) l.StartsWith(prod & vbTab)).Split(vbTab)
+        Assert.Equal({"EXISTENCIA KGS / PZAS", "10", "EXISTENCIA LIBRAS", "22.046"}, {titulos(8), fila(8), titulos(10), fila(10)})
+    End Sub
 End Class
