@@ -23,6 +23,7 @@ Public Class ProductionTests
         F.FrmLotesReproceso2 = Nothing
         F.FrmLotesReproceso = Nothing
         F.FrmAdicionReproceso2 = Nothing
+        F.FrmBatch = Nothing
         GalbeRen.Modulo.referencia = ""
     End Sub
 
@@ -731,6 +732,38 @@ Public Class ProductionTests
         Run(pe, "btnenvrepro2_Click")
     End Sub
 
+    <Fact>
+    Public Sub ReprocessSentKeepsItsOwnIdWhileOtherWorkstationsSend()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim mezcladora = AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        AddPieces(pe, "10")
+        ' Other workstations keep sending reprocess of their own batches while this one sends.
+        Dim alto = False, enviado = 0
+        Dim otras = Enumerable.Range(0, 4).Select(Function(i) New Threading.Thread(Sub()
+                                                                                      Do Until alto
+                                                                                          Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso, Tipo_Reproceso) VALUES (0, @p0, 'PRODUCCION', 'REPROCESO 2')", "X" & U)
+                                                                                      Loop
+                                                                                  End Sub)).ToList()
+        OnEachDialog(Sub(d)
+                         Dim m = DirectCast(d, GalbeRen.FrmMaterialReproceso)
+                         otras.ForEach(Sub(t) t.Start())
+                         Threading.Thread.Sleep(100)
+                         Try
+                             Send(m, "2")
+                         Finally
+                             alto = True
+                             otras.ForEach(Sub(t) t.Join())
+                         End Try
+                         enviado = CInt(m.DatosReproceso(4, 0).Value)
+                         d.Close()
+                     End Sub)
+        pe.Resumen_Piezas.CurrentCell = pe.Resumen_Piezas(1, 0)
+        Run(pe, "btnenvrepro2_Click")
+        Assert.Equal(mezcladora, Id("SELECT Id_PresentacionProduccion FROM Reproceso WHERE Id_Reproceso = @p0", enviado))
+    End Sub
+
     ''' <summary>The FrmLotesReproceso2 that the run's BtnReproceso2 opens next picks the reprocess and hands
     ''' itself to agrega, then closes.</summary>
     Private Sub TakeReprocessTwo(reproceso As Integer, agrega As Action(Of GalbeRen.FrmLotesReproceso2))
@@ -787,6 +820,54 @@ Public Class ProductionTests
                                     End Sub)
         Run(pe, "BtnReproceso2_Click")
         Assert.Equal(0.5D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
+    End Sub
+
+    <Fact>
+    Public Sub ReprocessTwoAddedThroughTheLotsDialogComesOffThatReprocessAndGoesBackOnRemoval()
+        Catalogs()
+        Dim pe = NewRun()
+        AddBatch(pe, "B" & U)
+        SelectBatch(pe)
+        SendReprocessTwo(pe, "2")
+        Dim reproceso = Id("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "B" & U)
+        AddBatch(pe, "C" & U)
+        SelectBatch(pe)
+        ' The labels as the run's pulp-reprocess button fills them; BtnReproceso2 leaves referencia
+        ' at the second mode, in which FrmBatch's Agregar opens the dialog.
+        F.FrmLotesReproceso.LblCodigo.Text = "P" & U
+        F.FrmLotesReproceso.LblBatch.Text = "C" & U
+        F.FrmLotesReproceso.LblID.Text = pe.LblFolio.Text
+        GalbeRen.Modulo.referencia = "REPROCESO2"
+        Ui.InDialog(Of GalbeRen.FrmLotesReproceso)(Sub() Run(F.FrmBatch, "BtnAgregar_Click"),
+                                                  Sub(l)
+                                                      l.Datos_Reproceso.CurrentCell = l.Datos_Reproceso.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(0).Value) = reproceso).Cells(1)
+                                                      l.txtcantidad.Text = "1.5"
+                                                      l.txtpzas.Text = "1"
+                                                      l.BtnAgregar.PerformClick()
+                                                      Assert.Equal(1.5D, CDec(l.Datos_ReprocesoAgregado(3, 0).Value))
+                                                      Assert.Equal(0.5D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
+                                                      Assert.Equal(1, Id("SELECT Piezas_Faltantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso))
+                                                      l.Datos_ReprocesoAgregado.CurrentCell = l.Datos_ReprocesoAgregado(1, 0)
+                                                      l.BtnQuitar.PerformClick()
+                                                  End Sub)
+        Assert.Equal(2D, CDec(Ui.Scalar("SELECT LibrasRestantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso)))
+        Assert.Equal(2, Id("SELECT Piezas_Faltantes FROM Reproceso WHERE Id_Reproceso = @p0", reproceso))
+        Assert.Equal(0, Id("SELECT count(*) FROM Reproceso2_Batch WHERE Id_Reproceso = @p0", reproceso))
+    End Sub
+
+    <Fact>
+    Public Sub LotsDialogListsTheReprocessAddedToThePresentation()
+        Dim pe = NewRun()
+        ' A transfer line added to the presentation, as the dialog's Agregar writes it in its first mode.
+        Ui.Exec("INSERT INTO Reproceso_Batch (Id_Reproceso, Id_Batch, Codigo_Presentacion, Id_BatchReprocesado, Codigo_PresentacionReprocesado, Libras, Id_PresentacionProduccion, Piezas) VALUES (7, @p0, @p1, @p2, @p1, 3.5, @p3, 2)", "C" & U, "P" & U, "B" & U, CInt(pe.LblFolio.Text))
+        F.FrmLotesReproceso.LblID.Text = pe.LblFolio.Text
+        GalbeRen.Modulo.referencia = "REPROCESO1"
+        Ui.InDialog(Of GalbeRen.FrmLotesReproceso)(Sub() Run(F.FrmBatch, "BtnAgregar_Click"),
+                                                  Sub(l)
+                                                      Assert.Equal("B" & U, l.Datos_ReprocesoAgregado(1, 0).Value)
+                                                      Assert.Equal(3.5D, CDec(l.Datos_ReprocesoAgregado(3, 0).Value))
+                                                      Assert.Equal(2, CInt(l.Datos_ReprocesoAgregado(4, 0).Value))
+                                                  End Sub)
     End Sub
 
     <Fact>

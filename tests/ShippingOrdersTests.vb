@@ -585,6 +585,38 @@ Public Class ShippingOrdersTests
         End Try
     End Sub
 
+    ' A reason picked in the shipments layout is saved when its cell is left, and the list is rebuilt.
+    <Fact>
+    Public Sub Manifiestos_MotivoElegidoEnEmbarquesSeGuarda()
+        Ui.Watch()
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Manifiestos(Id_Manifiesto, Fecha_Embarque, Fecha_Llegada, No_Contenedor) VALUES (@p0, @p1, @p1, @p2)", u, Today, "C" & u)
+        Dim lista = F.FrmListadoManifiestos
+        lista.Show()
+        Try
+            Dim g = lista.Datos_Manifiesto
+            lista.BtnVerEmbarques.PerformClick()
+            Dim fila = Function() g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "C" & u)
+            ' Clicks on the MOTIVO cell (the second opens its list), then one on the row's date.
+            Dim clic = Sub(columna As Integer)
+                           Dim c = g.GetCellDisplayRectangle(columna, fila().Index, False)
+                           Dim m As New MouseEventArgs(MouseButtons.Left, 1, c.X + 5, c.Y + 5, 0)
+                           GetType(DataGridView).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {m})
+                           GetType(DataGridView).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {m})
+                           Ui.Pump()
+                       End Sub
+            clic(6)
+            clic(6)
+            DirectCast(g.EditingControl, ComboBox).SelectedItem = "Fuera de Horario"
+            clic(1)
+            Assert.Equal("Fuera de Horario", Ui.Scalar("SELECT Motivo FROM Manifiestos where Id_Manifiesto = @p0", u))
+            Assert.Equal("Fuera de Horario", CStr(fila().Cells(6).Value))
+        Finally
+            lista.Close()
+            Ui.Exec("DELETE FROM Manifiestos WHERE Id_Manifiesto = @p0", u)
+        End Try
+    End Sub
+
     ''' <summary>A complete pallet, not yet shipped, of a new order P+u; returns its number.</summary>
     Private Shared Function PalletDePedido(u As Integer) As Integer
         Dim pallet = 90000 + u Mod 9999
@@ -637,6 +669,25 @@ Public Class ShippingOrdersTests
         For i = 0 To piezas.Length - 1 Step 3
             Ui.Exec("INSERT INTO Piezas_Cajas(Id_CajasPallet, Id_Pallet, Lote, Codigo_Presentacion, No_Piezas) VALUES (@p0, @p1, @p2, @p3, @p4)", id, pallet, piezas(i), piezas(i + 1), piezas(i + 2))
         Next
+    End Sub
+
+    ' A product and lot in plain boxes and in two mixed boxes prints once in the packing list.
+    <Fact>
+    Public Sub ListaDeEmpaque_LoteEnDosCajasCombinadasSeImprimeUnaVez()
+        Ui.Watch()
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion) VALUES (@p0, 12, 50, 10, 1002, @p1)", "GUACAMOLE " & u, "C" & u)
+        CajaConPiezas(u, 2, "K" & u, "C" & u, "NO")
+        For Each caja In {1, 2}
+            CajaConPiezas(u, 1, "K" & u, "C" & u, "SI", "K" & u, "C" & u, 6)
+        Next
+        ManifiestoConPallets(u, u)
+        Ui.Exec("UPDATE Manifiestos SET No_Pedido = @p1 WHERE Id_Manifiesto = @p0", u, "P" & u)
+        Dim hoja = ImprimeReporte("LISTA DE EMPAQUE", u, "LISTA DE EMPAQUE")
+        ' Two plain boxes of 12 pieces and 6 pieces in each mixed box: 36 pieces in 4 boxes.
+        Assert.Single(hoja.Split(CChar(vbLf)), Function(l) l.Contains("K" & u & vbTab))
+        Assert.Matches("K" & u & "\t+36\t+4\b", hoja)
+        Assert.Matches("Totales:\t+36\t+4\b", hoja)
     End Sub
 
     ' The printed manifest: a MIX box's count goes in "# de Cajas" (H) and its rows keep "NO" in
