@@ -238,9 +238,9 @@ Partial Public Class FrmPedidos
                         ' The material amount per unit is scaled by this line's pallets (boxes over
                         ' boxes per pallet, rounded up, as the printed order counts them), boxes or
                         ' pieces. For example, 2 per box on a 10-box line stores 20. An unknown unit
-                        ' keeps the per-unit amount.
+                        ' keeps the per-unit amount; a presentation without boxes per pallet stores 0.
                         If unidadproducto = "PALLET" Then
-                            CantidadCajasI = Math.Ceiling((Cantidad_Cajap / fileserial))
+                            If fileserial > 0 Then CantidadCajasI = Math.Ceiling((Cantidad_Cajap / fileserial))
                             cantidad *= CantidadCajasI
                         ElseIf unidadproducto = "CAJA" Then
                             cantidad *= Cantidad_Cajap

@@ -82,11 +82,13 @@ Public Class PickListTests
 
     ' A presentation picked from FrmPedidos' presentation search and added to the order stores its packaging
     ' counted per pallet for the line's pallets: 1200 lb of one-pound pieces, 12 a box and 50 boxes a pallet,
-    ' are 100 boxes on 2 pallets.
-    <Fact>
-    Public Sub Pedidos_PresentacionElegidaGuardaSuMaterialPorPallet()
+    ' are 100 boxes on 2 pallets. A presentation without boxes per pallet stores 0 and the line is still added.
+    <Theory>
+    <InlineData(50, 2)>
+    <InlineData(0, 0)>
+    Public Sub Pedidos_PresentacionElegidaGuardaSuMaterialPorPallet(cajasPallet As Integer, pallets As Integer)
         Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Id_UnidadMedida, Estatus_Producto) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 1, 'ACTIVO')", "TARIMA " & U)
-        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 50, 1, 1002, 0, @p1)", "PULPA " & U, U)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, @p2, 1, 1002, 0, @p1)", "PULPA " & U, U, cajasPallet)
         Ui.Exec("INSERT INTO Detalle_Presentaciones (Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor, Tipo_Material) VALUES ((SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0), (SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p1), @p1, 1, 'PALLET', 'M. Envasado')", U, "TARIMA " & U)
         F.FrmListadoPedidos.Show()
         F.FrmListadoPedidos.BtnNuevo.PerformClick()
@@ -106,7 +108,7 @@ Public Class PickListTests
         p.TxtCantidad.Text = "1200"
         p.ComboUnidad.SelectedItem = "LIBRAS"
         p.BtnAgregar.PerformClick()
-        Assert.Equal(2D, CDec(Ui.Scalar("SELECT Cantidad FROM Detalle_ProductosPedido WHERE Codigo_Presentacion = @p0 AND Producto = @p1", U, "TARIMA " & U)))
+        Assert.Equal(CDec(pallets), CDec(Ui.Scalar("SELECT Cantidad FROM Detalle_ProductosPedido WHERE Codigo_Presentacion = @p0 AND Producto = @p1", U, "TARIMA " & U)))
     End Sub
 
     ''' <summary>Reprocess stock of lot U (and of lot "P" &amp; U in pulp), listed by the REPROCESO transfer's search.</summary>
