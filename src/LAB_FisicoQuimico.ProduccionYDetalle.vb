@@ -53,9 +53,6 @@ Partial Public Class LAB_FisicoQuimico
                             ' where it is blank ends the whole sheet (see Exit For), even if
                             ' filled rows follow.
                             Dim loteRaw = CType(range.Cells(i, 22), Excel.Range).Value
-                            Dim esCarga As Boolean = True
-                            Dim esMix As Boolean = True
-                            Dim esMixAgregado As Boolean = True
                             Dim esSalsa As Boolean = True
 
                             If loteRaw IsNot Nothing AndAlso Not String.IsNullOrWhiteSpace(loteRaw.ToString()) Then
