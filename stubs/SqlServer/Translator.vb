@@ -566,7 +566,7 @@ Public Class Translator
                 Dim fmt = If(st = 101 OrElse st = 1, "%m/%d/%Y", "%d/%m/%Y")
                 ' Text holding only a time ('01:00:00 PM', '13:00') is that time on 1900-01-01, as SQL Server reads it.
                 Dim hora = "IF(" & sx & " REGEXP '^ *[0-9]{1,2}:[0-9]{2}(:[0-9]{2})? *[ap]m *$', TIME(STR_TO_DATE(TRIM(" & sx & "), IF(" & sx & " REGEXP ':[0-9]{2}:', '%h:%i:%s %p', '%h:%i %p'))), IF(" & sx & " REGEXP '^ *[0-9]{1,2}:[0-9]{2}', TIME(" & sx & "), NULL))"
-                Return "CAST(IF(" & sx & " REGEXP '^ *[0-9]{1,2}[-/.][0-9]{1,2}[-/.][0-9]{4}', STR_TO_DATE(REPLACE(REPLACE(" & sx & ", '-', '/'), '.', '/'), '" & fmt & " %H:%i:%s'), IF(" & hora & " IS NULL, " & sx & ", TIMESTAMP('1900-01-01', " & hora & "))) AS " & t.MariaCast() & ")"
+                Return "CAST(IF(" & sx & " REGEXP '^ *[0-9]{1,2}[-/.][0-9]{1,2}[-/.][0-9]{4}', STR_TO_DATE(REPLACE(REPLACE(" & sx & ", '-', '/'), '.', '/'), '" & fmt & " %H:%i:%s'), COALESCE(TIMESTAMP('1900-01-01', " & hora & "), " & sx & ")) AS " & t.MariaCast() & ")"
             End If
             Return "CAST(" & EmitTo(arg, t) & " AS " & t.MariaCast() & ")"
         End If
