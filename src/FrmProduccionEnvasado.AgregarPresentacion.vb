@@ -108,29 +108,17 @@ Partial Public Class FrmProduccionEnvasado
                 ' The pulp column takes this batch's pulp, batch pounds plus adjustment, as
                 ' computed further down. Packaging times, yields and the A1 to A3 columns are
                 ' stored as zero or blank here.
-                Dim registrar As New SqlCommand("INSERT INTO Detalle_PresentacionesProduccion(Id_Produccion, Id_Formula, Formula, Codigo_Presentacion,Presentacion,  No_Batch, Libras_Batch, Unidades_Producidas, ProductoAReprocesoLB, ProductoTerminadoLB, ReprocesoUtilizadoLB, Batch_Reproceso, Tipo_Fruta_Mezcladoras, PulpaObtenidaLB, IngredientesUtilizadosLB, ProductoTotalLB, Merma, Fecha_Produccion, Estatus, AjusteAguacate, PulpaReproceso,HoraIniEnvasado,HoraFinEnvasado,TiempoEnvasado, HoraInillenado, HoraFinllenado, TiempoLlenado, TiempoMezclado, A1lbs, A1Rev, A1T, A2lbs, A2Rev, A2T, A3lbs, A3Rev, A3T, NoMezcladora ) VALUES (" & CInt(LblFolio.Text) & ", " & idpresentacion & ",@Formula, @CodigoPresentacion,@Presentacion, @NoBatch," & CDec(TxtlibrasBatch.Text) & ", " & 0 & ", " & 0 & ", " & 0 & ", " & 0 & ", '', '" & TipoFruta & "', " & CDec(TxtlibrasBatch.Text) + CDec(TxtAjusteAguacate.Text) & "," & 0 & "," & 0 & ", " & 0 & ", '" & Format(FechaProd, "yyyy/MM/dd") & "', " & 0 & ", " & CDec(TxtAjusteAguacate.Text) & ", " & CDec(TxtPulpaConservacion.Text) & ",'00:00','00:00'," & 0 & ",'" & HrLlenadoInicio & "','" & HrLlenadoFin & "'," & TLleno & ",@TiempoMezclado,'','','','','','','','','',@NoMezcladora)", conexion9)
+                Dim registrar As New SqlCommand("INSERT INTO Detalle_PresentacionesProduccion(Id_Produccion, Id_Formula, Formula, Codigo_Presentacion,Presentacion,  No_Batch, Libras_Batch, Unidades_Producidas, ProductoAReprocesoLB, ProductoTerminadoLB, ReprocesoUtilizadoLB, Batch_Reproceso, Tipo_Fruta_Mezcladoras, PulpaObtenidaLB, IngredientesUtilizadosLB, ProductoTotalLB, Merma, Fecha_Produccion, Estatus, AjusteAguacate, PulpaReproceso,HoraIniEnvasado,HoraFinEnvasado,TiempoEnvasado, HoraInillenado, HoraFinllenado, TiempoLlenado, TiempoMezclado, A1lbs, A1Rev, A1T, A2lbs, A2Rev, A2T, A3lbs, A3Rev, A3T, NoMezcladora ) VALUES (" & CInt(LblFolio.Text) & ", " & idpresentacion & ",@Formula, @CodigoPresentacion,@Presentacion, @NoBatch," & CDec(TxtlibrasBatch.Text) & ", " & 0 & ", " & 0 & ", " & 0 & ", " & 0 & ", '', '" & TipoFruta & "', " & CDec(TxtlibrasBatch.Text) + CDec(TxtAjusteAguacate.Text) & "," & 0 & "," & 0 & ", " & 0 & ", '" & Format(FechaProd, "yyyy/MM/dd") & "', " & 0 & ", " & CDec(TxtAjusteAguacate.Text) & ", " & CDec(TxtPulpaConservacion.Text) & ",'00:00','00:00'," & 0 & ",'" & HrLlenadoInicio & "','" & HrLlenadoFin & "'," & TLleno & ",@TiempoMezclado,'','','','','','','','','',@NoMezcladora) SELECT SCOPE_IDENTITY()", conexion9)
                 registrar.Parameters.AddWithValue("@Formula", TxtFormula.Text)
                 registrar.Parameters.AddWithValue("@CodigoPresentacion", TxtCodigo.Text)
                 registrar.Parameters.AddWithValue("@Presentacion", LblPresentacion.Text)
                 registrar.Parameters.AddWithValue("@NoBatch", LblBatch.Text)
                 registrar.Parameters.AddWithValue("@TiempoMezclado", CDec(TxtTMezclado.Text))
                 registrar.Parameters.AddWithValue("@NoMezcladora", CmbNoMezcladora.Text)
-                registrar.ExecuteNonQuery()
+                ' SCOPE_IDENTITY returns the id of the row just inserted. It links the ingredient
+                ' lots below and is shown in LblIDMezcladora.
+                Dim UltimaPresentacion As Integer = registrar.ExecuteScalar()
                 conexion9.Close()
-
-                Dim UltimaPresentacion As Integer
-                Dim conexion3 As New SqlClient.SqlConnection
-                conexion3.ConnectionString = conection
-                conexion3.Open()
-                ' The new row's id is taken as the highest id in the table. It links the
-                ' ingredient lots below and is shown in LblIDMezcladora.
-                Dim lectura3 As New SqlClient.SqlCommand("SELECT Max(id_DetallePresentacionProduccion) FROM Detalle_PresentacionesProduccion", conexion3)
-                Dim registro3 As SqlClient.SqlDataReader = lectura3.ExecuteReader()
-
-                While registro3.Read()
-                    UltimaPresentacion = registro3.Item(0)
-                End While
-                conexion3.Close()
                 Mezcladora = UltimaPresentacion
                 ' The values must follow the column order of DatosPresentaciones.
                 DatosPresentaciones.Rows.Add(UltimaPresentacion, TxtFormula.Text, idpresentacion, LblBatch.Text, TxtlibrasBatch.Text, CDec(TxtPulpaConservacion.Text), TxtAjusteAguacate.Text, "0", "0", "0", "0", "0", "0", "", "", Dtinillenado.Text, DTFinllenado.Text, TLleno, "", "", "", TxtTMezclado.Text, CmbTipoFruta.Text)
@@ -207,24 +195,12 @@ Partial Public Class FrmProduccionEnvasado
                     Dim conexion7 As New SqlClient.SqlConnection
                     conexion7.ConnectionString = conection
                     conexion7.Open()
-                    Dim registrar7 As New SqlClient.SqlCommand("INSERT INTO Lotificacion_Productos(Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Lotificacion, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES(@IdBatch," & Prod & "," & LibNec & "," & LibProc & "," & LibFalt & ",'INGREDIENTE',@Producto," & LblFolio.Text & "," & idpresentacion & ", 'NO', " & 0 & ", " & UltimaPresentacion & ")", conexion7)
+                    Dim registrar7 As New SqlClient.SqlCommand("INSERT INTO Lotificacion_Productos(Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Lotificacion, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES(@IdBatch," & Prod & "," & LibNec & "," & LibProc & "," & LibFalt & ",'INGREDIENTE',@Producto," & LblFolio.Text & "," & idpresentacion & ", 'NO', " & 0 & ", " & UltimaPresentacion & ") SELECT SCOPE_IDENTITY()", conexion7)
                     registrar7.Parameters.AddWithValue("@IdBatch", Sbatch)
                     registrar7.Parameters.AddWithValue("@Producto", IngredienteU)
-                    registrar7.ExecuteNonQuery()
+                    ' The lot id is the one SCOPE_IDENTITY returns for the row just inserted.
+                    Dim idlotificacionproductos As Integer = registrar7.ExecuteScalar()
                     conexion7.Close()
-                    Dim idlotificacionproductos As Integer
-                    Dim conexion4 As New SqlClient.SqlConnection
-                    conexion4.ConnectionString = conection
-                    conexion4.Open()
-                    ' The lot id is taken as the highest id in Lotificacion_Productos right after
-                    ' the insert.
-                    Dim lectura4 As New SqlClient.SqlCommand("SELECT Max(id_lotificacionproductos) FROM Lotificacion_Productos", conexion4)
-                    Dim registro4 As SqlClient.SqlDataReader = lectura4.ExecuteReader()
-
-                    While registro4.Read()
-                        idlotificacionproductos = registro4.Item(0)
-                    End While
-                    conexion4.Close()
                     ' Column 12 keeps the lot id. The double-click handler passes it to FrmLotes
                     ' as LblIdIngrediente.
                     DatosIngredientes.Item(12, item.Index).Value = idlotificacionproductos

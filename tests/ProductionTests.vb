@@ -160,6 +160,32 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
+    Public Sub AddBatchKeepsItsOwnIdsWhileOtherWorkstationsSave()
+        Catalogs()
+        Dim pe = NewRun()
+        ' Other workstations keep saving batches and ingredient lots of their own while this one saves.
+        Dim alto = False
+        Dim otras = Enumerable.Range(0, 4).Select(Function(i) New Threading.Thread(Sub()
+                                                                                      Do Until alto
+                                                                                          Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, 0, @p0, @p1)", "X" & U, Today)
+                                                                                          Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto) VALUES (@p0, 0)", "X" & U)
+                                                                                      Loop
+                                                                                  End Sub)).ToList()
+        otras.ForEach(Sub(t) t.Start())
+        Threading.Thread.Sleep(100)
+        Dim mezcladora As Integer
+        Try
+            mezcladora = AddBatch(pe, "B" & U)
+        Finally
+            alto = True
+            otras.ForEach(Sub(t) t.Join())
+        End Try
+        Assert.Equal(CStr(mezcladora), pe.LblIDMezcladora.Text)
+        Assert.Equal(1, Id("SELECT count(*) FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0", mezcladora))
+        Assert.Equal("B" & U, Ui.Scalar("SELECT Id_Batch FROM Lotificacion_Productos WHERE Id_LotificacionProductos = @p0", CInt(pe.DatosIngredientes(12, 0).Value)))
+    End Sub
+
+    <Fact>
     Public Sub AddPiecesRecordsTheBasketItsMaterialsAndTheTotals()
         Catalogs()
         Dim pe = NewRun()
