@@ -956,8 +956,8 @@ Public Class FrmMaterialReproceso
         Dim LecturaIngresoFF As SqlClient.SqlDataReader
         LecturaIngresoFF = SqlIngresoFF.ExecuteReader
         While LecturaIngresoFF.Read
-            ' Product and lot on the sheet come from the production detail row; column 4 of
-            ' that row also overwrites codigopresentacion.
+            ' Product and lot on the sheet come from the production detail row, but for a pulp
+            ' entry (below); column 4 of that row also overwrites codigopresentacion.
             productoreproFF = LecturaIngresoFF(3)
             codigopresentacion = LecturaIngresoFF(4)
             codigopresentacionFF = LecturaIngresoFF(6)
@@ -970,18 +970,21 @@ Public Class FrmMaterialReproceso
         cnn.ConnectionString = conection
         cnn.Open()
 
-        Dim sql As New SqlClient.SqlCommand("SELECT * FROM Reproceso WHERE Id_PresentacionProduccion  = @id", cnn)
-        sql.Parameters.AddWithValue("@id", CInt(LblID.Text))
+        ' The clicked row's id (hidden column 4) reads its own entry. Pulp entries are in
+        ' Reproceso_Pulpa, read with their columns in Reproceso's places and "NA" for the
+        ' presentation they have not.
+        Dim pulpa As Boolean = DatosReproceso.CurrentRow?.Cells(5).Value = "PULPA ENV. A CAMARAS"
+        Dim sql As New SqlClient.SqlCommand(If(pulpa, "SELECT Id_PulpaReproceso, Id_Produccion, Lote, 'NA', Libras, Motivo, Origen, Piezas FROM Reproceso_Pulpa WHERE Id_PulpaReproceso = @id", "SELECT * FROM Reproceso WHERE Id_Reproceso = @id"), cnn)
+        sql.Parameters.AddWithValue("@id", CInt(DatosReproceso.CurrentRow?.Cells(4).Value))
         Dim lectura As SqlClient.SqlDataReader
         lectura = sql.ExecuteReader
 
-        ' When several reprocess rows exist for this production ID, the last one read sets the
-        ' pieces and presentation shown, whichever grid row was clicked.
         While lectura.Read
             NumeroTotalCajasF = lectura(7)
             MermaAducalho = lectura(4)
             presentacionFF = lectura(3)
-
+            ' Pulp belongs to the run, not to a batch: the product is the pulp and the lot its own.
+            If pulpa Then productoreproFF = LblPresentacion.Text : codigopresentacionFF = lectura(2)
         End While
 
         cnn.Close()

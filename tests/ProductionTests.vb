@@ -709,6 +709,8 @@ Public Class ProductionTests
                          Else
                              Dim m = DirectCast(d, GalbeRen.FrmMaterialReproceso)
                              Send(m, "4")
+                             Send(m, "3")
+                             ' The slip of the first of the two rows sent.
                              Dim col = m.DatosReproceso.Columns("IMPRIMIR").Index
                              m.DatosReproceso.CurrentCell = m.DatosReproceso(0, 0)
                              Run(m, "DatosReproceso_CellClick", New DataGridViewCellEventArgs(col, 0))
@@ -720,11 +722,12 @@ Public Class ProductionTests
         Assert.Equal(4D, CDec(Ui.Scalar("SELECT LibrasTotal FROM Reproceso WHERE Id_PresentacionProduccion = @p0 AND Tipo_Reproceso = 'REPROCESO ENV. A CAMARAS'", mezcladora)))
         Assert.Equal("16 ONZAS", Ui.Scalar("SELECT Presentacion FROM Reproceso WHERE Id_PresentacionProduccion = @p0", mezcladora))
         Assert.Equal(1, Id("SELECT No_Canasto FROM Reproceso WHERE Id_PresentacionProduccion = @p0", mezcladora))
-        Assert.Equal(4D, CDec(Ui.Scalar("SELECT ProductoAReprocesoLB FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", mezcladora)))
+        Assert.Equal(7D, CDec(Ui.Scalar("SELECT ProductoAReprocesoLB FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", mezcladora)))
         Dim hoja = Ui.ExcelSheet("IDENTIFICACION")
         Assert.Contains("FORMULA " & U, hoja)
         Assert.Contains("B" & U, hoja)
         Assert.Contains("ENTREGO:", hoja)
+        Assert.Contains("N° PIEZAS" & vbTab & vbTab & vbTab & "4" & vbTab, hoja)
     End Sub
 
     <Fact>
@@ -984,10 +987,17 @@ Public Class ProductionTests
                          m.TxtLibrasProducto.Text = "12"
                          m.CmbMotivoRepro.SelectedIndex = 2
                          m.BtnAgregarPresentacion.PerformClick()
+                         m.DatosReproceso.CurrentCell = m.DatosReproceso(0, 0)
+                         Run(m, "DatosReproceso_CellClick", New DataGridViewCellEventArgs(m.DatosReproceso.Columns("IMPRIMIR").Index, 0))
+                         Ui.Pump()
                          m.Close()
                      End Sub)
         Run(pe, "Button4_Click")
         Assert.Contains("Informacion guardada correctamente", Ui.Messages)
+        ' The slip shows the pieces and lot of the pulp sent.
+        Dim hoja = Ui.ExcelSheet("IDENTIFICACION")
+        Assert.Contains("N° PIEZAS" & vbTab & vbTab & vbTab & "3" & vbTab, hoja)
+        Assert.Contains(CStr(Ui.Scalar("SELECT Lote FROM Reproceso_Pulpa WHERE Id_Produccion = @p0 AND Producto = @p1", CInt(pe.LblFolio.Text), bolsa)), hoja)
         Assert.Equal(12D, CDec(Ui.Scalar("SELECT Libras_Restantes FROM Reproceso_Pulpa WHERE Id_Produccion = @p0 AND Producto = @p1 AND Tipo_Reproceso = 'PULPA ENV. A CAMARAS'", CInt(pe.LblFolio.Text), bolsa)))
     End Sub
 End Class
