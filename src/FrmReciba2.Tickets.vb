@@ -367,14 +367,15 @@ Partial Public Class FrmReciba2
                 DatosReciba.Rows.Add(TxtReferencia.Text, TxtKgsOrigen.Text, TxtEconomico.Text, CmbResponable.Text, TxtDesecho.Text, TxtNoAptos.Text)
 
                 ' The ticket kilos are added to both the lot total and LblAprovechados, and then
-                ' the difference is rebuilt. Example: totals of 1000, processed 850 and a new 500
-                ' kg ticket give 1500, 1500 and a difference of 650.0000.
+                ' the difference and the yield are rebuilt. Example: totals of 1000, processed 850
+                ' and a new 500 kg ticket give 1500, 1500, a difference of 650.0000 and 56.6667 %.
                 LblTotalLote.Text = Format(CDec(TxtKgsOrigen.Text) + CDec(LblTotalLote.Text), "#.0000")
 
 
                 LblAprovechados.Text = Format(CDec(TxtKgsOrigen.Text) + CDec(LblAprovechados.Text), "#.0000")
 
                 LblKgsDif.Text = Format(CDec(LblAprovechados.Text) - CDec(LblTotalProceso.Text), "#.0000")
+                LblRendimiento.Text = Format(CDec(LblTotalProceso.Text) * 100 / CDec(LblTotalLote.Text), "#.0000")
 
 
                 Dim Cnx2 As New SqlConnection
@@ -479,7 +480,8 @@ Partial Public Class FrmReciba2
                         LblTotalLote.Text = Format(Kgs_RecibaAcum, "#.0000")
                         LblAprovechados.Text = Format(CDec(LblAprovechados.Text) - KgsTicket, "#.0000")
 
-                        LblKgsDif.Text = Format(CDbl(LblAprovechados.Text) - CInt(LblTotalProceso.Text), "#.00")
+                        LblKgsDif.Text = Format(CDbl(LblAprovechados.Text) - CDec(LblTotalProceso.Text), "#.00")
+                        LblRendimiento.Text = Format(CDec(LblTotalProceso.Text) * 100 / CDec(LblTotalLote.Text), "#.0000")
                     Else
 
                         TxtKgsOrigenFruta.Text = "0"

@@ -668,12 +668,20 @@ Public Class ReceptionRipeningTests
     End Sub
 
     <Fact>
-    Public Sub TicketCoveringProcessedBinsCannotBeRemoved()
+    Public Sub TicketCoveringProcessedBinsCannotBeRemovedAndTicketsRecomputeTheYield()
         Dim r = NewReception()
         AddBin(r, "50")
         r.BtnEliminarTicket.PerformClick()
         Assert.Contains("No es posible eliminar un Lote si este contiene uno o mas Bins relacionados", Ui.Messages)
-        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaTicket WHERE Id_Reciba = @p0", CInt(r.LblFolio.Text))))
+        Dim id = CInt(r.LblFolio.Text)
+        Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaTicket WHERE Id_Reciba = @p0", id)))
+        ' 110.23 lb processed of 330.69 received is 33.3333 %; removing the 50 kg ticket again gives
+        ' 50 % and a difference of 220.46 - 110.23 (110.46 when the processed pounds were rounded).
+        AddTicket(r, "8" & CInt(Rnd() * 99999), "50")
+        Assert.Equal(33.3333D, CDec(Ui.Scalar("SELECT Kgs_Rendimiento_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
+        r.BtnEliminarTicket.PerformClick()
+        Assert.Equal(110.23D, CDec(Ui.Scalar("SELECT Kgs_Dif_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
+        Assert.Equal(50D, CDec(Ui.Scalar("SELECT Kgs_Rendimiento_REC FROM Reciba WHERE Id_Reciba = @p0", id)))
     End Sub
 
     <Fact>
