@@ -15,9 +15,9 @@ Partial Public Class FrmDescuentosDestupado
         Dim idproductoDev As Integer
         Dim Lbs, valor As String
 
-        ' AndAlso checks the text is non-empty before the > 0 comparison turns it into a number.
-        ' Text that is not numeric raises an exception here, and this handler has no Try.
-        If CmbTDesecho.Text <> "" AndAlso TxtCantDesecho.Text <> "" AndAlso TxtCantDesecho.Text > 0 Then
+        ' AndAlso checks the text is non-empty and numeric before the > 0 comparison turns it
+        ' into a number. Text that is not numeric, zero or negative skips the whole save.
+        If CmbTDesecho.Text <> "" AndAlso TxtCantDesecho.Text <> "" AndAlso IsNumeric(TxtCantDesecho.Text) AndAlso TxtCantDesecho.Text > 0 Then
             With FormDestupado
                 Dim fecha As Date
                 fecha = .FechaProceso.Value

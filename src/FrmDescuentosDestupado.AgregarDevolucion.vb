@@ -36,9 +36,9 @@ Partial Public Class FrmDescuentosDestupado
 
         Dim folio As Integer = 0
 
-        ' AndAlso stops at an empty label or empty quantity before the text is compared to 0. Text
-        ' that is not numeric throws here, and zero or a negative amount skips the whole save.
-        If LblTDevolucion.Text <> "" AndAlso Txtcantidaddev.Text <> "" AndAlso Txtcantidaddev.Text > 0 Then
+        ' AndAlso stops at an empty label or an empty or non-numeric quantity before the text is
+        ' compared to 0. Zero or a negative amount also skips the whole save.
+        If LblTDevolucion.Text <> "" AndAlso Txtcantidaddev.Text <> "" AndAlso IsNumeric(Txtcantidaddev.Text) AndAlso Txtcantidaddev.Text > 0 Then
             With FormDestupado
                 Dim Fecha As Date = .FechaProceso.Value
 

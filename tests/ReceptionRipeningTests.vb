@@ -444,6 +444,15 @@ Public Class ReceptionRipeningTests
     Public Sub WasteOfALotIsBookedInFrmDescuentosDestupado()
         Dim r = NewReception()
         Dim d = RipenedRun(r)
+        ' A quantity that is not a number saves neither waste nor a return.
+        Descuentos(d, Sub(x)
+                          x.CmbTDesecho.SelectedIndex = 0
+                          x.TxtCantDesecho.Text = "2a"
+                          x.BtmAgregarLote.PerformClick()
+                          x.CmbTDevolucion.SelectedIndex = 0
+                          x.Txtcantidaddev.Text = "1O"
+                          x.Button2.PerformClick()
+                      End Sub)
         BookWaste(d)
         Dim idDetalle = CInt(Ui.Scalar("SELECT Id_DetalleCorridaLote FROM Detalle_CorridaLote WHERE Folio_Corrida = @p0", CInt(d.LblFolio.Text)))
         Assert.Equal(2D, CDec(Ui.Scalar("SELECT Cantidad FROM DesechoDestupado WHERE Id_DetalleCorridaLote = @p0", idDetalle)))
