@@ -254,11 +254,11 @@ Public Class FrmReporteRendAguacate
 
         oSheet.Range("G12").Font.Bold = False
 
-        oSheet.Range("G13").Value = desecho
+        oSheet.Range("G13").Value = porcentajedesecho
 
         oSheet.Range("G13").Font.Bold = False
 
-        oSheet.Range("G14").Value = porcentajedesecho
+        oSheet.Range("G14").Value = desecho
 
         oSheet.Range("G14").Font.Bold = False
 
