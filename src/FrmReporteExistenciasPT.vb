@@ -188,9 +188,9 @@ Public Class FrmReporteExistenciasPT
             presenta.Parameters.AddWithValue("@codigo", codigopresentacion)
             Dim registprese As SqlDataReader
             registprese = presenta.ExecuteReader()
-            ' The name is only overwritten when a catalog row matches. If none matches,
-            ' presentacion keeps the previous record's name, or stays empty on the first record.
-            ' If several match, the last one read wins.
+            ' The name is only overwritten when a catalog row matches, so a code with no match
+            ' leaves it empty. If several match, the last one read wins.
+            presentacion = ""
             While registprese.Read()
                 presentacion = registprese(1)
             End While

@@ -109,6 +109,9 @@ Public Class MenuEntriesTests
 
     <Fact>
     Public Sub ExistenciasPT_ListaElReprocesoConLibras()
+        ' A row whose code is in the catalog, then one whose code is not: the second has no name.
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 16, 1002, 1, @p1)", "BOLSA " & U, "P" & U)
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasRestantes, Fecha, Piezas_Faltantes) VALUES (0, @p0, @p2, 30, 'PT', 3, 0, 'GUACAMOLE', 30, @p1, 3)", "S" & U, Today, "P" & U)
         Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, OrigenReproceso, Piezas, Id_Producto, Producto, LibrasRestantes, Fecha, Piezas_Faltantes) VALUES (0, @p0, 'P1', 30, 'PT', 3, 0, 'GUACAMOLE', 30, @p1, 3)", "R" & U, Today)
         Dim hoja = "", cerrada = False
         Menu(F.FrmMenu2.ReprocesosToolStripMenuItem,
@@ -121,6 +124,8 @@ Public Class MenuEntriesTests
                  If d.Visible Then d.Close()
              End Sub)
         Assert.Contains("R" & U, hoja)
+        Assert.Contains("BOLSA " & U, hoja.Split(CChar(vbLf)).First(Function(l) l.Contains("S" & U)))
+        Assert.DoesNotContain("BOLSA " & U, hoja.Split(CChar(vbLf)).First(Function(l) l.Contains("R" & U)))
         Assert.Contains("Material", hoja)
         Assert.True(cerrada)
     End Sub
