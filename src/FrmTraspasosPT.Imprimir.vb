@@ -41,7 +41,7 @@ Partial Public Class FrmTraspasosPT
 
         Dim Totalpiezas = 0
         Dim TotalLibras As Decimal = 0.0
-        Dim Totalpiezas1 = 0
+        Dim Totalpiezas1 As Decimal = 0
         Dim Mermas = 0
 
         ' Excel becomes visible before anything is written, so the user watches the sheet fill in.
@@ -255,10 +255,7 @@ Partial Public Class FrmTraspasosPT
                 Renglon = Renglon + 1
 
                 Totalpiezas = Cant + Totalpiezas
-                ' CInt rounds the running sum at every step using banker's rounding. For example,
-                ' 10.5 then 2.5 gives CInt(10.5)=10, then CInt(12.5)=12, not 13. The printed pound
-                ' total can therefore differ from the sum of the printed rows.
-                Totalpiezas1 = CInt(Totalpiezas1 + Lot)
+                Totalpiezas1 = Totalpiezas1 + Lot
 
             End While
 
@@ -330,7 +327,7 @@ Partial Public Class FrmTraspasosPT
                 Renglon = Renglon + 1
 
                 Totalpiezas = Cant + Totalpiezas
-                Totalpiezas1 = CInt(Totalpiezas1 + Lot)
+                Totalpiezas1 = Totalpiezas1 + Lot
 
             End While
 
@@ -398,7 +395,7 @@ Partial Public Class FrmTraspasosPT
                 Renglon = Renglon + 1
 
                 Totalpiezas = Cant + Totalpiezas
-                Totalpiezas1 = CInt(Totalpiezas1 + Lot)
+                Totalpiezas1 = Totalpiezas1 + Lot
 
             End While
 
@@ -466,7 +463,7 @@ Partial Public Class FrmTraspasosPT
                 Renglon = Renglon + 1
 
                 Totalpiezas = Cant + Totalpiezas
-                Totalpiezas1 = CInt(Totalpiezas1 + Lot)
+                Totalpiezas1 = Totalpiezas1 + Lot
 
             End While
 

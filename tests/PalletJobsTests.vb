@@ -396,6 +396,8 @@ Public Class PalletJobsTests
         Dim hoja = Ui.ExcelSheet("REPORTE")
         Assert.Contains("LT" & U, hoja)
         Assert.Contains("Folio:" & vbTab & vbTab & (folio + 1), hoja)
+        ' the pound total keeps the rows' fractions
+        Assert.Contains(vbTab & "3.75", hoja.Split(CChar(vbLf)).First(Function(l) l.StartsWith("Total:")))
     End Sub
 
     ' Slip: once its batch is picked, FrmPalletsLote offers the catalog's pallet materials and the open orders
