@@ -690,6 +690,21 @@ Public Class ShippingOrdersTests
         Assert.Matches("Totales:\t+36\t+4\b", hoja)
     End Sub
 
+    ' A mixed box of seven lots lists all of them, past 100 characters, in the Lotes cell.
+    <Fact>
+    Public Sub ListaDeEmpaque_CajaCombinadaDeSieteLotesLosListaTodos()
+        Ui.Watch()
+        Dim u = Unico()
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Codigo_Presentacion) VALUES (@p0, 12, 50, 10, 1002, @p1)", "GUACAMOLE " & u, "C" & u)
+        CajaConPiezas(u, 2, "K" & u, "C" & u, "NO")
+        CajaConPiezas(u, 1, "K" & u, "C" & u, "SI", "A" & u, "C" & u, 2, "B" & u, "C" & u, 2, "D" & u, "C" & u, 2, "E" & u, "C" & u, 2,
+                      "F" & u, "C" & u, 2, "G" & u, "C" & u, 2, "K" & u, "C" & u, 2)
+        ManifiestoConPallets(u, u)
+        Ui.Exec("UPDATE Manifiestos SET No_Pedido = @p1 WHERE Id_Manifiesto = @p0", u, "P" & u)
+        Dim hoja = ImprimeReporte("LISTA DE EMPAQUE", u, "LISTA DE EMPAQUE")
+        Assert.Contains(String.Join(" ", "ABDEFGK".Select(Function(l) l & u & " / 2 pzas")), hoja)
+    End Sub
+
     ' The printed manifest: a MIX box's count goes in "# de Cajas" (H) and its rows keep "NO" in
     ' "Caja Combinada" (M); a lot in two combined boxes is marked SI.
     <Fact>
