@@ -985,9 +985,8 @@ Public Class FrmFormulas
             rd4 = cmd4.ExecuteReader()
             While rd4.Read()
 
-                ' SUM over no rows returns NULL, and a DBNull cannot be assigned to a Decimal, so
-                ' a formula without components stops the export here.
-                sumPorcentaje = rd4(0)
+                ' SUM over no rows returns NULL: a formula without components totals 0.
+                sumPorcentaje = If(IsDBNull(rd4(0)), 0, rd4(0))
 
             End While
             cn4.Close()

@@ -1,4 +1,4 @@
-' Formulas, batches, carriers and the fruit requirement: a refused formula edit, the lots
+' Formulas, batches, carriers and the fruit requirement: a refused formula edit and an export, the lots
 ' a batch's undone distribution gives back, a new carrier and its trucks, and a requirement's lines.
 Public Class FormulasManifestsTests
     Implements IDisposable
@@ -49,6 +49,22 @@ Public Class FormulasManifestsTests
         Ui.Watch(DialogResult.Yes)
         fm.BtnEditar.PerformClick()
         Assert.Equal(450D, CDec(Ui.Scalar("SELECT LbsMezcladora FROM Catalogo_Formulas WHERE Id_Formula = @p0", idf)))
+    End Sub
+
+    <Fact>
+    Public Sub Formulas_ExportaLaFormulaSinComponentes()
+        Dim idf = Formula(0)
+        Ui.Exec("UPDATE Catalogo_Formulas SET Id_UnidadMedida = ISNULL(Id_UnidadMedida, 1002), Codigo_Interno = ISNULL(Codigo_Interno, ''), Observaciones = ISNULL(Observaciones, ''), FechaEmision = ISNULL(FechaEmision, @p0), FechaActualizacion = ISNULL(FechaActualizacion, @p0), EstatusLiberacion = ISNULL(EstatusLiberacion, 0)", Today)
+        Dim fm = F.FrmFormulas
+        fm.Show()
+        Ui.Pump()
+        Dim fila = fm.Datos_Paquetes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = idf)
+        fm.Datos_Paquetes.CurrentCell = fila.Cells(1)
+        Run(fm, "Datos_Paquetes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila.Index))
+        fm.BtnExcel.PerformClick()
+        Ui.Pump()
+        Assert.Contains("Reporte generado exitosamente", Ui.Messages)
+        Assert.Contains("MEZCLA " & U, Ui.ExcelSheet("REPORTE"))
     End Sub
 
     <Fact>
