@@ -339,15 +339,18 @@ Public Class FrmSalidaPorDesecho
                                 Dim cn5 As New SqlClient.SqlConnection
                                 cn5.ConnectionString = conection
                                 cn5.Open()
-                                Dim cmd5 As New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen) VALUES ('" & Format(fecha_Ingreso, "yyyy/MM/dd") & "',@Operacion," & CInt(TxtFolio.Text) & "," & IProducto & ",@Producto," & Cantidad_Insumos & ", " & Existencia & ", " & 0 & ", " & 0 & ", 'DESECHO', 'NA', 'ACTIVO','PRODUCCION')", cn5)
+                                Dim cmd5 As New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen, Codigo_Presentacion) VALUES ('" & Format(fecha_Ingreso, "yyyy/MM/dd") & "',@Operacion," & CInt(TxtFolio.Text) & "," & IProducto & ",@Producto," & Cantidad_Insumos & ", " & Existencia & ", " & 0 & ", " & 0 & ", 'DESECHO', 'NA', 'ACTIVO','PRODUCCION', @Codigo)", cn5)
                                 cmd5.Parameters.AddWithValue("@Operacion", CmbTSalida.Text)
                                 cmd5.Parameters.AddWithValue("@Producto", If(Producto, ""))
+                                cmd5.Parameters.AddWithValue("@Codigo", TxtCodigo.Text)
                                 cmd5.ExecuteNonQuery()
 
                                 If CmbTSalida.Text = "RECEPCION PT" Then
                                     Cantidad_Insumos = Cantidad_Insumos * -1
-                                    cmd5 = New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen) VALUES ('" & Format(fecha_Ingreso, "yyyy/MM/dd") & "','ENTRADA'," & CInt(TxtFolio.Text) & "," & IProducto & ",@Producto," & Cantidad_Insumos & ", " & Existencia & ", " & 0 & ", " & 0 & ", 'DESECHO', 'NA', 'ACTIVO','PT')", cn5)
+                                    Existencia = Existencia + Cantidad_Insumos
+                                    cmd5 = New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen, Codigo_Presentacion) VALUES ('" & Format(fecha_Ingreso, "yyyy/MM/dd") & "','ENTRADA'," & CInt(TxtFolio.Text) & "," & IProducto & ",@Producto," & Cantidad_Insumos & ", " & Existencia & ", " & 0 & ", " & 0 & ", 'DESECHO', 'NA', 'ACTIVO','PT', @Codigo)", cn5)
                                     cmd5.Parameters.AddWithValue("@Producto", If(Producto, ""))
+                                    cmd5.Parameters.AddWithValue("@Codigo", TxtCodigo.Text)
                                     cmd5.ExecuteNonQuery()
 
                                 End If
@@ -440,18 +443,22 @@ Public Class FrmSalidaPorDesecho
                     Dim cn5n As New SqlClient.SqlConnection
                     cn5n.ConnectionString = conection
                     cn5n.Open()
-                    Dim cmd5n As New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen) VALUES ('" & Format(fecha_Ingreso, "yyyy/MM/dd") & "',@Operacion," & CInt(TxtFolio.Text) & "," & IProducto & ",@Producto," & Cantidad_Insumos_KG & ", " & Existencia & ", " & Cantidad_Insumos & ", " & ExiLB & ", 'DESECHO', 'NA', 'ACTIVO','PRODUCCION')", cn5n)
+                    Dim cmd5n As New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen, Codigo_Presentacion) VALUES ('" & Format(fecha_Ingreso, "yyyy/MM/dd") & "',@Operacion," & CInt(TxtFolio.Text) & "," & IProducto & ",@Producto," & Cantidad_Insumos_KG & ", " & Existencia & ", " & Cantidad_Insumos & ", " & ExiLB & ", 'DESECHO', 'NA', 'ACTIVO','PRODUCCION', @Codigo)", cn5n)
                     cmd5n.Parameters.AddWithValue("@Operacion", CmbTSalida.Text)
                     cmd5n.Parameters.AddWithValue("@Producto", If(Producto, ""))
+                    cmd5n.Parameters.AddWithValue("@Codigo", TxtCodigo.Text)
                     cmd5n.ExecuteNonQuery()
 
                     If CmbTSalida.Text = "RECEPCION PT" Then
 
                         Cantidad_Insumos = Cantidad_Insumos * -1
                         Cantidad_Insumos_KG = Cantidad_Insumos_KG * -1
+                        Existencia = Existencia + Cantidad_Insumos_KG
+                        ExiLB = ExiLB + Cantidad_Insumos
 
-                        cmd5n = New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen) VALUES ('" & Format(fecha_Ingreso, "yyyy/MM/dd") & "','ENTRADA'," & CInt(TxtFolio.Text) & "," & IProducto & ",@Producto," & Cantidad_Insumos_KG & ", " & Existencia & ", " & Cantidad_Insumos & ", " & ExiLB & ", 'DESECHO', 'NA', 'ACTIVO','PT')", cn5n)
+                        cmd5n = New SqlClient.SqlCommand("INSERT INTO Movimientos_Inventario(Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_operacion, Lote, Estatus, Almacen, Codigo_Presentacion) VALUES ('" & Format(fecha_Ingreso, "yyyy/MM/dd") & "','ENTRADA'," & CInt(TxtFolio.Text) & "," & IProducto & ",@Producto," & Cantidad_Insumos_KG & ", " & Existencia & ", " & Cantidad_Insumos & ", " & ExiLB & ", 'DESECHO', 'NA', 'ACTIVO','PT', @Codigo)", cn5n)
                         cmd5n.Parameters.AddWithValue("@Producto", If(Producto, ""))
+                        cmd5n.Parameters.AddWithValue("@Codigo", TxtCodigo.Text)
                         cmd5n.ExecuteNonQuery()
 
                     End If
@@ -978,7 +985,7 @@ Public Class FrmSalidaPorDesecho
                 cmd4.Parameters.AddWithValue("@Codigo", If(codigopresentacion, ""))
                 cmd4.ExecuteNonQuery()
 
-                cmd4 = New SqlClient.SqlCommand("DELETE FROM Movimientos_Inventario where Referencia = @Folio and Operacion = @Operacion and codigo_Presentacion= @Codigo", cn4)
+                cmd4 = New SqlClient.SqlCommand("DELETE FROM Movimientos_Inventario where Referencia = @Folio and (Operacion = @Operacion or Operacion = 'ENTRADA' and @Operacion = 'RECEPCION PT') and codigo_Presentacion= @Codigo", cn4)
                 cmd4.Parameters.AddWithValue("@Folio", TxtFolio.Text)
                 cmd4.Parameters.AddWithValue("@Operacion", CmbTSalida.Text)
                 cmd4.Parameters.AddWithValue("@Codigo", If(codigopresentacion, ""))

@@ -1,5 +1,5 @@
-' Formulas, batches, carriers and the fruit requirement: a refused formula edit and an export, the lots
-' a batch's undone distribution gives back, a new carrier and its trucks, and a requirement's lines.
+' Formulas, batches, carriers, the fruit requirement and exits: a refused formula edit and an export, the lots
+' a batch's undone distribution gives back, a new carrier and its trucks, a requirement's lines, an exit's movements.
 Public Class FormulasManifestsTests
     Implements IDisposable
 
@@ -210,5 +210,33 @@ Public Class FormulasManifestsTests
         lista.Close()
         Assert.Equal(codigos("A"), listadas("A"))
         Assert.Equal(codigos("B"), listadas("B"))
+    End Sub
+
+    ''' <summary>A finished-goods reception (RECEPCION PT) takes the formula's ingredient out of production and
+    ''' puts it into PT, so the product's balance ends where it began; removing the presentation from the saved
+    ''' exit removes both movements.</summary>
+    <Fact>
+    Public Sub SalidaPorDesecho_RecepcionPTConservaElSaldoYQuitarBorraSusMovimientos()
+        Dim idp = Producto()
+        Formula(idp)
+        Ui.Exec("INSERT INTO Movimientos_Inventario (Fecha_Movimiento, Operacion, Referencia, Id_Producto, Producto, Cantidad, Existencia, CantidadLBS, ExistenciaLBS, Tipo_Operacion, Lote, Estatus, Almacen) VALUES (@p0, 'ENTRADA', 'E', @p1, 'SAL', 20, 20, 50, 50, 'COMPRA', 'NA', 'ACTIVO', 'PRODUCCION')", Today, idp)
+        Dim saldo = Function() CDec(Ui.Scalar("SELECT ExistenciaLBS FROM Movimientos_Inventario WHERE Id_Movimiento = (SELECT MAX(Id_Movimiento) FROM Movimientos_Inventario WHERE Id_Producto = @p0)", idp))
+        Dim folio = CStr(CInt(Date.Now.Ticks \ 10000 Mod 90000000) + 1000000)
+        Dim lista = F.FrmListadoSalidaPorDesecho
+        lista.Show()
+        Ui.InDialog(Of GalbeRen.FrmSalidaPorDesecho)(AddressOf lista.BtnNuevo.PerformClick,
+            Sub(d)
+                d.TxtFolio.Text = folio
+                d.CmbTSalida.Text = "RECEPCION PT"
+                d.BtnGuardar.PerformClick()
+                d.TxtCodigo.Text = "P" & U : d.LblPresentacion.Text = "VASO " & U : d.TxtLibras.Text = "10"
+                d.BtnAgregarPresentacion.PerformClick()
+                Assert.Equal(50D, saldo())
+                d.DatosPresentaciones.CurrentCell = d.DatosPresentaciones(0, 0)
+                Ui.Answer = DialogResult.OK
+                d.BtnQuitarPresentacion.PerformClick()
+            End Sub)
+        lista.Close()
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario WHERE Referencia = @p0", folio)))
     End Sub
 End Class
