@@ -862,6 +862,9 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                 PiezasMuestras = RD(11)
                                 LibrasMuestras = RD(12)
                                 LibrasTotal_M = LibrasMuestras
+                                ' A pulp row names no production detail, so no lot's adjustment
+                                ' applies to its ingredients.
+                                Id_DetallePresentacionProduccion_M = ""
 
                                 CN_SELECT = New SqlConnection()
                                 CN_SELECT.ConnectionString = conection

@@ -315,6 +315,11 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 100, 0, 100, 'INGREDIENTE', @p2, @p3, 'SI', 20, @p4)", U, ing, "AJO " & U, formula, dpp)
         ' 40 % of 50 lb is 20 lb, a quarter more with the batch's adjustment.
         Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "25" & vbTab & "11.3398", ReporteReproceso1(fecha))
+        ' A pulp transfer of the same day, 50 lb of the presentation, adds its plain 20 lb: the batch's adjustment is not its own.
+        Ui.Exec("INSERT INTO Reproceso_Pulpa (Id_Produccion, Id_producto, Lote) VALUES (0, 0, @p0)", "PU" & U)
+        Ui.Exec("INSERT INTO TraspasosPulpaPT (Folio, Fecha) VALUES (@p0, @p1)", Math.Abs(U.GetHashCode()) Mod 1000000000, fecha)
+        Ui.Exec("INSERT INTO Detalle_TraspasosPTPulpa (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_PulpaReproceso) VALUES (@p0, @p1, @p2, 10, 50, (SELECT Id_PulpaReproceso FROM Reproceso_Pulpa WHERE Lote = @p2))", Math.Abs(U.GetHashCode()) Mod 1000000000, "P" & U, "PU" & U)
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "45" & vbTab & "20.4117", ReporteReproceso1(fecha))
     End Sub
     ''' <summary>Batch U of fecha, of a 40 % one-ingredient formula (AJO) packed as the 2 oz presentation "P" &amp; U, sent
     ''' to reprocess on a PT transfer of fecha (180 pieces, 50 lb); returns {ingredient id, formula id, batch id}.</summary>
