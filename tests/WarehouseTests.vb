@@ -764,7 +764,11 @@ Public Class WarehouseTests
     Public Sub Almacen2Controlado_IngredientesYMaterialesDeLaProduccion()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
-        ProduccionAlmacen2(fecha)
+        Dim dpp = ProduccionAlmacen2(fecha)(2)
+        ' 5 leftover pieces of the batch's reprocess added back to it.
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion) VALUES (@p0, @p1, '8 ONZAS')", dpp, "R" & U)
+        Ui.Exec("INSERT INTO Envazado_Lotes (Id_Lotificacion, Id_Lote, Presentacion, Id_PresentacionProduccion, id_DetallePresentacionPiezas) VALUES (1, @p0, '8 ONZAS', @p1, (SELECT Id_DetallePresentacionPiezas FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = @p1))", "R" & U, dpp)
+        Ui.Exec("INSERT INTO Reproceso_Agregado (Id_Reproceso, Id_PresentacionProduccion, Libras, Piezas) VALUES ((SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0), @p1, 10, 5)", "R" & U, dpp)
         Dim r = F.FrmAlmacen2Controlado
         r.Show()
         r.DTPFechaInicio.Value = fecha.AddDays(1)
@@ -775,9 +779,9 @@ Public Class WarehouseTests
         Run(r, "BtnAceptar_Click")
         Ui.Pump()
         Dim hoja = Ui.ExcelSheet("ALMAC")
-        ' 40 % of the 200 lb batch; one cap per piece sent.
+        ' 40 % of the 200 lb batch; one cap per piece sent and per leftover piece added.
         Assert.Contains("C" & U & vbTab & "ACHIOTE " & U & vbTab & vbTab & vbTab & "80" & vbTab & "36.2874", hoja)
-        Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "120" & vbTab & "PIEZAS", hoja)
+        Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "125" & vbTab & "PIEZAS", hoja)
         Assert.Contains("Total Piezas Envasadas" & vbTab & vbTab & "120", hoja)
     End Sub
     <Fact>
