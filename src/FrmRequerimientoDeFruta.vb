@@ -1179,10 +1179,10 @@ Public Class FrmRequerimientoDeFruta
 
                 ElseIf NombreColumna = "Orden" Then
 
-                Else
+                ElseIf NombreColumna = "CAJA" Or NombreColumna = "Muestra" Or NombreColumna = "Extra" Then
 
-                    ' Reads the column to the left. An empty neighbour cell raises inside the Try,
-                    ' leaving Id_Caja and the buttons unchanged.
+                    ' A box quantity cell: its ID is in the hidden column to the left. An empty
+                    ' neighbour cell raises inside the Try, leaving Id_Caja and the buttons unchanged.
                     Dim CampoId As Integer = DGVRequerimientoDeFruta.Columns(e.ColumnIndex).Index
                     CampoId = CampoId - 1
                     Id_Caja = DGVRequerimientoDeFruta.Item(CampoId, DGVRequerimientoDeFruta.CurrentRow.Index).Value.ToString

@@ -197,7 +197,20 @@ Public Class PurchasingLabTests
                 rf.BtnAgregarCaja.PerformClick()
                 rf.BtnExportar.PerformClick()
                 hoja = Ui.ExcelSheet("_-_")
-                cajas = CInt(Ui.Scalar("SELECT count(*) FROM Caja_RequerimientoFruta C INNER JOIN Detalle_RequerimientoFruta D ON D.Id_DetalleRequerimientoFruta = C.Id_DetalleRequerimientoFruta WHERE D.Id_RequerimientoFruta = @p0", CInt(rf.TxtFolioRequerimiento.Text)))
+                Dim deLaLinea = "FROM Caja_RequerimientoFruta C INNER JOIN Detalle_RequerimientoFruta D ON D.Id_DetalleRequerimientoFruta = C.Id_DetalleRequerimientoFruta WHERE D.Id_RequerimientoFruta = @p0"
+                cajas = CInt(Ui.Scalar("SELECT count(*) " & deLaLinea, CInt(rf.TxtFolioRequerimiento.Text)))
+                ' An EXTRA box whose quantity reads as box #1's id; a click on TOTAL (right of EXTRA) selects no box to remove.
+                rf.DGVRequerimientoDeFruta.CurrentCell = rf.DGVRequerimientoDeFruta(col, 0)
+                Run(rf, "DGVRequerimientoDeFruta_CellClick", New DataGridViewCellEventArgs(col, 0))
+                rf.CmbCaja.Text = "EXTRA"
+                rf.TxtCantidad.Text = CStr(Ui.Scalar("SELECT max(C.Id_CajaRequerimientoFruta) " & deLaLinea, CInt(rf.TxtFolioRequerimiento.Text)))
+                rf.BtnAgregarCaja.PerformClick()
+                Dim total = rf.DGVRequerimientoDeFruta.Columns("Total").Index
+                rf.DGVRequerimientoDeFruta.CurrentCell = rf.DGVRequerimientoDeFruta(total, 0)
+                Run(rf, "DGVRequerimientoDeFruta_CellClick", New DataGridViewCellEventArgs(total, 0))
+                Ui.Answer = DialogResult.OK
+                rf.BtnQuitarCaja.PerformClick()
+                Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) " & deLaLinea, CInt(rf.TxtFolioRequerimiento.Text))))
             End Sub)
         Assert.Equal(1, lineas)
         Assert.Equal("8 ONZAS", CStr(Ui.Scalar("SELECT Presentacion FROM Detalle_RequerimientoFruta WHERE Id_RequerimientoFruta = @p0 AND Id_Formula = @p1", folio, idFormula)).Replace(",", "."))
