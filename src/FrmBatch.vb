@@ -960,6 +960,8 @@ Public Class FrmBatch
                 cmd5.Parameters.AddWithValue("@presentacion", If(codigopresentacion, ""))
                 cmd5.Parameters.AddWithValue("@lote", If(lote, ""))
                 Dim reader5 As SqlDataReader = cmd5.ExecuteReader
+                ' A lot with no detail row drew nothing, so nothing is given back for it.
+                libranec2 = 0
                 While reader5.Read
                     libranec2 = reader5(4)
                 End While

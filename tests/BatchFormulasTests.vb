@@ -218,6 +218,14 @@ Public Class BatchFormulasTests
         Assert.Equal(100D, CDec(Ui.Scalar("SELECT Libras_Proceso FROM Lotificacion_Productos WHERE Id_Presentacion = @p0 AND Id_Producto = @p1", "P" & U, idp)))
         Assert.Equal(50D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Id_Producto = @p0 AND Lote = @p1", idp, "L" & U)))
         Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Lotificacion WHERE Id_Presentacion = @p0", "P" & U)))
+
+        ' Undo, with a second lot picked into the row after Distribuir (so never drawn): only the drawn lot gets its pounds back.
+        Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Almacen) VALUES (@p0, @p1, 40, @p2, 'PRODUCCION')", idp, "K" & U, Today)
+        bt.Datos_Combo.CurrentCell = bt.Datos_Combo(3, 0)
+        PickInBuscar("K" & U, Sub() Run(bt, "Datos_Combo_CellDoubleClick", New DataGridViewCellEventArgs(3, 0)))
+        Run(bt, "BtnEliminarDist_Click")
+        Assert.Equal({150D, 40D}, {"L", "K"}.Select(Function(l) CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Id_Producto = @p0 AND Lote = @p1", idp, l & U))).ToArray())
+        Assert.Equal(0D, CDec(Ui.Scalar("SELECT Libras_Proceso FROM Lotificacion_Productos WHERE Id_Presentacion = @p0 AND Id_Producto = @p1", "P" & U, idp)))
     End Sub
 
     ' The lot list's double-click: with no lot listed it opens nothing; on a lot whose batch is loaded it shows that
