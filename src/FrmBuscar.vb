@@ -1932,7 +1932,7 @@ Public Class FrmBuscar
                 ' Dividing the text by 100 converts it to a number: "90" gives 0.9, so a bin with
                 ' 1000 lb ripe gets 900.
                 dLibras = dr(4) * (FrmLotesAguacateMezcladora.TxtRendimiento.Text / 100)
-                Datos_Busqueda.Rows.Add(dr(0), dr(1), dr(2), dr(3), dr(4), Format(dLibras, "#.##"), dr(5), dr(6))
+                Datos_Busqueda.Rows.Add(dr(0), dr(1), dr(2), dr(3), dr(4), dr(5), dr(6))
             End While
             cn.Close()
         End If
@@ -2258,7 +2258,7 @@ Public Class FrmBuscar
                 Dim dr As SqlDataReader = cdm.ExecuteReader
                 While dr.Read
                     dLibras = dr(4) * (FrmLotesAguacateMezcladora.TxtRendimiento.Text / 100)
-                    Datos_Busqueda.Rows.Add(dr(0), dr(1), dr(2), dr(3), dr(4), Format(dLibras, "#.##"), dr(5), dr(6))
+                    Datos_Busqueda.Rows.Add(dr(0), dr(1), dr(2), dr(3), dr(4), dr(5), dr(6))
                 End While
                 cn.Close()
             End If

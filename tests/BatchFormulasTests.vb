@@ -291,6 +291,27 @@ Public Class BatchFormulasTests
         Assert.Equal("K" & U, CStr(bt.Datos_Combo(5, 0).Value))
     End Sub
 
+    ' The mixer's avocado bin search, narrowed by typing a lot: the bins keep the columns of the first list, so the
+    ' pick takes the bin and its ripe pounds.
+    <Fact>
+    Public Sub LotesAguacate_AlEscribirElLoteLaBusquedaConservaLasColumnas()
+        Dim corrida = New Random().Next(1000000, 9000000)
+        Ui.Exec("INSERT INTO Detalle_CorridaLote (Folio_Corrida, Id_Lote, Lote) VALUES (@p0, 1, @p1)", corrida, "LA" & U)
+        Ui.Exec("INSERT INTO Detalle_BinCorrida (Id_Corrida, Id_Lote, Bin, LbsMaduros, Hora_IniVaciado, Hora_FinVaciado) VALUES (@p0, 1, @p1, 1000, @p2, @p3)", corrida, "BIN" & U, Today.AddHours(8), Today.AddHours(9))
+        F.FrmProduccionEnvasado.LblFoliodestupado.Text = CStr(corrida)
+        Dim m = F.FrmLotesAguacateMezcladora
+        m.TxtRendimiento.Text = "90"
+        Ui.InDialog(Of GalbeRen.FrmBuscar)(Sub() Run(m, "BtnBuscar_Click"),
+            Sub(b)
+                b.TxtBuscar.Text = "LA" & U
+                Assert.Equal(Today.AddHours(8), CDate(b.Datos_Busqueda(5, 0).Value))
+                b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda(1, 0)
+                Run(b, "Datos_Busqueda_DoubleClick")
+            End Sub)
+        Assert.Equal("BIN" & U, m.TxtBin.Text)
+        Assert.Equal(900D, CDec(m.TxtRendLibras.Text))
+    End Sub
+
     <Fact>
     Public Sub Mermas_ListaYQuitarDevuelveLaExistencia()
         Dim prod = "CEBOLLA " & U
