@@ -163,9 +163,10 @@ Partial Public Class LAB_FisicoQuimico
 
             Catch ex As Exception
                 ' Any failure outside the row-level catch ends the import here. Excel is closed,
-                ' nothing is shown to the user, and sheets sent so far stay stored.
+                ' the error is shown to the user, and sheets sent so far stay stored.
                 xlWorkbook.Close(False)
                 xlApp.Quit()
+                MessageBox.Show("Error al importar: " & ex.Message)
 
             End Try
 
