@@ -32,13 +32,18 @@ Public Class FormulasManifestsTests
         Dim prod = "SAL " & U
         Producto()
         Dim idf = Formula(0)
-        Ui.Exec("UPDATE Catalogo_Formulas SET Id_UnidadMedida = ISNULL(Id_UnidadMedida, 1002), Codigo_Interno = ISNULL(Codigo_Interno, ''), FechaEmision = ISNULL(FechaEmision, @p0), FechaActualizacion = ISNULL(FechaActualizacion, @p0), EstatusLiberacion = ISNULL(EstatusLiberacion, 0)", Today)
+        Ui.Exec("UPDATE Catalogo_Formulas SET Id_UnidadMedida = ISNULL(Id_UnidadMedida, 1002), Codigo_Interno = ISNULL(Codigo_Interno, ''), Observaciones = ISNULL(Observaciones, ''), FechaEmision = ISNULL(FechaEmision, @p0), FechaActualizacion = ISNULL(FechaActualizacion, @p0), EstatusLiberacion = ISNULL(EstatusLiberacion, 0)", Today)
         Dim fm = F.FrmFormulas
         fm.Show()
         Ui.Pump()
         Dim fila = fm.Datos_Paquetes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = idf)
         fm.Datos_Paquetes.CurrentCell = fila.Cells(1)
         Run(fm, "Datos_Paquetes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila.Index))
+        ' Saved without components, it still exports.
+        fm.BtnExcel.PerformClick()
+        Ui.Pump()
+        Assert.Contains("Reporte generado exitosamente", Ui.Messages)
+        Assert.Contains("MEZCLA " & U, Ui.ExcelSheet("REPORTE"))
         fm.TxtProducto.Text = prod : fm.TxtCantidad.Text = "100"
         Run(fm, "BtnAgregar_Click_1")
         fm.TxtLbsMezcladora.Text = "450"
@@ -49,22 +54,6 @@ Public Class FormulasManifestsTests
         Ui.Watch(DialogResult.Yes)
         fm.BtnEditar.PerformClick()
         Assert.Equal(450D, CDec(Ui.Scalar("SELECT LbsMezcladora FROM Catalogo_Formulas WHERE Id_Formula = @p0", idf)))
-    End Sub
-
-    <Fact>
-    Public Sub Formulas_ExportaLaFormulaSinComponentes()
-        Dim idf = Formula(0)
-        Ui.Exec("UPDATE Catalogo_Formulas SET Id_UnidadMedida = ISNULL(Id_UnidadMedida, 1002), Codigo_Interno = ISNULL(Codigo_Interno, ''), Observaciones = ISNULL(Observaciones, ''), FechaEmision = ISNULL(FechaEmision, @p0), FechaActualizacion = ISNULL(FechaActualizacion, @p0), EstatusLiberacion = ISNULL(EstatusLiberacion, 0)", Today)
-        Dim fm = F.FrmFormulas
-        fm.Show()
-        Ui.Pump()
-        Dim fila = fm.Datos_Paquetes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = idf)
-        fm.Datos_Paquetes.CurrentCell = fila.Cells(1)
-        Run(fm, "Datos_Paquetes_CellDoubleClick", New DataGridViewCellEventArgs(1, fila.Index))
-        fm.BtnExcel.PerformClick()
-        Ui.Pump()
-        Assert.Contains("Reporte generado exitosamente", Ui.Messages)
-        Assert.Contains("MEZCLA " & U, Ui.ExcelSheet("REPORTE"))
     End Sub
 
     <Fact>
