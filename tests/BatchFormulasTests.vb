@@ -218,6 +218,14 @@ Public Class BatchFormulasTests
         Assert.Equal(100D, CDec(Ui.Scalar("SELECT Libras_Proceso FROM Lotificacion_Productos WHERE Id_Presentacion = @p0 AND Id_Producto = @p1", "P" & U, idp)))
         Assert.Equal(50D, CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Id_Producto = @p0 AND Lote = @p1", idp, "L" & U)))
         Assert.Equal(1, CInt(Ui.Scalar("SELECT Estatus FROM Lotificacion WHERE Id_Presentacion = @p0", "P" & U)))
+
+        ' Undo, with a second lot picked into the row after Distribuir (so never drawn): only the drawn lot gets its pounds back.
+        Ui.Exec("INSERT INTO Existencias (Id_Producto, Lote, Existencia, FechaIngreso, Almacen) VALUES (@p0, @p1, 40, @p2, 'PRODUCCION')", idp, "K" & U, Today)
+        bt.Datos_Combo.CurrentCell = bt.Datos_Combo(3, 0)
+        PickInBuscar("K" & U, Sub() Run(bt, "Datos_Combo_CellDoubleClick", New DataGridViewCellEventArgs(3, 0)))
+        Run(bt, "BtnEliminarDist_Click")
+        Assert.Equal({150D, 40D}, {"L", "K"}.Select(Function(l) CDec(Ui.Scalar("SELECT Existencia FROM Existencias WHERE Id_Producto = @p0 AND Lote = @p1", idp, l & U))).ToArray())
+        Assert.Equal(0D, CDec(Ui.Scalar("SELECT Libras_Proceso FROM Lotificacion_Productos WHERE Id_Presentacion = @p0 AND Id_Producto = @p1", "P" & U, idp)))
     End Sub
 
     ' The lot list's double-click: with no lot listed it opens nothing; on a lot whose batch is loaded it shows that
@@ -281,6 +289,27 @@ Public Class BatchFormulasTests
         Assert.Equal(80D, CDec(bt.Datos_Combo(4, 0).Value))
         PickInBuscar("K" & U, Sub() Run(bt, "Datos_Combo_CellDoubleClick", New DataGridViewCellEventArgs(3, 0)))
         Assert.Equal("K" & U, CStr(bt.Datos_Combo(5, 0).Value))
+    End Sub
+
+    ' The mixer's avocado bin search, narrowed by typing a lot: the bins keep the columns of the first list, so the
+    ' pick takes the bin and its ripe pounds.
+    <Fact>
+    Public Sub LotesAguacate_AlEscribirElLoteLaBusquedaConservaLasColumnas()
+        Dim corrida = New Random().Next(1000000, 9000000)
+        Ui.Exec("INSERT INTO Detalle_CorridaLote (Folio_Corrida, Id_Lote, Lote) VALUES (@p0, 1, @p1)", corrida, "LA" & U)
+        Ui.Exec("INSERT INTO Detalle_BinCorrida (Id_Corrida, Id_Lote, Bin, LbsMaduros, Hora_IniVaciado, Hora_FinVaciado) VALUES (@p0, 1, @p1, 1000, @p2, @p3)", corrida, "BIN" & U, Today.AddHours(8), Today.AddHours(9))
+        F.FrmProduccionEnvasado.LblFoliodestupado.Text = CStr(corrida)
+        Dim m = F.FrmLotesAguacateMezcladora
+        m.TxtRendimiento.Text = "90"
+        Ui.InDialog(Of GalbeRen.FrmBuscar)(Sub() Run(m, "BtnBuscar_Click"),
+            Sub(b)
+                b.TxtBuscar.Text = "LA" & U
+                Assert.Equal(Today.AddHours(8), CDate(b.Datos_Busqueda(5, 0).Value))
+                b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda(1, 0)
+                Run(b, "Datos_Busqueda_DoubleClick")
+            End Sub)
+        Assert.Equal("BIN" & U, m.TxtBin.Text)
+        Assert.Equal(900D, CDec(m.TxtRendLibras.Text))
     End Sub
 
     <Fact>

@@ -160,6 +160,32 @@ Public Class ProductionTests
     End Sub
 
     <Fact>
+    Public Sub AddBatchKeepsItsOwnIdsWhileOtherWorkstationsSave()
+        Catalogs()
+        Dim pe = NewRun()
+        ' Other workstations keep saving batches and ingredient lots of their own while this one saves.
+        Dim alto = False
+        Dim otras = Enumerable.Range(0, 4).Select(Function(i) New Threading.Thread(Sub()
+                                                                                      Do Until alto
+                                                                                          Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, 0, @p0, @p1)", "X" & U, Today)
+                                                                                          Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto) VALUES (@p0, 0)", "X" & U)
+                                                                                      Loop
+                                                                                  End Sub)).ToList()
+        otras.ForEach(Sub(t) t.Start())
+        Threading.Thread.Sleep(100)
+        Dim mezcladora As Integer
+        Try
+            mezcladora = AddBatch(pe, "B" & U)
+        Finally
+            alto = True
+            otras.ForEach(Sub(t) t.Join())
+        End Try
+        Assert.Equal(CStr(mezcladora), pe.LblIDMezcladora.Text)
+        Assert.Equal(1, Id("SELECT count(*) FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0", mezcladora))
+        Assert.Equal("B" & U, Ui.Scalar("SELECT Id_Batch FROM Lotificacion_Productos WHERE Id_LotificacionProductos = @p0", CInt(pe.DatosIngredientes(12, 0).Value)))
+    End Sub
+
+    <Fact>
     Public Sub AddPiecesRecordsTheBasketItsMaterialsAndTheTotals()
         Catalogs()
         Dim pe = NewRun()
@@ -683,6 +709,8 @@ Public Class ProductionTests
                          Else
                              Dim m = DirectCast(d, GalbeRen.FrmMaterialReproceso)
                              Send(m, "4")
+                             Send(m, "3")
+                             ' The slip of the first of the two rows sent.
                              Dim col = m.DatosReproceso.Columns("IMPRIMIR").Index
                              m.DatosReproceso.CurrentCell = m.DatosReproceso(0, 0)
                              Run(m, "DatosReproceso_CellClick", New DataGridViewCellEventArgs(col, 0))
@@ -694,11 +722,12 @@ Public Class ProductionTests
         Assert.Equal(4D, CDec(Ui.Scalar("SELECT LibrasTotal FROM Reproceso WHERE Id_PresentacionProduccion = @p0 AND Tipo_Reproceso = 'REPROCESO ENV. A CAMARAS'", mezcladora)))
         Assert.Equal("16 ONZAS", Ui.Scalar("SELECT Presentacion FROM Reproceso WHERE Id_PresentacionProduccion = @p0", mezcladora))
         Assert.Equal(1, Id("SELECT No_Canasto FROM Reproceso WHERE Id_PresentacionProduccion = @p0", mezcladora))
-        Assert.Equal(4D, CDec(Ui.Scalar("SELECT ProductoAReprocesoLB FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", mezcladora)))
+        Assert.Equal(7D, CDec(Ui.Scalar("SELECT ProductoAReprocesoLB FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", mezcladora)))
         Dim hoja = Ui.ExcelSheet("IDENTIFICACION")
         Assert.Contains("FORMULA " & U, hoja)
         Assert.Contains("B" & U, hoja)
         Assert.Contains("ENTREGO:", hoja)
+        Assert.Contains("N° PIEZAS" & vbTab & vbTab & vbTab & "4" & vbTab, hoja)
     End Sub
 
     <Fact>
@@ -958,10 +987,17 @@ Public Class ProductionTests
                          m.TxtLibrasProducto.Text = "12"
                          m.CmbMotivoRepro.SelectedIndex = 2
                          m.BtnAgregarPresentacion.PerformClick()
+                         m.DatosReproceso.CurrentCell = m.DatosReproceso(0, 0)
+                         Run(m, "DatosReproceso_CellClick", New DataGridViewCellEventArgs(m.DatosReproceso.Columns("IMPRIMIR").Index, 0))
+                         Ui.Pump()
                          m.Close()
                      End Sub)
         Run(pe, "Button4_Click")
         Assert.Contains("Informacion guardada correctamente", Ui.Messages)
+        ' The slip shows the pieces and lot of the pulp sent.
+        Dim hoja = Ui.ExcelSheet("IDENTIFICACION")
+        Assert.Contains("N° PIEZAS" & vbTab & vbTab & vbTab & "3" & vbTab, hoja)
+        Assert.Contains(CStr(Ui.Scalar("SELECT Lote FROM Reproceso_Pulpa WHERE Id_Produccion = @p0 AND Producto = @p1", CInt(pe.LblFolio.Text), bolsa)), hoja)
         Assert.Equal(12D, CDec(Ui.Scalar("SELECT Libras_Restantes FROM Reproceso_Pulpa WHERE Id_Produccion = @p0 AND Producto = @p1 AND Tipo_Reproceso = 'PULPA ENV. A CAMARAS'", CInt(pe.LblFolio.Text), bolsa)))
     End Sub
 End Class

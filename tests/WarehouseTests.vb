@@ -315,6 +315,11 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 100, 0, 100, 'INGREDIENTE', @p2, @p3, 'SI', 20, @p4)", U, ing, "AJO " & U, formula, dpp)
         ' 40 % of 50 lb is 20 lb, a quarter more with the batch's adjustment.
         Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "25" & vbTab & "11.3398", ReporteReproceso1(fecha))
+        ' A pulp transfer of the same day, 50 lb of the presentation, adds its plain 20 lb: the batch's adjustment is not its own.
+        Ui.Exec("INSERT INTO Reproceso_Pulpa (Id_Produccion, Id_producto, Lote) VALUES (0, 0, @p0)", "PU" & U)
+        Ui.Exec("INSERT INTO TraspasosPulpaPT (Folio, Fecha) VALUES (@p0, @p1)", Math.Abs(U.GetHashCode()) Mod 1000000000, fecha)
+        Ui.Exec("INSERT INTO Detalle_TraspasosPTPulpa (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_PulpaReproceso) VALUES (@p0, @p1, @p2, 10, 50, (SELECT Id_PulpaReproceso FROM Reproceso_Pulpa WHERE Lote = @p2))", Math.Abs(U.GetHashCode()) Mod 1000000000, "P" & U, "PU" & U)
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "45" & vbTab & "20.4117", ReporteReproceso1(fecha))
     End Sub
     ''' <summary>Batch U of fecha, of a 40 % one-ingredient formula (AJO) packed as the 2 oz presentation "P" &amp; U, sent
     ''' to reprocess on a PT transfer of fecha (180 pieces, 50 lb); returns {ingredient id, formula id, batch id}.</summary>
@@ -759,7 +764,11 @@ Public Class WarehouseTests
     Public Sub Almacen2Controlado_IngredientesYMaterialesDeLaProduccion()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
-        ProduccionAlmacen2(fecha)
+        Dim dpp = ProduccionAlmacen2(fecha)(2)
+        ' 5 leftover pieces of the batch's reprocess added back to it.
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion) VALUES (@p0, @p1, '8 ONZAS')", dpp, "R" & U)
+        Ui.Exec("INSERT INTO Envazado_Lotes (Id_Lotificacion, Id_Lote, Presentacion, Id_PresentacionProduccion, id_DetallePresentacionPiezas) VALUES (1, @p0, '8 ONZAS', @p1, (SELECT Id_DetallePresentacionPiezas FROM Detalle_PresentacionesPiezas WHERE Id_PresentacionProduccion = @p1))", "R" & U, dpp)
+        Ui.Exec("INSERT INTO Reproceso_Agregado (Id_Reproceso, Id_PresentacionProduccion, Libras, Piezas) VALUES ((SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0), @p1, 10, 5)", "R" & U, dpp)
         Dim r = F.FrmAlmacen2Controlado
         r.Show()
         r.DTPFechaInicio.Value = fecha.AddDays(1)
@@ -770,9 +779,9 @@ Public Class WarehouseTests
         Run(r, "BtnAceptar_Click")
         Ui.Pump()
         Dim hoja = Ui.ExcelSheet("ALMAC")
-        ' 40 % of the 200 lb batch; one cap per piece sent.
+        ' 40 % of the 200 lb batch; one cap per piece sent and per leftover piece added.
         Assert.Contains("C" & U & vbTab & "ACHIOTE " & U & vbTab & vbTab & vbTab & "80" & vbTab & "36.2874", hoja)
-        Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "120" & vbTab & "PIEZAS", hoja)
+        Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "125" & vbTab & "PIEZAS", hoja)
         Assert.Contains("Total Piezas Envasadas" & vbTab & vbTab & "120", hoja)
     End Sub
     <Fact>
