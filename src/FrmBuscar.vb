@@ -1920,7 +1920,6 @@ Public Class FrmBuscar
         ElseIf Buscar = "LOTES_AGUACATE_BATCH" Then
             formato_buscar()
 
-            Dim dLibras As Decimal = 0
             Dim cn As New SqlConnection
             cn.ConnectionString = conection
             cn.Open()
@@ -1929,9 +1928,6 @@ Public Class FrmBuscar
             cdm.Parameters.AddWithValue("@buscar", "%" & TxtBuscar.Text & "%")
             Dim dr As SqlDataReader = cdm.ExecuteReader
             While dr.Read
-                ' Dividing the text by 100 converts it to a number: "90" gives 0.9, so a bin with
-                ' 1000 lb ripe gets 900.
-                dLibras = dr(4) * (FrmLotesAguacateMezcladora.TxtRendimiento.Text / 100)
                 Datos_Busqueda.Rows.Add(dr(0), dr(1), dr(2), dr(3), dr(4), dr(5), dr(6))
             End While
             cn.Close()
@@ -2248,7 +2244,6 @@ Public Class FrmBuscar
             ElseIf Buscar = "LOTES_AGUACATE_BATCH" Then
                 formato_buscar()
 
-                Dim dLibras As Decimal = 0
                 Dim cn As New SqlConnection
                 cn.ConnectionString = conection
                 cn.Open()
@@ -2257,7 +2252,6 @@ Public Class FrmBuscar
                 cdm.Parameters.AddWithValue("@buscar", "%" & TxtBuscar.Text & "%")
                 Dim dr As SqlDataReader = cdm.ExecuteReader
                 While dr.Read
-                    dLibras = dr(4) * (FrmLotesAguacateMezcladora.TxtRendimiento.Text / 100)
                     Datos_Busqueda.Rows.Add(dr(0), dr(1), dr(2), dr(3), dr(4), dr(5), dr(6))
                 End While
                 cn.Close()
