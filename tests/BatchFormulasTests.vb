@@ -50,18 +50,6 @@ Public Class BatchFormulasTests
         If abierto IsNot Nothing Then elige(abierto)
     End Sub
 
-    ''' <summary>In the FrmConsultaProduccionDiaria that abrir opens modally, lists the day dia (Enter on the end date)
-    ''' and accepts the production folio.</summary>
-    Private Sub EligeDiaDeProduccion(abrir As Action, dia As Date, folio As Integer)
-        Ui.InDialog(Of GalbeRen.FrmConsultaProduccionDiaria)(abrir,
-                                                             Sub(d)
-                                                                 d.MaskFInicio.Text = Format(dia, "dd/MM/yyyy") : d.MaskFfin.Text = Format(dia, "dd/MM/yyyy")
-                                                                 GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.MaskFfin, {New KeyEventArgs(Keys.Enter)})
-                                                                 d.Datos_Lotes.CurrentCell = d.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = folio).Cells(1)
-                                                                 d.BtnAceptar.PerformClick()
-                                                             End Sub)
-    End Sub
-
     ''' <summary>The cells of the first sheet row whose cell at columna reads texto.</summary>
     Private Shared Function FilaDeHoja(hoja As String, columna As Integer, texto As String) As String()
         Return hoja.Split(ChrW(10)).Select(Function(l) l.TrimEnd(ChrW(13)).Split(ChrW(9))).First(Function(c) c.Length > columna AndAlso c(columna) = texto)

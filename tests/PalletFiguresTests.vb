@@ -27,48 +27,6 @@ Public Class PalletFiguresTests
         End Using
     End Sub
 
-    ' Slip: each mixer batch stores its own pulp (batch pounds plus adjustment), not the running total
-    ' left by the batch saved before it: 500 lb, then 300 lb with a 20 lb adjustment, store 500 and 320.
-    <Fact>
-    Public Sub Mezcladoras_CadaUnaGuardaSuPulpa()
-        Dim F = GalbeRen.My.MyProject.Forms
-        Dim u = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
-        Ui.Watch()
-        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "FORMULA " & u)
-        Dim formula = CInt(Ui.Scalar("SELECT Id_Formula FROM Catalogo_Formulas WHERE Nombre_Formula = @p0", "FORMULA " & u))
-        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (1, @p0, 100)", formula)
-        F.FrmProduccionEnvasado = Nothing
-        F.FrmListadoBatchxDIa.Show()
-        Try
-            Ui.InDialog(Of FrmProduccionEnvasado)(AddressOf F.FrmListadoBatchxDIa.BtnNuevo.PerformClick,
-                        Sub(pe)
-                            pe.LblFoliodestupado.Text = "001"
-                            pe.LblTotalLbs.Text = "1000"
-                            pe.RadioButtonProduccion.Checked = True
-                            Ui.Run(pe, "BtnGuardar_Click")
-                            For Each b In New String()() {New String() {"A", "500", "0"}, New String() {"B", "300", "20"}}
-                                Modulo.referenciaInteger = formula
-                                pe.TxtFormula.Text = "FORMULA " & u
-                                pe.TxtCodigo.Text = "C" & u
-                                pe.LblPresentacion.Text = "12 ONZAS"
-                                pe.LblBatch.Text = b(0) & u
-                                pe.TxtlibrasBatch.Text = b(1)
-                                pe.TxtAjusteAguacate.Text = b(2)
-                                pe.TxtNPiezasenvasado.Text = "1"
-                                pe.TxtTMezclado.Text = "15"
-                                pe.Dtinillenado.Value = Today.AddHours(10)
-                                pe.DTFinllenado.Value = Today.AddHours(10).AddMinutes(5)
-                                Ui.Run(pe, "BtnAgregarPresentacion_Click")
-                            Next
-                        End Sub)
-        Finally
-            F.FrmListadoBatchxDIa = Nothing
-            F.FrmProduccionEnvasado = Nothing
-        End Try
-        Dim pulpa = Function(lote As String) CDec(Ui.Scalar("SELECT PulpaObtenidaLB FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0 AND Id_Formula = @p1", lote & u, formula))
-        Assert.Equal({500D, 320D}, {pulpa("A"), pulpa("B")})
-    End Sub
-
     ' Slip: the packed-product report takes a presentation's first and last pack times as times, not as text:
     ' baskets packed 09:00 to 11:30 a. m. and 01:00 to 02:30 p. m. (the 12-hour text the packing screen stores)
     ' show 09:00, 14:30 and 330 min.
@@ -90,13 +48,7 @@ Public Class PalletFiguresTests
         Try
             Ui.InDialog(Of FrmReporteProductoEnvasado)(Sub() F.FrmReporteProductoEnvasado.ShowDialog(),
                         Sub(r)
-                            Ui.InDialog(Of FrmConsultaProduccionDiaria)(AddressOf r.BtnConsMaterial.PerformClick,
-                                        Sub(d)
-                                            d.MaskFInicio.Text = Format(dia, "dd/MM/yyyy") : d.MaskFfin.Text = Format(dia, "dd/MM/yyyy")
-                                            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.MaskFfin, {New KeyEventArgs(Keys.Enter)})
-                                            d.Datos_Lotes.CurrentCell = d.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells(1).Value) = folio).Cells(1)
-                                            d.BtnAceptar.PerformClick()
-                                        End Sub)
+                            Ui.EligeDiaDeProduccion(AddressOf r.BtnConsMaterial.PerformClick, dia, folio)
                             r.BtnAceptar.PerformClick()
                         End Sub)
         Finally

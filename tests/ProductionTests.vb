@@ -87,13 +87,13 @@ Public Class ProductionTests
 
     ''' <summary>Fills the batch boxes of the MEZCLADORAS panel as the formula pick does and adds
     ''' the batch; returns its id.</summary>
-    Private Function AddBatch(pe As GalbeRen.FrmProduccionEnvasado, lote As String) As Integer
+    Private Function AddBatch(pe As GalbeRen.FrmProduccionEnvasado, lote As String, Optional libras As String = "500") As Integer
         GalbeRen.Modulo.referenciaInteger = IdFormula
         pe.TxtFormula.Text = "FORMULA " & U
         pe.TxtCodigo.Text = "P" & U
         pe.LblPresentacion.Text = "16 ONZAS"
         pe.LblBatch.Text = lote
-        pe.TxtlibrasBatch.Text = "500"
+        pe.TxtlibrasBatch.Text = libras
         pe.TxtNPiezasenvasado.Text = "1"
         pe.Dtinillenado.Value = Today.AddHours(10)
         pe.DTFinllenado.Value = Today.AddHours(10).AddMinutes(5)
@@ -159,27 +159,48 @@ Public Class ProductionTests
         Assert.Equal(1, Id("SELECT count(*) FROM Detalle_PresentacionesProduccion WHERE Id_Formula = @p0", IdFormula))
     End Sub
 
+    ''' <summary>Runs work while four threads, standing in for other workstations, keep running insert.</summary>
+    Private Shared Sub WhileOtherWorkstationsInsert(insert As Action, work As Action)
+        Dim alto = False
+        Dim otras = Enumerable.Range(0, 4).Select(Function(i) New Threading.Thread(Sub()
+                                                                                      Do Until alto
+                                                                                          insert()
+                                                                                      Loop
+                                                                                  End Sub)).ToList()
+        otras.ForEach(Sub(t) t.Start())
+        Threading.Thread.Sleep(100)
+        Try
+            work()
+        Finally
+            alto = True
+            otras.ForEach(Sub(t) t.Join())
+        End Try
+    End Sub
+
+    ' Each mixer batch stores its own pulp (batch pounds plus adjustment), not the running total left by
+    ' the batch saved before it: 500 lb, then 300 lb with a 20 lb adjustment, store 500 and 320.
+    <Fact>
+    Public Sub EachMixerBatchStoresItsOwnPulp()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim primera = AddBatch(pe, "A" & U)
+        pe.TxtAjusteAguacate.Text = "20"
+        Dim segunda = AddBatch(pe, "B" & U, "300")
+        Dim pulpa = Function(mezcladora As Integer) CDec(Ui.Scalar("SELECT PulpaObtenidaLB FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", mezcladora))
+        Assert.Equal({500D, 320D}, {pulpa(primera), pulpa(segunda)})
+    End Sub
+
     <Fact>
     Public Sub AddBatchKeepsItsOwnIdsWhileOtherWorkstationsSave()
         Catalogs()
         Dim pe = NewRun()
         ' Other workstations keep saving batches and ingredient lots of their own while this one saves.
-        Dim alto = False
-        Dim otras = Enumerable.Range(0, 4).Select(Function(i) New Threading.Thread(Sub()
-                                                                                      Do Until alto
-                                                                                          Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, 0, @p0, @p1)", "X" & U, Today)
-                                                                                          Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto) VALUES (@p0, 0)", "X" & U)
-                                                                                      Loop
-                                                                                  End Sub)).ToList()
-        otras.ForEach(Sub(t) t.Start())
-        Threading.Thread.Sleep(100)
         Dim mezcladora As Integer
-        Try
-            mezcladora = AddBatch(pe, "B" & U)
-        Finally
-            alto = True
-            otras.ForEach(Sub(t) t.Join())
-        End Try
+        WhileOtherWorkstationsInsert(Sub()
+                                         Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, 0, @p0, @p1)", "X" & U, Today)
+                                         Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto) VALUES (@p0, 0)", "X" & U)
+                                     End Sub,
+                                     Sub() mezcladora = AddBatch(pe, "B" & U))
         Assert.Equal(CStr(mezcladora), pe.LblIDMezcladora.Text)
         Assert.Equal(1, Id("SELECT count(*) FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0", mezcladora))
         Assert.Equal("B" & U, Ui.Scalar("SELECT Id_Batch FROM Lotificacion_Productos WHERE Id_LotificacionProductos = @p0", CInt(pe.DatosIngredientes(12, 0).Value)))
@@ -769,22 +790,11 @@ Public Class ProductionTests
         SelectBatch(pe)
         AddPieces(pe, "10")
         ' Other workstations keep sending reprocess of their own batches while this one sends.
-        Dim alto = False, enviado = 0
-        Dim otras = Enumerable.Range(0, 4).Select(Function(i) New Threading.Thread(Sub()
-                                                                                      Do Until alto
-                                                                                          Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso, Tipo_Reproceso) VALUES (0, @p0, 'PRODUCCION', 'REPROCESO 2')", "X" & U)
-                                                                                      Loop
-                                                                                  End Sub)).ToList()
+        Dim enviado = 0
         OnEachDialog(Sub(d)
                          Dim m = DirectCast(d, GalbeRen.FrmMaterialReproceso)
-                         otras.ForEach(Sub(t) t.Start())
-                         Threading.Thread.Sleep(100)
-                         Try
-                             Send(m, "2")
-                         Finally
-                             alto = True
-                             otras.ForEach(Sub(t) t.Join())
-                         End Try
+                         WhileOtherWorkstationsInsert(Sub() Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso, Tipo_Reproceso) VALUES (0, @p0, 'PRODUCCION', 'REPROCESO 2')", "X" & U),
+                                                      Sub() Send(m, "2"))
                          enviado = CInt(m.DatosReproceso(4, 0).Value)
                          d.Close()
                      End Sub)
@@ -806,16 +816,24 @@ Public Class ProductionTests
                      End Sub)
     End Sub
 
-    <Fact>
-    Public Sub ReprocessTwoIsAddedToAnotherBatchWithinWhatIsLeft()
-        Catalogs()
-        Dim pe = NewRun()
+    ''' <summary>Batch B sends 2 pieces to reprocess 2; batch C is then added and picked to take them.
+    ''' Returns the reprocess id, and batch C's id in otra.</summary>
+    Private Function ReprocessTwoOfBatchB(pe As GalbeRen.FrmProduccionEnvasado, Optional ByRef otra As Integer = 0) As Integer
         AddBatch(pe, "B" & U)
         SelectBatch(pe)
         SendReprocessTwo(pe, "2")
         Dim reproceso = Id("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "B" & U)
-        Dim otra = AddBatch(pe, "C" & U)
+        otra = AddBatch(pe, "C" & U)
         SelectBatch(pe)
+        Return reproceso
+    End Function
+
+    <Fact>
+    Public Sub ReprocessTwoIsAddedToAnotherBatchWithinWhatIsLeft()
+        Catalogs()
+        Dim pe = NewRun()
+        Dim otra As Integer
+        Dim reproceso = ReprocessTwoOfBatchB(pe, otra)
         TakeReprocessTwo(reproceso, Sub(r)
                                         r.txtcantidad.Text = "5"
                                         r.BtnAgregar.PerformClick()
@@ -834,12 +852,7 @@ Public Class ProductionTests
     Public Sub ReprocessTwoIsTakenFromWhatIsLeftNow()
         Catalogs()
         Dim pe = NewRun()
-        AddBatch(pe, "B" & U)
-        SelectBatch(pe)
-        SendReprocessTwo(pe, "2")
-        Dim reproceso = Id("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "B" & U)
-        AddBatch(pe, "C" & U)
-        SelectBatch(pe)
+        Dim reproceso = ReprocessTwoOfBatchB(pe)
         TakeReprocessTwo(reproceso, Sub(r)
                                         ' Another workstation adds 0.5 lb of the same reprocess to its batch meanwhile.
                                         Ui.Exec("UPDATE Reproceso SET LibrasRestantes = LibrasRestantes - 0.5 WHERE Id_Reproceso = @p0", reproceso)
@@ -855,12 +868,7 @@ Public Class ProductionTests
     Public Sub ReprocessTwoAddedThroughTheLotsDialogComesOffThatReprocessAndGoesBackOnRemoval()
         Catalogs()
         Dim pe = NewRun()
-        AddBatch(pe, "B" & U)
-        SelectBatch(pe)
-        SendReprocessTwo(pe, "2")
-        Dim reproceso = Id("SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p0", "B" & U)
-        AddBatch(pe, "C" & U)
-        SelectBatch(pe)
+        Dim reproceso = ReprocessTwoOfBatchB(pe)
         ' The labels as the run's pulp-reprocess button fills them; BtnReproceso2 leaves referencia
         ' at the second mode, in which FrmBatch's Agregar opens the dialog.
         F.FrmLotesReproceso.LblCodigo.Text = "P" & U

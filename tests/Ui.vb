@@ -73,6 +73,18 @@ Public Module Ui
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {sender, If(e, EventArgs.Empty)})
     End Sub
 
+    ''' <summary>In the FrmConsultaProduccionDiaria that abrir opens modally, lists the day dia (Enter on the end date)
+    ''' and accepts the production folio.</summary>
+    Public Sub EligeDiaDeProduccion(abrir As Action, dia As Date, folio As Integer)
+        InDialog(Of GalbeRen.FrmConsultaProduccionDiaria)(abrir,
+                                                          Sub(d)
+                                                              d.MaskFInicio.Text = Format(dia, "dd/MM/yyyy") : d.MaskFfin.Text = Format(dia, "dd/MM/yyyy")
+                                                              GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+                                                              d.Datos_Lotes.CurrentCell = d.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = folio).Cells(1)
+                                                              d.BtnAceptar.PerformClick()
+                                                          End Sub)
+    End Sub
+
     ''' <summary>Runs open, which shows a form of form's type modally; work runs once that form is shown
     ''' (out of the watcher's tick, so that the boxes it opens are answered), then the form is closed.
     ''' What failed in work is thrown again here, and so is a form that never opened.</summary>

@@ -88,17 +88,28 @@ Public Class WarehouseStockTests
         Assert.Equal({0D, 0D}, fila.Select(Function(v) CDec(v)).ToArray())
     End Sub
 
+    ''' <summary>The lines of the REPORTE sheet of the inventory report chosen in the menu (reporte), with
+    ''' Aceptar on all products or, given producto, on that one alone.</summary>
+    Private Function Inventario(reporte As String, Optional producto As String = Nothing) As String()
+        Dim inv = F.FrmInventarioActualGeneral
+        inv.Show()
+        GalbeRen.Modulo.Reporte = reporte
+        If producto Is Nothing Then
+            inv.Opcion1.Checked = True
+        Else
+            inv.Opcion2.Checked = True
+            inv.TxtProducto.Text = producto
+        End If
+        Run(inv, "BtnAceptar_Click")
+        Ui.Pump()
+        Return Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None)
+    End Function
+
     <Fact>
     Public Sub InventarioPorProducto_SumaLosLotesDeUnAlmacen()
         Ui.Watch()
         Dim prod = Entrada("INGREDIENTES", "22.046", "44.092")
-        Dim inv = F.FrmInventarioActualGeneral
-        inv.Show()
-        GalbeRen.Modulo.Reporte = "PRODUCTO"
-        inv.Opcion1.Checked = True
-        Run(inv, "BtnAceptar_Click")
-        Ui.Pump()
-        Dim filas = Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.StartsWith(prod & vbTab)).ToArray()
+        Dim filas = Inventario("PRODUCTO").Where(Function(l) l.StartsWith(prod & vbTab)).ToArray()
         Assert.Single(filas)
         Assert.Equal({"30", "66.138", "INGREDIENTES"}, {filas(0).Split(vbTab)(4), filas(0).Split(vbTab)(6), filas(0).Split(vbTab)(8)})
     End Sub
@@ -107,14 +118,7 @@ Public Class WarehouseStockTests
     Public Sub InventarioPorProducto_UnSoloProductoTitulaCadaColumnaDeSusLotes()
         Ui.Watch()
         Dim prod = Entrada("INGREDIENTES", "22.046")
-        Dim inv = F.FrmInventarioActualGeneral
-        inv.Show()
-        GalbeRen.Modulo.Reporte = "PRODUCTO"
-        inv.Opcion2.Checked = True
-        inv.TxtProducto.Text = prod
-        Run(inv, "BtnAceptar_Click")
-        Ui.Pump()
-        Dim hoja = Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None)
+        Dim hoja = Inventario("PRODUCTO", prod)
         Dim titulos = hoja.First(Function(l) l.StartsWith("PRODUCTO" & vbTab)).Split(vbTab)
         Dim fila = hoja.First(Function(l) l.StartsWith(prod & vbTab)).Split(vbTab)
         Assert.Equal({"LOTE", "L0" & U, "EXISTENCIA KGS / PZAS", "10", "EXISTENCIA LIBRA", "22.046", "ALMACEN", "INGREDIENTES"},
@@ -125,13 +129,7 @@ Public Class WarehouseStockTests
     Public Sub InventarioPorLoteYSaco_KilosYLibrasBajoSusTitulos()
         Ui.Watch()
         Dim prod = Entrada("INGREDIENTES", "22.046")
-        Dim inv = F.FrmInventarioActualGeneral
-        inv.Show()
-        GalbeRen.Modulo.Reporte = "LOTEYSACO"
-        inv.Opcion1.Checked = True
-        Run(inv, "BtnAceptar_Click")
-        Ui.Pump()
-        Dim hoja = Ui.ExcelSheet("REPORTE").Split({vbLf}, StringSplitOptions.None)
+        Dim hoja = Inventario("LOTEYSACO")
         Dim titulos = hoja.First(Function(l) l.StartsWith("PRODUCTO" & vbTab)).Split(vbTab)
         Dim fila = hoja.First(Function(l) l.StartsWith(prod & vbTab)).Split(vbTab)
         Assert.Equal({"EXISTENCIA KGS / PZAS", "10", "EXISTENCIA LIBRAS", "22.046"}, {titulos(8), fila(8), titulos(10), fila(10)})

@@ -67,17 +67,7 @@ Public Class WarehouseTests
         lista.MaskFInicio.Text = ""
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.MaskFfin, {New KeyEventArgs(Keys.Enter)})
         Assert.Equal(0, lista.DatosCombo.RowCount)
-    End Sub
-
-    <Fact>
-    Public Sub SalidaDeAlmacen_ExportarConLaListaVaciaNoFalla()
-        Ui.Watch()
-        Dim lista = F.FrmListadoSalidas
-        lista.Show()
-        lista.MaskFInicio.Text = "01/01/1990"
-        lista.MaskFfin.Text = "14/01/1990"
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.MaskFfin, {New KeyEventArgs(Keys.Enter)})
-        Assert.Equal(0, lista.DatosCombo.RowCount)
+        ' Exportar on the empty list opens no workbook and leaves the list up.
         lista.BtnExcel.PerformClick()
         Assert.True(lista.Visible)
     End Sub
