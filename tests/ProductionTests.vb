@@ -995,8 +995,10 @@ Public Class ProductionTests
                          m.TxtLibrasProducto.Text = "12"
                          m.CmbMotivoRepro.SelectedIndex = 2
                          m.BtnAgregarPresentacion.PerformClick()
-                         m.DatosReproceso.CurrentCell = m.DatosReproceso(0, 0)
-                         Run(m, "DatosReproceso_CellClick", New DataGridViewCellEventArgs(m.DatosReproceso.Columns("IMPRIMIR").Index, 0))
+                         ' The run's list may hold pulp sent before; the row of this bag is the one printed.
+                         Dim fila = m.DatosReproceso.Rows.Cast(Of DataGridViewRow).Last(Function(r) CStr(r.Cells(0).Value) = bolsa).Index
+                         m.DatosReproceso.CurrentCell = m.DatosReproceso(0, fila)
+                         Run(m, "DatosReproceso_CellClick", New DataGridViewCellEventArgs(m.DatosReproceso.Columns("IMPRIMIR").Index, fila))
                          Ui.Pump()
                          m.Close()
                      End Sub)
