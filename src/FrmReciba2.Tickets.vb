@@ -343,9 +343,9 @@ Partial Public Class FrmReciba2
         Dim Contador_Kilos As Integer = 0
         Dim Banderin As Integer = 0
 
-        ' TxtKgs must hold a number. And evaluates all four tests, so an empty TxtKgs raises a
-        ' conversion error instead of showing the incomplete-information message.
-        If CDbl(TxtKgs.Text) <> 0 And CmbResponable.Text <> "" And TxtEconomico.Text <> "" And TxtReferencia.Text <> "" Then
+        ' TxtKgs stays empty until something is typed in it; empty, it gets the
+        ' incomplete-information message as the other three do. Other text must hold a number.
+        If TxtKgs.Text <> "" AndAlso CDbl(TxtKgs.Text) <> 0 And CmbResponable.Text <> "" And TxtEconomico.Text <> "" And TxtReferencia.Text <> "" Then
 
 
             Dim cnx3 As New SqlConnection

@@ -174,8 +174,12 @@ Public Class ReceptionRipeningTests
     End Sub
 
     <Fact>
-    Public Sub TicketAddsPoundsToTheLotAndARepeatedTicketIsRefused()
+    Public Sub TicketAddsPoundsToTheLotAndARepeatedTicketOrOneWithoutKilosIsRefused()
         Dim r = NewReception(False)
+        ' The kilos box is empty as the form opens; the click threw converting it.
+        AddTicket(r, "4242", "")
+        Assert.Contains("informacion incompleta, favor de verificar", Ui.Messages)
+        Assert.Equal(0, r.DatosReciba.RowCount)
         AddTicket(r, "4242", "100")
         Assert.Equal(220.46D, CDec(Ui.Scalar("SELECT Kgs_Recibidos_REC FROM Reciba WHERE Id_Reciba = @p0", CInt(r.LblFolio.Text))))
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaTicket WHERE Id_Reciba = @p0 AND No_Ticket = 4242", CInt(r.LblFolio.Text))))
