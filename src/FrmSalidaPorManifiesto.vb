@@ -887,9 +887,9 @@ Public Class FrmSalidaPorManifiesto
                     If estatus = "PALLET" Then
                         dcantidadxpiezas = dcantidadxpiezas * Cantidadpallets
                     ElseIf estatus = "CAJA" Then
-                        ' In the report, CAJA quantities are the per-box amount times the row's
-                        ' boxes times the pallet count.
-                        dcantidadxpiezas = (dcantidadxpiezas * CantidadCajas) * Cantidadpallets
+                        ' CAJA quantities are the per-box amount times the row's boxes, as
+                        ' stored and deducted when the presentation was added.
+                        dcantidadxpiezas = dcantidadxpiezas * CantidadCajas
                     ElseIf estatus = "PIEZA" Then
                         dcantidadxpiezas = CantidadPiezas
                     End If

@@ -1016,7 +1016,7 @@ Public Class ShippingOrdersTests
                     Sub()
                         sm.TxtFolio.Text = u
                         sm.TxtNPedido.Text = "1"
-                        sm.TxtNPallets.Text = "1"
+                        sm.TxtNPallets.Text = "2"
                         sm.TxtCliente.Text = "CLIENTE " & u
                         sm.BtnGuardar.PerformClick()
                         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPorManifiesto where No_Factura = @p0", u)))
@@ -1031,6 +1031,12 @@ Public Class ShippingOrdersTests
                         Assert.Equal(60D, CDec(Ui.Scalar("SELECT Porcentaje FROM Detalle_ProductosManifiesto where No_Factura = @p0 and Id_Producto = @p1", u, ing)))
                         Assert.Equal(14.4D, CDec(Ui.Scalar("SELECT Cantidad FROM Detalle_ProductosManifiesto where No_Factura = @p0 and Id_Producto = @p1", u, ing)))
                         Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario where Referencia = @p0 and Operacion = 'SALIDAMANIFIESTO'", CStr(u))))
+                        ' One tray a box: 2 trays stored and printed, whatever the 2 pallets.
+                        Assert.Equal(2D, CDec(Ui.Scalar("SELECT Cantidad FROM Detalle_ProductosManifiesto where No_Factura = @p0 and Id_Producto = @p1", u, mat)))
+                        Ui.Pump(0)
+                        sm.BtnImprimir.PerformClick()
+                        Ui.Pump()
+                        Assert.Equal("2", Celdas(Ui.ExcelSheet("REPORTE"), "CHAROLA " & u, 8)(11))
 
                         sm.DatosPresentaciones.CurrentCell = sm.DatosPresentaciones.Rows(0).Cells(0)
                         sm.BtnQuitarPresentacion.PerformClick()
