@@ -329,9 +329,10 @@ Public Class FrmListadoManifiestos
     ''' <summary>
     ''' The export assumes the manifest layout and reads columns 0, 1, 4, 8, 11 and 14 (folio,
     ''' shipment date, invoice, boxes, kilos, destination). The shipments layout has only seven
-    ''' columns.
+    ''' columns, so nothing is exported while it is shown.
     ''' </summary>
     Private Sub BtnExcel_Click(sender As Object, e As EventArgs) Handles BtnExcel.Click
+        If Datos_Manifiesto.Columns.Contains("motivo") Then Exit Sub
         'declaraciones
         Dim y As Integer = 6
         Dim x As Integer = 7

@@ -611,6 +611,9 @@ Public Class ShippingOrdersTests
             clic(1)
             Assert.Equal("Fuera de Horario", Ui.Scalar("SELECT Motivo FROM Manifiestos where Id_Manifiesto = @p0", u))
             Assert.Equal("Fuera de Horario", CStr(fila().Cells(6).Value))
+            ' Exportar reads the manifest layout's columns, which the shipments layout lacks.
+            lista.BtnExcel.PerformClick()
+            Assert.DoesNotContain("Reporte generado exitosamente", Ui.Messages)
         Finally
             lista.Close()
             Ui.Exec("DELETE FROM Manifiestos WHERE Id_Manifiesto = @p0", u)
