@@ -586,7 +586,9 @@ Public Class FrmListadoManifiestos
 
     Private Sub Datos_Manifiesto_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Manifiesto.CellValueChanged
         If cargando Then Exit Sub
-        If (e.ColumnIndex = Datos_Manifiesto.Columns("demora").Index Or e.ColumnIndex = Datos_Manifiesto.Columns("motivo").Index) And e.RowIndex >= 0 Then
+        ' Only the shipments layout has the motivo column; a cell changed in the manifest layout is
+        ' not saved.
+        If Datos_Manifiesto.Columns.Contains("motivo") AndAlso (e.ColumnIndex = Datos_Manifiesto.Columns("demora").Index OrElse e.ColumnIndex = Datos_Manifiesto.Columns("motivo").Index) AndAlso e.RowIndex >= 0 Then
             Dim row = Datos_Manifiesto.Rows(e.RowIndex)
             Dim isGroupRow = Convert.ToBoolean(row.Cells("grupo").Value)
             Dim demora = Convert.ToBoolean(row.Cells("demora").Value)

@@ -614,6 +614,13 @@ Public Class ShippingOrdersTests
             ' Exportar reads the manifest layout's columns, which the shipments layout lacks.
             lista.BtnExcel.PerformClick()
             Assert.DoesNotContain("Reporte generado exitosamente", Ui.Messages)
+            ' Back in the manifest layout, a cell typed over is not saved as a delay or reason.
+            lista.BtnVerEmbarques.PerformClick()
+            g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = u).Cells(2)
+            g.BeginEdit(True)
+            g.EditingControl.Text = "X"
+            Assert.True(g.EndEdit())
+            Assert.Equal("X", CStr(g.CurrentCell.Value))
         Finally
             lista.Close()
             Ui.Exec("DELETE FROM Manifiestos WHERE Id_Manifiesto = @p0", u)
