@@ -214,6 +214,9 @@ Public Class FrmListadoSalidaPT
                         ' stays "1234".
                         .TxtFolio.Text = String.Format("{0:000}", Datos_Salidas.Item(2, Datos_Salidas.CurrentRow.Index).Value)
                         .TxtConcepto.Text = Datos_Salidas.Item(3, Datos_Salidas.CurrentRow.Index).Value
+                        ' The capture form's Load copied its concept, still empty then, into
+                        ' BusquedaProducto, which this list and Nuevo read again.
+                        BusquedaProducto = .TxtConcepto.Text
                         ' Column 4 holds the observations, and they are shown in the destination
                         ' combo.
                         .CmbDestino.Text = Datos_Salidas.Item(4, Datos_Salidas.CurrentRow.Index).Value

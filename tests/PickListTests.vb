@@ -190,4 +190,32 @@ Public Class PickListTests
         Assert.Equal({U & "1", U}, lotes.ToArray())
         Assert.Equal({True, True}, activo.ToArray())
     End Sub
+
+    ' A waste exit opened from its listing and closed again: the listing still lists it on Enter, and its
+    ' Nuevo opens a waste exit with its concept and folio.
+    <Fact>
+    Public Sub ListadoSalidaPT_TrasAbrirUnaSalidaListaYNuevoConservanSuTipo()
+        Dim folio = CInt(Date.Now.Ticks \ 10000 Mod 90000000) + 1000000
+        Ui.Exec("INSERT INTO SalidaPTDesecho (Folio, Fecha, Observaciones, TipoSalida) VALUES (@p0, @p1, 'LABORATORIO', 'SALIDA DESECHOPT')", folio, Today)
+        GalbeRen.Modulo.BusquedaProducto = "SALIDA DESECHOPT"
+        Dim lista = F.FrmListadoSalidaPT
+        lista.Show()
+        Dim concepto As String = Nothing, folioNuevo As String = Nothing
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d IsNot GalbeRen.SalidasPT Then Return
+                          concepto = DirectCast(d, GalbeRen.SalidasPT).TxtConcepto.Text
+                          folioNuevo = DirectCast(d, GalbeRen.SalidasPT).TxtFolio.Text
+                          d.Close()
+                      End Sub
+        Dim fila = Function() lista.Datos_Salidas.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CInt(r.Cells(2).Value) = folio)
+        lista.Datos_Salidas.CurrentCell = fila().Cells(2)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.Datos_Salidas, {New DataGridViewCellEventArgs(2, fila().Index)})
+        Assert.Equal("SALIDA DESECHOPT", concepto)
+        Key(lista.MaskFfin, Keys.Enter)
+        Assert.NotNull(fila())
+        concepto = Nothing
+        lista.BtnNuevo.PerformClick()
+        Assert.Equal("SALIDA DESECHOPT", concepto)
+        Assert.NotEqual("", folioNuevo)
+    End Sub
 End Class
