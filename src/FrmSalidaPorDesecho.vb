@@ -163,7 +163,7 @@ Public Class FrmSalidaPorDesecho
         Dim Cantidad_Insumos As Decimal = 0
         Dim Cantidad_Insumos_KG As Decimal = 0
 
-        If TxtCodigo.Text <> "" And TxtPiezas.Text <> "" Then
+        If TxtCodigo.Text <> "" And TxtPiezas.Text <> "" And TxtLibras.Text <> "" Then
 
             Dim presentacion_Encabezado As String = TxtCodigo.Text 'OBTENER CODIGO DE PRESENTACION IRRADIADA
             Presentacion = LblPresentacion.Text 'OBTENER PRESENTACION IRRADIADA

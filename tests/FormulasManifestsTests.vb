@@ -218,7 +218,12 @@ Public Class FormulasManifestsTests
                 d.TxtFolio.Text = folio
                 d.CmbTSalida.Text = "RECEPCION PT"
                 d.BtnGuardar.PerformClick()
-                d.TxtCodigo.Text = "P" & U : d.LblPresentacion.Text = "VASO " & U : d.TxtLibras.Text = "10"
+                d.TxtCodigo.Text = "P" & U : d.LblPresentacion.Text = "VASO " & U : d.TxtLibras.Text = ""
+                ' With the pounds box cleared, adding asks for the missing field and adds nothing.
+                d.BtnAgregarPresentacion.PerformClick()
+                Assert.Equal({"Algunos campos estan vacios"}, Ui.Messages.ToArray())
+                Assert.Equal(0, d.DatosPresentaciones.Rows.Count)
+                d.TxtLibras.Text = "10"
                 d.BtnAgregarPresentacion.PerformClick()
                 Assert.Equal(50D, saldo())
                 d.DatosPresentaciones.CurrentCell = d.DatosPresentaciones(0, 0)
