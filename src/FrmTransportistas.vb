@@ -625,7 +625,7 @@ Public Class FrmTransportistas
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim ID As Integer
         'INGRESAR EL VALOR DE CELDA 0 DE FILA SELECIONADA 
-        ID = Datos_Choferes.Item(0, Datos_Choferes.CurrentRow.Index).Value
+        If Datos_Choferes.CurrentRow IsNot Nothing Then ID = Datos_Choferes.Item(0, Datos_Choferes.CurrentRow.Index).Value
 
         Dim conec As New SqlConnection
         conec.ConnectionString = conection

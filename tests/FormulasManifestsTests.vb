@@ -101,6 +101,10 @@ Public Class FormulasManifestsTests
         Assert.Equal({"T1", "T2"}, tr.Datos_Transportes.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
         Run(tr, "BtnNuevo_Click")
         Assert.Equal("", tr.TxtEmpresa.Text & tr.TxtContacto.Text & tr.TxtDomicilio.Text & tr.TxtCiudad.Text)
+        ' No driver is listed now: deleting one says that none is selected.
+        Ui.Messages.Clear()
+        tr.Button2.PerformClick()
+        Assert.Equal({"No se ha seleccionado registro para eliminar"}, Ui.Messages.ToArray())
     End Sub
 
     ' Listing the carriers, and a carrier's drivers and trucks, gives the connection back to the pool: the next
