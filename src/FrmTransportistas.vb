@@ -635,6 +635,7 @@ Public Class FrmTransportistas
         Dim cmd1 As New SqlCommand("SELECT count(*) FROM Catalogo_Choferes  where Id_Chofer = @Id_Chofer", conec)
         cmd1.Parameters.AddWithValue("@Id_Chofer", ID)
         Dim resultado As Integer = cmd1.ExecuteScalar
+        conec.Close()
 
         If resultado = 0 Then
             MsgBox("No se ha seleccionado registro para eliminar", MsgBoxStyle.OkCancel)

@@ -107,11 +107,12 @@ Public Class FormulasManifestsTests
         Assert.Equal({"No se ha seleccionado registro para eliminar"}, Ui.Messages.ToArray())
     End Sub
 
-    ' Listing the carriers, and a carrier's drivers and trucks, gives the connection back to the pool: the next
-    ' connection opened is that same one (the screen's own pool here, so that no other test's connection is handed out).
+    ' Listing the carriers, and a carrier's drivers and trucks, and deleting a driver, give the connection back to the pool:
+    ' the next connection opened is that same one (the screen's own pool here, so that no other test's connection is handed out).
     <Fact>
     Public Sub Transportistas_ListasDevuelvenSuConexion()
         Ui.Exec("INSERT INTO Catalogo_Transportistas (Empresa, Nombre, Ciudad, Estado) VALUES (@p0, 'ANA', 'URUAPAN', 'MICHOACAN')", "FLETES " & U)
+        Ui.Exec("INSERT INTO Catalogo_Choferes (Nombre_Chofer, Telefono, Empresa_Chofer, Id_Transportista) SELECT @p0, '', Empresa, Id_Transportista FROM Catalogo_Transportistas WHERE Empresa = @p1", "JUAN " & U, "FLETES " & U)
         Dim conexion = GalbeRen.Modulo.conection
         GalbeRen.Modulo.conection = conexion & ";Application Name=Transportistas " & U
         Try
@@ -130,6 +131,11 @@ Public Class FormulasManifestsTests
             Dim fila = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "FLETES " & U).Index
             g.CurrentCell = g(1, fila)
             g.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(1, fila)})
+            Assert.Equal(primera, sesion())
+            tr.Datos_Choferes.CurrentCell = tr.Datos_Choferes(1, 0)
+            Ui.Answer = DialogResult.OK
+            tr.Button2.PerformClick()
+            Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Choferes WHERE Nombre_Chofer = @p0", "JUAN " & U)))
             Assert.Equal(primera, sesion())
         Finally
             GalbeRen.Modulo.conection = conexion
