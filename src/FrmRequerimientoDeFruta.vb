@@ -1831,6 +1831,8 @@ Public Class FrmRequerimientoDeFruta
     Private Sub DGVRequerimientoDeFruta_DragDrop(sender As Object, e As DragEventArgs) Handles DGVRequerimientoDeFruta.DragDrop
         Dim pt As Point = DGVRequerimientoDeFruta.PointToClient(New Point(e.X, e.Y))
         dragIndex = DGVRequerimientoDeFruta.HitTest(pt.X, pt.Y).RowIndex
+        ' A drop below the last row, off any row, moves the row to the end.
+        If dragIndex < 0 Then dragIndex = DGVRequerimientoDeFruta.RowCount - 1
         Dim Num As Integer
         Dim a As Integer
 

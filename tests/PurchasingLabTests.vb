@@ -251,6 +251,46 @@ Public Class PurchasingLabTests
         Assert.Equal("B" & U, elegido.Trim(","c, " "c))
     End Sub
 
+    ''' <summary>Opens the saved requirement folio from its row of the listing, as a double-click on it does.</summary>
+    Private Sub AbreRequerimiento(lista As GalbeRen.FrmListadoRequerimientoDeFruta, folio As Integer, work As Action(Of GalbeRen.FrmRequerimientoDeFruta))
+        lista.ConsultarListadoRequerimientoDeFruta()
+        Dim fila = lista.DGVListadoRequerimiento.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = folio).Index
+        Ui.InDialog(Of GalbeRen.FrmRequerimientoDeFruta)(Sub() Run(lista, "DGVListadoRequerimiento_CellDoubleClick", New DataGridViewCellEventArgs(0, fila)), work)
+    End Sub
+
+    Private Shared Sub Raise(c As Control, metodo As String, e As EventArgs)
+        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    ' The master list of a saved requirement: a line dragged below the last line goes last, and that order is saved.
+    <Fact>
+    Public Sub Requerimiento_ListaMaestraDeUnFolioGuardado()
+        Dim idFormula = Formula()
+        Dim idPres = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "P" & U))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (1, @p0, 90)", idFormula)
+        Dim lista = F.FrmListadoRequerimientoDeFruta
+        lista.Show()
+        Dim folio = NuevoRequerimiento(lista)
+        Dim lineas As New List(Of Integer)
+        For Each cajas In {10, 20}
+            Ui.Exec("INSERT INTO Detalle_RequerimientoFruta (Id_RequerimientoFruta, Id_Formula, Id_Presentacion, Presentacion, Orden) VALUES (@p0, @p1, @p2, '8 ONZAS', @p3)", folio, idFormula, idPres, lineas.Count + 1)
+            lineas.Add(CInt(Ui.Scalar("SELECT max(Id_DetalleRequerimientoFruta) FROM Detalle_RequerimientoFruta WHERE Id_RequerimientoFruta = @p0", folio)))
+            Ui.Exec("INSERT INTO Caja_RequerimientoFruta (Id_DetalleRequerimientoFruta, NumCaja, CantidadCaja) VALUES (@p0, '#1', @p1)", lineas.Last, cajas)
+        Next
+        Dim orden As New List(Of Integer)
+        AbreRequerimiento(lista, folio,
+            Sub(rf)
+                Dim g = rf.DGVRequerimientoDeFruta
+                Dim celda = g.GetCellDisplayRectangle(g.Columns("Formula").Index, 0, False)
+                Raise(g, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, celda.X + 5, celda.Y + 5, 0))
+                Dim abajo = g.PointToScreen(New Drawing.Point(celda.X + 5, g.GetRowDisplayRectangle(1, False).Bottom + 20))
+                Raise(g, "OnDragDrop", New DragEventArgs(New DataObject(g.Rows(0)), 0, abajo.X, abajo.Y, DragDropEffects.Move, DragDropEffects.Move))
+                orden.AddRange(g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)))
+            End Sub)
+        Assert.Equal({lineas(1), lineas(0)}, orden.ToArray())
+        Assert.Equal({2, 1}, lineas.Select(Function(id) CInt(Ui.Scalar("SELECT Orden FROM Detalle_RequerimientoFruta WHERE Id_DetalleRequerimientoFruta = @p0", id))).ToArray())
+    End Sub
+
     ' ---------------- Lab ----------------
 
     ''' <summary>Saves a production day from the listing's Nuevo (a modal form) and adds one detail; then runs work
