@@ -478,7 +478,10 @@ Public Class FrmRequerimientoDeFruta
             FrutaTotalVerde = 0
 
         Catch ex As Exception
-
+            ' The sums start from zero on the next reload too, and the failed load is shown.
+            FrutaTotal = 0
+            FrutaTotalVerde = 0
+            MsgBox(ex.Message)
         End Try
 
         'COMPONENTES PARA LISTADO DEL SISTEMA

@@ -289,6 +289,28 @@ Public Class PurchasingLabTests
             End Sub)
         Assert.Equal({lineas(1), lineas(0)}, orden.ToArray())
         Assert.Equal({2, 1}, lineas.Select(Function(id) CInt(Ui.Scalar("SELECT Orden FROM Detalle_RequerimientoFruta WHERE Id_DetalleRequerimientoFruta = @p0", id))).ToArray())
+
+        ' A third line whose presentation has no pieces per box stops the load: the error is shown, and a reload
+        ' (after an edit of a line's reprocess) sums the fruit of the lines read from zero: 24.4944 + 48.9888 kg.
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, NULL, 100, 8, 5, 0, @p1)", "SIN PIEZAS " & U, "N" & U)
+        Ui.Exec("INSERT INTO Detalle_RequerimientoFruta (Id_RequerimientoFruta, Id_Formula, Id_Presentacion, Presentacion, Orden) SELECT @p0, @p1, Id_Presentacion, '8 ONZAS', 3 FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p2", folio, idFormula, "N" & U)
+        Ui.Messages.Clear()
+        Dim avisos, filas As Integer
+        Dim total As String = ""
+        AbreRequerimiento(lista, folio,
+            Sub(rf)
+                Dim g = rf.DGVRequerimientoDeFruta
+                avisos = Ui.Messages.Count
+                filas = g.Rows.Count
+                Dim col = g.Columns("Reproceso_Producto").Index
+                g.CurrentCell = g(col, 0)
+                g(col, 0).Value = "0"
+                Run(rf, "DGVRequerimientoDeFruta_CellEndEdit", New DataGridViewCellEventArgs(col, 0))
+                total = rf.LbFrutaTotal.Text
+            End Sub)
+        Assert.Equal((1, 2), (avisos, filas))
+        Assert.Equal("73", total)
+        Assert.Equal(73.4832D, CDec(Ui.Scalar("SELECT Fruta_Total FROM Requerimiento_Fruta WHERE Id_RequerimientoFruta = @p0", folio)))
     End Sub
 
     ' ---------------- Lab ----------------
