@@ -132,7 +132,7 @@ Partial Public Class LAB_FisicoQuimico
                             ' A failing row is logged and marked, and the loop carries on with the
                             ' next row, so one bad row does not stop the sheet.
                             Console.WriteLine($"Error en fila {i}: {ex.Message}")
-                            worksheet.Rows(i).Interior.Color = Color.Yellow ' marcas error
+                            worksheet.Rows(i).Interior.Color = RGB(255, 255, 0) ' marcas error
                         End Try
                     Next
 
