@@ -202,6 +202,7 @@ Public Class FrmMateriales
     ''' key used by Editar and Eliminar. Any status other than "ACTIVO" selects Inactivo.
     ''' </summary>
     Private Sub Datos_Productos_DoubleClick(sender As Object, e As System.EventArgs) Handles Datos_Productos.DoubleClick
+        If Datos_Productos.CurrentRow Is Nothing Then Exit Sub
         SEstatus = Datos_Productos.Item(6, Datos_Productos.CurrentRow.Index).Value.ToString
         If SEstatus = "ACTIVO" Then
             RActivo.Checked = True

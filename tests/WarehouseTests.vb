@@ -202,6 +202,12 @@ Public Class WarehouseTests
         Run(m, "BtnGuardar_Click")
         Assert.Contains("Codigo de producto ya existe, favor de verificar", Ui.Messages)
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Productos WHERE CodigoInterno = @p0", "K" & U)))
+        ' A search that finds nothing empties the list; a double-click on it loads nothing.
+        m.TextBox1.Text = "NADA " & U
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.TextBox1, {New KeyEventArgs(Keys.Enter)})
+        Assert.Equal(0, m.Datos_Productos.RowCount)
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.Datos_Productos, {EventArgs.Empty})
+        Assert.Equal("OTRA CANELA " & U, m.TxtProducto.Text)
     End Sub
 
     <Fact>
