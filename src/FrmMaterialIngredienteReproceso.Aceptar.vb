@@ -295,6 +295,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                     ' comparisons below expect this combined text.
                                     Presentacion = RD_SELECT(5) & " " & RD_SELECT("Unidad_Medida")
                                 End While
+                                CN_SELECT.Close()
 
                                 ' Cleared for each lot, so a lot without an Envazado_Lotes row
                                 ' searches materials with an empty id rather than the previous
@@ -316,6 +317,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                     ' When several rows match, the last one wins.
                                     Id_PresentacionPiezas = RD_ENVAZADO(55)
                                 End While
+                                CN_ENVAZADO.Close()
 
                                 ' A presentation of "NA" takes its formula from the
                                 ' Catalogo_Presentaciones row coded "NA", replacing the formula
@@ -331,6 +333,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                         IdFormula = RD_SELECT(8)
                                         CantidadMaterial = RD_SELECT(5)
                                     End While
+                                    CN_SELECT.Close()
                                 End If
 
                                 CN_SELECT = New SqlConnection()
@@ -528,6 +531,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                                                       & " where LM.Id_PresentacionPiezas = @Id_PresentacionPiezas and CP.Calidad_Producto = 'M. Envasado' ", CN_CHAR)
                                             CMD_CHAR.Parameters.AddWithValue("@Id_PresentacionPiezas", Id_PresentacionPiezas)
                                             Total_CHAR = CMD_CHAR.ExecuteScalar
+                                            CN_CHAR.Close()
                                             If Total_CHAR > 0 Then
                                                 ' Same joins as the count, now returning the rows.
                                                 ' Lotificacion_Materiales columns come first, which
@@ -650,6 +654,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                                               & " where LM.Id_PresentacionPiezas = @Id_PresentacionPiezas and CP.Calidad_Producto = 'M. Envasado' ", CN_CHAR)
                                     CMD_CHAR.Parameters.AddWithValue("@Id_PresentacionPiezas", Id_PresentacionPiezas)
                                     Total_CHAR = CMD_CHAR.ExecuteScalar
+                                    CN_CHAR.Close()
                                     ' Zero means no 'M. Envasado' material is lotted against this
                                     ' pieces id.
                                     If Total_CHAR > 0 Then
@@ -717,6 +722,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                         ' runs only when no active catalog presentation has this
                                         ' description.
                                         Dim Total_Presentaciones As Integer = CMD_PRESENTACIONES.ExecuteScalar
+                                        CN_PRESENTACIONES.Close()
                                         If Total_Presentaciones > 0 Then
                                             CN_PRESENTACIONES_REPROCESO = New SqlConnection()
                                             CN_PRESENTACIONES_REPROCESO.ConnectionString = conection

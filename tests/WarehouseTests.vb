@@ -299,6 +299,16 @@ Public Class WarehouseTests
         ' 40 % of 50 lb; the presentation's film for "2 ONZAS" is 180 pieces * 0.93 / 18.
         Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
         Assert.Contains("M" & U & vbTab & "Film " & U & vbTab & vbTab & vbTab & vbTab & "9.3" & vbTab & "PIEZAS", hoja)
+        ' Each lot's lookups close their connections, so the pool serves the next lot: with 60 more lots on the
+        ' transfer, the report opens only a few new sessions on the server.
+        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
+        For i = 1 To 60
+            Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso) SELECT Id_PresentacionProduccion, @p1, 'PT' FROM Reproceso WHERE Lote = @p0", U, U & "-" & i)
+            Ui.Exec("INSERT INTO Detalle_TraspasosPT (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_Reproceso) VALUES (@p0, @p1, @p2, 180, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p2))", folio, "P" & U, U & "-" & i)
+        Next
+        Dim antes = NuevaSesion()
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "1220" & vbTab, ReporteReproceso1(fecha))
+        Assert.InRange(NuevaSesion() - antes, 1, 10)
     End Sub
     <Fact>
     Public Sub ReporteReprocesos_AjusteDeLibrasSumaSoloElExcedente()
@@ -317,6 +327,13 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO Detalle_TraspasosPTPulpa (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_PulpaReproceso) VALUES (@p0, @p1, @p2, 10, 50, (SELECT Id_PulpaReproceso FROM Reproceso_Pulpa WHERE Lote = @p2))", Math.Abs(U.GetHashCode()) Mod 1000000000, "P" & U, "PU" & U)
         Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "45" & vbTab & "20.4117", ReporteReproceso1(fecha))
     End Sub
+    ''' <summary>The number the SQL Server stand-in gives a new session (one more for each session it opens).</summary>
+    Private Function NuevaSesion() As Integer
+        Using cn As New SqlConnection(GalbeRen.Modulo.conection & ";Pooling=False"), cmd As New SqlCommand("SELECT @@SPID", cn)
+            cn.Open()
+            Return CInt(cmd.ExecuteScalar())
+        End Using
+    End Function
     ''' <summary>Batch U of fecha, of a 40 % one-ingredient formula (AJO) packed as the 2 oz presentation "P" &amp; U, sent
     ''' to reprocess on a PT transfer of fecha (180 pieces, 50 lb); returns {ingredient id, formula id, batch id}.</summary>
     Private Function LoteEnReproceso(fecha As Date) As Integer()
