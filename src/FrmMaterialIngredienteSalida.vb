@@ -223,6 +223,9 @@ Partial Public Class FrmMaterialIngredienteSalida
                             ' down, so a value with different case or padding matches neither
                             ' branch.
                             OrigenDesecho = drLectura.Item(19)
+                            ' Position 24 is the desecho's own product, the one the PRODUCCION
+                            ' branch below looks up.
+                            Id_producto = drLectura.Item(24)
 
                             ' A new connection is opened because ConexionLectura still has
                             ' drLectura open. A SqlConnection without multiple active result sets

@@ -242,7 +242,7 @@ Public Class WarehouseTests
         Assert.True(r.IsDisposed)
     End Sub
     <Fact>
-    Public Sub ReporteSalidas_PulpaSumaIngredientesYMateriales()
+    Public Sub ReporteSalidas_PulpaYDesechoSumanIngredientesYMateriales()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
         Dim ing = Producto("CHILE " & U)
@@ -267,6 +267,23 @@ Public Class WarehouseTests
         ' 40 % of 50 lb of pulp, and 2 caps for each of the 100 pieces.
         Assert.Contains("C" & U & vbTab & "CHILE " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
         Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "200" & vbTab & "PIEZAS", hoja)
+
+        ' A desecho of production of the same day, 30 pieces whose product is a bag: Aceptar's report counts the
+        ' bag, not the cap that the pulp report above last read.
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Bolsa " & U, "B" & U)
+        Dim bolsa = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Bolsa " & U))
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, @p0, @p1, @p2)", formula, U, fecha)
+        Ui.Exec("INSERT INTO Envazado_Lotes (Id_PresentacionProduccion, Presentacion, id_DetallePresentacionPiezas) VALUES ((SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0), @p1, 0)", U, "P" & U)
+        Ui.Exec("INSERT INTO Piezas_Desecho (Id_Envasado, Lote, Presentacion, Piezas, Libras, OrigenDesecho, Id_Producto) VALUES ((SELECT MAX(Id_Envasado) FROM Envazado_Lotes WHERE Presentacion = @p0), @p1, @p0, 30, 50, 'PRODUCCION', @p2)", "P" & U, U, bolsa)
+        Ui.Exec("INSERT INTO SalidaPTDesecho (Folio, Fecha) VALUES (1, @p0)", fecha)
+        Ui.Exec("INSERT INTO Detalle_SalidaPTDesecho (Id_SalidaPTDesecho, Presentacion, Piezas, Libras, Id_PiezasDesecho) VALUES ((SELECT MAX(Id_SalidaPTDesecho) FROM SalidaPTDesecho), @p0, 30, 50, (SELECT Id_Desecho FROM Piezas_Desecho WHERE Lote = @p1))", "P" & U, U)
+        r.CmbTipoSalida.Text = "SALIDA DE DESECHO"
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        hoja = Ui.ExcelSheet("DESECHO")
+        Assert.Contains("C" & U & vbTab & "CHILE " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
+        Assert.Contains("B" & U & vbTab & "Bolsa " & U & vbTab & vbTab & vbTab & vbTab & "30" & vbTab & "PIEZAS", hoja)
+        Assert.DoesNotContain("Tapa " & U, hoja)
     End Sub
     <Fact>
     Public Sub ReportesSalidasYReprocesos_SinMovimientosConservanLosEncabezados()
