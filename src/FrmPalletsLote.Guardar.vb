@@ -26,9 +26,9 @@ Partial Public Class FrmPalletsLote
                     Dim conPT As New SqlClient.SqlConnection
                     conPT.ConnectionString = conection
                     conPT.Open()
-                    ' No_Piezas comes from the Cajas_Pallet row, so every joined piece row
-                    ' multiplies that same box count by its own presentation's Cantidad.
-                    Dim cmdP As New SqlClient.SqlCommand("select PC.Codigo_Presentacion,CAPA.No_Piezas,CP.Cantidad,CP.Id_UnidadMedida,CUM.Unidad_Medida" _
+                    ' No_Piezas comes from each Piezas_Cajas row, so each presentation's own
+                    ' pieces are multiplied by its own Cantidad.
+                    Dim cmdP As New SqlClient.SqlCommand("select PC.Codigo_Presentacion,PC.No_Piezas,CP.Cantidad,CP.Id_UnidadMedida,CUM.Unidad_Medida" _
                                                              & " from Cajas_Pallet CAPA inner join piezas_cajas PC on PC.id_cajaspallet=CAPA.id_cajapallet" _
                                                              & " inner join Catalogo_Presentaciones CP on CP.Codigo_Presentacion=PC.Codigo_Presentacion" _
                                                              & " inner join Catalogo_UnidadMedida CUM on CUM.Id_UnidadMedida=CP.Id_UnidadMedida" _

@@ -136,11 +136,11 @@ Public Class PalletsTests
         Return codigo
     End Function
 
-    ''' <summary>Adds the code to the open lot and picks it in the summary grid.</summary>
+    ''' <summary>Adds the code to the open lot and picks its row in the summary grid.</summary>
     Private Shared Sub EligeCodigo(frm As FrmPalletsLote, codigo As String)
         frm.CmbCodigoProducto.SelectedItem = frm.CmbCodigoProducto.Items.Cast(Of String).First(Function(i) i.Contains(codigo))
         frm.BtnAgregarCodigoProducto.PerformClick()
-        ClickCelda(frm.Datos_ResumenPresentacion, 1, 0)
+        ClickCelda(frm.Datos_ResumenPresentacion, 1, frm.Datos_ResumenPresentacion.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = codigo).Index)
     End Sub
 
     ''' <summary>Registers a pallet of TARIMA PRUEBA and picks its row; returns its number.</summary>
@@ -189,13 +189,15 @@ Public Class PalletsTests
         End Try
     End Sub
 
-    ' Job: a combined box is filled piece by piece until complete, a MIX box is filled and marked
-    ' complete from its check column (its pounds from its pieces), and the pallet closes only once
-    ' no box is left incomplete.
+    ' Job: a combined box is filled piece by piece until complete, a MIX box is filled with two
+    ' presentations and marked complete from its check column (its pounds from each presentation's
+    ' own pieces), and the pallet closes only once no box is left incomplete.
     <Fact>
     Public Sub PalletsLote_CajasCombinadaYMix_y_CierraPallet()
         Dim lote = "PX" & DateTime.Now.ToString("HHmmssfff")
         Dim codigo = NuevoCodigo()
+        Dim codigo8 = "D" & codigo.Substring(1)
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones(Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion, Estatus, LoteTapa, Fajillas) VALUES ('GUACAMOLE 8 OZ', 12, 100, 8, (SELECT Id_UnidadMedida FROM Catalogo_UnidadMedida WHERE Unidad_Medida = 'ONZAS'), 1, @p0, 1, 'T-9', 1)", codigo8)
         Dim ids = LoteEnvasado(lote)
         Ui.Watch()
         Dim frm = F.FrmPalletsLote
@@ -224,13 +226,21 @@ Public Class PalletsTests
             frm.Button3.PerformClick()
             Assert.Equal(5, CInt(Ui.Scalar("SELECT No_Piezas FROM Cajas_Pallet WHERE Id_Pallet = @p0 AND Caja_Combinada = 'MIX'", folio)))
             Assert.Equal(17, CInt(Ui.Scalar("SELECT Pzas_EmpacadasDescargadas FROM Envazado_Lotes WHERE Id_Envasado = @p0", ids(1))))
+            frm.Tabcontrol.SelectedTab = frm.Lotes
+            EligeCodigo(frm, codigo8)
+            frm.Tabcontrol.SelectedTab = frm.Paletizado
+            frm.Datos_Cajas.CurrentCell = frm.Datos_Cajas.Item(1, caja("MIX"))
+            frm.TxtPiezasDescargar.Text = "3"
+            frm.Button3.PerformClick()
+            Assert.Equal(8, CInt(Ui.Scalar("SELECT No_Piezas FROM Cajas_Pallet WHERE Id_Pallet = @p0 AND Caja_Combinada = 'MIX'", folio)))
 
             Dim fila = frm.Datos_Pallets.CurrentRow.Index
             ClickCelda(frm.Datos_Pallets, 5, fila)
             Assert.Contains("El Pallet contiene cajas incompletas, favor de verificar", Ui.Messages)
             ClickCelda(frm.Datos_Cajas, 11, caja("MIX"))
             Assert.Contains("LA CAJA SE HA COMPLETADO", Ui.Messages)
-            Assert.Equal(3.75D, CDec(Ui.Scalar("SELECT Libras FROM Cajas_Pallet WHERE Id_Pallet = @p0 AND Caja_Combinada = 'MIX'", folio)))
+            ' 5 x 12 oz + 3 x 8 oz
+            Assert.Equal(5.25D, CDec(Ui.Scalar("SELECT Libras FROM Cajas_Pallet WHERE Id_Pallet = @p0 AND Caja_Combinada = 'MIX'", folio)))
             ClickCelda(frm.Datos_Pallets, 5, fila)
             Assert.Equal("COMPLETO", Ui.Scalar("SELECT Estado_Pallet FROM Pallets_Lote WHERE No_Pallet = @p0", folio))
         Finally
