@@ -46,9 +46,9 @@ Partial Public Class FrmProduccionEnvasado
         THrlleSegs = THrlleSegs Mod 60
 
         ' TLleno joins whole minutes and leftover seconds with a dot. For example, 10:00:00 to
-        ' 10:02:05 gives 2 minutes and 125 seconds, so 125 Mod 60 = 5 and TLleno is "2.5". The
+        ' 10:02:05 gives 2 minutes and 125 seconds, so 125 Mod 60 = 5 and TLleno is "2.05". The
         ' same text goes into TiempoLlenado and the grid.
-        TLleno = THrlleMins & "." & THrlleSegs
+        TLleno = THrlleMins & "." & Format(THrlleSegs, "00")
 
         TLle = THrlleMins + TLle
         Dim Horas2 As Integer = Math.Floor(TotalHrsllenado / 3600)

@@ -87,7 +87,7 @@ Public Class ProductionTests
 
     ''' <summary>Fills the batch boxes of the MEZCLADORAS panel as the formula pick does and adds
     ''' the batch; returns its id.</summary>
-    Private Function AddBatch(pe As GalbeRen.FrmProduccionEnvasado, lote As String, Optional libras As String = "500") As Integer
+    Private Function AddBatch(pe As GalbeRen.FrmProduccionEnvasado, lote As String, Optional libras As String = "500", Optional llenado As Integer = 300) As Integer
         GalbeRen.Modulo.referenciaInteger = IdFormula
         pe.TxtFormula.Text = "FORMULA " & U
         pe.TxtCodigo.Text = "P" & U
@@ -96,7 +96,7 @@ Public Class ProductionTests
         pe.TxtlibrasBatch.Text = libras
         pe.TxtNPiezasenvasado.Text = "1"
         pe.Dtinillenado.Value = Today.AddHours(10)
-        pe.DTFinllenado.Value = Today.AddHours(10).AddMinutes(5)
+        pe.DTFinllenado.Value = Today.AddHours(10).AddSeconds(llenado)
         pe.TxtTMezclado.Text = "15"
         Run(pe, "BtnAgregarPresentacion_Click")
         Return Id("SELECT isnull(max(Id_DetallePresentacionProduccion), 0) FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0 AND Id_Formula = @p1", lote, IdFormula)
@@ -145,6 +145,9 @@ Public Class ProductionTests
         ' 10 % of 500 lb; the avocado line of the formula gets no lot row.
         Assert.Equal(50D, CDec(Ui.Scalar("SELECT Libras_Necesarias FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0 AND Id_Producto = @p1", mezcladora, IdIngrediente)))
         Assert.Equal(1, Id("SELECT count(*) FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0", mezcladora))
+        ' Filling times of 2 min 5 s and 2 min 50 s are stored as minutes and seconds, 2.05 and 2.50.
+        Dim llenado = Function(lote As String, segundos As Integer) CDec(Ui.Scalar("SELECT TiempoLlenado FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", AddBatch(pe, lote, llenado:=segundos)))
+        Assert.Equal({2.05D, 2.5D}, {llenado("C" & U, 125), llenado("D" & U, 170)})
     End Sub
 
     <Fact>
