@@ -1969,7 +1969,7 @@ Public Class FrmBuscar
         Dim cn As New SqlConnection
         cn.ConnectionString = conection
         cn.Open()
-        Dim cdm As New SqlCommand("select * from Piezas_Sobrantes PS inner join Envazado_Lotes   EL  on Ps.Id_Envasado  = EL.Pzas_Sobrantes  inner join Detalle_PresentacionesProduccion  DPP  on EL.Id_PresentacionProduccion  = DPP.Id_DetallePresentacionProduccion where ps.libras_sobrantes > " & (0) & "", cn)
+        Dim cdm As New SqlCommand("select * from Piezas_Sobrantes PS inner join Envazado_Lotes   EL  on Ps.Id_Envasado  = EL.Id_Envasado  inner join Detalle_PresentacionesProduccion  DPP  on EL.Id_PresentacionProduccion  = DPP.Id_DetallePresentacionProduccion where ps.libras_sobrantes > " & (0) & "", cn)
         Dim dr As SqlDataReader = cdm.ExecuteReader
         While dr.Read
             Datos_Busqueda.Rows.Add(dr("Id_PiezasSobrantes"), dr("id_Envasado"), dr("Formula"), dr("Lote"), dr("Presentacion"), dr("Piezas_Sobrantes"), dr("libras_Sobrantes"), "PT", "CHAROLA " & dr("Presentacion"), "PZAS SOBRANTES")
