@@ -79,6 +79,7 @@ Public Class FrmBatch
 
         While Reader.Read
             producto = Reader(2)
+            cantidad = 0
 
 
             ' Each nested query opens its own connection because the outer reader still holds its
