@@ -108,7 +108,7 @@ Public Class FrmReporteCamarasConservacion
         conulta0.ConnectionString = conection
         conulta0.Open()
         Try
-        Dim Consulta11 As New SqlCommand("select * from Piezas_Sobrantes PS inner join Envazado_Lotes   EL  on Ps.Id_Envasado  = EL.Pzas_Sobrantes  inner join Detalle_PresentacionesProduccion  DPP on EL.Id_PresentacionProduccion  = DPP.Id_DetallePresentacionProduccion inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula where ps.libras_sobrantes > " & 0 & "" & "", conulta0)
+        Dim Consulta11 As New SqlCommand("select * from Piezas_Sobrantes PS inner join Envazado_Lotes   EL  on Ps.Id_Envasado  = EL.Id_Envasado  inner join Detalle_PresentacionesProduccion  DPP on EL.Id_PresentacionProduccion  = DPP.Id_DetallePresentacionProduccion inner join Catalogo_Formulas CF on CF.Id_Formula = DPP.Id_Formula where ps.libras_sobrantes > " & 0 & "" & "", conulta0)
         Dim Leer2 As SqlDataReader
         Dim contador As Integer
         Leer2 = Consulta11.ExecuteReader
