@@ -304,11 +304,7 @@ Public Class BatchFormulasTests
     ' it was left from.
     <Fact>
     Public Sub BuscarTraspasoPT_SobrantesListaCadaSobranteConSuEnvasado()
-        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Formula, No_Batch, Fecha_Produccion) VALUES (0, 0, @p0, @p1, @p2)", "SOBRA " & U, "S" & U, Today)
-        Dim mezcladora = CInt(Ui.Scalar("SELECT MAX(Id_DetallePresentacionProduccion) FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", "S" & U))
-        Ui.Exec("INSERT INTO Envazado_Lotes (Id_PresentacionProduccion, Id_Lote, Presentacion, Pzas_Envazadas, Pzas_Sobrantes) VALUES (@p0, @p1, '16 OZ', 100, 3)", mezcladora, "S" & U)
-        Dim envasado = CInt(Ui.Scalar("SELECT MAX(Id_Envasado) FROM Envazado_Lotes WHERE Id_Lote = @p0", "S" & U))
-        Ui.Exec("INSERT INTO Piezas_Sobrantes (Id_Envasado, Presentacion, Lote, Fecha, Piezas, Libras, Piezas_Sobrantes, Libras_Sobrantes) VALUES (@p0, '16 OZ', @p1, @p2, 3, 3, 3, 3)", envasado, "S" & U, Today)
+        Ui.Sobrante("SOBRA " & U, "S" & U)
         Dim t = F.FrmTraspasosPT
         t.Show()
         Ui.Pump()

@@ -724,11 +724,7 @@ Public Class ReceptionRipeningTests
         ' A leftover of a packing is listed under the formula of that packing's batch.
         Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, FechaEmision, FechaActualizacion, EstatusLiberacion) VALUES (@p0, 1002, @p1, @p2, @p2, 0)", "SOBRA " & U, "S" & U, Today)
         Dim formula = CInt(Ui.Scalar("SELECT MAX(Id_Formula) FROM Catalogo_Formulas WHERE Codigo_Interno = @p0", "S" & U))
-        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Formula, No_Batch, Fecha_Produccion) VALUES (0, @p0, @p1, @p2, @p3)", formula, "SOBRA " & U, "S" & U, Today)
-        Dim mezcladora = CInt(Ui.Scalar("SELECT MAX(Id_DetallePresentacionProduccion) FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", "S" & U))
-        Ui.Exec("INSERT INTO Envazado_Lotes (Id_PresentacionProduccion, Id_Lote, Presentacion, Pzas_Envazadas, Pzas_Sobrantes) VALUES (@p0, @p1, '16 OZ', 100, 3)", mezcladora, "S" & U)
-        Dim envasado = CInt(Ui.Scalar("SELECT MAX(Id_Envasado) FROM Envazado_Lotes WHERE Id_Lote = @p0", "S" & U))
-        Ui.Exec("INSERT INTO Piezas_Sobrantes (Id_Envasado, Presentacion, Lote, Fecha, Piezas, Libras, Piezas_Sobrantes, Libras_Sobrantes) VALUES (@p0, '16 OZ', @p1, @p2, 3, 3, 3, 3)", envasado, "S" & U, Today)
+        Ui.Sobrante("SOBRA " & U, "S" & U, formula)
         Dim rep = F.FrmReporteCamarasConservacion
         rep.Show()
         rep.Button1.PerformClick()

@@ -146,4 +146,13 @@ Public Module Ui
         Dim newest = New IO.DirectoryInfo(dir).GetFiles("*" & part & "*.tsv").OrderByDescending(Function(f) f.LastWriteTimeUtc).FirstOrDefault()
         Return If(newest Is Nothing, "", IO.File.ReadAllText(newest.FullName))
     End Function
+
+    ''' <summary>A leftover of 3 pieces (3 lb) of 16 OZ, packed from lot lote by a batch of the formula named formula.</summary>
+    Public Sub Sobrante(formula As String, lote As String, Optional idFormula As Integer = 0)
+        Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, Formula, No_Batch, Fecha_Produccion) VALUES (0, @p0, @p1, @p2, @p3)", idFormula, formula, lote, Today)
+        Dim mezcladora = CInt(Scalar("SELECT MAX(Id_DetallePresentacionProduccion) FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", lote))
+        Exec("INSERT INTO Envazado_Lotes (Id_PresentacionProduccion, Id_Lote, Presentacion, Pzas_Envazadas, Pzas_Sobrantes) VALUES (@p0, @p1, '16 OZ', 100, 3)", mezcladora, lote)
+        Dim envasado = CInt(Scalar("SELECT MAX(Id_Envasado) FROM Envazado_Lotes WHERE Id_Lote = @p0", lote))
+        Exec("INSERT INTO Piezas_Sobrantes (Id_Envasado, Presentacion, Lote, Fecha, Piezas, Libras, Piezas_Sobrantes, Libras_Sobrantes) VALUES (@p0, '16 OZ', @p1, @p2, 3, 3, 3, 3)", envasado, lote, Today)
+    End Sub
 End Module
