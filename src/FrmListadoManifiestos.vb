@@ -329,9 +329,10 @@ Public Class FrmListadoManifiestos
     ''' <summary>
     ''' The export assumes the manifest layout and reads columns 0, 1, 4, 8, 11 and 14 (folio,
     ''' shipment date, invoice, boxes, kilos, destination). The shipments layout has only seven
-    ''' columns.
+    ''' columns, so nothing is exported while it is shown.
     ''' </summary>
     Private Sub BtnExcel_Click(sender As Object, e As EventArgs) Handles BtnExcel.Click
+        If Datos_Manifiesto.Columns.Contains("motivo") Then Exit Sub
         'declaraciones
         Dim y As Integer = 6
         Dim x As Integer = 7
@@ -585,7 +586,9 @@ Public Class FrmListadoManifiestos
 
     Private Sub Datos_Manifiesto_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles Datos_Manifiesto.CellValueChanged
         If cargando Then Exit Sub
-        If (e.ColumnIndex = Datos_Manifiesto.Columns("demora").Index Or e.ColumnIndex = Datos_Manifiesto.Columns("motivo").Index) And e.RowIndex >= 0 Then
+        ' Only the shipments layout has the motivo column; a cell changed in the manifest layout is
+        ' not saved.
+        If Datos_Manifiesto.Columns.Contains("motivo") AndAlso (e.ColumnIndex = Datos_Manifiesto.Columns("demora").Index OrElse e.ColumnIndex = Datos_Manifiesto.Columns("motivo").Index) AndAlso e.RowIndex >= 0 Then
             Dim row = Datos_Manifiesto.Rows(e.RowIndex)
             Dim isGroupRow = Convert.ToBoolean(row.Cells("grupo").Value)
             Dim demora = Convert.ToBoolean(row.Cells("demora").Value)

@@ -478,7 +478,10 @@ Public Class FrmRequerimientoDeFruta
             FrutaTotalVerde = 0
 
         Catch ex As Exception
-
+            ' The sums start from zero on the next reload too, and the failed load is shown.
+            FrutaTotal = 0
+            FrutaTotalVerde = 0
+            MsgBox(ex.Message)
         End Try
 
         'COMPONENTES PARA LISTADO DEL SISTEMA
@@ -1831,6 +1834,8 @@ Public Class FrmRequerimientoDeFruta
     Private Sub DGVRequerimientoDeFruta_DragDrop(sender As Object, e As DragEventArgs) Handles DGVRequerimientoDeFruta.DragDrop
         Dim pt As Point = DGVRequerimientoDeFruta.PointToClient(New Point(e.X, e.Y))
         dragIndex = DGVRequerimientoDeFruta.HitTest(pt.X, pt.Y).RowIndex
+        ' A drop below the last row, off any row, moves the row to the end.
+        If dragIndex < 0 Then dragIndex = DGVRequerimientoDeFruta.RowCount - 1
         Dim Num As Integer
         Dim a As Integer
 

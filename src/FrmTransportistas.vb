@@ -625,7 +625,7 @@ Public Class FrmTransportistas
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim ID As Integer
         'INGRESAR EL VALOR DE CELDA 0 DE FILA SELECIONADA 
-        ID = Datos_Choferes.Item(0, Datos_Choferes.CurrentRow.Index).Value
+        If Datos_Choferes.CurrentRow IsNot Nothing Then ID = Datos_Choferes.Item(0, Datos_Choferes.CurrentRow.Index).Value
 
         Dim conec As New SqlConnection
         conec.ConnectionString = conection
@@ -635,6 +635,7 @@ Public Class FrmTransportistas
         Dim cmd1 As New SqlCommand("SELECT count(*) FROM Catalogo_Choferes  where Id_Chofer = @Id_Chofer", conec)
         cmd1.Parameters.AddWithValue("@Id_Chofer", ID)
         Dim resultado As Integer = cmd1.ExecuteScalar
+        conec.Close()
 
         If resultado = 0 Then
             MsgBox("No se ha seleccionado registro para eliminar", MsgBoxStyle.OkCancel)

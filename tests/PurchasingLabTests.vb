@@ -251,6 +251,68 @@ Public Class PurchasingLabTests
         Assert.Equal("B" & U, elegido.Trim(","c, " "c))
     End Sub
 
+    ''' <summary>Opens the saved requirement folio from its row of the listing, as a double-click on it does.</summary>
+    Private Sub AbreRequerimiento(lista As GalbeRen.FrmListadoRequerimientoDeFruta, folio As Integer, work As Action(Of GalbeRen.FrmRequerimientoDeFruta))
+        lista.ConsultarListadoRequerimientoDeFruta()
+        Dim fila = lista.DGVListadoRequerimiento.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = folio).Index
+        Ui.InDialog(Of GalbeRen.FrmRequerimientoDeFruta)(Sub() Run(lista, "DGVListadoRequerimiento_CellDoubleClick", New DataGridViewCellEventArgs(0, fila)), work)
+    End Sub
+
+    Private Shared Sub Raise(c As Control, metodo As String, e As EventArgs)
+        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    ' The master list of a saved requirement: a line dragged below the last line goes last, and that order is saved.
+    <Fact>
+    Public Sub Requerimiento_ListaMaestraDeUnFolioGuardado()
+        Dim idFormula = Formula()
+        Dim idPres = CInt(Ui.Scalar("SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0", "P" & U))
+        Ui.Exec("INSERT INTO Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES (1, @p0, 90)", idFormula)
+        Dim lista = F.FrmListadoRequerimientoDeFruta
+        lista.Show()
+        Dim folio = NuevoRequerimiento(lista)
+        Dim lineas As New List(Of Integer)
+        For Each cajas In {10, 20}
+            Ui.Exec("INSERT INTO Detalle_RequerimientoFruta (Id_RequerimientoFruta, Id_Formula, Id_Presentacion, Presentacion, Orden) VALUES (@p0, @p1, @p2, '8 ONZAS', @p3)", folio, idFormula, idPres, lineas.Count + 1)
+            lineas.Add(CInt(Ui.Scalar("SELECT max(Id_DetalleRequerimientoFruta) FROM Detalle_RequerimientoFruta WHERE Id_RequerimientoFruta = @p0", folio)))
+            Ui.Exec("INSERT INTO Caja_RequerimientoFruta (Id_DetalleRequerimientoFruta, NumCaja, CantidadCaja) VALUES (@p0, '#1', @p1)", lineas.Last, cajas)
+        Next
+        Dim orden As New List(Of Integer)
+        AbreRequerimiento(lista, folio,
+            Sub(rf)
+                Dim g = rf.DGVRequerimientoDeFruta
+                Dim celda = g.GetCellDisplayRectangle(g.Columns("Formula").Index, 0, False)
+                Raise(g, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, celda.X + 5, celda.Y + 5, 0))
+                Dim abajo = g.PointToScreen(New Drawing.Point(celda.X + 5, g.GetRowDisplayRectangle(1, False).Bottom + 20))
+                Raise(g, "OnDragDrop", New DragEventArgs(New DataObject(g.Rows(0)), 0, abajo.X, abajo.Y, DragDropEffects.Move, DragDropEffects.Move))
+                orden.AddRange(g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(0).Value)))
+            End Sub)
+        Assert.Equal({lineas(1), lineas(0)}, orden.ToArray())
+        Assert.Equal({2, 1}, lineas.Select(Function(id) CInt(Ui.Scalar("SELECT Orden FROM Detalle_RequerimientoFruta WHERE Id_DetalleRequerimientoFruta = @p0", id))).ToArray())
+
+        ' A third line whose presentation has no pieces per box stops the load: the error is shown, and a reload
+        ' (after an edit of a line's reprocess) sums the fruit of the lines read from zero: 24.4944 + 48.9888 kg.
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, NULL, 100, 8, 5, 0, @p1)", "SIN PIEZAS " & U, "N" & U)
+        Ui.Exec("INSERT INTO Detalle_RequerimientoFruta (Id_RequerimientoFruta, Id_Formula, Id_Presentacion, Presentacion, Orden) SELECT @p0, @p1, Id_Presentacion, '8 ONZAS', 3 FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p2", folio, idFormula, "N" & U)
+        Ui.Messages.Clear()
+        Dim avisos, filas As Integer
+        Dim total As String = ""
+        AbreRequerimiento(lista, folio,
+            Sub(rf)
+                Dim g = rf.DGVRequerimientoDeFruta
+                avisos = Ui.Messages.Count
+                filas = g.Rows.Count
+                Dim col = g.Columns("Reproceso_Producto").Index
+                g.CurrentCell = g(col, 0)
+                g(col, 0).Value = "0"
+                Run(rf, "DGVRequerimientoDeFruta_CellEndEdit", New DataGridViewCellEventArgs(col, 0))
+                total = rf.LbFrutaTotal.Text
+            End Sub)
+        Assert.Equal((1, 2), (avisos, filas))
+        Assert.Equal("73", total)
+        Assert.Equal(73.4832D, CDec(Ui.Scalar("SELECT Fruta_Total FROM Requerimiento_Fruta WHERE Id_RequerimientoFruta = @p0", folio)))
+    End Sub
+
     ' ---------------- Lab ----------------
 
     ''' <summary>Saves a production day from the listing's Nuevo (a modal form) and adds one detail; then runs work

@@ -174,8 +174,12 @@ Public Class ReceptionRipeningTests
     End Sub
 
     <Fact>
-    Public Sub TicketAddsPoundsToTheLotAndARepeatedTicketIsRefused()
+    Public Sub TicketAddsPoundsToTheLotAndARepeatedTicketOrOneWithoutKilosIsRefused()
         Dim r = NewReception(False)
+        ' The kilos box is empty as the form opens; the click threw converting it.
+        AddTicket(r, "4242", "")
+        Assert.Contains("informacion incompleta, favor de verificar", Ui.Messages)
+        Assert.Equal(0, r.DatosReciba.RowCount)
         AddTicket(r, "4242", "100")
         Assert.Equal(220.46D, CDec(Ui.Scalar("SELECT Kgs_Recibidos_REC FROM Reciba WHERE Id_Reciba = @p0", CInt(r.LblFolio.Text))))
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_RecibaTicket WHERE Id_Reciba = @p0 AND No_Ticket = 4242", CInt(r.LblFolio.Text))))
@@ -717,11 +721,16 @@ Public Class ReceptionRipeningTests
     End Sub
     <Fact>
     Public Sub ConservationChambersReportIsBuilt()
+        ' A leftover of a packing is listed under the formula of that packing's batch.
+        Ui.Exec("INSERT INTO Catalogo_Formulas (Nombre_Formula, Id_UnidadMedida, Codigo_Interno, FechaEmision, FechaActualizacion, EstatusLiberacion) VALUES (@p0, 1002, @p1, @p2, @p2, 0)", "SOBRA " & U, "S" & U, Today)
+        Dim formula = CInt(Ui.Scalar("SELECT MAX(Id_Formula) FROM Catalogo_Formulas WHERE Codigo_Interno = @p0", "S" & U))
+        Ui.Sobrante("SOBRA " & U, "S" & U, formula)
         Dim rep = F.FrmReporteCamarasConservacion
         rep.Show()
         rep.Button1.PerformClick()
         Ui.Pump()
         Assert.Contains("ALIMENTOS EJEMPLO S.A.", Ui.ExcelSheet("Camara Conservacion"))
+        Assert.Contains("PZAS SOBRANTES" & vbTab & "S" & U & vbTab & "SOBRA " & U, Ui.ExcelSheet("Camara Conservacion"))
     End Sub
 
     <Fact>

@@ -202,6 +202,12 @@ Public Class WarehouseTests
         Run(m, "BtnGuardar_Click")
         Assert.Contains("Codigo de producto ya existe, favor de verificar", Ui.Messages)
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Productos WHERE CodigoInterno = @p0", "K" & U)))
+        ' A search that finds nothing empties the list; a double-click on it loads nothing.
+        m.TextBox1.Text = "NADA " & U
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.TextBox1, {New KeyEventArgs(Keys.Enter)})
+        Assert.Equal(0, m.Datos_Productos.RowCount)
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.Datos_Productos, {EventArgs.Empty})
+        Assert.Equal("OTRA CANELA " & U, m.TxtProducto.Text)
     End Sub
 
     <Fact>
@@ -236,7 +242,7 @@ Public Class WarehouseTests
         Assert.True(r.IsDisposed)
     End Sub
     <Fact>
-    Public Sub ReporteSalidas_PulpaSumaIngredientesYMateriales()
+    Public Sub ReporteSalidas_PulpaYDesechoSumanIngredientesYMateriales()
         Ui.Watch()
         Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
         Dim ing = Producto("CHILE " & U)
@@ -261,6 +267,23 @@ Public Class WarehouseTests
         ' 40 % of 50 lb of pulp, and 2 caps for each of the 100 pieces.
         Assert.Contains("C" & U & vbTab & "CHILE " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
         Assert.Contains("T" & U & vbTab & "Tapa " & U & vbTab & vbTab & vbTab & vbTab & "200" & vbTab & "PIEZAS", hoja)
+
+        ' A desecho of production of the same day, 30 pieces whose product is a bag: Aceptar's report counts the
+        ' bag, not the cap that the pulp report above last read.
+        Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Bolsa " & U, "B" & U)
+        Dim bolsa = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Bolsa " & U))
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, @p0, @p1, @p2)", formula, U, fecha)
+        Ui.Exec("INSERT INTO Envazado_Lotes (Id_PresentacionProduccion, Presentacion, id_DetallePresentacionPiezas) VALUES ((SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0), @p1, 0)", U, "P" & U)
+        Ui.Exec("INSERT INTO Piezas_Desecho (Id_Envasado, Lote, Presentacion, Piezas, Libras, OrigenDesecho, Id_Producto) VALUES ((SELECT MAX(Id_Envasado) FROM Envazado_Lotes WHERE Presentacion = @p0), @p1, @p0, 30, 50, 'PRODUCCION', @p2)", "P" & U, U, bolsa)
+        Ui.Exec("INSERT INTO SalidaPTDesecho (Folio, Fecha) VALUES (1, @p0)", fecha)
+        Ui.Exec("INSERT INTO Detalle_SalidaPTDesecho (Id_SalidaPTDesecho, Presentacion, Piezas, Libras, Id_PiezasDesecho) VALUES ((SELECT MAX(Id_SalidaPTDesecho) FROM SalidaPTDesecho), @p0, 30, 50, (SELECT Id_Desecho FROM Piezas_Desecho WHERE Lote = @p1))", "P" & U, U)
+        r.CmbTipoSalida.Text = "SALIDA DE DESECHO"
+        Run(r, "BtnAceptar_Click")
+        Ui.Pump()
+        hoja = Ui.ExcelSheet("DESECHO")
+        Assert.Contains("C" & U & vbTab & "CHILE " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
+        Assert.Contains("B" & U & vbTab & "Bolsa " & U & vbTab & vbTab & vbTab & vbTab & "30" & vbTab & "PIEZAS", hoja)
+        Assert.DoesNotContain("Tapa " & U, hoja)
     End Sub
     <Fact>
     Public Sub ReportesSalidasYReprocesos_SinMovimientosConservanLosEncabezados()
@@ -293,6 +316,16 @@ Public Class WarehouseTests
         ' 40 % of 50 lb; the presentation's film for "2 ONZAS" is 180 pieces * 0.93 / 18.
         Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
         Assert.Contains("M" & U & vbTab & "Film " & U & vbTab & vbTab & vbTab & vbTab & "9.3" & vbTab & "PIEZAS", hoja)
+        ' Each lot's lookups close their connections, so the pool serves the next lot: with 60 more lots on the
+        ' transfer, the report opens only a few new sessions on the server.
+        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
+        For i = 1 To 60
+            Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, OrigenReproceso) SELECT Id_PresentacionProduccion, @p1, 'PT' FROM Reproceso WHERE Lote = @p0", U, U & "-" & i)
+            Ui.Exec("INSERT INTO Detalle_TraspasosPT (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_Reproceso) VALUES (@p0, @p1, @p2, 180, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p2))", folio, "P" & U, U & "-" & i)
+        Next
+        Dim antes = NuevaSesion()
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "1220" & vbTab, ReporteReproceso1(fecha))
+        Assert.InRange(NuevaSesion() - antes, 1, 10)
     End Sub
     <Fact>
     Public Sub ReporteReprocesos_AjusteDeLibrasSumaSoloElExcedente()
@@ -311,6 +344,13 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO Detalle_TraspasosPTPulpa (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_PulpaReproceso) VALUES (@p0, @p1, @p2, 10, 50, (SELECT Id_PulpaReproceso FROM Reproceso_Pulpa WHERE Lote = @p2))", Math.Abs(U.GetHashCode()) Mod 1000000000, "P" & U, "PU" & U)
         Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "45" & vbTab & "20.4117", ReporteReproceso1(fecha))
     End Sub
+    ''' <summary>The number the SQL Server stand-in gives a new session (one more for each session it opens).</summary>
+    Private Function NuevaSesion() As Integer
+        Using cn As New SqlConnection(GalbeRen.Modulo.conection & ";Pooling=False"), cmd As New SqlCommand("SELECT @@SPID", cn)
+            cn.Open()
+            Return CInt(cmd.ExecuteScalar())
+        End Using
+    End Function
     ''' <summary>Batch U of fecha, of a 40 % one-ingredient formula (AJO) packed as the 2 oz presentation "P" &amp; U, sent
     ''' to reprocess on a PT transfer of fecha (180 pieces, 50 lb); returns {ingredient id, formula id, batch id}.</summary>
     Private Function LoteEnReproceso(fecha As Date) As Integer()
