@@ -300,21 +300,6 @@ Public Class BatchFormulasTests
         Assert.Equal(900D, CDec(m.TxtRendLibras.Text))
     End Sub
 
-    ' The transfer's product search: the leftover-pieces button lists each leftover with the formula of the packing
-    ' it was left from.
-    <Fact>
-    Public Sub BuscarTraspasoPT_SobrantesListaCadaSobranteConSuEnvasado()
-        Ui.Sobrante("SOBRA " & U, "S" & U)
-        Dim t = F.FrmTraspasosPT
-        t.Show()
-        Ui.Pump()
-        Ui.InDialog(Of GalbeRen.FrmBuscar)(Sub() Run(t, "BtnBuscarProducto_Click"),
-            Sub(b)
-                b.RSobrantes.PerformClick()
-                Assert.Equal({"SOBRA " & U}, b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(3).Value) = "S" & U).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
-            End Sub)
-    End Sub
-
     <Fact>
     Public Sub Mermas_ListaYQuitarDevuelveLaExistencia()
         Dim prod = "CEBOLLA " & U

@@ -218,4 +218,18 @@ Public Class PickListTests
         Assert.Equal("SALIDA DESECHOPT", concepto)
         Assert.NotEqual("", folioNuevo)
     End Sub
+
+    ' The transfer's product search: the leftover-pieces button lists each leftover with the formula of the packing
+    ' it was left from.
+    <Fact>
+    Public Sub BuscarTraspasoPT_SobrantesListaCadaSobranteConSuEnvasado()
+        Ui.Sobrante("SOBRA " & U, "S" & U)
+        Dim formulas As String() = Nothing
+        NuevoTraspaso(Sub(t) t.BtnBuscarProducto.PerformClick(),
+                      Sub(b)
+                          b.RSobrantes.PerformClick()
+                          formulas = b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(3).Value) = "S" & U).Select(Function(r) CStr(r.Cells(2).Value)).ToArray()
+                      End Sub)
+        Assert.Equal({"SOBRA " & U}, formulas)
+    End Sub
 End Class
