@@ -17,10 +17,6 @@ Public Class MonoControlsTests
     End Sub
 
     ''' <summary>Raises a control's own event through its protected On... method.</summary>
-    Private Shared Sub Raise(c As Control, metodo As String, Optional e As EventArgs = Nothing)
-        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {If(e, EventArgs.Empty)})
-    End Sub
-
     ''' <summary>Double-clicks a grid's cell: it becomes current, then the grid raises CellDoubleClick and DoubleClick.</summary>
     Private Shared Sub DobleClic(g As DataGridView, col As Integer, row As Integer)
         g.CurrentCell = g.Item(col, row)

@@ -21,10 +21,6 @@ Public Class PalletJobsTests
         F.FrmBuscar = Nothing
     End Sub
 
-    Private Shared Sub Raise(c As Control, metodo As String, e As EventArgs)
-        c.GetType().GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
-    End Sub
-
     Private Shared Sub ClickCelda(g As DataGridView, col As Integer, row As Integer)
         g.CurrentCell = g.Item(col, row)
         Raise(g, "OnCellClick", New DataGridViewCellEventArgs(col, row))

@@ -258,10 +258,6 @@ Public Class PurchasingLabTests
         Ui.InDialog(Of GalbeRen.FrmRequerimientoDeFruta)(Sub() Run(lista, "DGVListadoRequerimiento_CellDoubleClick", New DataGridViewCellEventArgs(0, fila)), work)
     End Sub
 
-    Private Shared Sub Raise(c As Control, metodo As String, e As EventArgs)
-        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
-    End Sub
-
     ' The master list of a saved requirement: a line dragged below the last line goes last, and that order is saved.
     <Fact>
     Public Sub Requerimiento_ListaMaestraDeUnFolioGuardado()

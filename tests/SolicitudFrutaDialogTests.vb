@@ -16,10 +16,6 @@ Public Class SolicitudFrutaDialogTests
         Ui.CloseForms()
     End Sub
 
-    Private Shared Sub Raise(c As Control, metodo As String, Optional e As EventArgs = Nothing)
-        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {If(e, EventArgs.Empty)})
-    End Sub
-
     ' A delivery line added from the DETALLE ENTREGA cell rebuilds the week, and the week repaints after the dialog closes.
     <Fact>
     Public Sub DetalleEntrega_LineaAgregadaRehaceYRepintaLaSemana()

@@ -73,6 +73,12 @@ Public Module Ui
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {sender, If(e, EventArgs.Empty)})
     End Sub
 
+    ''' <summary>Raises the control's own event through its protected On method (OnKeyDown, OnDoubleClick...), as
+    ''' the control does when the user acts on it.</summary>
+    Public Sub Raise(c As Control, metodo As String, Optional e As EventArgs = Nothing)
+        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {If(e, EventArgs.Empty)})
+    End Sub
+
     ''' <summary>In the FrmConsultaProduccionDiaria that abrir opens modally, lists the day dia (Enter on the end date)
     ''' and accepts the production folio.</summary>
     Public Sub EligeDiaDeProduccion(abrir As Action, dia As Date, folio As Integer)
