@@ -1238,8 +1238,10 @@ Public Class FrmRequerimientoDeFruta
 
                     sql.ExecuteNonQuery()
 
-                    ' The reload recomputes every row with the new percentage.
-                    Call ConsultarDetalle()
+                    ' The reload recomputes every row with the new percentage. It rebuilds the
+                    ' columns, so it runs once the grid has finished moving off the edited cell
+                    ' (Mono raises this event in the middle of that move).
+                    BeginInvoke(New MethodInvoker(AddressOf ConsultarDetalle))
 
                 ElseIf NombreColumna = "Reproceso_Producto" Then
 
@@ -1259,7 +1261,7 @@ Public Class FrmRequerimientoDeFruta
 
                     sql.ExecuteNonQuery()
 
-                    Call ConsultarDetalle()
+                    BeginInvoke(New MethodInvoker(AddressOf ConsultarDetalle))
 
                 End If
 

@@ -299,9 +299,12 @@ Public Class PurchasingLabTests
                 avisos = Ui.Messages.Count
                 filas = g.Rows.Count
                 Dim col = g.Columns("Reproceso_Producto").Index
+                ' The reprocess typed into the cell and ended with Enter.
                 g.CurrentCell = g(col, 0)
-                g(col, 0).Value = "0"
-                Run(rf, "DGVRequerimientoDeFruta_CellEndEdit", New DataGridViewCellEventArgs(col, 0))
+                g.BeginEdit(True)
+                g.EditingControl.Text = "0"
+                Raise(g, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                Ui.Pump()
                 total = rf.LbFrutaTotal.Text
             End Sub)
         Assert.Equal((1, 2), (avisos, filas))
