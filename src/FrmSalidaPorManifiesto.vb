@@ -516,6 +516,7 @@ Public Class FrmSalidaPorManifiesto
             cmd.Parameters.AddWithValue("@factura", TxtFolio.Text)
             Dim folio As Integer
             folio = cmd.ExecuteScalar
+            cn.Close()
             ' An existing invoice is refused, so the header and its pallet materials are inserted
             ' only once.
             If folio = 0 Then
@@ -580,6 +581,7 @@ Public Class FrmSalidaPorManifiesto
                     cmd4.Parameters.AddWithValue("@cantidad", Pallets)
                     cmd4.Parameters.AddWithValue("@tproducto", If(Codigo, ""))
                     cmd4.ExecuteNonQuery()
+                    cn4.Close()
                 End While
                 cn1.Close()
                 BtnGuardar.Enabled = False

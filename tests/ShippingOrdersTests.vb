@@ -1056,6 +1056,42 @@ Public Class ShippingOrdersTests
         lista.Close()
     End Sub
 
+    ' Saving a header gives back each connection it opens, one per pallet material too: in a pool of two (the
+    ' screen's own, so no other test's connection is counted) the save of both seeded materials goes through,
+    ' and the next connection opened is the first one again.
+    <Fact>
+    Public Sub SalidaPorManifiesto_GuardarDevuelveSusConexiones()
+        Ui.Watch(DialogResult.OK)
+        Dim u = Unico()
+        Dim conexion = GalbeRen.Modulo.conection
+        GalbeRen.Modulo.conection = conexion & ";Application Name=Manifiesto " & u & ";Max Pool Size=2;Connect Timeout=3"
+        Dim lista = F.FrmListadoSalidaPorManifiesto
+        Try
+            Dim sesion = Function()
+                             Using cn As New SqlConnection(GalbeRen.Modulo.conection), cmd As New SqlCommand("SELECT @@SPID", cn)
+                                 cn.Open()
+                                 Return CInt(cmd.ExecuteScalar())
+                             End Using
+                         End Function
+            Dim primera = sesion()
+            lista.Show()
+            Dim sm = F.FrmSalidaPorManifiesto
+            Ui.InDialog(sm, AddressOf lista.BtnNuevo.PerformClick,
+                        Sub()
+                            sm.TxtFolio.Text = u
+                            sm.TxtNPedido.Text = "1"
+                            sm.TxtNPallets.Text = "2"
+                            sm.TxtCliente.Text = "CLIENTE " & u
+                            sm.BtnGuardar.PerformClick()
+                        End Sub)
+            Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_ProductosManifiesto where No_Factura = @p0", u)))
+            Assert.Equal(primera, sesion())
+        Finally
+            lista.Close()
+            GalbeRen.Modulo.conection = conexion
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SalidaPorManifiesto_EnterConLaFechaBorradaNoTruena()
         Ui.Watch()
