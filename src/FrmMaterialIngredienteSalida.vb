@@ -451,11 +451,10 @@ Partial Public Class FrmMaterialIngredienteSalida
                     End If
                     If CmbTipoSalida.Text = "SALIDA DE REPROCESO" Or CmbTipoSalida.Text = "TODO" Then
                         ConexionLectura.Open()
-                        ' The "--" comments out the origin filter here as well. Because of the
-                        ' inner join, each Reproceso row is repeated once for every Envazado_Lotes
-                        ' row sharing its Id_PresentacionProduccion, and each repeat is counted in
-                        ' the totals.
-                        Dim Consultalectura As New SqlCommand(" select * from SalidaPTReproceso SR   inner join Detalle_SalidaPTReproceso DSR ON SR.Id_SalidaPTReproceso=DSR.Id_SalidaPTReproceso   inner join Reproceso R ON R.Id_Reproceso=DSR.Id_PiezasReproceso   inner join detalle_presentacionesproduccion DPP on R.Id_PresentacionProduccion =DPP.Id_DetallePresentacionProduccion   inner join Envazado_Lotes EL on EL.Id_PresentacionProduccion=DPP.Id_DetallePresentacionProduccion   WHERE SR.Fecha between @FechaInicio and @FechaFin --and OrigenReproceso = 'PT' ", ConexionLectura)
+                        ' The "--" comments out the origin filter here as well. The Envazado_Lotes
+                        ' row joined is the one of the reprocess's own presentation, so each
+                        ' Reproceso row is read and counted once.
+                        Dim Consultalectura As New SqlCommand(" select * from SalidaPTReproceso SR   inner join Detalle_SalidaPTReproceso DSR ON SR.Id_SalidaPTReproceso=DSR.Id_SalidaPTReproceso   inner join Reproceso R ON R.Id_Reproceso=DSR.Id_PiezasReproceso   inner join detalle_presentacionesproduccion DPP on R.Id_PresentacionProduccion =DPP.Id_DetallePresentacionProduccion   inner join Envazado_Lotes EL on EL.Id_PresentacionProduccion=DPP.Id_DetallePresentacionProduccion and EL.Presentacion = R.Presentacion   WHERE SR.Fecha between @FechaInicio and @FechaFin --and OrigenReproceso = 'PT' ", ConexionLectura)
                         Consultalectura.Parameters.AddWithValue("@FechaInicio", FechaInicio)
                         Consultalectura.Parameters.AddWithValue("@FechaFin", FechaFin)
                         Dim drLectura As SqlDataReader = Consultalectura.ExecuteReader

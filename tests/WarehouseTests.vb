@@ -284,6 +284,31 @@ Public Class WarehouseTests
         Assert.Contains("C" & U & vbTab & "CHILE " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
         Assert.Contains("B" & U & vbTab & "Bolsa " & U & vbTab & vbTab & vbTab & vbTab & "30" & vbTab & "PIEZAS", hoja)
         Assert.DoesNotContain("Tapa " & U, hoja)
+
+        ' A reprocess exit of the same day, 30 pieces (50 lb) of presentation P of a batch packed in P and Q: it is
+        ' counted once, with the jars of P's pieces and not the labels of Q's.
+        For Each m In {"Tarro ", "Etiqueta "}
+            Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", m & U, m(0) & U)
+        Next
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, @p0, @p1, @p2)", formula, "R" & U, fecha)
+        Dim lote = CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", "R" & U))
+        For Each p In {"P", "Q"}
+            Ui.Exec("INSERT INTO Detalle_PresentacionesPiezas (Id_PresentacionProduccion, PiezasEnviadas, Presentacion, Fecha) VALUES (@p0, 60, @p1, @p2)", lote, p & U, fecha)
+            Dim piezas = CInt(Ui.Scalar("SELECT Id_DetallePresentacionPiezas FROM Detalle_PresentacionesPiezas WHERE Presentacion = @p0", p & U))
+            Ui.Exec("INSERT INTO Envazado_Lotes (Id_PresentacionProduccion, Id_Lote, Presentacion, id_DetallePresentacionPiezas) VALUES (@p0, @p1, @p2, @p3)", lote, "R" & U, p & U, piezas)
+            Ui.Exec("INSERT INTO Lotificacion_Materiales (Id_Producto, Producto, Id_PresentacionPiezas) VALUES ((SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0), @p0, @p1)", If(p = "P", "Tarro ", "Etiqueta ") & U, piezas)
+        Next
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, OrigenReproceso, Piezas, Fecha, Tipo_Reproceso) VALUES (@p0, @p1, @p2, 50, 'PT', 30, @p3, 'REPROCESO 1')", lote, "R" & U, "P" & U, fecha)
+        Ui.Exec("INSERT INTO SalidaPTReproceso (Folio, Fecha) VALUES (1, @p0)", fecha)
+        Ui.Exec("INSERT INTO Detalle_SalidaPTReproceso (Id_SalidaPTReproceso, Presentacion, Lote, Piezas, Libras, Id_PiezasReproceso) VALUES ((SELECT MAX(Id_SalidaPTReproceso) FROM SalidaPTReproceso), @p0, @p1, 30, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p1))", "P" & U, "R" & U)
+        r.CmbTipoSalida.Text = "SALIDA DE REPROCESO"
+        r.BtnAceptar.PerformClick()
+        Ui.Pump()
+        hoja = Ui.ExcelSheet("REPROCESO")
+        Assert.Contains("C" & U & vbTab & "CHILE " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
+        Assert.Contains("T" & U & vbTab & "Tarro " & U & vbTab & vbTab & vbTab & vbTab & "30" & vbTab & "PIEZAS", hoja)
+        Assert.DoesNotContain("Etiqueta " & U, hoja)
+
     End Sub
     <Fact>
     Public Sub ReportesSalidasYReprocesos_SinMovimientosConservanLosEncabezados()
