@@ -1072,8 +1072,8 @@ Partial Public Class FrmMaterialIngredienteSalida
                     col = New DataColumn
 
                     Dim ConexionLectura As New SqlConnection()
-                    ' The main queries, presentation text, ingredients and materials in this
-                    ' branch use conection2022. The only exception is the "NA" lookup below.
+                    ' All queries in this branch, including the nested lookups, use
+                    ' conection2022.
                     ConexionLectura.ConnectionString = conection2022
 
                     If CmbTipoSalida.Text = "SALIDA DE DESECHO" Or CmbTipoSalida.Text = "TODO" Then
@@ -1102,15 +1102,14 @@ Partial Public Class FrmMaterialIngredienteSalida
                                 Id_producto = drLectura.Item(65)
                             End If
 
-                            ' For the "NA" presentation code, this lookup runs against conection,
-                            ' not conection2022. It uses Presentacion as it stands before the
-                            ' rebuild a few lines down.
+                            ' For the "NA" presentation code, the formula comes from the catalog
+                            ' entry whose code is "NA".
                             If codigopresentacion = "NA" Then
                                 Dim ConexionLecturaPR As New SqlConnection()
-                                ConexionLecturaPR.ConnectionString = conection
+                                ConexionLecturaPR.ConnectionString = conection2022
                                 ConexionLecturaPR.Open()
                                 Dim ConsultalecturaPR As New SqlCommand(" SELECT * FROM Catalogo_Presentaciones where codigo_Presentacion =  @Presentacion ", ConexionLecturaPR)
-                                ConsultalecturaPR.Parameters.AddWithValue("@Presentacion", If(Presentacion, ""))
+                                ConsultalecturaPR.Parameters.AddWithValue("@Presentacion", codigopresentacion)
                                 Dim drPR As SqlDataReader = ConsultalecturaPR.ExecuteReader
                                 While drPR.Read()
                                     IdFormula = drPR.Item(8)
@@ -1371,14 +1370,13 @@ Partial Public Class FrmMaterialIngredienteSalida
                             ' desecho section.
                             Id_producto = drLectura.Item(63)
 
-                            ' As in desecho, the "NA" lookup runs against conection and uses the
-                            ' Presentacion text left from before this row.
+                            ' As in desecho, the "NA" code takes the formula of its catalog entry.
                             If codigopresentacion = "NA" Then
                                 Dim ConexionLecturaPR As New SqlConnection()
-                                ConexionLecturaPR.ConnectionString = conection
+                                ConexionLecturaPR.ConnectionString = conection2022
                                 ConexionLecturaPR.Open()
                                 Dim ConsultalecturaPR As New SqlCommand(" SELECT * FROM Catalogo_Presentaciones where codigo_Presentacion =  @Presentacion ", ConexionLecturaPR)
-                                ConsultalecturaPR.Parameters.AddWithValue("@Presentacion", If(Presentacion, ""))
+                                ConsultalecturaPR.Parameters.AddWithValue("@Presentacion", codigopresentacion)
                                 Dim drPR As SqlDataReader = ConsultalecturaPR.ExecuteReader
                                 While drPR.Read()
                                     IdFormula = drPR.Item(8)
@@ -1854,8 +1852,8 @@ Partial Public Class FrmMaterialIngredienteSalida
                     col = New DataColumn
 
                     Dim ConexionLectura As New SqlConnection()
-                    ' The main queries of this branch, and the nested lookups other than the "NA"
-                    ' presentation lookup, read from the 2021 database.
+                    ' The main queries of this branch and the nested lookups read from the 2021
+                    ' database.
                     ConexionLectura.ConnectionString = conection2021
 
                     If CmbTipoSalida.Text = "SALIDA DE DESECHO" Or CmbTipoSalida.Text = "TODO" Then
@@ -1879,14 +1877,14 @@ Partial Public Class FrmMaterialIngredienteSalida
                                 Id_producto = drLectura.Item(65)
                             End If
 
-                            ' This lookup runs against conection, not conection2021, using the
-                            ' Presentacion text left from before this row.
+                            ' The "NA" code takes the formula of its catalog entry in the 2021
+                            ' database.
                             If codigopresentacion = "NA" Then
                                 Dim ConexionLecturaPR As New SqlConnection()
-                                ConexionLecturaPR.ConnectionString = conection
+                                ConexionLecturaPR.ConnectionString = conection2021
                                 ConexionLecturaPR.Open()
                                 Dim ConsultalecturaPR As New SqlCommand(" SELECT * FROM Catalogo_Presentaciones where codigo_Presentacion =  @Presentacion ", ConexionLecturaPR)
-                                ConsultalecturaPR.Parameters.AddWithValue("@Presentacion", If(Presentacion, ""))
+                                ConsultalecturaPR.Parameters.AddWithValue("@Presentacion", codigopresentacion)
                                 Dim drPR As SqlDataReader = ConsultalecturaPR.ExecuteReader
                                 While drPR.Read()
                                     IdFormula = drPR.Item(8)
@@ -2144,10 +2142,10 @@ Partial Public Class FrmMaterialIngredienteSalida
 
                             If codigopresentacion = "NA" Then
                                 Dim ConexionLecturaPR As New SqlConnection()
-                                ConexionLecturaPR.ConnectionString = conection
+                                ConexionLecturaPR.ConnectionString = conection2021
                                 ConexionLecturaPR.Open()
                                 Dim ConsultalecturaPR As New SqlCommand(" SELECT * FROM Catalogo_Presentaciones where codigo_Presentacion =  @Presentacion ", ConexionLecturaPR)
-                                ConsultalecturaPR.Parameters.AddWithValue("@Presentacion", If(Presentacion, ""))
+                                ConsultalecturaPR.Parameters.AddWithValue("@Presentacion", codigopresentacion)
                                 Dim drPR As SqlDataReader = ConsultalecturaPR.ExecuteReader
                                 While drPR.Read()
                                     IdFormula = drPR.Item(8)

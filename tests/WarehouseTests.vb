@@ -309,6 +309,22 @@ Public Class WarehouseTests
         Assert.Contains("T" & U & vbTab & "Tarro " & U & vbTab & vbTab & vbTab & vbTab & "30" & vbTab & "PIEZAS", hoja)
         Assert.DoesNotContain("Etiqueta " & U, hoja)
 
+        ' The same day in 2022, a waste of 100 pieces (50 lb) whose presentation code is NA: its formula is the one the
+        ' 2022 catalog gives NA (20 % salt), not the one this year's catalog gives the presentation that the report
+        ' above read last.
+        Dim lote22 = LoteAnterior("BD_GalbeRen22", fecha)
+        Ui.Exec("INSERT INTO BD_GalbeRen22.dbo.Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "NA" & U)
+        Dim na = CInt(Ui.Scalar("SELECT Id_Formula FROM BD_GalbeRen22.dbo.Catalogo_Formulas WHERE Nombre_Formula = @p0", "NA" & U))
+        Ui.Exec("INSERT INTO BD_GalbeRen22.dbo.Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES ((SELECT Id_Producto FROM BD_GalbeRen22.dbo.Catalogo_Productos WHERE Nombre_Producto = @p0), @p1, 20)", "SAL " & U, na)
+        Ui.Exec("INSERT INTO BD_GalbeRen22.dbo.Catalogo_Presentaciones (Descripcion, Cantidad, Id_Paquete, Codigo_Presentacion) VALUES ('PULPA', 1, @p0, 'NA')", na)
+        Ui.Exec("INSERT INTO BD_GalbeRen22.dbo.Piezas_Desecho (Lote, Presentacion, Piezas, Libras, OrigenDesecho, Fecha, Id_Producto, Id_PresentacionProduccion) VALUES (@p0, 'NA', 100, 50, 'PT', @p1, 0, @p2)", U, fecha, lote22)
+        r.CmbTipoSalida.Text = "SALIDA DE DESECHO"
+        r.Rb2022.Checked = True
+        r.BtnAceptar.PerformClick()
+        Ui.Pump()
+        hoja = Ui.ExcelSheet("DESECHO")
+        Assert.Contains("C" & U & vbTab & "SAL " & U & vbTab & vbTab & vbTab & "10" & vbTab & "4.5359", hoja)
+        Assert.Contains("M" & U & vbTab & "Vaso " & U & vbTab & vbTab & vbTab & vbTab & "100" & vbTab & "PZA" & U, hoja)
     End Sub
     <Fact>
     Public Sub ReportesSalidasYReprocesos_SinMovimientosConservanLosEncabezados()
