@@ -1072,6 +1072,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                 While RD_ENVAZADO.Read
                                     Id_detallepresentacionpiezas_M = RD_ENVAZADO(55)
                                 End While
+                                CN_ENVAZADO.Close()
 
                                 CN_INGREDIENTES = New SqlConnection()
                                 CN_INGREDIENTES.ConnectionString = conection
@@ -1365,6 +1366,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                 While RD_ENVAZADO.Read
                                     Id_detallepresentacionpiezas_M = RD_ENVAZADO(55)
                                 End While
+                                CN_ENVAZADO.Close()
 
 
                                 CN_INGREDIENTES = New SqlConnection()

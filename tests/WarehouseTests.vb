@@ -385,6 +385,33 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO Detalle_TraspasosPTPulpa (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_PulpaReproceso) VALUES (@p0, @p1, @p2, 10, 50, (SELECT Id_PulpaReproceso FROM Reproceso_Pulpa WHERE Lote = @p2))", Math.Abs(U.GetHashCode()) Mod 1000000000, "P" & U, "PU" & U)
         Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "45" & vbTab & "20.4117", ReporteReproceso1(fecha))
     End Sub
+    <Fact>
+    Public Sub ReporteReprocesos_Reproceso2DeVariosLotes()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim dpp = LoteEnReproceso(fecha)(2)
+        ' 30 reprocess-2 lots of the batch on fecha (180 pieces, 50 lb each), all sent on a reprocess-2 transfer of fecha.
+        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
+        Ui.Exec("INSERT INTO TraspasosReproceso2PT (Folio, Fecha) VALUES (@p0, @p1)", folio, fecha)
+        For i = 1 To 30
+            Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, OrigenReproceso, Piezas, Fecha, Tipo_Reproceso) VALUES (@p0, @p1, @p2, 50, 'PT', 180, @p3, 'REPROCESO 2')", dpp, U & "-" & i, "P" & U, fecha)
+            Ui.Exec("INSERT INTO Detalle_TraspasosPTReproceso2 (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_Reproceso2) VALUES (@p0, @p1, @p2, 180, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p2))", folio, "P" & U, U & "-" & i)
+        Next
+        Dim r = F.FrmMaterialIngredienteReproceso
+        r.Show()
+        r.DTPFechaInicio.Value = fecha
+        r.DTPFechaFin.Value = fecha
+        r.CmbTipoProceso.Text = "REPROCESO 2"
+        r.Rb2023.Checked = True
+        Dim antes = NuevaSesion()
+        r.BtnAceptar.PerformClick()
+        Ui.Pump()
+        ' 40 % of 50 lb for each lot, counted once from the lots and once from the transfer.
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "1200" & vbTab, Ui.ExcelSheet("REPROCESO 2"))
+        ' Each lot's packing lookup closes its connection, so the pool serves the next lot: the report opens only a
+        ' few new sessions on the server.
+        Assert.InRange(NuevaSesion() - antes, 1, 10)
+    End Sub
     ''' <summary>The number the SQL Server stand-in gives a new session (one more for each session it opens).</summary>
     Private Function NuevaSesion() As Integer
         Using cn As New SqlConnection(GalbeRen.Modulo.conection & ";Pooling=False"), cmd As New SqlCommand("SELECT @@SPID", cn)
