@@ -883,6 +883,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                     IdFormula = RD_SELECT(8)
                                     CantidadMaterial = RD_SELECT(5)
                                 End While
+                                CN_SELECT.Close()
 
                                 CN_SELECT = New SqlConnection()
                                 CN_SELECT.ConnectionString = conection
