@@ -138,7 +138,7 @@ Partial Public Class FrmProduccionEnvasado
                 End If
                 Dim PAgu As Decimal = 0
                 If LbInggre > 0 Then
-                    PAgu = PAgu + Format((LbInggre * PorcentajeAguacate) * 0.01, "#.##")
+                    PAgu = PAgu + Format((LbInggre * PorcentajeAguacate) * 0.01, "0.##")
                 End If
 
                 ' The pulp for this batch is the batch pounds plus the adjustment. Both labels

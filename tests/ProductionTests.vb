@@ -148,6 +148,10 @@ Public Class ProductionTests
         ' Filling times of 2 min 5 s and 2 min 50 s are stored as minutes and seconds, 2.05 and 2.50.
         Dim llenado = Function(lote As String, segundos As Integer) CDec(Ui.Scalar("SELECT TiempoLlenado FROM Detalle_PresentacionesProduccion WHERE Id_DetallePresentacionProduccion = @p0", AddBatch(pe, lote, llenado:=segundos)))
         Assert.Equal({2.05D, 2.5D}, {llenado("C" & U, 125), llenado("D" & U, 170)})
+        ' A formula whose avocado line is at 0 % saves its batch with the ingredient lot too.
+        Ui.Exec("UPDATE Detalle_Formulas SET Cantidad_Producto = 0 WHERE Id_Formula = @p0 AND Id_Producto = 1", IdFormula)
+        Dim sinAguacate = AddBatch(pe, "E" & U)
+        Assert.Equal(1, Id("SELECT count(*) FROM Lotificacion_Productos WHERE Id_DetallePresentacionesProduccion = @p0", sinAguacate))
     End Sub
 
     <Fact>
