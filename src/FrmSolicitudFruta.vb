@@ -675,6 +675,13 @@ Public Class FrmSolicitudFruta
         columna = DatosPedidos.CurrentCell.ColumnIndex
         verificado_valor = 0
 
+        ' A tonnage or price left empty, or with only a sign, is stored as zero.
+        If (columna >= 2 And columna <= 5 Or columna = 8 Or columna = 9) AndAlso (DatosPedidos.CurrentCell.Value & "").Trim("-"c, "+"c) = "" Then
+            RemoveHandler DatosPedidos.CellValueChanged, AddressOf DatosPedidos_CellValueChanged
+            DatosPedidos.CurrentCell.Value = "0"
+            AddHandler DatosPedidos.CellValueChanged, AddressOf DatosPedidos_CellValueChanged
+        End If
+
         'Comprobar si hay valores numericos para cada fila
         Dim Conexion3 = New SqlClient.SqlConnection
         Conexion3.ConnectionString = conectionAGROBI

@@ -55,4 +55,40 @@ Public Class SolicitudFrutaDialogTests
         Assert.Equal(id, CInt(p(0, 0).Value))
         Assert.True(CInt(Ui.Scalar("SELECT COUNT(*) FROM BD_BIODataWareHouseBraroTra.dbo.Dim_DetalleProyeccionfruta WHERE Id_FactProyeccion = @p0", id)) > 0)
     End Sub
+
+    ' A tonnage cleared, or left with only a sign, and ended with Enter is saved as zero and the grid rebuilt.
+    <Fact>
+    Public Sub Tonelaje_BorradoOSoloSignoSeGuardaEnCero()
+        Dim sf = F.FrmSolicitudFruta
+        sf.Show()
+        CargaSemana(sf, New Date(2025, 7, 16))
+        Dim p = sf.DatosPedidos, id = CInt(p(0, 1).Value)
+        For Each tecleado In {"4", "", "4", "-"}
+            Dim fila = p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index
+            p.CurrentCell = p(3, fila)
+            p.BeginEdit(True)
+            p.EditingControl.Text = tecleado
+            Raise(p, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Ui.Pump()
+            Assert.Equal(If(tecleado = "4", 4D, 0D), CDec(Ui.Scalar("SELECT Entregado FROM BD_BIODataWareHouseBraroTra.dbo.Fact_ProyeccionFruta WHERE Id_FactProyeccionFruta = @p0", id)))
+            Assert.Equal(If(tecleado = "4", "4.00", "0.00"), CStr(p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Cells(3).Value))
+        Next
+    End Sub
+
+    ''' <summary>Loads into sf the week of dia, picked in FrmSeleccionarSemana; any other dialog goes to otro.</summary>
+    Private Sub CargaSemana(sf As GalbeRen.FrmSolicitudFruta, dia As Date, Optional otro As Action(Of Form) = Nothing)
+        Ui.OnDialog = Sub(d)
+                          If TypeOf d Is GalbeRen.FrmSeleccionarSemana Then
+                              Dim ss = F.FrmSeleccionarSemana, g = ss.Datos_Peridoos
+                              ss.ComboBox2.SelectedItem = ss.ComboBox2.Items.Cast(Of Object).First(Function(a) CInt(a) = dia.Year)
+                              g.CurrentCell = g(1, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CDate(r.Cells(2).Value) <= dia AndAlso CDate(r.Cells(3).Value) >= dia).Index)
+                              Raise(g, "OnClick")
+                              ss.BtnSeleccionar.PerformClick()
+                          ElseIf otro IsNot Nothing Then
+                              otro(d)
+                          End If
+                      End Sub
+        sf.BtnSeleccionar.PerformClick()
+        Raise(sf, "OnActivated")
+    End Sub
 End Class
