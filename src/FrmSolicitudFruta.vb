@@ -643,7 +643,7 @@ Public Class FrmSolicitudFruta
 
         ' Column 12 is the button column. The key from hidden column 0 and the day text from
         ' column 1 reach the detail form through shared variables set before ShowDialog.
-        If columna = 12 Then
+        If columna = 12 AndAlso e.RowIndex >= 0 Then
 
             referenciaInteger = DatosPedidos.Item(0, DatosPedidos.CurrentRow.Index).Value
             referenciaDate = DatosPedidos.Item(1, DatosPedidos.CurrentRow.Index).Value

@@ -61,7 +61,16 @@ Public Class SolicitudFrutaDialogTests
     Public Sub Tonelaje_BorradoOSoloSignoSeGuardaEnCero()
         Dim sf = F.FrmSolicitudFruta
         sf.Show()
-        CargaSemana(sf, New Date(2025, 7, 16))
+        Dim dia = New Date(2025, 7, 16)
+        Ui.OnDialog = Sub(d)
+                          Dim ss = F.FrmSeleccionarSemana, g = ss.Datos_Peridoos
+                          ss.ComboBox2.SelectedItem = ss.ComboBox2.Items.Cast(Of Object).First(Function(a) CInt(a) = dia.Year)
+                          g.CurrentCell = g(1, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CDate(r.Cells(2).Value) <= dia AndAlso CDate(r.Cells(3).Value) >= dia).Index)
+                          Raise(g, "OnClick")
+                          ss.BtnSeleccionar.PerformClick()
+                      End Sub
+        sf.BtnSeleccionar.PerformClick()
+        Raise(sf, "OnActivated")
         Dim p = sf.DatosPedidos, id = CInt(p(0, 1).Value)
         For Each tecleado In {"4", "", "4", "-"}
             Dim fila = p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index
@@ -73,22 +82,5 @@ Public Class SolicitudFrutaDialogTests
             Assert.Equal(If(tecleado = "4", 4D, 0D), CDec(Ui.Scalar("SELECT Entregado FROM BD_BIODataWareHouseBraroTra.dbo.Fact_ProyeccionFruta WHERE Id_FactProyeccionFruta = @p0", id)))
             Assert.Equal(If(tecleado = "4", "4.00", "0.00"), CStr(p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Cells(3).Value))
         Next
-    End Sub
-
-    ''' <summary>Loads into sf the week of dia, picked in FrmSeleccionarSemana; any other dialog goes to otro.</summary>
-    Private Sub CargaSemana(sf As GalbeRen.FrmSolicitudFruta, dia As Date, Optional otro As Action(Of Form) = Nothing)
-        Ui.OnDialog = Sub(d)
-                          If TypeOf d Is GalbeRen.FrmSeleccionarSemana Then
-                              Dim ss = F.FrmSeleccionarSemana, g = ss.Datos_Peridoos
-                              ss.ComboBox2.SelectedItem = ss.ComboBox2.Items.Cast(Of Object).First(Function(a) CInt(a) = dia.Year)
-                              g.CurrentCell = g(1, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CDate(r.Cells(2).Value) <= dia AndAlso CDate(r.Cells(3).Value) >= dia).Index)
-                              Raise(g, "OnClick")
-                              ss.BtnSeleccionar.PerformClick()
-                          ElseIf otro IsNot Nothing Then
-                              otro(d)
-                          End If
-                      End Sub
-        sf.BtnSeleccionar.PerformClick()
-        Raise(sf, "OnActivated")
     End Sub
 End Class
