@@ -26,9 +26,9 @@ Public Class FrmTransportistas
             ' table the label keeps its previous text.
             Dim I As Integer = ListaRegistros.Item(0) + 1
             LblFolio.Text = String.Format("{0:000}", (I))
-            ' Reader columns are copied by position into grid columns 0 to 10. The table's column
-            ' order has to match the order built in formato_transportista.
-            Datos_Transportistas.Rows.Add(ListaRegistros.Item(0).ToString, ListaRegistros.Item(1).ToString, ListaRegistros.Item(2).ToString, ListaRegistros.Item(3).ToString, ListaRegistros.Item(4).ToString, ListaRegistros.Item(5).ToString, ListaRegistros.Item(6).ToString, ListaRegistros.Item(7).ToString, ListaRegistros.Item(8).ToString, ListaRegistros.Item(9).ToString, ListaRegistros.Item(10).ToString)
+            ' Reader columns are copied by position into grid columns 0 to 9, and the mail into 11, as the
+            ' table holds no second phone for TELEFONO 1. The order has to match formato_transportista.
+            Datos_Transportistas.Rows.Add(ListaRegistros.Item(0).ToString, ListaRegistros.Item(1).ToString, ListaRegistros.Item(2).ToString, ListaRegistros.Item(3).ToString, ListaRegistros.Item(4).ToString, ListaRegistros.Item(5).ToString, ListaRegistros.Item(6).ToString, ListaRegistros.Item(7).ToString, ListaRegistros.Item(8).ToString, ListaRegistros.Item(9).ToString, "", ListaRegistros.Item(10).ToString)
         End While
         conec1.Close()
 
@@ -546,6 +546,7 @@ Public Class FrmTransportistas
         TxtCP.Text = Datos_Transportistas.Item(8, Datos_Transportistas.CurrentRow.Index).Value.ToString
         TxtTelefono.Text = Datos_Transportistas.Item(9, Datos_Transportistas.CurrentRow.Index).Value.ToString
         TxtTelefono1.Text = Datos_Transportistas.Item(10, Datos_Transportistas.CurrentRow.Index).Value.ToString
+        TxtCorreo.Text = Datos_Transportistas.Item(11, Datos_Transportistas.CurrentRow.Index).Value.ToString
 
         ' Driver and truck entry is unlocked only after PIDTransportista holds the key of this
         ' row.

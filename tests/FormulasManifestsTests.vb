@@ -89,11 +89,14 @@ Public Class FormulasManifestsTests
         tr.Show()
         Ui.Pump()
         tr.TxtEmpresa.Text = "FLETES " & U : tr.TxtContacto.Text = "ANA" : tr.TxtDomicilio.Text = "CALLE 1" : tr.TxtCiudad.Text = "URUAPAN"
-        tr.CmbEstado.SelectedIndex = 0
+        tr.CmbEstado.SelectedIndex = 0 : tr.TxtCorreo.Text = "ANA@FLETES.MX"
         Run(tr, "BtnGuardar_Click")
         Dim fila = tr.Datos_Transportistas.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "FLETES " & U).Index
         tr.Datos_Transportistas.CurrentCell = tr.Datos_Transportistas(1, fila)
-        Run(tr, "Datos_Transportistas_CellClick", New DataGridViewCellEventArgs(1, fila))
+        Ui.Raise(tr.Datos_Transportistas, "OnCellClick", New DataGridViewCellEventArgs(1, fila))
+        ' The mail is listed under CORREO and comes back into its box; no second phone is stored.
+        Assert.Equal({"", "ANA@FLETES.MX"}, {CStr(tr.Datos_Transportistas(10, fila).Value), CStr(tr.Datos_Transportistas(11, fila).Value)})
+        Assert.Equal({"ANA@FLETES.MX", ""}, {tr.TxtCorreo.Text, tr.TxtTelefono1.Text})
         For Each t In {"T1", "T2"}
             tr.TxtTractor.Text = t
             Run(tr, "AgregarTransporte_Click")
