@@ -1005,8 +1005,9 @@ Public Class FrmSalidaPorDesecho
         Dim cmd0 As SqlClient.SqlCommand
         cn0.ConnectionString = conection
         cn0.Open()
-        cmd0 = New SqlClient.SqlCommand("SELECT count(*) FROM SalidaPorDesecho where Folio = @Folio", cn0)
+        cmd0 = New SqlClient.SqlCommand("SELECT count(*) FROM SalidaPorDesecho where Folio = @Folio and Concepto_Salida = @Concepto", cn0)
         cmd0.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+        cmd0.Parameters.AddWithValue("@Concepto", CmbTSalida.Text)
         Dim Valor As Integer
         Valor = cmd0.ExecuteScalar
 
@@ -1020,20 +1021,25 @@ Public Class FrmSalidaPorDesecho
                 Dim cn5 As New SqlClient.SqlConnection
                 cn5.ConnectionString = conection
                 cn5.Open()
-                Dim cmd5 As New SqlClient.SqlCommand("DELETE FROM SalidaPorDesecho where Folio = @Folio ", cn5)
+                Dim cmd5 As New SqlClient.SqlCommand("DELETE FROM SalidaPorDesecho where Folio = @Folio and Concepto_Salida = @Concepto", cn5)
                 cmd5.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                cmd5.Parameters.AddWithValue("@Concepto", CmbTSalida.Text)
                 cmd5.ExecuteNonQuery()
 
-                cmd5 = New SqlClient.SqlCommand("DELETE FROM Detalle_SalidaPorDesecho where Folio = @Folio ", cn5)
+                ' The details carry no concept: this exit's are those its movements name, or all once no exit of the folio is left.
+                cmd5 = New SqlClient.SqlCommand("DELETE FROM Detalle_SalidaPorDesecho where Folio = @Folio and (Codigo_Presentacion in (SELECT Codigo_Presentacion FROM Movimientos_Inventario where Referencia = @Folio and Tipo_operacion = 'DESECHO' and Operacion = @Concepto) or not exists (SELECT * FROM SalidaPorDesecho where Folio = @Folio))", cn5)
                 cmd5.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                cmd5.Parameters.AddWithValue("@Concepto", CmbTSalida.Text)
                 cmd5.ExecuteNonQuery()
 
-                cmd5 = New SqlClient.SqlCommand("DELETE FROM Detalle_ProductosDesecho where Folio = @Folio ", cn5)
+                cmd5 = New SqlClient.SqlCommand("DELETE FROM Detalle_ProductosDesecho where Folio = @Folio and (Codigo_Presentacion in (SELECT Codigo_Presentacion FROM Movimientos_Inventario where Referencia = @Folio and Tipo_operacion = 'DESECHO' and Operacion = @Concepto) or not exists (SELECT * FROM SalidaPorDesecho where Folio = @Folio))", cn5)
                 cmd5.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                cmd5.Parameters.AddWithValue("@Concepto", CmbTSalida.Text)
                 cmd5.ExecuteNonQuery()
 
-                cmd5 = New SqlClient.SqlCommand("DELETE FROM Movimientos_Inventario where Referencia = @Folio and Tipo_operacion = 'DESECHO'", cn5)
+                cmd5 = New SqlClient.SqlCommand("DELETE FROM Movimientos_Inventario where Referencia = @Folio and Tipo_operacion = 'DESECHO' and (Operacion = @Concepto or Operacion = 'ENTRADA' and @Concepto = 'RECEPCION PT')", cn5)
                 cmd5.Parameters.AddWithValue("@Folio", TxtFolio.Text)
+                cmd5.Parameters.AddWithValue("@Concepto", CmbTSalida.Text)
                 cmd5.ExecuteNonQuery()
 
                 cn5.Close()

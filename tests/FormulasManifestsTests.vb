@@ -246,4 +246,36 @@ Public Class FormulasManifestsTests
         lista.Close()
         Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario WHERE Referencia = @p0", folio)))
     End Sub
+
+    ''' <summary>Two exits saved under one folio with different concepts, as the save allows: deleting the second
+    ''' leaves the first with its presentation, its products and its movement.</summary>
+    <Fact>
+    Public Sub SalidaPorDesecho_EliminarDejaLaOtraSalidaDelFolio()
+        Dim idf = Formula(Producto())
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 100, 16, 5, @p1, @p2)", "TARRO " & U, idf, "Q" & U)
+        Dim folio = CStr(CInt(Date.Now.Ticks \ 10000 Mod 90000000) + 1000000)
+        Dim lista = F.FrmListadoSalidaPorDesecho
+        lista.Show()
+        Ui.InDialog(Of GalbeRen.FrmSalidaPorDesecho)(AddressOf lista.BtnNuevo.PerformClick,
+            Sub(d)
+                For Each salida In {({"MUESTRAS I+D", "P"}), ({"SALIDAS POR MERMA", "Q"})}
+                    d.BtnNuevo.PerformClick()
+                    d.TxtFolio.Text = folio : d.CmbTSalida.Text = salida(0)
+                    d.BtnGuardar.PerformClick()
+                    d.TxtCodigo.Text = salida(1) & U : d.TxtLibras.Text = "10"
+                    d.BtnAgregarPresentacion.PerformClick()
+                Next
+                Ui.Answer = DialogResult.OK
+                d.BtnEliminar.PerformClick()
+            End Sub)
+        lista.Close()
+        Dim cuenta = Function(sql As String) CInt(Ui.Scalar(sql, folio))
+        Assert.Equal({1, 1, 1, 1}, {cuenta("SELECT count(*) FROM SalidaPorDesecho WHERE Folio = @p0"),
+                                    cuenta("SELECT count(*) FROM Detalle_SalidaPorDesecho WHERE Folio = @p0"),
+                                    cuenta("SELECT count(*) FROM Detalle_ProductosDesecho WHERE Folio = @p0"),
+                                    cuenta("SELECT count(*) FROM Movimientos_Inventario WHERE Referencia = @p0")})
+        Assert.Equal({"MUESTRAS I+D", "P" & U, "MUESTRAS I+D"}, {CStr(Ui.Scalar("SELECT Concepto_Salida FROM SalidaPorDesecho WHERE Folio = @p0", folio)),
+                                                                 CStr(Ui.Scalar("SELECT Codigo_Presentacion FROM Detalle_ProductosDesecho WHERE Folio = @p0", folio)),
+                                                                 CStr(Ui.Scalar("SELECT Operacion FROM Movimientos_Inventario WHERE Referencia = @p0", folio))})
+    End Sub
 End Class
