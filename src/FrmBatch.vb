@@ -824,7 +824,7 @@ Public Class FrmBatch
     Private Sub BtnQuitar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnQuitar.Click
 
         Dim Batch As String = ""
-        Dim Cod_Presentacion As Integer = 0
+        Dim Cod_Presentacion As String = ""
         Dim LBSreproceso As Decimal = 0
         Dim LBSactual As Decimal = 0
         Dim LBStotal As Decimal = 0
