@@ -1183,7 +1183,7 @@ Public Class FrmBuscar
             Dim banTTL As Decimal = 0
             Dim LbsTTLCHF As Decimal = 0
             Dim LbsTTLCHM As Decimal = 0
-            Iformula = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
+            referenciaInteger = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
         ElseIf BusquedaProducto = "LOTES" Then
             ' Column positions follow the LOTES layout: 0 id, 1 lot, 2 pounds.
             folio = Datos_Busqueda.Item(0, Datos_Busqueda.CurrentRow.Index).Value
