@@ -119,27 +119,21 @@ Public Class FormulasManifestsTests
         Dim conexion = GalbeRen.Modulo.conection
         GalbeRen.Modulo.conection = conexion & ";Application Name=Transportistas " & U
         Try
-            Dim sesion = Function()
-                             Using cn As New SqlConnection(GalbeRen.Modulo.conection), cmd As New SqlCommand("SELECT @@SPID", cn)
-                                 cn.Open()
-                                 Return CInt(cmd.ExecuteScalar())
-                             End Using
-                         End Function
-            Dim primera = sesion()
+            Dim primera = CInt(Ui.Scalar("SELECT @@SPID"))
             Dim tr = F.FrmTransportistas
             tr.Show()
             Ui.Pump()
-            Assert.Equal(primera, sesion())
+            Assert.Equal(primera, CInt(Ui.Scalar("SELECT @@SPID")))
             Dim g = tr.Datos_Transportistas
             Dim fila = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "FLETES " & U).Index
             g.CurrentCell = g(1, fila)
             g.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(1, fila)})
-            Assert.Equal(primera, sesion())
+            Assert.Equal(primera, CInt(Ui.Scalar("SELECT @@SPID")))
             tr.Datos_Choferes.CurrentCell = tr.Datos_Choferes(1, 0)
             Ui.Answer = DialogResult.OK
             tr.Button2.PerformClick()
             Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Choferes WHERE Nombre_Chofer = @p0", "JUAN " & U)))
-            Assert.Equal(primera, sesion())
+            Assert.Equal(primera, CInt(Ui.Scalar("SELECT @@SPID")))
         Finally
             GalbeRen.Modulo.conection = conexion
         End Try

@@ -1067,13 +1067,7 @@ Public Class ShippingOrdersTests
         GalbeRen.Modulo.conection = conexion & ";Application Name=Manifiesto " & u & ";Max Pool Size=2;Connect Timeout=3"
         Dim lista = F.FrmListadoSalidaPorManifiesto
         Try
-            Dim sesion = Function()
-                             Using cn As New SqlConnection(GalbeRen.Modulo.conection), cmd As New SqlCommand("SELECT @@SPID", cn)
-                                 cn.Open()
-                                 Return CInt(cmd.ExecuteScalar())
-                             End Using
-                         End Function
-            Dim primera = sesion()
+            Dim primera = CInt(Ui.Scalar("SELECT @@SPID"))
             lista.Show()
             Dim sm = F.FrmSalidaPorManifiesto
             Ui.InDialog(sm, AddressOf lista.BtnNuevo.PerformClick,
@@ -1085,7 +1079,7 @@ Public Class ShippingOrdersTests
                             sm.BtnGuardar.PerformClick()
                         End Sub)
             Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_ProductosManifiesto where No_Factura = @p0", u)))
-            Assert.Equal(primera, sesion())
+            Assert.Equal(primera, CInt(Ui.Scalar("SELECT @@SPID")))
         Finally
             lista.Close()
             GalbeRen.Modulo.conection = conexion
