@@ -422,8 +422,9 @@ Public Class FrmSolicitudFruta
     End Sub
 
     ''' <summary>
-    ''' Activated also fires when the week dialog closes. The work runs only when a selection has
-    ''' raised SeleccionSemana, and the flag is cleared so later activations do nothing.
+    ''' Seleccionar runs this once the week dialog closes, and so may Activated. The work runs
+    ''' only when a selection has raised SeleccionSemana, and the flag is cleared so later
+    ''' activations do nothing.
     ''' </summary>
     Private Sub FrmSolicitudFruta_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         If SeleccionSemana = True Then
@@ -500,6 +501,8 @@ Public Class FrmSolicitudFruta
 
     Private Sub BtnSeleccionar_Click(sender As Object, e As EventArgs) Handles BtnSeleccionar.Click
         FrmSeleccionarSemana.ShowDialog()
+        ' Mono raises no Activated when the dialog closes, so the chosen week is loaded here too.
+        FrmSolicitudFruta_Activated(Me, EventArgs.Empty)
     End Sub
 
     Private Sub DatosPedidos_Click(sender As Object, e As EventArgs)

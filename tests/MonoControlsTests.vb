@@ -169,7 +169,6 @@ Public Class MonoControlsTests
                   Raise(g, "OnClick")
                   ss.BtnSeleccionar.PerformClick()
               End Sub)
-        Raise(sf, "OnActivated")
         Return sf
     End Function
 

@@ -43,7 +43,6 @@ Public Class SolicitudFrutaDialogTests
                       End Sub
         sf.Show()
         sf.BtnSeleccionar.PerformClick()
-        Raise(sf, "OnActivated")
         Dim p = sf.DatosPedidos, id = CInt(p(0, 0).Value)
         ' Under Mono the grid raises CellClick from its mouse-down, while the button cell is still pressed.
         Dim rc = p.GetCellDisplayRectangle(12, 0, False)
@@ -70,7 +69,6 @@ Public Class SolicitudFrutaDialogTests
                           ss.BtnSeleccionar.PerformClick()
                       End Sub
         sf.BtnSeleccionar.PerformClick()
-        Raise(sf, "OnActivated")
         Dim p = sf.DatosPedidos, id = CInt(p(0, 1).Value)
         For Each tecleado In {"4", "", "4", "-"}
             Dim fila = p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index
