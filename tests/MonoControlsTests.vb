@@ -172,16 +172,20 @@ Public Class MonoControlsTests
         Return sf
     End Function
 
-    ' A Planeado typed into the week's grid and ended with Enter is saved and the grid rebuilt.
+    ' A Planeado typed into the week's grid and ended with Enter is saved and the grid rebuilt; one cleared, or left with
+    ' only a sign, is saved as zero.
     <Fact>
     Public Sub SolicitudFruta_PlaneadoTecleadoReconstruyeLaSemana()
         Dim p = Semana(New Date(2025, 6, 25)).DatosPedidos, id = CInt(p(0, 2).Value)
-        p.CurrentCell = p(2, 2)
-        p.BeginEdit(True)
-        p.EditingControl.Text = "6.5"
-        Raise(p, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-        Ui.Pump()
-        Assert.Equal("6.50", CStr(p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Cells(2).Value))
+        For Each tecleado In {"6.5", "", "6.5", "-"}
+            p.CurrentCell = p(2, p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index)
+            p.BeginEdit(True)
+            p.EditingControl.Text = tecleado
+            Raise(p, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Ui.Pump()
+            Assert.Equal(If(tecleado = "6.5", "6.50", "0.00"), CStr(p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Cells(2).Value))
+            Assert.Equal(If(tecleado = "6.5", 6.5D, 0D), CDec(Ui.Scalar("SELECT Planeado FROM BD_BIODataWareHouseBraroTra.dbo.Fact_ProyeccionFruta WHERE Id_FactProyeccionFruta = @p0", id)))
+        Next
     End Sub
 
     ' The visit screen's tab buttons swap its pages while the clicked button has the focus.

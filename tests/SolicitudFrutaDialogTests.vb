@@ -54,31 +54,4 @@ Public Class SolicitudFrutaDialogTests
         Assert.Equal(id, CInt(p(0, 0).Value))
         Assert.True(CInt(Ui.Scalar("SELECT COUNT(*) FROM BD_BIODataWareHouseBraroTra.dbo.Dim_DetalleProyeccionfruta WHERE Id_FactProyeccion = @p0", id)) > 0)
     End Sub
-
-    ' A tonnage cleared, or left with only a sign, and ended with Enter is saved as zero and the grid rebuilt.
-    <Fact>
-    Public Sub Tonelaje_BorradoOSoloSignoSeGuardaEnCero()
-        Dim sf = F.FrmSolicitudFruta
-        sf.Show()
-        Dim dia = New Date(2025, 7, 16)
-        Ui.OnDialog = Sub(d)
-                          Dim ss = F.FrmSeleccionarSemana, g = ss.Datos_Peridoos
-                          ss.ComboBox2.SelectedItem = ss.ComboBox2.Items.Cast(Of Object).First(Function(a) CInt(a) = dia.Year)
-                          g.CurrentCell = g(1, g.Rows.Cast(Of DataGridViewRow).First(Function(r) CDate(r.Cells(2).Value) <= dia AndAlso CDate(r.Cells(3).Value) >= dia).Index)
-                          Raise(g, "OnClick")
-                          ss.BtnSeleccionar.PerformClick()
-                      End Sub
-        sf.BtnSeleccionar.PerformClick()
-        Dim p = sf.DatosPedidos, id = CInt(p(0, 1).Value)
-        For Each tecleado In {"4", "", "4", "-"}
-            Dim fila = p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Index
-            p.CurrentCell = p(3, fila)
-            p.BeginEdit(True)
-            p.EditingControl.Text = tecleado
-            Raise(p, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-            Ui.Pump()
-            Assert.Equal(If(tecleado = "4", 4D, 0D), CDec(Ui.Scalar("SELECT Entregado FROM BD_BIODataWareHouseBraroTra.dbo.Fact_ProyeccionFruta WHERE Id_FactProyeccionFruta = @p0", id)))
-            Assert.Equal(If(tecleado = "4", "4.00", "0.00"), CStr(p.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(0).Value) = id).Cells(3).Value))
-        Next
-    End Sub
 End Class
