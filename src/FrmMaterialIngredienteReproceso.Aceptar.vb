@@ -883,6 +883,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                     IdFormula = RD_SELECT(8)
                                     CantidadMaterial = RD_SELECT(5)
                                 End While
+                                CN_SELECT.Close()
 
                                 CN_SELECT = New SqlConnection()
                                 CN_SELECT.ConnectionString = conection
@@ -1072,6 +1073,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                 While RD_ENVAZADO.Read
                                     Id_detallepresentacionpiezas_M = RD_ENVAZADO(55)
                                 End While
+                                CN_ENVAZADO.Close()
 
                                 CN_INGREDIENTES = New SqlConnection()
                                 CN_INGREDIENTES.ConnectionString = conection
@@ -1365,6 +1367,7 @@ Partial Public Class FrmMaterialIngredienteReproceso
                                 While RD_ENVAZADO.Read
                                     Id_detallepresentacionpiezas_M = RD_ENVAZADO(55)
                                 End While
+                                CN_ENVAZADO.Close()
 
 
                                 CN_INGREDIENTES = New SqlConnection()

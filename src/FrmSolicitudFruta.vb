@@ -422,8 +422,9 @@ Public Class FrmSolicitudFruta
     End Sub
 
     ''' <summary>
-    ''' Activated also fires when the week dialog closes. The work runs only when a selection has
-    ''' raised SeleccionSemana, and the flag is cleared so later activations do nothing.
+    ''' Seleccionar runs this once the week dialog closes, and so may Activated. The work runs
+    ''' only when a selection has raised SeleccionSemana, and the flag is cleared so later
+    ''' activations do nothing.
     ''' </summary>
     Private Sub FrmSolicitudFruta_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         If SeleccionSemana = True Then
@@ -500,6 +501,8 @@ Public Class FrmSolicitudFruta
 
     Private Sub BtnSeleccionar_Click(sender As Object, e As EventArgs) Handles BtnSeleccionar.Click
         FrmSeleccionarSemana.ShowDialog()
+        ' Mono raises no Activated when the dialog closes, so the chosen week is loaded here too.
+        FrmSolicitudFruta_Activated(Me, EventArgs.Empty)
     End Sub
 
     Private Sub DatosPedidos_Click(sender As Object, e As EventArgs)
@@ -643,7 +646,7 @@ Public Class FrmSolicitudFruta
 
         ' Column 12 is the button column. The key from hidden column 0 and the day text from
         ' column 1 reach the detail form through shared variables set before ShowDialog.
-        If columna = 12 Then
+        If columna = 12 AndAlso e.RowIndex >= 0 Then
 
             referenciaInteger = DatosPedidos.Item(0, DatosPedidos.CurrentRow.Index).Value
             referenciaDate = DatosPedidos.Item(1, DatosPedidos.CurrentRow.Index).Value
@@ -674,6 +677,13 @@ Public Class FrmSolicitudFruta
         idvalor = DatosPedidos.Item(0, DatosPedidos.CurrentRow.Index).Value
         columna = DatosPedidos.CurrentCell.ColumnIndex
         verificado_valor = 0
+
+        ' A tonnage or price left empty, or with only a sign, is stored as zero.
+        If (columna >= 2 And columna <= 5 Or columna = 8 Or columna = 9) AndAlso (DatosPedidos.CurrentCell.Value & "").Trim("-"c, "+"c) = "" Then
+            RemoveHandler DatosPedidos.CellValueChanged, AddressOf DatosPedidos_CellValueChanged
+            DatosPedidos.CurrentCell.Value = "0"
+            AddHandler DatosPedidos.CellValueChanged, AddressOf DatosPedidos_CellValueChanged
+        End If
 
         'Comprobar si hay valores numericos para cada fila
         Dim Conexion3 = New SqlClient.SqlConnection

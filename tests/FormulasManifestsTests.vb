@@ -89,11 +89,14 @@ Public Class FormulasManifestsTests
         tr.Show()
         Ui.Pump()
         tr.TxtEmpresa.Text = "FLETES " & U : tr.TxtContacto.Text = "ANA" : tr.TxtDomicilio.Text = "CALLE 1" : tr.TxtCiudad.Text = "URUAPAN"
-        tr.CmbEstado.SelectedIndex = 0
+        tr.CmbEstado.SelectedIndex = 0 : tr.TxtCorreo.Text = "ANA@FLETES.MX"
         Run(tr, "BtnGuardar_Click")
         Dim fila = tr.Datos_Transportistas.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "FLETES " & U).Index
         tr.Datos_Transportistas.CurrentCell = tr.Datos_Transportistas(1, fila)
-        Run(tr, "Datos_Transportistas_CellClick", New DataGridViewCellEventArgs(1, fila))
+        Ui.Raise(tr.Datos_Transportistas, "OnCellClick", New DataGridViewCellEventArgs(1, fila))
+        ' The mail is listed under CORREO and comes back into its box; no second phone is stored.
+        Assert.Equal({"", "ANA@FLETES.MX"}, {CStr(tr.Datos_Transportistas(10, fila).Value), CStr(tr.Datos_Transportistas(11, fila).Value)})
+        Assert.Equal({"ANA@FLETES.MX", ""}, {tr.TxtCorreo.Text, tr.TxtTelefono1.Text})
         For Each t In {"T1", "T2"}
             tr.TxtTractor.Text = t
             Run(tr, "AgregarTransporte_Click")
@@ -116,27 +119,21 @@ Public Class FormulasManifestsTests
         Dim conexion = GalbeRen.Modulo.conection
         GalbeRen.Modulo.conection = conexion & ";Application Name=Transportistas " & U
         Try
-            Dim sesion = Function()
-                             Using cn As New SqlConnection(GalbeRen.Modulo.conection), cmd As New SqlCommand("SELECT @@SPID", cn)
-                                 cn.Open()
-                                 Return CInt(cmd.ExecuteScalar())
-                             End Using
-                         End Function
-            Dim primera = sesion()
+            Dim primera = CInt(Ui.Scalar("SELECT @@SPID"))
             Dim tr = F.FrmTransportistas
             tr.Show()
             Ui.Pump()
-            Assert.Equal(primera, sesion())
+            Assert.Equal(primera, CInt(Ui.Scalar("SELECT @@SPID")))
             Dim g = tr.Datos_Transportistas
             Dim fila = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "FLETES " & U).Index
             g.CurrentCell = g(1, fila)
             g.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(1, fila)})
-            Assert.Equal(primera, sesion())
+            Assert.Equal(primera, CInt(Ui.Scalar("SELECT @@SPID")))
             tr.Datos_Choferes.CurrentCell = tr.Datos_Choferes(1, 0)
             Ui.Answer = DialogResult.OK
             tr.Button2.PerformClick()
             Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Choferes WHERE Nombre_Chofer = @p0", "JUAN " & U)))
-            Assert.Equal(primera, sesion())
+            Assert.Equal(primera, CInt(Ui.Scalar("SELECT @@SPID")))
         Finally
             GalbeRen.Modulo.conection = conexion
         End Try
@@ -242,5 +239,37 @@ Public Class FormulasManifestsTests
             End Sub)
         lista.Close()
         Assert.Equal(0, CInt(Ui.Scalar("SELECT count(*) FROM Movimientos_Inventario WHERE Referencia = @p0", folio)))
+    End Sub
+
+    ''' <summary>Two exits saved under one folio with different concepts, as the save allows: deleting the second
+    ''' leaves the first with its presentation, its products and its movement.</summary>
+    <Fact>
+    Public Sub SalidaPorDesecho_EliminarDejaLaOtraSalidaDelFolio()
+        Dim idf = Formula(Producto())
+        Ui.Exec("INSERT INTO Catalogo_Presentaciones (Descripcion, Pzas_Caja, Cajas_Pallet, Cantidad, Id_UnidadMedida, Id_Paquete, Codigo_Presentacion) VALUES (@p0, 12, 100, 16, 5, @p1, @p2)", "TARRO " & U, idf, "Q" & U)
+        Dim folio = CStr(CInt(Date.Now.Ticks \ 10000 Mod 90000000) + 1000000)
+        Dim lista = F.FrmListadoSalidaPorDesecho
+        lista.Show()
+        Ui.InDialog(Of GalbeRen.FrmSalidaPorDesecho)(AddressOf lista.BtnNuevo.PerformClick,
+            Sub(d)
+                For Each salida In {({"MUESTRAS I+D", "P"}), ({"SALIDAS POR MERMA", "Q"})}
+                    d.BtnNuevo.PerformClick()
+                    d.TxtFolio.Text = folio : d.CmbTSalida.Text = salida(0)
+                    d.BtnGuardar.PerformClick()
+                    d.TxtCodigo.Text = salida(1) & U : d.TxtLibras.Text = "10"
+                    d.BtnAgregarPresentacion.PerformClick()
+                Next
+                Ui.Answer = DialogResult.OK
+                d.BtnEliminar.PerformClick()
+            End Sub)
+        lista.Close()
+        Dim cuenta = Function(sql As String) CInt(Ui.Scalar(sql, folio))
+        Assert.Equal({1, 1, 1, 1}, {cuenta("SELECT count(*) FROM SalidaPorDesecho WHERE Folio = @p0"),
+                                    cuenta("SELECT count(*) FROM Detalle_SalidaPorDesecho WHERE Folio = @p0"),
+                                    cuenta("SELECT count(*) FROM Detalle_ProductosDesecho WHERE Folio = @p0"),
+                                    cuenta("SELECT count(*) FROM Movimientos_Inventario WHERE Referencia = @p0")})
+        Assert.Equal({"MUESTRAS I+D", "P" & U, "MUESTRAS I+D"}, {CStr(Ui.Scalar("SELECT Concepto_Salida FROM SalidaPorDesecho WHERE Folio = @p0", folio)),
+                                                                 CStr(Ui.Scalar("SELECT Codigo_Presentacion FROM Detalle_ProductosDesecho WHERE Folio = @p0", folio)),
+                                                                 CStr(Ui.Scalar("SELECT Operacion FROM Movimientos_Inventario WHERE Referencia = @p0", folio))})
     End Sub
 End Class

@@ -43,7 +43,6 @@ Public Class SolicitudFrutaDialogTests
                       End Sub
         sf.Show()
         sf.BtnSeleccionar.PerformClick()
-        Raise(sf, "OnActivated")
         Dim p = sf.DatosPedidos, id = CInt(p(0, 0).Value)
         ' Under Mono the grid raises CellClick from its mouse-down, while the button cell is still pressed.
         Dim rc = p.GetCellDisplayRectangle(12, 0, False)

@@ -284,6 +284,47 @@ Public Class WarehouseTests
         Assert.Contains("C" & U & vbTab & "CHILE " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
         Assert.Contains("B" & U & vbTab & "Bolsa " & U & vbTab & vbTab & vbTab & vbTab & "30" & vbTab & "PIEZAS", hoja)
         Assert.DoesNotContain("Tapa " & U, hoja)
+
+        ' A reprocess exit of the same day, 30 pieces (50 lb) of presentation P of a batch packed in P and Q: it is
+        ' counted once, with the jars of P's pieces and not the labels of Q's.
+        For Each m In {"Tarro ", "Etiqueta "}
+            Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", m & U, m(0) & U)
+        Next
+        Ui.Exec("INSERT INTO Detalle_PresentacionesProduccion (Id_Produccion, Id_Formula, No_Batch, Fecha_Produccion) VALUES (0, @p0, @p1, @p2)", formula, "R" & U, fecha)
+        Dim lote = CInt(Ui.Scalar("SELECT Id_DetallePresentacionProduccion FROM Detalle_PresentacionesProduccion WHERE No_Batch = @p0", "R" & U))
+        For Each p In {"P", "Q"}
+            Ui.Exec("INSERT INTO Detalle_PresentacionesPiezas (Id_PresentacionProduccion, PiezasEnviadas, Presentacion, Fecha) VALUES (@p0, 60, @p1, @p2)", lote, p & U, fecha)
+            Dim piezas = CInt(Ui.Scalar("SELECT Id_DetallePresentacionPiezas FROM Detalle_PresentacionesPiezas WHERE Presentacion = @p0", p & U))
+            Ui.Exec("INSERT INTO Envazado_Lotes (Id_PresentacionProduccion, Id_Lote, Presentacion, id_DetallePresentacionPiezas) VALUES (@p0, @p1, @p2, @p3)", lote, "R" & U, p & U, piezas)
+            Ui.Exec("INSERT INTO Lotificacion_Materiales (Id_Producto, Producto, Id_PresentacionPiezas) VALUES ((SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0), @p0, @p1)", If(p = "P", "Tarro ", "Etiqueta ") & U, piezas)
+        Next
+        Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, OrigenReproceso, Piezas, Fecha, Tipo_Reproceso) VALUES (@p0, @p1, @p2, 50, 'PT', 30, @p3, 'REPROCESO 1')", lote, "R" & U, "P" & U, fecha)
+        Ui.Exec("INSERT INTO SalidaPTReproceso (Folio, Fecha) VALUES (1, @p0)", fecha)
+        Ui.Exec("INSERT INTO Detalle_SalidaPTReproceso (Id_SalidaPTReproceso, Presentacion, Lote, Piezas, Libras, Id_PiezasReproceso) VALUES ((SELECT MAX(Id_SalidaPTReproceso) FROM SalidaPTReproceso), @p0, @p1, 30, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p1))", "P" & U, "R" & U)
+        r.CmbTipoSalida.Text = "SALIDA DE REPROCESO"
+        r.BtnAceptar.PerformClick()
+        Ui.Pump()
+        hoja = Ui.ExcelSheet("REPROCESO")
+        Assert.Contains("C" & U & vbTab & "CHILE " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
+        Assert.Contains("T" & U & vbTab & "Tarro " & U & vbTab & vbTab & vbTab & vbTab & "30" & vbTab & "PIEZAS", hoja)
+        Assert.DoesNotContain("Etiqueta " & U, hoja)
+
+        ' The same day in 2022, a waste of 100 pieces (50 lb) whose presentation code is NA: its formula is the one the
+        ' 2022 catalog gives NA (20 % salt), not the one this year's catalog gives the presentation that the report
+        ' above read last.
+        Dim lote22 = LoteAnterior("BD_GalbeRen22", fecha)
+        Ui.Exec("INSERT INTO BD_GalbeRen22.dbo.Catalogo_Formulas (Nombre_Formula) VALUES (@p0)", "NA" & U)
+        Dim na = CInt(Ui.Scalar("SELECT Id_Formula FROM BD_GalbeRen22.dbo.Catalogo_Formulas WHERE Nombre_Formula = @p0", "NA" & U))
+        Ui.Exec("INSERT INTO BD_GalbeRen22.dbo.Detalle_Formulas (Id_Producto, Id_Formula, Cantidad_Producto) VALUES ((SELECT Id_Producto FROM BD_GalbeRen22.dbo.Catalogo_Productos WHERE Nombre_Producto = @p0), @p1, 20)", "SAL " & U, na)
+        Ui.Exec("INSERT INTO BD_GalbeRen22.dbo.Catalogo_Presentaciones (Descripcion, Cantidad, Id_Paquete, Codigo_Presentacion) VALUES ('PULPA', 1, @p0, 'NA')", na)
+        Ui.Exec("INSERT INTO BD_GalbeRen22.dbo.Piezas_Desecho (Lote, Presentacion, Piezas, Libras, OrigenDesecho, Fecha, Id_Producto, Id_PresentacionProduccion) VALUES (@p0, 'NA', 100, 50, 'PT', @p1, 0, @p2)", U, fecha, lote22)
+        r.CmbTipoSalida.Text = "SALIDA DE DESECHO"
+        r.Rb2022.Checked = True
+        r.BtnAceptar.PerformClick()
+        Ui.Pump()
+        hoja = Ui.ExcelSheet("DESECHO")
+        Assert.Contains("C" & U & vbTab & "SAL " & U & vbTab & vbTab & vbTab & "10" & vbTab & "4.5359", hoja)
+        Assert.Contains("M" & U & vbTab & "Vaso " & U & vbTab & vbTab & vbTab & vbTab & "100" & vbTab & "PZA" & U, hoja)
     End Sub
     <Fact>
     Public Sub ReportesSalidasYReprocesos_SinMovimientosConservanLosEncabezados()
@@ -343,6 +384,41 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO TraspasosPulpaPT (Folio, Fecha) VALUES (@p0, @p1)", Math.Abs(U.GetHashCode()) Mod 1000000000, fecha)
         Ui.Exec("INSERT INTO Detalle_TraspasosPTPulpa (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_PulpaReproceso) VALUES (@p0, @p1, @p2, 10, 50, (SELECT Id_PulpaReproceso FROM Reproceso_Pulpa WHERE Lote = @p2))", Math.Abs(U.GetHashCode()) Mod 1000000000, "P" & U, "PU" & U)
         Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "45" & vbTab & "20.4117", ReporteReproceso1(fecha))
+        ' Each pulp line's lookups close their connections: with 30 more lines on the pulp transfer, the report opens only
+        ' a few new sessions on the server.
+        For i = 1 To 30
+            Ui.Exec("INSERT INTO Detalle_TraspasosPTPulpa (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_PulpaReproceso) VALUES (@p0, @p1, @p2, 10, 50, (SELECT Id_PulpaReproceso FROM Reproceso_Pulpa WHERE Lote = @p2))", Math.Abs(U.GetHashCode()) Mod 1000000000, "P" & U, "PU" & U)
+        Next
+        Dim antes = NuevaSesion()
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "645" & vbTab, ReporteReproceso1(fecha))
+        Assert.InRange(NuevaSesion() - antes, 1, 10)
+    End Sub
+    <Fact>
+    Public Sub ReporteReprocesos_Reproceso2DeVariosLotes()
+        Ui.Watch()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Math.Abs(U.GetHashCode()) Mod 3000)
+        Dim dpp = LoteEnReproceso(fecha)(2)
+        ' 30 reprocess-2 lots of the batch on fecha (180 pieces, 50 lb each), all sent on a reprocess-2 transfer of fecha.
+        Dim folio = Math.Abs(U.GetHashCode()) Mod 1000000000
+        Ui.Exec("INSERT INTO TraspasosReproceso2PT (Folio, Fecha) VALUES (@p0, @p1)", folio, fecha)
+        For i = 1 To 30
+            Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, OrigenReproceso, Piezas, Fecha, Tipo_Reproceso) VALUES (@p0, @p1, @p2, 50, 'PT', 180, @p3, 'REPROCESO 2')", dpp, U & "-" & i, "P" & U, fecha)
+            Ui.Exec("INSERT INTO Detalle_TraspasosPTReproceso2 (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_Reproceso2) VALUES (@p0, @p1, @p2, 180, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p2))", folio, "P" & U, U & "-" & i)
+        Next
+        Dim r = F.FrmMaterialIngredienteReproceso
+        r.Show()
+        r.DTPFechaInicio.Value = fecha
+        r.DTPFechaFin.Value = fecha
+        r.CmbTipoProceso.Text = "REPROCESO 2"
+        r.Rb2023.Checked = True
+        Dim antes = NuevaSesion()
+        r.BtnAceptar.PerformClick()
+        Ui.Pump()
+        ' 40 % of 50 lb for each lot, counted once from the lots and once from the transfer.
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "1200" & vbTab, Ui.ExcelSheet("REPROCESO 2"))
+        ' Each lot's packing lookup closes its connection, so the pool serves the next lot: the report opens only a
+        ' few new sessions on the server.
+        Assert.InRange(NuevaSesion() - antes, 1, 10)
     End Sub
     ''' <summary>The number the SQL Server stand-in gives a new session (one more for each session it opens).</summary>
     Private Function NuevaSesion() As Integer
