@@ -235,7 +235,7 @@ Public Class BatchFormulasTests
         ll.Show()
         Ui.Pump()
         Dim g = ll.Datos_Lotes
-        Dim dobleClic = Sub() GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {EventArgs.Empty})
+        Dim dobleClic = Sub() Ui.Raise(g, "OnDoubleClick")
         ll.MaskFInicio.Text = "01/01/2000" : ll.MaskFfin.Text = "02/01/2000"
         ll.consulta_lotes()
         Assert.Equal(0, g.RowCount)
@@ -397,7 +397,7 @@ Public Class BatchFormulasTests
         Dim rl = F.ReporteLlenadoMezcladoras
         rl.Show()
         Ui.Pump()
-        Dim enter = Sub(m As MaskedTextBox) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {New KeyEventArgs(Keys.Enter)})
+        Dim enter = Sub(m As MaskedTextBox) Ui.Raise(m, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Ui.InDialog(Of GalbeRen.FrmConsultaProduccionDiaria)(AddressOf rl.BtnConsMaterial.PerformClick,
                                                              Sub(d)
                                                                  d.MaskFfin.Text = "31/02/2024"

@@ -51,7 +51,7 @@ Public Class ClearedCombosTests
                     Sub(m)
                         ' Enter in the search box lists the products that match its text.
                         m.TextBox1.Text = U
-                        m.TextBox1.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m.TextBox1, {New KeyEventArgs(Keys.Enter)})
+                        Ui.Raise(m.TextBox1, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                         unidades = m.Datos_Productos.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(5).Value)).ToArray()
                     End Sub)
         Assert.Equal({"LIBRAS", ""}, unidades)

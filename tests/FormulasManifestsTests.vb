@@ -127,7 +127,7 @@ Public Class FormulasManifestsTests
             Dim g = tr.Datos_Transportistas
             Dim fila = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "FLETES " & U).Index
             g.CurrentCell = g(1, fila)
-            g.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(1, fila)})
+            Ui.Raise(g, "OnCellClick", New DataGridViewCellEventArgs(1, fila))
             Assert.Equal(primera, CInt(Ui.Scalar("SELECT @@SPID")))
             tr.Datos_Choferes.CurrentCell = tr.Datos_Choferes(1, 0)
             Ui.Answer = DialogResult.OK
@@ -186,7 +186,7 @@ Public Class FormulasManifestsTests
         Next
         Dim dobleClic = Sub(b As GalbeRen.FrmBuscar, texto As String)
                             b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = texto).Cells(1)
-                            GetType(DataGridView).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Datos_Busqueda, {EventArgs.Empty})
+                            Ui.Raise(b.Datos_Busqueda, "OnDoubleClick")
                             Ui.Pump(50)
                         End Sub
         Dim listadas As New Dictionary(Of String, String())

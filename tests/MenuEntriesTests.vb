@@ -156,7 +156,7 @@ Public Class MenuEntriesTests
                  lp.DatosCombo.CurrentCell = lp.DatosCombo.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(2).Value) = "HUERTO " & U).Cells(0)
                  ' After the watcher's tick, so that it answers the preparation.
                  lp.BeginInvoke(Sub()
-                                    GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lp.DatosCombo, {EventArgs.Empty})
+                                    Ui.Raise(lp.DatosCombo, "OnDoubleClick")
                                     lp.Close()
                                 End Sub)
              End Sub)

@@ -152,7 +152,7 @@ Public Class MenusAccessTests
             t.Show()
             t.TxtConsulta.Text = "ZZZ"
             Assert.Equal(0, t.Datos_Trabajadores.RowCount)
-            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(t.Datos_Trabajadores, {EventArgs.Empty})
+            Ui.Raise(t.Datos_Trabajadores, "OnClick")
             Assert.Equal("", t.TxtNombre.Text)
         End Using
     End Sub
@@ -215,7 +215,7 @@ Public Class MenusAccessTests
                           Dim c = DirectCast(d, GalbeRen.FrmConsultarTrabajador)
                           c.TxtConsulta.Text = n
                           Elige(c.Datos_Trabajadores, 1, n)
-                          GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.Datos_Trabajadores, {EventArgs.Empty})
+                          Ui.Raise(c.Datos_Trabajadores, "OnClick")
                           c.BtnAceptar.PerformClick()
                       End Sub
         Dim v = F.Visitas_Actuales
@@ -295,7 +295,7 @@ Public Class MenusAccessTests
         Ui.OnDialog = Sub(d)
                           Dim c = DirectCast(d, GalbeRen.FrmConsultaDepartamento)
                           Elige(c.Datos_Trabajadores, 1, "INOCUIDAD")
-                          GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.Datos_Trabajadores, {EventArgs.Empty})
+                          Ui.Raise(c.Datos_Trabajadores, "OnClick")
                       End Sub
         Dim v = F.Visitas_Actuales
         v.Show()

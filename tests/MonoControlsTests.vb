@@ -16,7 +16,6 @@ Public Class MonoControlsTests
         Ui.CloseForms()
     End Sub
 
-    ''' <summary>Raises a control's own event through its protected On... method.</summary>
     ''' <summary>Double-clicks a grid's cell: it becomes current, then the grid raises CellDoubleClick and DoubleClick.</summary>
     Private Shared Sub DobleClic(g As DataGridView, col As Integer, row As Integer)
         g.CurrentCell = g.Item(col, row)

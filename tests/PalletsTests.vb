@@ -9,7 +9,7 @@ Public Class PalletsTests
     ''' <summary>Raises a grid's CellClick on a cell, as a user's click does.</summary>
     Private Shared Sub ClickCelda(g As DataGridView, col As Integer, row As Integer)
         g.CurrentCell = g.Item(col, row)
-        g.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(col, row)})
+        Ui.Raise(g, "OnCellClick", New DataGridViewCellEventArgs(col, row))
     End Sub
 
     ''' <summary>A mixer presentation with two packed lots of 12 oz pieces; returns {Id_DetallePresentacionProduccion, Id_Envasado of the second}.</summary>
@@ -525,7 +525,7 @@ Public Class PalletsTests
 
         Dim frm2 As New FrmReporteReproceso()
         frm2.Show()
-        frm2.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm2, {New KeyEventArgs(Keys.Escape)})
+        Ui.Raise(frm2, "OnKeyDown", New KeyEventArgs(Keys.Escape))
         Assert.True(frm2.IsDisposed OrElse Not frm2.Visible)
     End Sub
 
@@ -740,7 +740,7 @@ Public Class PalletsTests
         Try
             Dim filas = listado.Datos_Salidas.RowCount
             listado.MaskFfin.Text = "15"
-            listado.MaskFfin.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(listado.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+            Ui.Raise(listado.MaskFfin, "OnKeyDown", New KeyEventArgs(Keys.Enter))
             Assert.Equal(filas, listado.Datos_Salidas.RowCount)
         Finally
             listado.Dispose()

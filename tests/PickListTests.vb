@@ -43,7 +43,7 @@ Public Class PickListTests
     Public Sub DobleClic_EntregaLaFila()
         Dim b = BuscaCliente()
         b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda.Rows(1).Cells(1)
-        GetType(DataGridView).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b.Datos_Busqueda, {EventArgs.Empty})
+        Ui.Raise(b.Datos_Busqueda, "OnDoubleClick")
         Ui.Pump()
         Assert.Equal("B " & U, F.FrmPedidos.TxtCliente.Text)
         Assert.True(b.IsDisposed)
@@ -65,7 +65,7 @@ Public Class PickListTests
                           g.CurrentCell = g(1, 0)
                           Key(g, Keys.Enter)
                       End Sub
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(bt.Datos_Combo, {New DataGridViewCellEventArgs(3, 0)})
+        Ui.Raise(bt.Datos_Combo, "OnCellDoubleClick", New DataGridViewCellEventArgs(3, 0))
         ' The lot fills the first pair only: a second Aceptar would fill the next one too.
         Assert.Equal("K" & U, CStr(bt.Datos_Combo(3, 0).Value))
         Assert.Null(bt.Datos_Combo(5, 0).Value)
@@ -102,7 +102,7 @@ Public Class PickListTests
         Dim b = F.FrmBuscar
         b.TxtBuscar.Text = U
         b.Datos_Busqueda.CurrentCell = b.Datos_Busqueda.Rows(0).Cells(1)
-        GetType(DataGridView).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b.Datos_Busqueda, {EventArgs.Empty})
+        Ui.Raise(b.Datos_Busqueda, "OnDoubleClick")
         Ui.Pump()
         Assert.Equal(U, p.TxtCodigo.Text)
         p.TxtCantidad.Text = "1200"
@@ -209,7 +209,7 @@ Public Class PickListTests
                       End Sub
         Dim fila = Function() lista.Datos_Salidas.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CInt(r.Cells(2).Value) = folio)
         lista.Datos_Salidas.CurrentCell = fila().Cells(2)
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.Datos_Salidas, {New DataGridViewCellEventArgs(2, fila().Index)})
+        Ui.Raise(lista.Datos_Salidas, "OnCellDoubleClick", New DataGridViewCellEventArgs(2, fila().Index))
         Assert.Equal("SALIDA DESECHOPT", concepto)
         Key(lista.MaskFfin, Keys.Enter)
         Assert.NotNull(fila())

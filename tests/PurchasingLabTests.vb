@@ -369,7 +369,7 @@ Public Class PurchasingLabTests
     ''' <summary>Opens detail row fila of the day's grid as a double-click on it does.</summary>
     Private Shared Sub AbreDetalle(lab As GalbeRen.LAB_FisicoQuimico, fila As Integer)
         lab.DatosProduccion.CurrentCell = lab.DatosProduccion(1, fila)
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lab.DatosProduccion, {New DataGridViewCellEventArgs(1, fila)})
+        Ui.Raise(lab.DatosProduccion, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, fila))
     End Sub
 
     ' A detail with no end time, opened after one that has it, is saved with its own time, not the other's; a
@@ -417,7 +417,7 @@ Public Class PurchasingLabTests
         Dim colores As New List(Of Drawing.Color)
         g.CurrentCell = g(0, fila)
         Ui.InDialog(Of GalbeRen.LAB_FisicoQuimico)(
-            Sub() g.GetType().GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(0, fila)}),
+            Sub() Ui.Raise(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, fila)),
             Sub(lab)
                 colores.AddRange(lab.DatosProduccion.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.DefaultCellStyle.BackColor))
                 lab.txtFirmeza.Text = "13.25"
@@ -675,7 +675,7 @@ Public Class PurchasingLabTests
         Dim sdk = F.FrmListadoComprasSDK
         sdk.Show()
         sdk.MaskFInicio.Text = ""
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(sdk.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+        Ui.Raise(sdk.MaskFfin, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal(0, sdk.DatosCombo.RowCount)
     End Sub
 

@@ -264,7 +264,7 @@ Public Class ReceptionRipeningTests
         Dim l = F.FrmListadoRecepcion
         l.Show()
         l.MaskFfin.Text = "31/02/2026"
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(l.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+        Ui.Raise(l.MaskFfin, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Contains("Fecha no válida", Ui.Messages)
     End Sub
 

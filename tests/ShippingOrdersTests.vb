@@ -21,7 +21,7 @@ Public Class ShippingOrdersTests
     ''' <summary>Types texto into a listing's end date and presses Enter there, as a user's key does.</summary>
     Private Shared Sub EnterEnFechaFin(fin As MaskedTextBox, texto As String)
         fin.Text = texto
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fin, {New KeyEventArgs(Keys.Enter)})
+        Ui.Raise(fin, "OnKeyDown", New KeyEventArgs(Keys.Enter))
     End Sub
 
     ''' <summary>A stock record of waste PT, as packing leaves it ('10 LIBRAS' pieces).</summary>
@@ -601,8 +601,8 @@ Public Class ShippingOrdersTests
             Dim clic = Sub(columna As Integer)
                            Dim c = g.GetCellDisplayRectangle(columna, fila().Index, False)
                            Dim m As New MouseEventArgs(MouseButtons.Left, 1, c.X + 5, c.Y + 5, 0)
-                           GetType(DataGridView).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {m})
-                           GetType(DataGridView).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {m})
+                           Ui.Raise(g, "OnMouseDown", m)
+                           Ui.Raise(g, "OnMouseUp", m)
                            Ui.Pump()
                        End Sub
             clic(6)

@@ -85,7 +85,7 @@ Public Module Ui
         InDialog(Of GalbeRen.FrmConsultaProduccionDiaria)(abrir,
                                                           Sub(d)
                                                               d.MaskFInicio.Text = Format(dia, "dd/MM/yyyy") : d.MaskFfin.Text = Format(dia, "dd/MM/yyyy")
-                                                              GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+                                                              Ui.Raise(d.MaskFfin, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                                                               d.Datos_Lotes.CurrentCell = d.Datos_Lotes.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = folio).Cells(1)
                                                               d.BtnAceptar.PerformClick()
                                                           End Sub)

@@ -41,7 +41,7 @@ Public Class WarehousePtExitTests
                           ex.Datos_Lotes.CurrentCell = ex.Datos_Lotes.Item(2, 0)
                           ex.Datos_Lotes.BeginEdit(True)
                           Dim t = ex.Datos_Lotes.EditingControl
-                          t.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
+                          Ui.Raise(t, "OnDoubleClick")
                           If ex.Visible Then ex.Close()
                       End Sub
         cs.BtnBuscarLote.PerformClick()

@@ -65,7 +65,7 @@ Public Class WarehouseTests
         Dim lista = F.FrmListadoSalidas
         lista.Show()
         lista.MaskFInicio.Text = ""
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.MaskFfin, {New KeyEventArgs(Keys.Enter)})
+        Ui.Raise(lista.MaskFfin, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal(0, lista.DatosCombo.RowCount)
         ' Exportar on the empty list opens no workbook and leaves the list up.
         lista.BtnExcel.PerformClick()
@@ -204,9 +204,9 @@ Public Class WarehouseTests
         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM Catalogo_Productos WHERE CodigoInterno = @p0", "K" & U)))
         ' A search that finds nothing empties the list; a double-click on it loads nothing.
         m.TextBox1.Text = "NADA " & U
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.TextBox1, {New KeyEventArgs(Keys.Enter)})
+        Ui.Raise(m.TextBox1, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal(0, m.Datos_Productos.RowCount)
-        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.Datos_Productos, {EventArgs.Empty})
+        Ui.Raise(m.Datos_Productos, "OnDoubleClick")
         Assert.Equal("OTRA CANELA " & U, m.TxtProducto.Text)
     End Sub
 
@@ -529,7 +529,7 @@ Public Class WarehouseTests
         p.Show()
         Ui.Pump()
         p.Datos_Presentacion.CurrentCell = p.Datos_Presentacion.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "PV" & U).Cells(0)
-        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p.Datos_Presentacion, {EventArgs.Empty})
+        Ui.Raise(p.Datos_Presentacion, "OnDoubleClick")
         p.TxtVidaUtil.Text = "45"
         p.BtnEditar.PerformClick()
         Assert.Contains("Registros Modificado", Ui.Messages)
