@@ -13,6 +13,15 @@ Public Class ShippingOrdersTests
         Return CInt(Date.Now.Ticks \ 10000 Mod 90000000) + 1000000
     End Function
 
+    ''' <summary>Saves in sm the header of invoice u: order 1, 2 pallets, client "CLIENTE " &amp; u.</summary>
+    Private Shared Sub GuardaEncabezado(sm As GalbeRen.FrmSalidaPorManifiesto, u As Integer)
+        sm.TxtFolio.Text = u
+        sm.TxtNPedido.Text = "1"
+        sm.TxtNPallets.Text = "2"
+        sm.TxtCliente.Text = "CLIENTE " & u
+        sm.BtnGuardar.PerformClick()
+    End Sub
+
     ''' <summary>Calls a form's private event handler, the way its control would.</summary>
     Private Shared Sub Raise(f As Object, handler As String, Optional args As EventArgs = Nothing)
         f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).Invoke(f, {f, If(args, EventArgs.Empty)})
@@ -1024,11 +1033,7 @@ Public Class ShippingOrdersTests
         Dim sm = F.FrmSalidaPorManifiesto
         Ui.InDialog(sm, AddressOf lista.BtnNuevo.PerformClick,
                     Sub()
-                        sm.TxtFolio.Text = u
-                        sm.TxtNPedido.Text = "1"
-                        sm.TxtNPallets.Text = "2"
-                        sm.TxtCliente.Text = "CLIENTE " & u
-                        sm.BtnGuardar.PerformClick()
+                        GuardaEncabezado(sm, u)
                         Assert.Equal(1, CInt(Ui.Scalar("SELECT count(*) FROM SalidaPorManifiesto where No_Factura = @p0", u)))
 
                         sm.TxtFormula.Text = "F" & u
@@ -1070,14 +1075,7 @@ Public Class ShippingOrdersTests
             Dim primera = CInt(Ui.Scalar("SELECT @@SPID"))
             lista.Show()
             Dim sm = F.FrmSalidaPorManifiesto
-            Ui.InDialog(sm, AddressOf lista.BtnNuevo.PerformClick,
-                        Sub()
-                            sm.TxtFolio.Text = u
-                            sm.TxtNPedido.Text = "1"
-                            sm.TxtNPallets.Text = "2"
-                            sm.TxtCliente.Text = "CLIENTE " & u
-                            sm.BtnGuardar.PerformClick()
-                        End Sub)
+            Ui.InDialog(sm, AddressOf lista.BtnNuevo.PerformClick, Sub() GuardaEncabezado(sm, u))
             Assert.Equal(2, CInt(Ui.Scalar("SELECT count(*) FROM Detalle_ProductosManifiesto where No_Factura = @p0", u)))
             Assert.Equal(primera, CInt(Ui.Scalar("SELECT @@SPID")))
         Finally
