@@ -342,7 +342,7 @@ Public Class WarehouseTests
             Assert.Contains(Encabezados, Ui.ExcelSheet("PULPA"))
         Next
         ' The reprocess report has the same two tables.
-        Assert.Contains(Encabezados, ReporteReproceso1(New Date(1999, 1, 4)))
+        Assert.Contains(Encabezados, ReporteReprocesos(New Date(1999, 1, 4)))
     End Sub
     Private Const Encabezados = "CÓDIGO INTERNO" & vbTab & "INGREDIENTES" & vbTab & vbTab & vbTab & "LIBRAS" & vbTab & "KILOS" & vbTab & vbTab & "CÓDIGO INTERNO" & vbTab & "MATERIALES"
     <Fact>
@@ -353,7 +353,7 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO Catalogo_Productos (Nombre_Producto, Familia_Producto, Calidad_Producto, Id_UnidadMedida, Estatus_Producto, CodigoInterno) VALUES (@p0, 'EMPAQUE Y EMBALAJE', 'M. Envasado', 1, 'ACTIVO', @p1)", "Film " & U, "M" & U)
         Dim film = CInt(Ui.Scalar("SELECT Id_Producto FROM Catalogo_Productos WHERE Nombre_Producto = @p0", "Film " & U))
         Ui.Exec("INSERT INTO Detalle_Presentaciones (Id_Presentacion, Id_Producto, Nombre_Producto, Cantidad, MaterialPor, Tipo_Material) VALUES ((SELECT Id_Presentacion FROM Catalogo_Presentaciones WHERE Codigo_Presentacion = @p0), @p1, @p2, 1, 'PIEZA', 'M. Envasado')", "P" & U, film, "Film " & U)
-        Dim hoja = ReporteReproceso1(fecha)
+        Dim hoja = ReporteReprocesos(fecha)
         ' 40 % of 50 lb; the presentation's film for "2 ONZAS" is 180 pieces * 0.93 / 18.
         Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "20" & vbTab & "9.0719", hoja)
         Assert.Contains("M" & U & vbTab & "Film " & U & vbTab & vbTab & vbTab & vbTab & "9.3" & vbTab & "PIEZAS", hoja)
@@ -365,7 +365,7 @@ Public Class WarehouseTests
             Ui.Exec("INSERT INTO Detalle_TraspasosPT (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_Reproceso) VALUES (@p0, @p1, @p2, 180, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p2))", folio, "P" & U, U & "-" & i)
         Next
         Dim antes = NuevaSesion()
-        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "1220" & vbTab, ReporteReproceso1(fecha))
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "1220" & vbTab, ReporteReprocesos(fecha))
         Assert.InRange(NuevaSesion() - antes, 1, 10)
     End Sub
     <Fact>
@@ -378,19 +378,19 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 80, 80, 0, 'INGREDIENTE', @p2, @p3, 'NO', 0, @p4)", U, ing, "AJO " & U, formula, dpp)
         Ui.Exec("INSERT INTO Lotificacion_Productos (Id_Batch, Id_Producto, Libras_Necesarias, Libras_Proceso, Libras_Faltantes, Tipo_Producto, Producto, Id_Formula, AdicionCantidad, AjusteLbs, Id_DetallePresentacionesProduccion) VALUES (@p0, @p1, 100, 0, 100, 'INGREDIENTE', @p2, @p3, 'SI', 20, @p4)", U, ing, "AJO " & U, formula, dpp)
         ' 40 % of 50 lb is 20 lb, a quarter more with the batch's adjustment.
-        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "25" & vbTab & "11.3398", ReporteReproceso1(fecha))
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "25" & vbTab & "11.3398", ReporteReprocesos(fecha))
         ' A pulp transfer of the same day, 50 lb of the presentation, adds its plain 20 lb: the batch's adjustment is not its own.
         Ui.Exec("INSERT INTO Reproceso_Pulpa (Id_Produccion, Id_producto, Lote) VALUES (0, 0, @p0)", "PU" & U)
         Ui.Exec("INSERT INTO TraspasosPulpaPT (Folio, Fecha) VALUES (@p0, @p1)", Math.Abs(U.GetHashCode()) Mod 1000000000, fecha)
         Ui.Exec("INSERT INTO Detalle_TraspasosPTPulpa (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_PulpaReproceso) VALUES (@p0, @p1, @p2, 10, 50, (SELECT Id_PulpaReproceso FROM Reproceso_Pulpa WHERE Lote = @p2))", Math.Abs(U.GetHashCode()) Mod 1000000000, "P" & U, "PU" & U)
-        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "45" & vbTab & "20.4117", ReporteReproceso1(fecha))
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "45" & vbTab & "20.4117", ReporteReprocesos(fecha))
         ' Each pulp line's lookups close their connections: with 30 more lines on the pulp transfer, the report opens only
         ' a few new sessions on the server.
         For i = 1 To 30
             Ui.Exec("INSERT INTO Detalle_TraspasosPTPulpa (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_PulpaReproceso) VALUES (@p0, @p1, @p2, 10, 50, (SELECT Id_PulpaReproceso FROM Reproceso_Pulpa WHERE Lote = @p2))", Math.Abs(U.GetHashCode()) Mod 1000000000, "P" & U, "PU" & U)
         Next
         Dim antes = NuevaSesion()
-        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "645" & vbTab, ReporteReproceso1(fecha))
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "645" & vbTab, ReporteReprocesos(fecha))
         Assert.InRange(NuevaSesion() - antes, 1, 10)
     End Sub
     <Fact>
@@ -405,17 +405,9 @@ Public Class WarehouseTests
             Ui.Exec("INSERT INTO Reproceso (Id_PresentacionProduccion, Lote, Presentacion, LibrasTotal, OrigenReproceso, Piezas, Fecha, Tipo_Reproceso) VALUES (@p0, @p1, @p2, 50, 'PT', 180, @p3, 'REPROCESO 2')", dpp, U & "-" & i, "P" & U, fecha)
             Ui.Exec("INSERT INTO Detalle_TraspasosPTReproceso2 (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_Reproceso2) VALUES (@p0, @p1, @p2, 180, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p2))", folio, "P" & U, U & "-" & i)
         Next
-        Dim r = F.FrmMaterialIngredienteReproceso
-        r.Show()
-        r.DTPFechaInicio.Value = fecha
-        r.DTPFechaFin.Value = fecha
-        r.CmbTipoProceso.Text = "REPROCESO 2"
-        r.Rb2023.Checked = True
         Dim antes = NuevaSesion()
-        r.BtnAceptar.PerformClick()
-        Ui.Pump()
         ' 40 % of 50 lb for each lot, counted once from the lots and once from the transfer.
-        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "1200" & vbTab, Ui.ExcelSheet("REPROCESO 2"))
+        Assert.Contains("C" & U & vbTab & "AJO " & U & vbTab & vbTab & vbTab & "1200" & vbTab, ReporteReprocesos(fecha, "REPROCESO 2", "REPROCESO 2"))
         ' Each lot's packing lookup closes its connection, so the pool serves the next lot: the report opens only a
         ' few new sessions on the server.
         Assert.InRange(NuevaSesion() - antes, 1, 10)
@@ -443,18 +435,18 @@ Public Class WarehouseTests
         Ui.Exec("INSERT INTO Detalle_TraspasosPT (Id_Traspaso, Presentacion, Lote, Piezas, Libras, Id_Reproceso) VALUES (@p0, @p1, @p2, 180, 50, (SELECT Id_Reproceso FROM Reproceso WHERE Lote = @p2))", folio, "P" & U, U)
         Return {ing, formula, dpp}
     End Function
-    ''' <summary>FrmMaterialIngredienteReproceso's REPROCESO 1 Y PULPA report of fecha from this year's database;
-    ''' returns its sheet.</summary>
-    Private Function ReporteReproceso1(fecha As Date) As String
+    ''' <summary>FrmMaterialIngredienteReproceso's report of type tipo (REPROCESO 1 Y PULPA unless told) of fecha from
+    ''' this year's database, run with Aceptar; returns its sheet named hoja.</summary>
+    Private Function ReporteReprocesos(fecha As Date, Optional tipo As String = "REPROCESO 1 Y PULPA", Optional hoja As String = "REPROCESO 1") As String
         Dim r = F.FrmMaterialIngredienteReproceso
         r.Show()
         r.DTPFechaInicio.Value = fecha
         r.DTPFechaFin.Value = fecha
-        r.CmbTipoProceso.Text = "REPROCESO 1 Y PULPA"
+        r.CmbTipoProceso.Text = tipo
         r.Rb2023.Checked = True
-        Run(r, "BtnAceptar_Click")
+        r.BtnAceptar.PerformClick()
         Ui.Pump()
-        Return Ui.ExcelSheet("REPROCESO 1")
+        Return Ui.ExcelSheet(hoja)
     End Function
     <Fact>
     Public Sub Almacenes_GuardaYModifica()
